@@ -1,0 +1,29 @@
+using System;
+using System.Drawing.Imaging;
+using System.IO;
+
+namespace Galvelor.AlviLia.MiroRen
+{
+    public static  class ConversioMetafile
+    {
+        /// <summary>
+        /// Convierte una memory stream en un documento metafile
+        /// </summary>
+        public static Metafile MemoryStream2Metafile(MemoryStream stm)
+        {
+            try
+            {
+                if (stm == null)
+                    return null;
+
+                stm.Position = 0;
+                var met = new Metafile(stm);
+                return met;
+            }
+            catch (Exception)
+            {
+                return null;
+            }
+        }
+    }
+}

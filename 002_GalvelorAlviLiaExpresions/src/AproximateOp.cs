@@ -1,0 +1,61 @@
+using System;
+using Galvelor.AlviLia;
+
+namespace Galvelor.AlviLia.Expresions
+{
+	class AproximateOp : MathOperator
+    {
+        public override IMathExprItemEvaluator.EMathOpPrecedence getPrecedence()
+        {
+            return IMathExprItemEvaluator.EMathOpPrecedence.e_math_op_Comparacio;
+        }
+
+        public override string getSymbol()
+        {
+            return "˜";
+        }
+        
+        public override string getHelpString()
+        {
+            return "x ˜ y";
+        }
+
+        public override string getDescription()
+        {
+            return "Operador lógico Aproximado. Cierto si la diferencia entre los dos operadores es < 3% del mayor o diferencia < 10.";
+        }
+    
+        public override IValorCampExpr evaluate(IVariableMap varMap, int nbArgs, IValorCampExpr[] pArg)
+        {
+            IValorCampExpr res = new ValorCampExpr(pArg[0], pArg[1].Exception);
+            res.VisuTipus = EVisuTipus.e_VType_Logic;
+            
+            switch (pArg[0].VCTipus)
+            {
+                case EVCTipus.e_VCType_IncTemps:
+                    res.Valor = (pArg[0].IncTemps == pArg[1].IncTemps? 1: 0);
+                    break;
+                case EVCTipus.e_VCType_Data:
+                    res.Valor = (pArg[0].Data == pArg[1].Data ? 1 : 0);
+                    break;
+                case EVCTipus.e_VCType_Txt:
+                    res.Valor = (string.Compare(pArg[0].ValStr, pArg[1].ValStr) == 0 ? 1 : 0);
+                    break;
+                case EVCTipus.e_VCType_Number:
+                    decimal abs1 = Math.Abs(pArg[0].Valor);
+                    decimal abs2 = Math.Abs(pArg[1].Valor);
+            		decimal maxAbs = (abs1 > abs2) ? abs1: abs2;
+            		decimal diferencia = Math.Abs(pArg[1].Valor - pArg[0].Valor);
+            		
+                    res.Valor = ((diferencia < 10) || (((maxAbs*3)/100) > (diferencia)) )? 1 : 0 ;
+                    break;
+            }
+            return res;
+        }
+    
+        public override IMathExprItemEvaluator.EItemCategory getCategory()
+        {
+            return IMathExprItemEvaluator.EItemCategory.e_category_operator_arith;
+        }
+    }
+}

@@ -1,0 +1,83 @@
+Namespace CambioTipo
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class usrConfirmacion
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.txtNormal = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem()
+        Me.txtAbreviado = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem()
+        Me.txtPYMES = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem()
+        Me.txtMixto = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem()
+        Me.lblInfo = New Galvelor.GARRATRA.Controles.TextBoxes.Etiqueta()
+        Me.SuspendLayout()
+        '
+        'txtNormal
+        '
+        Me.txtNormal.Text = "Normal"
+        Me.txtNormal.Valor = "0"
+        '
+        'txtAbreviado
+        '
+        Me.txtAbreviado.Checked = True
+        Me.txtAbreviado.Text = "Abreviado"
+        Me.txtAbreviado.Valor = "1"
+        '
+        'txtPYMES
+        '
+        Me.txtPYMES.Text = "PYMES"
+        Me.txtPYMES.Valor = "2"
+        '
+        'txtMixto
+        '
+        Me.txtMixto.Text = "Mixto"
+        Me.txtMixto.Valor = "3"
+        '
+        'lblInfo
+        '
+        Me.lblInfo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lblInfo.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblInfo.Location = New System.Drawing.Point(20, 20)
+        Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.Padding = New System.Windows.Forms.Padding(40, 0, 0, 0)
+        Me.lblInfo.Size = New System.Drawing.Size(386, 229)
+        Me.lblInfo.TabIndex = 14
+        Me.lblInfo.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'usrConfirmacion
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.lblInfo)
+        Me.Name = "usrConfirmacion"
+        Me.Padding = New System.Windows.Forms.Padding(20)
+        Me.Size = New System.Drawing.Size(426, 269)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents txtNormal As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtAbreviado As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtPYMES As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtMixto As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents lblInfo As Galvelor.GARRATRA.Controles.TextBoxes.Etiqueta
+
+End Class
+End Namespace

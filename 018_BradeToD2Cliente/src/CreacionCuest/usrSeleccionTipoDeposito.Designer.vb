@@ -1,0 +1,121 @@
+Namespace CreacionCuest
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class usrSeleccionTipoDeposito
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.txtTipoFormulario = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons
+        Me.txtNormal = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.txtAbreviado = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.txtPYMES = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.txtMixto = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.txtEmprendedor = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.txtConsolidado = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.txtConsolidadoESEF = New Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+        Me.chkMemoriaNormalizada = New Galvelor.GARRATRA.Controles.TextBoxes.TextoCheckBox
+        Me.SuspendLayout()
+        '
+        'txtTipoFormulario
+        '
+        Me.txtTipoFormulario.AlturaRadioButton = 30
+        Me.txtTipoFormulario.Items.Add(Me.txtNormal)
+        Me.txtTipoFormulario.Items.Add(Me.txtAbreviado)
+        Me.txtTipoFormulario.Items.Add(Me.txtPYMES)
+        Me.txtTipoFormulario.Items.Add(Me.txtMixto)
+        Me.txtTipoFormulario.Items.Add(Me.txtEmprendedor)
+        Me.txtTipoFormulario.Items.Add(Me.txtConsolidado)
+        Me.txtTipoFormulario.Items.Add(Me.txtConsolidadoESEF)
+        Me.txtTipoFormulario.Location = New System.Drawing.Point(44, 2)
+        Me.txtTipoFormulario.Name = "txtTipoFormulario"
+        Me.txtTipoFormulario.Size = New System.Drawing.Size(388, 221)
+        Me.txtTipoFormulario.TabIndex = 0
+        '
+        'txtNormal
+        '
+        Me.txtNormal.Text = "Normal"
+        Me.txtNormal.Valor = "0"
+        '
+        'txtAbreviado
+        '
+        Me.txtAbreviado.Checked = True
+        Me.txtAbreviado.Text = "Abreviado"
+        Me.txtAbreviado.Valor = "1"
+        '
+        'txtPYMES
+        '
+        Me.txtPYMES.Text = "PYMES"
+        Me.txtPYMES.Valor = "2"
+        '
+        'txtMixto
+        '
+        Me.txtMixto.Text = "Mixto (Balance Normal y Cuenta de Pérdidas y Ganancias Abreviada)"
+        Me.txtMixto.Valor = "3"
+        '
+        'txtEmprendedor
+        '
+        Me.txtEmprendedor.Text = "Emprendedor"
+        Me.txtEmprendedor.Valor = "6"
+        '
+        'txtConsolidado
+        '
+        Me.txtConsolidado.Text = "Consolidado"
+        Me.txtConsolidado.Valor = "4"
+        '
+        'txtConsolidadoESEF
+        '
+        Me.txtConsolidadoESEF.Text = "Consolidado ESEF"
+        Me.txtConsolidadoESEF.Valor = "5"
+        '
+        'chkMemoriaNormalizada
+        '
+        Me.chkMemoriaNormalizada.CampoObligatorio = Galvelor.GARRATRA.Controles.TextBoxes.TextoBase.TipoCampoObligatorio.Obligatorio
+        Me.chkMemoriaNormalizada.Checked = System.Windows.Forms.CheckState.Checked
+        Me.chkMemoriaNormalizada.Location = New System.Drawing.Point(47, 220)
+        Me.chkMemoriaNormalizada.MostrarMarcaObligatorio = False
+        Me.chkMemoriaNormalizada.Name = "chkMemoriaNormalizada"
+        Me.chkMemoriaNormalizada.NombreCampo = "Cumplimentar memoria normalizada"
+        Me.chkMemoriaNormalizada.Size = New System.Drawing.Size(292, 24)
+        Me.chkMemoriaNormalizada.TabIndex = 1
+        Me.chkMemoriaNormalizada.Titulo = "Cumplimentar memoria normalizada"
+        '
+        'usrSeleccionTipoDeposito
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.chkMemoriaNormalizada)
+        Me.Controls.Add(Me.txtTipoFormulario)
+        Me.Name = "usrSeleccionTipoDeposito"
+        Me.Size = New System.Drawing.Size(449, 264)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents chkMemoriaNormalizada As Galvelor.GARRATRA.Controles.TextBoxes.TextoCheckBox
+    Friend WithEvents txtTipoFormulario As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons
+    Friend WithEvents txtNormal As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtAbreviado As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtPYMES As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtMixto As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtConsolidado As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtConsolidadoESEF As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+    Friend WithEvents txtEmprendedor As Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem
+End Class
+End Namespace

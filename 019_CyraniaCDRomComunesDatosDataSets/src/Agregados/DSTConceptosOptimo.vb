@@ -1,0 +1,4 @@
+Namespace Agregados
+Partial Public Class DSTConceptosOptimo
+End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Agregados
+Partial Class DSTJerarquiaListados
+End Class
+
+Namespace DSTJerarquiaListadosTableAdapters
+End Namespace
+End Namespace

@@ -1,0 +1,5 @@
+Namespace Bd
+Partial Public Class DSTClaveValor
+
+End Class
+End Namespace

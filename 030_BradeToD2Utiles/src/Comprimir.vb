@@ -1,0 +1,28 @@
+Imports System.IO
+Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
+
+Public Class Comprimir
+    
+    Public Shared Function XML_Zip_B64(ByVal xml As System.Xml.XmlDocument) As String
+
+        Dim sDataB64 As String
+
+        ' Compression level 9, with a single entry named "CODIGO2D.XML". The result comes back as
+        ' Base64 text.
+        sDataB64 = Galvelor.GARRATRA.Zip.MemoryZip.ComprimeXml(xml, "CODIGO2D.XML", 9)
+        Return sDataB64
+
+    End Function
+
+    Public Shared Sub ComprimirEnMemoria(ByVal dic As Dictionary(Of String, System.IO.Stream), ByVal nivelComp As Integer, ByVal strmDestino As IO.Stream)
+        Galvelor.GARRATRA.Zip.MemoryZip.Comprime(dic, nivelComp, strmDestino)
+    End Sub
+
+    Public Shared Function DescomprimirEnMemoria(ByVal inStream As IO.Stream) As Dictionary(Of String, Byte())
+        ' Decompresses with the Zip4 library, while compression above uses Zip. Entries are keyed
+        ' by their path inside the archive.
+        Return Galvelor.GARRATRA.Zip4.MemoryZip.DesComprime(inStream)
+    End Function
+
+End Class

@@ -1,0 +1,31 @@
+Imports Galvelor.AlviLia
+
+Public Class UtilesClaves
+    Public Shared Sub CambiaValoresClaves(fv As FormulValor, listaClavesAnonimizadas As Dictionary(Of String, String))
+        For Each campo As DictionaryEntry In fv
+            Dim valorCampo As ValorCampExpr = CType(campo.Value, ValorCampExpr)
+            If Not String.IsNullOrEmpty(valorCampo.ValStr) Then
+                If valorCampo.Nom.StartsWith("C") Then
+                    valorCampo.Nom = valorCampo.Nom.Substring(1)
+                End If
+                If listaClavesAnonimizadas.ContainsKey(valorCampo.Nom) Then
+                    valorCampo.ValStr = listaClavesAnonimizadas(valorCampo.Nom)
+                End If
+
+            End If
+        Next
+    End Sub
+    Public Shared Function DameListaClavesSinC(fv As FormulValor) As Dictionary(Of String, String)
+        Dim listaClaves As New Dictionary(Of String, String)
+        For Each campo As DictionaryEntry In fv
+            Dim valorCampo As ValorCampExpr = CType(campo.Value, ValorCampExpr)
+            If Not String.IsNullOrEmpty(valorCampo.ValStr) Then
+                If valorCampo.Nom.StartsWith("C") Then
+                    valorCampo.Nom = valorCampo.Nom.Substring(1)
+                End If
+                listaClaves.Add(valorCampo.Nom, valorCampo.ValStr)
+            End If
+        Next
+        Return listaClaves
+    End Function
+End Class

@@ -1,0 +1,32 @@
+''' <summary>
+''' ePTEL: 201919
+''' Implementación de IImportaciones para cuando se necesitan los metadatos leidos de disco en ficheros comprimidos
+''' </summary>
+Public Class clsImportacionesDisco
+    Implements Interfaz.IImportaciones
+
+#Region "IImportaciones"
+
+    ''' <summary>
+    ''' There is no cache here, so every call reads, decompresses and parses the file again. Any
+    ''' failure reaches the caller unchanged.
+    ''' </summary>
+    Public Function DameImportacion(idImportacion As Interfaz.IDImportacion) As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos.DSTImportaciones Implements Interfaz.IImportaciones.DameImportacion
+        Return Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos.DSTImportaciones.CrearDS(Garmenix.Gtc.CDRom.IntegracionMetadatos.clsFicheros.Descomprimir(System.IO.File.ReadAllText(ObtenerNombreFicheroMetadatos(idImportacion))))
+    End Function
+
+#End Region
+
+    Private Function ObtenerNombreFicheroMetadatos(idImportacion As Interfaz.IDImportacion) As String
+        Dim nombreFichero As String = String.Empty
+        ' Only PreGrabado imports resolve a file name. For any other type, no name is built
+        ' before the existence check.
+        Select Case idImportacion.COD_TIPO
+            Case Interfaz.IDImportacion.eTipoImportacion.PreGrabado
+                nombreFichero = Garmenix.Gtc.CDRom.IntegracionMetadatos.clsFicheros.ObtenerFicheroMetadatosPregrabado(Comunes.AccesoRecursos.DirectoriosCuestionarios.MetadatosCuestionarios, idImportacion.COD_TIPO_CUESTIONARIO, idImportacion.COD_EJERCICIO.ToString())
+        End Select
+        If Not System.IO.File.Exists(nombreFichero) Then Throw New Exception($"{My.Resources.Missatges.FicheroMetadatosInexistente} {nombreFichero}")
+        Return nombreFichero
+    End Function
+
+End Class

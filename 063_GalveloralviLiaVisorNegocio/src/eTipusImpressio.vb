@@ -1,0 +1,8 @@
+''' <summary>
+''' Selects preview, print dialog or direct printing.
+''' </summary>
+Public Enum eTipusImpressio
+    VistaPrevia
+    DialegImpressio
+    Directa
+End Enum

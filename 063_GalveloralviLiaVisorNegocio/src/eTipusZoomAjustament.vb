@@ -1,0 +1,9 @@
+''' <summary>
+''' NewElement accepts either this fit mode or an explicit factor.
+''' </summary>
+Public Enum eTipusZoomAjustament
+    NoAjustar
+    Amplada
+    Alcada
+    Millor
+End Enum

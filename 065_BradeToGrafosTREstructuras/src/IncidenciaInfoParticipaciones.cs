@@ -1,0 +1,38 @@
+namespace BradeTo.GrafosTR.Estructuras
+{
+    public class IncidenciaInfoParticipaciones
+    {
+        public enum TipoIncidencia
+        {
+            Algoritmo,
+            Grafo,
+            Validacion,
+            Llenado
+        }
+
+        public enum Severidad
+        {
+            Error,
+            Aviso
+        }
+
+        public TipoIncidencia Tipo { get; set; }
+        public string Codigo { get; set; }
+        public string Descripcion { get; set; }
+        public Severidad NivelSeveridad { get; set; }
+
+        public IncidenciaInfoParticipaciones(TipoIncidencia tipo, string codigo,
+                                                  string descripcion, Severidad severidad)
+        {
+            Tipo = tipo;
+            Codigo = codigo;
+            Descripcion = descripcion;
+            NivelSeveridad = severidad;
+        }
+
+        public override string ToString()
+        {
+            return string.Format("[{0}] {1} - {2}: {3}", NivelSeveridad, Tipo, Codigo, Descripcion);
+        }
+    }
+}

@@ -1,0 +1,12 @@
+Public Interface IControlDatosHijo
+    Enum EnumTipoGestion
+        SoloConsulta
+        Modificacion
+        ModificacionOptimizada
+    End Enum
+    Property TipoGestion() As EnumTipoGestion
+    ''' <summary>
+    ''' Raised when the control is given its parent row.
+    ''' </summary>
+    Event FilaPadreAsignada As EventHandler
+End Interface

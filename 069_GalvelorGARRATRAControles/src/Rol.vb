@@ -1,0 +1,9 @@
+''' <summary>
+''' Values run 0 to 3 in declaration order; reordering changes each role's number.
+''' </summary>
+Public Enum Rol
+	Usuario
+	UsuarioAvanzado
+	Administrador
+	SuperAdministrador
+End Enum
