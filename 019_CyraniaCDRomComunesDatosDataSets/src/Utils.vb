@@ -167,7 +167,7 @@ Public NotInheritable Class Utils
         AppSettings("ComprimeDataSets"))
       ds.WriteXml(ms, XmlWriteMode.DiffGram)
       ms.Position = 0
-      Return Galvelor.GARRATRA.Zip4.GZipAlg.Compress(ms, 65536)
+      Return Galvelor.GARRATRA.Zip.GZip.Compress(ms, 65536)
     Finally
       ms.Close()
     End Try
@@ -179,7 +179,7 @@ Public NotInheritable Class Utils
     Dim n As Date = Now
     Dim ms As MemoryStream = New MemoryStream
     Try
-      Galvelor.GARRATRA.Zip4.GZipAlg.Decompress(xml, ms)
+      Galvelor.GARRATRA.Zip.GZip.Decompress(xml, ms)
       ms.Position = 0
       ds.ReadXml(ms, XmlReadMode.DiffGram)
     Finally

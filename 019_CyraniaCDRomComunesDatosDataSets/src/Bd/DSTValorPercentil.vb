@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Xml.Serialization
-Imports Cyrania.CDRom.Comunes.Enumeraciones
 
 Namespace Bd
 Partial Public Class DSTValorPercentil

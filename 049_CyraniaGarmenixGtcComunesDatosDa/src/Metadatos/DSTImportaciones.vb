@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Cyrania.Arq.Seg.SegBus
 
 Namespace Metadatos
 Partial Public Class DSTImportaciones
