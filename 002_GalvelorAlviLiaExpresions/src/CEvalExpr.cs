@@ -54,11 +54,13 @@ namespace Galvelor.AlviLia.Expresions
                 if (!itemIter.Avaluar)
                     continue;
                 
-                if (itemIter.pEval == null)  // Nomes en el cas del dummy de l'inici
+                if (itemIter.pEval == null)  // El dummy de l'inici o una variable que no és al varMap
                 {
                     itemIter.val = new ValorCampExpr();
                     itemIter.val.VisuTipus = EVisuTipus.FORMAT_NUMERIC;
                     itemIter.val.Valor = decimal.Zero;
+                    if (itemIter.itemType == IMathExprItemEvaluator.EItemType.VARIABLE)
+                        itemIter.val.Exception = IValorCampExpr.EEvalException.VarNotExist;   // la variable no és al varMap
                     if (itemIter.pParent != null)
                         itemIter.pParent.pArg[itemIter.nParentArg] = itemIter.val;      // Paso al valor al fill que per al parent es el seu ‘argument’ de la funció.
                 }
@@ -573,8 +575,8 @@ namespace Galvelor.AlviLia.Expresions
             {
                 SItemInfo sitem = m_itemStack[i];
 
-                if (sitem.pEval != null && sitem.pEval.getType()==IMathExprItemEvaluator.EItemType.VARIABLE)
-                    sitem.pEval = varMap.GetVar(sitem.pEval.getID());
+                if (sitem.itemType == IMathExprItemEvaluator.EItemType.VARIABLE)
+                    sitem.pEval = varMap.GetVar(sitem.itemID);
 
                 if (sitem.pParentEval != null && sitem.pParentEval.getType() == IMathExprItemEvaluator.EItemType.VARIABLE)
                     sitem.pParentEval = varMap.GetVar(sitem.pParentEval.getID());

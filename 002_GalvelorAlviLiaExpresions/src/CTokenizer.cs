@@ -226,7 +226,7 @@ namespace Galvelor.AlviLia.Expresions
 			Token.EtipusToken tipusOperador = Token.EtipusToken.tt_OPERADOR;
 			TokenArrayList tksList;
 
-			for(i = 0; i < opMap.CountSymbols; ++i) {
+			for(i = 0; i < opMap.get_CountSymbols(); ++i) {
 				tksList = new TokenArrayList(tokens);
 				tokens.Clear();
 				w = opMap.symbolAt(i);

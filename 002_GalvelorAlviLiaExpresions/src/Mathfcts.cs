@@ -770,7 +770,7 @@ namespace Galvelor.AlviLia.Expresions
         {
             IResFunctionMap varMap2 = varMap.ResMap;
             IValorCampExpr lReturnValue = new ValorCampExpr(pArg[1]);
-            int nIndex = varMap2.getIndexValor("Valor", String.Empty, 1, pArg);
+            string nIndex = varMap2.getIndexValor("Valor", String.Empty, 1, pArg);
             varMap2.set_ResFunc(nIndex, lReturnValue);
             return lReturnValue;
         }
@@ -803,7 +803,7 @@ namespace Galvelor.AlviLia.Expresions
         public override IValorCampExpr evaluate(IVariableMap varMap, int nbArgs, IValorCampExpr[] pArg)
         {
             IResFunctionMap varMap2 = varMap.ResMap;
-            int index = varMap2.getIndexValor("Valor", String.Empty, 1, pArg);
+            string index = varMap2.getIndexValor("Valor", String.Empty, 1, pArg);
             if (varMap2.ExistResFunc(index))
             {
                 return varMap2.get_ResFunc(index);
@@ -858,7 +858,7 @@ namespace Galvelor.AlviLia.Expresions
             IResFunctionMap varMap2 = varMap.ResMap;
 
             IValorCampExpr lReturnValue = new ValorCampExpr(pArg[0]);
-            int nIndex = varMap2.getIndexString(getSymbol(), "PorcentajeCuadre", null);
+            string nIndex = varMap2.getIndexString(getSymbol(), "PorcentajeCuadre", null);
             varMap2.set_ResFunc(nIndex, lReturnValue);
 
             lReturnValue = new ValorCampExpr(pArg[1]);

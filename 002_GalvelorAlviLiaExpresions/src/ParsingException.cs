@@ -26,7 +26,14 @@ namespace Galvelor.AlviLia.Expresions
 		e_MTParsingExcep_UselessArgSeparator,
 		e_MTParsingExcep_InternalError,
 		e_MTParsingExcep_InvalidLValue,
-		e_MTParsingExcep_InvalidParameter
+		e_MTParsingExcep_InvalidParameter,
+		// Otras grafías de los llamadores
+		e_EPE_NoError = e_MTParsingExcep_NoError,
+		PARSING_NO_EXCP = e_MTParsingExcep_NoError,
+		PARSING_UNKNOWN = e_MTParsingExcep_InternalError,
+		FunctionParamTypeNotValid = e_MTParsingExcep_InvalidParameter,
+		INCORRECT_ARGUMENT_TYPE = e_MTParsingExcep_InvalidParameter,
+		INCORRECT_NB_OF_ARGUMENTS = e_MTParsingExcep_OverloadedFuncNotFound
 	};
 
 	public class ParsingException : Exception

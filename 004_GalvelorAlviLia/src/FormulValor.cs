@@ -1,6 +1,6 @@
 namespace Galvelor.AlviLia
 {
-    using Galvelor.GARRATRA.Zip4;
+    using Galvelor.GARRATRA.Zip;
     using System;
     using System.Collections;
     using System.Collections.Generic;
@@ -122,7 +122,7 @@ namespace Galvelor.AlviLia
             MemoryStream descomp = new MemoryStream();
             try
             {
-                BZip2Alg.Decompress(istm, descomp, false);
+                BZip2.Decompress(istm, descomp);
             }
             catch (Exception exception)
             {
@@ -181,7 +181,7 @@ namespace Galvelor.AlviLia
             }
             try
             {
-                BZip2Alg.Decompress(str, descomp);
+                BZip2.Decompress(str, descomp);
             }
             catch (Exception exception)
             {
@@ -744,7 +744,7 @@ namespace Galvelor.AlviLia
             info.Write("alviLia binario");
             this.GetObjectData(info);
             input.Position = 0L;
-            BZip2Alg.Compress(input, os, false, 9);
+            BZip2.Compress(input, os, 9);
             info.Close();
             input.Dispose();
         }
@@ -756,7 +756,7 @@ namespace Galvelor.AlviLia
             info.Write("alviLia binario");
             this.GetObjectData(info);
             input.Position = 0L;
-            string str = BZip2Alg.Compress(input, 9);
+            string str = BZip2.Compress(input, 9);
             info.Close();
             input.Dispose();
             return str;

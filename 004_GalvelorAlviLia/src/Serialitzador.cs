@@ -1,4 +1,4 @@
-using Galvelor.GARRATRA.Zip4;
+using Galvelor.GARRATRA.Zip;
 using System;
 using System.IO;
 using System.Runtime.Serialization.Formatters.Binary;
@@ -16,7 +16,7 @@ namespace Galvelor.AlviLia
             BinaryFormatter serializer = new BinaryFormatter();
             serializer.Serialize(stm, ob);
             stm.Position = 0;
-            BZip2Alg.Compress(stm, os, false, 9);
+            BZip2.Compress(stm, os, 9);
             stm.Close();
         }
 
@@ -26,7 +26,7 @@ namespace Galvelor.AlviLia
             MemoryStream stm = new MemoryStream();
             try
             {
-                BZip2Alg.Decompress(istm, stm, false);
+                BZip2.Decompress(istm, stm);
             }
             catch (Exception e)
             {
@@ -55,7 +55,7 @@ namespace Galvelor.AlviLia
             BinaryFormatter serializer = new BinaryFormatter();
             serializer.Serialize(stm, ob);
             stm.Position = 0;
-            string res = BZip2Alg.Compress(stm, 9);
+            string res = BZip2.Compress(stm, 9);
             stm.Dispose();
             return res;
         }
@@ -70,7 +70,7 @@ namespace Galvelor.AlviLia
             MemoryStream stm = new MemoryStream();
             try
             {
-                BZip2Alg.Decompress(str, stm);
+                BZip2.Decompress(str, stm);
             }
             catch (Exception e)
             {

@@ -14,6 +14,8 @@ Public Interface IFormulValor
     Enum EOperacions
         e_EOperacions_Sumar = 0
         e_EOperacions_Restar = 1
+        Suma = e_EOperacions_Sumar
+        Resta = e_EOperacions_Restar
     End Enum
     ''' <summary>
     ''' Retorna una [Galvelor.alviLia.IValorCampExpr] o bien [Nothing] 

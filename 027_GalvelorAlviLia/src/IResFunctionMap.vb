@@ -9,21 +9,24 @@ Public Interface IResFunctionMap
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Default Property ResFunc(ByVal func As String) As IValorCampExpr
+    Function get_ResFunc(ByVal func As String) As IValorCampExpr
+    Sub set_ResFunc(ByVal func As String, ByVal res As IValorCampExpr)
     ''' <summary>
     ''' Retorna el valor de la funció en un string tipat
     ''' </summary>
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Property StrFunc(ByVal func As String) As String
+    Function get_StrFunc(ByVal func As String) As String
+    Sub set_StrFunc(ByVal func As String, ByVal res As String)
     ''' <summary>
     ''' Retorna el temps d'execució de la funció.
     ''' </summary>
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Property ObjFunc(ByVal func As String) As Object
+    Function get_ObjFunc(ByVal func As String) As Object
+    Sub set_ObjFunc(ByVal func As String, ByVal res As Object)
     ''' <summary>
     ''' RAlla si la funció està indexada
     ''' </summary>
@@ -49,5 +52,5 @@ Public Interface IResFunctionMap
     ''' <param name="parametros"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Function getIndexString(ByVal simbol As String, ByVal id As String, ByVal parametros As System.Collections.IList) As String
+    Function getIndexString(ByVal simbol As String, ByVal id As String, Optional ByVal parametros As System.Collections.IList = Nothing) As String
 End Interface

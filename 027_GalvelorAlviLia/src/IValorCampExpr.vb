@@ -28,6 +28,38 @@ Public Interface IValorCampExpr
         e_EvalException_FUNCEXTERNA3
         e_EvalException_FUNCEXTERNA4
         e_EvalException_FUNCEXTERNA5
+        ' Otras grafías de los llamadores
+        EvalOk = e_EvalException_NOERR
+        NoError = e_EvalException_NOERR
+        e_Ok = e_EvalException_NOERR
+        EEvalException_Ok = e_EvalException_NOERR
+        NotCompiled = e_EvalException_NOCOMPILAT
+        EVALUATION_EXCEPTION = e_EvalException_NOCOMPILAT
+        e_EEE_FormulValorNoInicialitzat = e_EvalException_NOCOMPILAT
+        MathError = e_EvalException_MATH
+        MATH_ERROR = e_EvalException_MATH
+        e_Domain = e_EvalException_MATH
+        NegBaseZeroExp = e_EvalException_MATH
+        DivByZero = e_EvalException_DIV0
+        DivZero = e_EvalException_DIV0
+        e_DivZero = e_EvalException_DIV0
+        FuncNoEval = e_EvalException_FUNCIONOEVAL
+        e_InvalidArgument = e_EvalException_FUNCIONOEVAL
+        VarNotExist = e_EvalException_NOTROBAT
+        VariableNotFound = e_EvalException_NOTROBAT
+        BadStrNumber = e_EvalException_INVALIDR
+        BadStrDate = e_EvalException_INVALIDD
+        BadStrTimespan = e_EvalException_INVALIDT
+        OpNotValid = e_EvalException_OPINVALID
+        InvalidType = e_EvalException_OPINVALID
+        e_EvalExcep_InvalidValueVC = e_EvalException_OPINVALID
+        ExtFunctErrorDef = e_EvalException_FUNCEXTERNA
+        FUNCTION_EXECUTION_ERROR = e_EvalException_FUNCEXTERNA
+        ExtFunctErr1 = e_EvalException_FUNCEXTERNA1
+        ExtFunctErr2 = e_EvalException_FUNCEXTERNA2
+        ExtFunctErr3 = e_EvalException_FUNCEXTERNA3
+        ExtFunctErr4 = e_EvalException_FUNCEXTERNA4
+        ExtFunctErr5 = e_EvalException_FUNCEXTERNA5
     End Enum
     Property ValStr() As String
     ''' <summary>
@@ -40,10 +72,8 @@ Public Interface IValorCampExpr
     ''' e_VC_DOUBLE.
     ''' </summary>
     Property Valor() As Decimal
-    Function get_Data() As DateTime
-    Sub set_Data(ByVal dt As DateTime)
-    Function get_IncTemps() As TimeSpan
-    Sub set_IncTemps(ByVal ts As TimeSpan)
+    Property Data() As DateTime
+    Property IncTemps() As TimeSpan
     ''' <summary>
     ''' ValEvnenia is a Structure, so this returns a copy. Changing its fields does not change the field
     ''' value.
@@ -127,7 +157,7 @@ Public Interface IValorCampExpr
     ''' <remarks></remarks>
     Property Descripcion() As String
     ''' <summary>
-    ''' This copies another field value. The next overload also overrides its error code with e.
+    ''' This copies another field value. The next overload also sets the error code to e when e is an error; otherwise the copy keeps the error of vc.
     ''' </summary>
     Sub Init(ByVal vc As IValorCampExpr)
     Sub Init(ByVal vc As IValorCampExpr, ByVal e As EEvalException)

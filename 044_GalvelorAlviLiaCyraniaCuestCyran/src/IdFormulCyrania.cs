@@ -1,6 +1,5 @@
 using System;
 using System.Collections;
-using Galvelor.AlviLia.Base;
 using System.Security.Permissions;
 using System.Runtime.Serialization;
 

@@ -17,6 +17,6 @@ Public Interface IDependencia
     ''' <summary>
     ''' A string-typed view of the items at each list position.
     ''' </summary>
-    Default Property IdStr(ByVal index As Integer) As String
+    Property IdStr(ByVal index As Integer) As String
 End Interface
 End Namespace

@@ -18,6 +18,18 @@ Public Interface IMathExprItemEvaluator
         e_ItemType_Value
         e_ItemType_Operator
         e_ItemType_Function
+        ' Otras grafías de los llamadores
+        TOKEN = e_ItemType_None
+        VARIABLE = e_ItemType_Value
+        CAMP = e_ItemType_Value
+        e_mathExprType_variable = e_ItemType_Value
+        evaluator_variable = e_ItemType_Value
+        [OPERATOR] = e_ItemType_Operator
+        e_OP = e_ItemType_Operator
+        evaluator_operator = e_ItemType_Operator
+        [FUNCTION] = e_ItemType_Function
+        e_FUNC = e_ItemType_Function
+        evaluator_function = e_ItemType_Function
     End Enum
     ''' <summary>
     ''' Categoria de l'item. Serveix per elementZ de determinar especificitats de la semàntica 
@@ -39,6 +51,19 @@ Public Interface IMathExprItemEvaluator
         e_ItemCategory_FuncionExterna3
         e_ItemCategory_FuncionExterna4
         e_ItemCategory_FuncionExterna5
+        ' Otras grafías de los llamadores
+        e_OP = e_ItemCategory_OperadorNumerico
+        e_category_operator_arith = e_ItemCategory_OperadorNumerico
+        e_LOGIC = e_ItemCategory_OperadorLogico
+        LogicOp = e_ItemCategory_OperadorLogico
+        e_category_operator_assignation = e_ItemCategory_OperadorAsignacion
+        e_FUNC = e_ItemCategory_FuncionAlvilia
+        [Function] = e_ItemCategory_FuncionAlvilia
+        e_FASSIG = e_ItemCategory_FuncionGeneradora
+        CampsExpedient = e_ItemCategory_FuncionExterna1
+        Seleccio_opcio = e_ItemCategory_FuncionExterna2
+        fechaTrimestreImporteClaves = e_ItemCategory_FuncionExterna3
+        funcionConversioMoneda = e_ItemCategory_FuncionExterna4
     End Enum
 
 
@@ -51,6 +76,11 @@ Public Interface IMathExprItemEvaluator
         e_TipusAssignacio_ASSIGNACIO = 1
         e_TipusAssignacio_VARIABLE = 2
         e_TipusAssignacio_QUADRE = 3
+        enmAcMent = e_TipusAssignacio_NO
+        Direct = e_TipusAssignacio_ASSIGNACIO
+        e_Math_Assignation = e_TipusAssignacio_ASSIGNACIO
+        Cuadre = e_TipusAssignacio_QUADRE
+        e_Math_AssignationQuadre = e_TipusAssignacio_QUADRE
     End Enum
     ''' <summary>
     ''' NO = 0, SUMAR = 1 and RESTAR = 2. IFormulValor.EOperacions numbers its add and subtract
@@ -60,6 +90,13 @@ Public Interface IMathExprItemEvaluator
         e_TipusQuadre_NO = 0
         e_TipusQuadre_SUMAR = 1
         e_TipusQuadre_RESTAR = 2
+        enmQuNormal = e_TipusQuadre_NO
+        ESQUERRA = e_TipusQuadre_NO
+        quadra_noQuadre = e_TipusQuadre_NO
+        TipusIzquierda = e_TipusQuadre_SUMAR
+        TipusDerecha = e_TipusQuadre_RESTAR
+        SUMA = e_TipusQuadre_RESTAR
+        quadra_express = e_TipusQuadre_RESTAR
     End Enum
 
     ''' <summary>
@@ -83,6 +120,21 @@ Public Interface IMathExprItemEvaluator
         e_MathOpPrec_UNARY 'signe + i -
         e_MathOpPrec_EXP
         e_MathOpPrec_FCT
+        ''' <summary>
+        ''' Precedencia de un operador que no la define (MathOperator).
+        ''' </summary>
+        e_INVALID = -1
+        mepSeparator = e_MathOpPrec_SEPARATOR
+        e_math_op_Asignacio = e_MathOpPrec_ASSIGN
+        mepOr = e_MathOpPrec_LOGICOR
+        mepAnd = e_MathOpPrec_LOGICAND
+        mepRelational = e_MathOpPrec_RELATIONAL
+        e_math_op_Comparacio = e_MathOpPrec_RELATIONAL
+        mepSum = e_MathOpPrec_ADD
+        mepMod = e_MathOpPrec_MODULUS
+        mepMulDiv = e_MathOpPrec_MULT
+        mepUnary = e_MathOpPrec_UNARY
+        mepPow = e_MathOpPrec_EXP
     End Enum
 
 

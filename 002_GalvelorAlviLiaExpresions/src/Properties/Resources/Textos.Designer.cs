@@ -1,4 +1,4 @@
-namespace Properties.Resources {
+namespace Galvelor.AlviLia.Expresions.Properties.Resources {
     /// <summary>
     ///   A strongly-typed resource class, for looking up localized strings, etc.
     /// </summary>
