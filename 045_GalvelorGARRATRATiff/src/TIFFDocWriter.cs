@@ -174,10 +174,10 @@ namespace Galvelor.GARRATRA.Tiff {
                   }
                   tag.TagOffset = (int)fileStrm.Position;
                   for (int jj = 0; jj < tag.TagDataCount; jj++) {
-                    u val = new u(Convert.ToDouble(dd[jj]));
-                    bytes = BitConverter.GetBytes(System.Math.Abs(val.c()));
+                    Fraction val = new Fraction(Convert.ToDouble(dd[jj]));
+                    bytes = BitConverter.GetBytes(System.Math.Abs(val.Numerator()));
                     WriteByteArr(bytes, 0, 4);
-                    bytes = BitConverter.GetBytes(System.Math.Abs(val.b()));
+                    bytes = BitConverter.GetBytes(System.Math.Abs(val.Denominator()));
                     WriteByteArr(bytes, 0, 4);
                   }
                 }

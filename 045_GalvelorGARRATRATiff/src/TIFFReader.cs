@@ -218,7 +218,7 @@ namespace Galvelor.GARRATRA.Tiff
                      return decoder_1.Decode1DData(data, 0, imageHeight);
                  }
                 case TIFFInfo.TIFFCompression.Group3_Fax:
-                    if (t4Options == 1)
+                    if ((t4Options & 1) == 1)
                     {
                         TIFF_FaxCCITDecoder decoder = new TIFF_FaxCCITDecoder(fillOrder, imageWidth, imageHeight);
                         return decoder.Decode1DData(data, 0, imageHeight, 1);

@@ -270,7 +270,8 @@ Public Class Desencriptador
                     'Grabar el archivo si se ha desencriptado con este certificado
                     '-----------------------------------------------------------------------
                     If Desencriptado AndAlso numBytes > 0 Then
-                        'Grabarlo en el archivo destino
+                        'Grabarlo en el archivo destino, sólo los bytes descifrados
+                        ReDim Preserve bytesDecrypted(numBytes - 1)
                         File.WriteAllBytes(strArchivoDestino, bytesDecrypted)
                         noEncontrado = False
                         Exit Do
