@@ -1,7 +1,7 @@
 using iTextSharp.text;
 using System.Collections.Generic;
 using System.Linq;
-using Color = iTextSharp.text.Color;
+using Color = iTextSharp.text.BaseColor;
 
 namespace BradeTo.GrafosTR.InfoTR2PDF
 {
@@ -68,7 +68,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             Lineas = new List<Linea>();
             AlturaMax = alturaMax;
             Interlineado = INTERLINEADO_POR_DEFECTO;
-            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, 0, Color.BLACK);
+            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, 0, Color.Black);
         }
         
         /// <summary>

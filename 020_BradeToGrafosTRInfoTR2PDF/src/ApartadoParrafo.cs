@@ -1,6 +1,6 @@
 using iTextSharp.text;
 using System;
-using Color = iTextSharp.text.Color;
+using Color = iTextSharp.text.BaseColor;
 
 namespace BradeTo.GrafosTR.InfoTR2PDF
 {
@@ -19,12 +19,12 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         /// <summary>
         /// Color del fondo del apartado correspondiente
         /// </summary>
-        public iTextSharp.text.Color ColorFondoTitulo { get; set; }
+        public iTextSharp.text.BaseColor ColorFondoTitulo { get; set; }
 
         /// <summary>
         /// Color del fondo de los campos correspondientes al apartado correspondiente
         /// </summary>
-        public iTextSharp.text.Color ColorFondoCampos { get; set; }
+        public iTextSharp.text.BaseColor ColorFondoCampos { get; set; }
         
         /// <summary>
         /// Tamaño de letra por defecto del texto insertado en el apartado.
@@ -64,7 +64,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             : base(saltoPagina)
         {
             
-            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, 0, Color.BLACK);
+            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, 0, Color.Black);
             Frase = new Phrase(texto,fuente);
             Interlineado = INTERLINEADO_POR_DEFECTO;
             AlturaMax = alturaMax;
@@ -97,7 +97,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         }
         public void AddHyperlink(string txt, string url)
         {
-            Font fuente = new Font(Frase.Font.BaseFont, Frase.Font.Size, Font.UNDERLINE, iTextSharp.text.Color.BLUE);
+            Font fuente = new Font(Frase.Font.BaseFont, Frase.Font.Size, Font.UNDERLINE, iTextSharp.text.BaseColor.Blue);
             Chunk link = new Chunk(txt,fuente);
             link.SetAnchor(new Uri(url));
             Frase.Add(link);        

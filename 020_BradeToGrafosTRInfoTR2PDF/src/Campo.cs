@@ -1,5 +1,6 @@
 using iTextSharp.text;
 using iTextSharp.text.pdf;
+using Color = iTextSharp.text.BaseColor;
 
 namespace BradeTo.GrafosTR.InfoTR2PDF
 {
@@ -87,9 +88,9 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         public Campo(string id, string titulo, string valor, int porcentajeAncho)
         {
             Id = id;
-            Titulo = new Phrase(titulo,new Font(DocumentoPDF.BaseFont, TAM_FUENTE_TITULO_POR_DEFECTO, 0, Color.BLACK));
+            Titulo = new Phrase(titulo,new Font(DocumentoPDF.BaseFont, TAM_FUENTE_TITULO_POR_DEFECTO, 0, Color.Black));
             Valor = valor;
-            FuenteValor = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_VALOR_POR_DEFECTO, 0, Color.BLACK);
+            FuenteValor = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_VALOR_POR_DEFECTO, 0, Color.Black);
             AlineacionValor = Element.ALIGN_LEFT;
             PorcentajeAncho = porcentajeAncho;
             AlturaValor = ALTURA_VALOR_POR_DEFECTO;
@@ -101,9 +102,9 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         public Campo(string id, string titulo, string valor, int porcentajeAncho, int alturaValor)
         {
             Id = id;
-            Titulo = new Phrase(titulo,new Font(DocumentoPDF.BaseFont, TAM_FUENTE_TITULO_POR_DEFECTO, 0, Color.BLACK));
+            Titulo = new Phrase(titulo,new Font(DocumentoPDF.BaseFont, TAM_FUENTE_TITULO_POR_DEFECTO, 0, Color.Black));
             Valor = valor;
-            FuenteValor = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_VALOR_POR_DEFECTO, 0, Color.BLACK);
+            FuenteValor = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_VALOR_POR_DEFECTO, 0, Color.Black);
             AlineacionValor = Element.ALIGN_LEFT;
             PorcentajeAncho = porcentajeAncho;
             AlturaValor = alturaValor;
@@ -115,9 +116,9 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         public Campo(string id, string titulo, string valor, int porcentajeAncho, int alturaValor, int alturaTitulo)
         {
             Id = id;
-            Titulo = new Phrase(titulo, new Font(DocumentoPDF.BaseFont, TAM_FUENTE_TITULO_POR_DEFECTO, 0, Color.BLACK));
+            Titulo = new Phrase(titulo, new Font(DocumentoPDF.BaseFont, TAM_FUENTE_TITULO_POR_DEFECTO, 0, Color.Black));
             Valor = valor;
-            FuenteValor = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_VALOR_POR_DEFECTO, 0, Color.BLACK);
+            FuenteValor = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_VALOR_POR_DEFECTO, 0, Color.Black);
             AlineacionValor = Element.ALIGN_LEFT;
             PorcentajeAncho = porcentajeAncho;
             AlturaValor = alturaValor;

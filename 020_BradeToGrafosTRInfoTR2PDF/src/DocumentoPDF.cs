@@ -6,7 +6,7 @@ using iTextSharp.text.pdf;
 using System.IO;
 using System.Reflection;
 using System.Drawing;
-using Color = iTextSharp.text.Color;
+using Color = iTextSharp.text.BaseColor;
 using Image = iTextSharp.text.Image;
 using Rectangle = iTextSharp.text.Rectangle;
 
@@ -55,13 +55,12 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
 
         public byte[] GeneraPDF(IPdfPageEvent pagStamper, bool entornoPruebas)
         {
-            Document.Compress = true;
             PdfMS = new MemoryStream();
             DocPdf = new Document(PageSize.A4);
             DocPdf.SetMargins(0, 0, 0, 0);
             //Datos de salida y configuracion del documento (linealizado y compresion).
             Wtr = PdfWriter.GetInstance(DocPdf, PdfMS);
-            Wtr.SetPdfVersion(PdfWriter.PDF_VERSION_1_4);
+            Wtr.SetPdfVersion(PdfWriter.PdfVersion14);
             Wtr.SetTagged();
             Wtr.CreateXmpMetadata();
 
@@ -192,7 +191,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                 if (apG.ImgTB.GetWidthInPoints() <= rectImg.Width && apG.ImgTB.GetHeightInPoints() <= rectImg.Height)
                 {
                     var bmp = apG.ImgTB;
-                    image = iTextSharp.text.Image.GetInstance(bmp, Color.YELLOW);
+                    image = ImagenPng(bmp);
                     image.ScaleToFit(bmp.GetWidthInPoints(), bmp.GetHeightInPoints());
                     image.SetAbsolutePosition((rectImg.Width - bmp.GetWidthInPoints()) / 2,
                                                rectImg.Top - bmp.GetHeightInPoints());
@@ -200,7 +199,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                 else if (apG.ImgLR.GetWidthInPoints() <= rectImg.Width && apG.ImgLR.GetHeightInPoints() <= rectImg.Height)
                 {
                     var bmp = apG.ImgLR;
-                    image = iTextSharp.text.Image.GetInstance(bmp, Color.YELLOW);
+                    image = ImagenPng(bmp);
                     image.ScaleToFit(bmp.GetWidthInPoints(), bmp.GetHeightInPoints());
                     image.SetAbsolutePosition((rectImg.Width - bmp.GetWidthInPoints()) / 2,
                                                rectImg.Top - bmp.GetHeightInPoints());
@@ -220,7 +219,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
 
                     if (differenceTB == minDiff)
                     {
-                        image = iTextSharp.text.Image.GetInstance(apG.ImgTB, Color.YELLOW);
+                        image = ImagenPng(apG.ImgTB);
 
                         // PARA SIMPLIFICAR, INTENTO ESCALARLA SIN MAS
                         var scaleX = rectImg.Width / image.Width;
@@ -236,7 +235,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                     }
                     else if (differenceLR == minDiff)
                     {
-                        image = iTextSharp.text.Image.GetInstance(apG.ImgLR, Color.YELLOW);
+                        image = ImagenPng(apG.ImgLR);
 
                         // PARA SIMPLIFICAR, INTENTO ESCALARLA SIN MAS
                         var scaleX = rectImg.Width / image.Width;
@@ -254,7 +253,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                     {
                         Bitmap imgV = apG.ImgTB;
                         imgV.RotateFlip(RotateFlipType.Rotate270FlipNone);
-                        image = iTextSharp.text.Image.GetInstance(imgV, Color.YELLOW);
+                        image = ImagenPng(imgV);
 
                         // PARA SIMPLIFICAR, INTENTO ESCALARLA SIN MAS
                         var scaleX = rectImg.Width / image.Width;
@@ -274,7 +273,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                         //Se escala al ancho
                         Bitmap imgV = apG.ImgLR;
                         imgV.RotateFlip(RotateFlipType.Rotate270FlipNone);
-                        image = iTextSharp.text.Image.GetInstance(imgV, Color.YELLOW);
+                        image = ImagenPng(imgV);
 
                         // PARA SIMPLIFICAR, INTENTO ESCALARLA SIN MAS
                         var scaleX = rectImg.Width / image.Width;
@@ -352,7 +351,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                     if (campo.EsFirma) // Se trata de un campo de firma y por tanto debemos de insertar un PdfFormField.CreateSignature
                     {
                         PdfFormField firma = PdfFormField.CreateSignature(Wtr);
-                        firma.SetWidget(rectCampo, PdfAnnotation.HIGHLIGHT_OUTLINE);
+                        firma.SetWidget(rectCampo, PdfAnnotation.HighlightOutline);
                         firma.FieldName = campo.Id;
                         Wtr.AddAnnotation(firma);
                     }
@@ -363,8 +362,8 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                         txt.FontSize = campo.FuenteValor.Size;
                         txt.Alignment = campo.AlineacionValor;
 
-                        txt.BorderColor = Color.GRAY;
-                        txt.BackgroundColor = Color.WHITE;
+                        txt.BorderColor = Color.Gray;
+                        txt.BackgroundColor = Color.White;
                         txt.Text = campo.Valor;
                         txt.Options = TextField.READ_ONLY;
 
@@ -425,6 +424,15 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
 
         }
         
+        private static Image ImagenPng(Bitmap bmp)
+        {
+            using (var ms = new MemoryStream())
+            {
+                bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Png);
+                return Image.GetInstance(ms.ToArray());
+            }
+        }
+
         public void AñadeImagen(byte[] imagen)
         {
 

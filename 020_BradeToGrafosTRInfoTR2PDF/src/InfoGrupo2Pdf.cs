@@ -36,8 +36,8 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             ap.AgregaLineaTexto($"Sociedad: {sociedad}");
             pdf.Apartados.Add(ap);
 
-            var graph = GraphGen.GetBmpTB(infoTR, pixelesPorUnidad: 10.0f, alturaPx: 300.0f);
-            var graphLR = GraphGen.GetBmpLR(infoTR, pixelesPorUnidad: 10.0f, alturaPx: 300.0f);
+            var graph = GraphGen.GetBmpTB(infoTR, 10.0f, 300.0f);
+            var graphLR = GraphGen.GetBmpLR(infoTR, 10.0f, 300.0f);
             ApartadoGrafo apInfoTR = new ApartadoGrafo("Grafo", graph, graphLR, 670, false);
             pdf.Apartados.Add(apInfoTR);
         }

@@ -19,7 +19,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         {
             DocumentoPDF doc = new DocumentoPDF();
             LlenaContenido(doc, infoTR, imagenesTR);
-            return doc.GeneraPDF();
+            return doc.GeneraPDF(null, false);
         }
 
         /// <summary>

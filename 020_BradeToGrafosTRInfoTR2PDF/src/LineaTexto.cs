@@ -12,14 +12,14 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
 
         public LineaTexto()
         {
-            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, Font.NORMAL, iTextSharp.text.Color.BLACK);
+            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, Font.NORMAL, iTextSharp.text.BaseColor.Black);
             Frase = new Phrase("", fuente);
             Interlineado = INTERLINEADO_POR_DEFECTO;
         }
        
         public LineaTexto(string texto)
         {
-            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, Font.NORMAL, iTextSharp.text.Color.BLACK);
+            Font fuente = new Font(DocumentoPDF.BaseFont, TAM_FUENTE_POR_DEFECTO, Font.NORMAL, iTextSharp.text.BaseColor.Black);
             Frase = new Phrase(new Chunk(texto, fuente));
             Interlineado = INTERLINEADO_POR_DEFECTO;
         }

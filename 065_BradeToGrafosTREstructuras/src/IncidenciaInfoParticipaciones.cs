@@ -7,13 +7,20 @@ namespace BradeTo.GrafosTR.Estructuras
             Algoritmo,
             Grafo,
             Validacion,
-            Llenado
+            Llenado,
+            // Nombres con que lo llaman el asistente, la carga de claves y el informe
+            Error = Validacion,
+            ErrorValidacion = Validacion,
+            ErrorValidacionSoftware = Algoritmo,
+            Aviso = Llenado,
+            Asistente = Llenado
         }
 
         public enum Severidad
         {
             Error,
-            Aviso
+            Aviso,
+            Warning = Aviso
         }
 
         public TipoIncidencia Tipo { get; set; }
