@@ -554,7 +554,7 @@ Partial Public Class EvneniaImgViewer_UC
         End Try
         If Not Me.DoZoomDone Then
             ' Always best fit here, regardless of glob.SetViewMode.
-            AjustarFit(EvneniaImgFitMode.FitBestFit, False)
+            AjustarFit(EvneniaImgFitMode.BestFit, False)
         End If
 
     End Sub

@@ -750,7 +750,7 @@ Partial Public Class EvneniaImgViewer_UC
         Dim _Flip As String = My.Resources.erLanguage.mnuImageFlip
         Dim FlipName As String
 
-        If glob.SetFlipMode = EvneniaImgFlipMode.FlipHz Then
+        If glob.SetFlipMode = EvneniaImgFlipMode.FlipHoritzontal Then
             FlipName = My.Resources.erLanguage.mnuImageFlipHz
         Else : FlipName = My.Resources.erLanguage.mnuImageFlipVt
         End If

@@ -355,7 +355,7 @@ Partial Public Class EvneniaImgViewer_UC
                 _DragStart.X = 0
                 _DragStart.Y = 0
             End If
-            Dim dragWindow As DragWindowInfo = GetDragWindowSize(_DragEnded, _DragStart)
+            Dim dragWindow As Globals.DragWindowInfo = GetDragWindowSize(_DragEnded, _DragStart)
             Dim target As New Bitmap(dragWindow.WindowSize.Width, dragWindow.WindowSize.Height)
             Dim g As Graphics = Graphics.FromImage(target)
             Try

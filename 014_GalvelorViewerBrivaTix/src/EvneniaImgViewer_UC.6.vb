@@ -473,7 +473,7 @@ Partial Public Class EvneniaImgViewer_UC
                     If Rectang(0).IsEmpty AndAlso Rectang(1).IsEmpty AndAlso Rectang(2).IsEmpty AndAlso Rectang(3).IsEmpty Then
                         Exit Sub
                     End If
-                    If glob.ShowColorShapeCrop AndAlso glob.InteractMode = IEvneniaViewer.EvneniaImgInteractMode.Normal Then
+                    If glob.ShowColorShapeCrop AndAlso glob.InteractMode = IEvneniaViewer.EvneniaImgInteractMode.None Then
                         _FloatCrop.Dibuixa_Borra_Rectangle(Rectang, lg)
                     End If
                 End If
@@ -643,12 +643,12 @@ Partial Public Class EvneniaImgViewer_UC
             pbImage.Width = 0
             pbImage.Height = 0
 
-            If ModoFit = IEvneniaViewer.EvneniaImgFitMode.FitStretch Then
+            If ModoFit = IEvneniaViewer.EvneniaImgFitMode.Stretch Then
                 ' Stretch leaves 5 pixels of the panel free in each direction.
                 pbImage.Width = pnImage.Width - 5
                 pbImage.Height = pnImage.Height - 5
                 pbImage.SizeMode = PictureBoxSizeMode.StretchImage
-            ElseIf ModoFit = IEvneniaViewer.EvneniaImgFitMode.FitNormal Then
+            ElseIf ModoFit = IEvneniaViewer.EvneniaImgFitMode.Normal Then
                 ' Original size keeps the current SizeMode. Neither this branch nor stretch calls
                 ' takePbImgDimension.
                 pbImage.Width = pbImage.Image.Width
@@ -735,7 +735,7 @@ Partial Public Class EvneniaImgViewer_UC
     End Sub
     Private Sub FitBest()
         FactorCuadrant = 1
-        AjustarFit(IEvneniaViewer.EvneniaImgFitMode.FitBest)
+        AjustarFit(IEvneniaViewer.EvneniaImgFitMode.BestFit)
         takePbImgDimension()
     End Sub
     Private Sub tsbHeight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbHeight.Click

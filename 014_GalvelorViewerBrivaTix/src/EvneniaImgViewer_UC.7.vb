@@ -41,7 +41,7 @@ Partial Public Class EvneniaImgViewer_UC
 
     Private Sub FitNormal()
         FactorCuadrant = 1
-        AjustarFit(EvneniaImgFitMode.Normalsize, False)
+        AjustarFit(EvneniaImgFitMode.Normal, False)
         takePbImgDimension()
     End Sub
 
@@ -56,7 +56,7 @@ Partial Public Class EvneniaImgViewer_UC
 
     Private Sub FitStretch()
         FactorCuadrant = 1
-        AjustarFit(EvneniaImgFitMode.Fittobox, False)
+        AjustarFit(EvneniaImgFitMode.Stretch, False)
         takePbImgDimension()
     End Sub
 

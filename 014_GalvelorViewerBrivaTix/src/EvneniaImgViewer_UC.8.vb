@@ -918,7 +918,7 @@ Valid:
        ''' new end point for the next call.
        ''' </summary>
        Private Sub RedrawRectangle()
-           Dim rectTemp As New clsDibuixaRect
+           Dim rectTemp As New clsDibuixaRect(pbImage)
            Dim g As Graphics
 
            g = Graphics.FromHwnd(pbImage.Handle)
@@ -931,7 +931,7 @@ Valid:
 
        End Sub
        Private Sub DrawZoomWindow(ByVal dragCurrent As Point)
-           Dim rectTemp As New clsDibuixaRect
+           Dim rectTemp As New clsDibuixaRect(pbImage)
            Dim g As Graphics
            g = Graphics.FromHwnd(pbImage.Handle)
 

@@ -22,46 +22,6 @@ Partial Public Class FloatCropZone
     Private m_oDrawingSurface As Graphics
     Private WithEvents _pbImage As PictureBox
     Private bExcluirArea As Boolean = False
-    Private Declare Auto Function SetROP2 Lib "gdi32.dll" ( _
-       ByVal hDC As IntPtr, _
-       ByVal nDrawMode As Integer) As Integer
-
-    Private Declare Auto Function MoveToEx Lib "gdi32.dll" ( _
-        ByVal hDC As IntPtr, _
-        ByVal x As Integer, _
-        ByVal y As Integer, _
-        ByRef lpPoint As POINTAPI) As Boolean
-
-    Private Declare Auto Function LineTo Lib "gdi32.dll" ( _
-        ByVal hDC As IntPtr, _
-        ByVal x As Integer, _
-        ByVal y As Integer) As Boolean
-
-    Private Declare Auto Function CreatePen Lib "gdi32.dll" ( _
-        ByVal nPenStyle As Integer, _
-        ByVal nWidth As Integer, _
-        ByVal crColor As Integer) As IntPtr
-
-    Private Declare Auto Function SelectObject Lib "gdi32.dll" ( _
-        ByVal hDC As IntPtr, _
-        ByVal hObject As IntPtr) As IntPtr
-
-    <System.Runtime.InteropServices.DllImport("gdi32.dll", EntryPoint:="GetStockObject")> _
-    Private Shared Function GetStockObject(ByVal brStyle As Integer) As IntPtr
-    End Function
-
-    Private Declare Function DeleteObject Lib "gdi32.dll" ( _
-        ByVal hObject As IntPtr) As Boolean
-
-    ''' <summary>
-    ''' Win32 values for SetROP2 and CreatePen.
-    ''' </summary>
-    Private Const R2_NOT As Integer = 6
-
-    Private Const R2_XORPEN As Integer = 7
-
-    Private Const PS_DOT As Integer = 2
-
     ''' <summary>
     ''' Rescales the stored corners to the new box size before saving that size, because corners
     ''' are kept in box pixels and the old dimensions are the divisor. Example: dimensionsX=400,
@@ -471,43 +431,17 @@ Partial Public Class FloatCropZone
     End Sub
 
     ''' <summary>
-    ''' Draws the outline only, through a raw device context, because Graphics offers no XOR
-    ''' line mode.
+    ''' Draws the outline only. Graphics offers no XOR line mode and gdi32 is not there under Mono,
+    ''' so LiniaXOR draws each edge with managed calls.
     ''' </summary>
     Private Sub Dibuixa_Borra_RectangleSenseGraella(ByRef a1() As Point, ByRef m_oDrawingSurface As Graphics)
-        Dim len As IntPtr
-        Dim oldPen, newPen As IntPtr
-        Dim apoint As POINTAPI
-        Dim a3 As Boolean
-
-        ' Get handle to device context.
-        len = m_oDrawingSurface.GetHdc()
-
-        ' Set pen style. 
-        newPen = CreatePen(PS_DOT, 2, &HFF00)
-        ' The original pen is kept so it can be selected back before the new pen is deleted. A
-        ' GDI object must not be deleted while selected into a device context.
-        oldPen = SelectObject(len, newPen)
-
-        ' Set mix mode. 
-        Dim a1a As Integer = SetROP2(len, R2_XORPEN)
         ' When a1(2) is empty, only the p1→p2 segment is drawn, which is the first drag stage.
-        a3 = MoveToEx(len, a1(0).X, a1(0).Y, apoint)
-        a3 = LineTo(len, a1(1).X, a1(1).Y)
-
+        LiniaXOR(m_oDrawingSurface, a1(0), a1(1), Color.Lime, 2)
         If Not a1(2).IsEmpty Then 'cal que tinguin punts
-            a3 = LineTo(len, a1(2).X, a1(2).Y)
-            a3 = LineTo(len, a1(3).X, a1(3).Y)
-            a3 = LineTo(len, a1(0).X, a1(0).Y)
+            LiniaXOR(m_oDrawingSurface, a1(1), a1(2), Color.Lime, 2)
+            LiniaXOR(m_oDrawingSurface, a1(2), a1(3), Color.Lime, 2)
+            LiniaXOR(m_oDrawingSurface, a1(3), a1(0), Color.Lime, 2)
         End If
-
-        ' Select original pen into device context. 
-        newPen = SelectObject(len, oldPen)
-        ' Delete temporary pen
-        a3 = DeleteObject(newPen)
-
-        ' Release the handle. 
-        m_oDrawingSurface.ReleaseHdc(len)
     End Sub
 
     ''' <summary>
@@ -519,39 +453,9 @@ Partial Public Class FloatCropZone
     ''' </summary>
     Private Sub Dibuixa_Borra_RectangleGraella(ByRef a1() As Point, ByRef m_oDrawingSurface As Graphics)
         Dim a3 As Point
-        Dim len As IntPtr
-        Dim oldPen, newPen As IntPtr
-        Dim a6 As IntPtr
-        Dim a4 As Integer
         Dim a1b() As Point
-        Dim apoint As POINTAPI
-        Dim a5 As Boolean
 
-        ' Get handle to device context.
-        len = m_oDrawingSurface.GetHdc()
-
-        ' Set pen style.
-        newPen = CreatePen(PS_DOT, 2, &HFF00)
-        oldPen = SelectObject(len, newPen)
-
-        ' Set mix mode. 
-        Dim a1a As Integer = SetROP2(len, R2_XORPEN)
-        a5 = MoveToEx(len, a1(0).X, a1(0).Y, apoint)
-        a5 = LineTo(len, a1(1).X, a1(1).Y)
-
-        If Not a1(2).IsEmpty Then 'cal que tinguin punts
-            a5 = LineTo(len, a1(2).X, a1(2).Y)
-            a5 = LineTo(len, a1(3).X, a1(3).Y)
-            a5 = LineTo(len, a1(0).X, a1(0).Y)
-        End If
-
-        ' GDI colours are 0x00BBGGRR, so &HFF0000 is blue and &HFF00 green.
-        a6 = CreatePen(PS_DOT, 1, &HFF0000)
-        ' SelectObject hands back the outline pen here, so newPen now holds that pen and it is
-        ' freed below.
-        newPen = SelectObject(len, a6)
-
-        a4 = SetROP2(len, R2_XORPEN)
+        Dibuixa_Borra_RectangleSenseGraella(a1, m_oDrawingSurface)
 
         ReDim a1b(5)
 
@@ -580,28 +484,25 @@ Partial Public Class FloatCropZone
         a1b(5).X = p2.X + a3.X * 2
         a1b(5).Y = p2.Y + a3.Y * 2
 
+        LiniaXOR(m_oDrawingSurface, a1b(0), a1b(1), Color.Blue, 1)
+        LiniaXOR(m_oDrawingSurface, a1b(2), a1b(3), Color.Blue, 1)
+        LiniaXOR(m_oDrawingSurface, a1b(4), a1b(5), Color.Blue, 1)
+    End Sub
 
-        a5 = MoveToEx(len, a1b(0).X, a1b(0).Y, apoint)
-        a5 = LineTo(len, a1b(1).X, a1b(1).Y)
-
-        a5 = MoveToEx(len, a1b(2).X, a1b(2).Y, apoint)
-        a5 = LineTo(len, a1b(3).X, a1b(3).Y)
-
-        a5 = MoveToEx(len, a1b(4).X, a1b(4).Y, apoint)
-        a5 = LineTo(len, a1b(5).X, a1b(5).Y)
-
-        ' Select original pen into device context. 
-        a6 = SelectObject(len, oldPen)
-
-        ' Delete temporary pen
-        a5 = DeleteObject(newPen)
-        ' a6 was reassigned by the SelectObject that put the original pen back, so it now
-        ' holds the grid pen. Together with newPen, both pens created here are freed, and
-        ' neither is still selected.
-        a5 = DeleteObject(a6)
-
-        ' Release the handle. 
-        m_oDrawingSurface.ReleaseHdc(len)
+    ''' <summary>
+    ''' One dotted XOR line with managed calls. On the box's own surface it is drawn with
+    ''' ControlPaint.DrawReversibleLine in screen coordinates, so drawing it again erases it. On the
+    ''' Graphics of a Paint the image has just been painted, so the line is simply drawn over it.
+    ''' </summary>
+    Private Sub LiniaXOR(ByVal g As Graphics, ByVal a As Point, ByVal b As Point, ByVal col As Color, ByVal ample As Integer)
+        If g Is Me.m_oDrawingSurface Then
+            ControlPaint.DrawReversibleLine(_pbImage.PointToScreen(a), _pbImage.PointToScreen(b), col)
+        Else
+            Using pen As New Pen(col, ample)
+                pen.DashStyle = Drawing2D.DashStyle.Dot
+                g.DrawLine(pen, a, b)
+            End Using
+        End If
     End Sub
 
     ''' <summary>
@@ -1128,14 +1029,5 @@ Partial Public Class FloatCropZone
     Public Sub setCropRedimensionable(ByVal val As Boolean)
         Me.cropRedimensionable = val
     End Sub
-
-    ''' <summary>
-    ''' Matches the Win32 POINT layout of two 32-bit integers, used for MoveToEx's
-    ''' previous-position output.
-    ''' </summary>
-    Private Structure POINTAPI
-        Public x As Integer
-        Public y As Integer
-    End Structure
 
 End Class

@@ -105,6 +105,10 @@ Public Class frmPreviewWindow
         If Not Me.Visible Then MyBase.Show()
         Me._visor.Focus()
     End Sub
+    Private Sub pbPreview_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Start of a drag: the moves in pbPreview_MouseMove are measured from here.
+        _panStartPointPrvw = New Point(e.X, e.Y)
+    End Sub
     Public Sub pbPreview_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbPreview.MouseUp
         Me._visor.Focus()
     End Sub

@@ -5,6 +5,9 @@ Public Enum EvneniaImgRotateMode
     R90 = 90
     R180 = 180
     R270 = 270
+    Rotate90 = R90
+    Rotate180 = R180
+    Rotate270 = R270
 End Enum
 
 
@@ -14,6 +17,8 @@ Public Enum EvneniaImgFlipMode As Integer
     ''' Takes the value 1 implicitly.
     ''' </summary>
     FlipHoritzontal
+    Flip_Horizontal = FlipHoritzontal
+    Flip_Vertical = FlipVertical
 End Enum
 
 Public Enum EvneniaImgZoomMode
@@ -38,6 +43,9 @@ Public Enum EvneniaImgInteractMode As Integer
     ZoomTo
     Region
     ZoomSelection
+    ScrollbarsImg
+    pointer
+    Zoom = ZoomTo
 End Enum
 
 
@@ -45,4 +53,7 @@ Public Enum eTipusMilloraTiff
     HQBicubic
     HQBilinear
     Low
+    Biv = HQBicubic
+    Bili = HQBilinear
+    Alta = Low
 End Enum

@@ -50,10 +50,11 @@ Public Class ConfiguradorAppDirs
         Return ds
     End Function
     ''' <summary>
-    ''' Ano 7 gives the Windows folder plus "AppDirs7.xml"; the year is not padded.
+    ''' Ano 7 gives the Windows folder plus "AppDirs7.xml"; the year is not padded. Where there is no
+    ''' Windows folder the name is relative to the current directory.
     ''' </summary>
     Private Shared Function DameRutaFichero(ByVal ano As Integer) As String
-        Return IO.Path.Combine(My.Application.GetEnvironmentVariable("windir"), "AppDirs" & ano.ToString() & ".xml")
+        Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Windows), "AppDirs" & ano.ToString() & ".xml")
     End Function
     ''' <summary>
     ''' All three child elements are required; their text is copied unchanged, so an empty element

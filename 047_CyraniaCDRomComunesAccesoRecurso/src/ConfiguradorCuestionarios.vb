@@ -3,8 +3,6 @@ Imports System.Data.SqlClient
 Imports System.IO
 Imports Cyrania.CDRom.Comunes.Utils
 Imports Cyrania.CDRom.Comunes.Utils.Constantes
-Imports Cyrania.CDRom.Comunes.Utils.ExtensionMethods
-Imports Cyrania.CDRom.Comunes.Utils.Principal
 Imports System
 Imports Cyrania.CDRom.Comunes.Utils.Enumeraciones
 

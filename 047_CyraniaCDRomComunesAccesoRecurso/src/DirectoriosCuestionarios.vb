@@ -36,7 +36,7 @@ Public NotInheritable Class DirectoriosCuestionarios
             sPath = (My.Computer.FileSystem.CurrentDirectory(0)).ToString & ":\Emisor Ejemplo"
         End Try
 
-        ' A failed shell call returns an empty string rather than throwing, and the result is then
+        ' Where the system has no such folder (as under Mono) the path is empty, and the result is then
         ' the relative path "Emisor Ejemplo".
         sPath = Path.Combine(sPath, "Emisor Ejemplo")
 
@@ -198,24 +198,9 @@ Public NotInheritable Class DirectoriosCuestionarios
     End Property
 
     Private Shared Function GetSpecialFolderPath(ByVal aSpecialFolder As Integer) As String
-        ' The buffer is MAX_PATH (260) characters, which the ANSI API fills in place.
-        Dim sPath As String = Space(260)
-
-        ' A nonzero result means failure and gives an empty string.
-        Dim ret As Integer = SHELL32_GetFolderPath(0, aSpecialFolder, 0, 0, sPath)
-
-        If ret <> 0 Then
-            Return ""
-        Else
-            ' The API null-terminates inside the space-padded buffer. InStr is 1-based, so Left
-            ' keeps ret - 1 characters. With no null, all 260 characters are returned.
-            ret = InStr(sPath, Chr(0)) 'recortamos la cadena
-            If ret > 0 Then
-                Return Left(sPath, ret - 1)
-            Else
-                Return sPath
-            End If
-        End If
+        ' The CSIDL values used here are those of Environment.SpecialFolder (46 is
+        ' CommonDocuments). An unknown folder gives an empty string, as the shell call did.
+        Return Environment.GetFolderPath(CType(aSpecialFolder, Environment.SpecialFolder))
     End Function
 
 End Class

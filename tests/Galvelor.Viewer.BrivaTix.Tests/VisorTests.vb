@@ -1,0 +1,253 @@
+Imports System.Drawing.Imaging
+Imports Galvelor.Viewer.BrivaTix
+Imports Galvelor.Viewer.IEvneniaViewer
+Imports Xunit
+
+''' <summary>El visor en un formulario bajo Xvfb, con imágenes creadas en una carpeta temporal.</summary>
+Public Class VisorTests
+    Implements IDisposable
+
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "visor" & Guid.NewGuid().ToString("N"))
+    Private _frm As Form
+    Private _visor As EvneniaImgViewer_UC
+
+    Public Sub New()
+        Directory.CreateDirectory(_dir)
+        ' a.png 300x200 roja, b.png 120x80 verde, c.tif de tres páginas 60x40
+        Imagen(300, 200, Color.Red).Save(Path.Combine(_dir, "a.png"), ImageFormat.Png)
+        Imagen(120, 80, Color.Green).Save(Path.Combine(_dir, "b.png"), ImageFormat.Png)
+        File.WriteAllBytes(Path.Combine(_dir, "c.tif"), Tiff(60, 40, Color.Blue, Color.Yellow, Color.Black))
+    End Sub
+
+    ''' <summary>TIFF RGB sin comprimir, una página lisa por color (libgdiplus no escribe TIFF de varias páginas).</summary>
+    Private Shared Function Tiff(ByVal w As Integer, ByVal h As Integer, ByVal ParamArray colores() As Color) As Byte()
+        Dim ms As New MemoryStream
+        Dim bw As New BinaryWriter(ms)
+        bw.Write(New Byte() {73, 73, 42, 0})
+        bw.Write(8)
+        For i As Integer = 0 To colores.Length - 1
+            Dim pixeles As Long = ms.Position + 2 + 9 * 12 + 4 + 6
+            Dim bits As Long = pixeles - 6
+            bw.Write(CShort(9))
+            For Each e As Integer() In {New Integer() {256, 4, 1, w}, New Integer() {257, 4, 1, h}, New Integer() {258, 3, 3, CInt(bits)},
+                                         New Integer() {259, 3, 1, 1}, New Integer() {262, 3, 1, 2}, New Integer() {273, 4, 1, CInt(pixeles)},
+                                         New Integer() {277, 3, 1, 3}, New Integer() {278, 4, 1, h}, New Integer() {279, 4, 1, w * h * 3}}
+                bw.Write(CShort(e(0))) : bw.Write(CShort(e(1))) : bw.Write(e(2)) : bw.Write(e(3))
+            Next
+            bw.Write(If(i = colores.Length - 1, 0, CInt(pixeles + w * h * 3)))
+            bw.Write(New Short() {8, 8, 8}.SelectMany(Function(x) BitConverter.GetBytes(x)).ToArray())
+            For k As Integer = 1 To w * h
+                bw.Write(New Byte() {colores(i).R, colores(i).G, colores(i).B})
+            Next
+        Next
+        Return ms.ToArray()
+    End Function
+
+    Private Shared Function Imagen(ByVal w As Integer, ByVal h As Integer, ByVal c As Color) As Bitmap
+        Dim b As New Bitmap(w, h)
+        Using g As Graphics = Graphics.FromImage(b)
+            g.Clear(c)
+        End Using
+        Return b
+    End Function
+
+    ''' <summary>Formulario con el visor; pluginsDir hace de carpeta de plug-ins del anfitrión.</summary>
+    Private Sub Abrir(Optional ByVal idioma As Lang = Lang.Castellano, Optional ByVal pluginsDir As String = Nothing, Optional ByVal historial As Boolean = False)
+        _frm = New Form With {.Width = 900, .Height = 700}
+        _visor = New EvneniaImgViewer_UC With {.Dock = DockStyle.Fill}
+        _visor.AdViewerParametros.lang = idioma
+        _visor.AdViewerParametros.ShowVersionList = historial
+        _visor.AdViewerThumbnail.ThSizeWidth = 50
+        _visor.AdViewerThumbnail.ThSizeHeight = 50
+        Dim glob As New Globals With {.PathPlugins = If(pluginsDir, _dir)}
+        GetType(EvneniaImgViewer_UC).GetField("glob", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(_visor, glob)
+        _frm.Controls.Add(_visor)
+        _frm.Show()
+        Application.DoEvents()
+    End Sub
+
+    Private Function Boton(ByVal nombre As String) As ToolStripItem
+        Return CType(_visor.Controls.Find("tsAdViewerUC", True)(0), ToolStrip).Items(nombre)
+    End Function
+
+    Private Function Menu(ByVal ParamArray ruta() As String) As ToolStripMenuItem
+        Dim items As ToolStripItemCollection = CType(_visor.Controls.Find("MnuEvneniaViewer", True)(0), MenuStrip).Items
+        Dim m As ToolStripMenuItem = Nothing
+        For Each n As String In ruta
+            m = CType(items(n), ToolStripMenuItem)
+            items = m.DropDownItems
+        Next
+        Return m
+    End Function
+
+    Private ReadOnly Property PbImage As PictureBox
+        Get
+            Return CType(_visor.Controls.Find("pbImage", True)(0), PictureBox)
+        End Get
+    End Property
+
+    Private Function Tamano() As Size
+        Dim w, h As Integer
+        _visor.getAmpleAltImatge(w, h)
+        Return New Size(w, h)
+    End Function
+
+    <Fact>
+    Public Sub Carga_de_carpeta_rutas_y_bytes_navegacion_y_paginas_tiff()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Dim nombres() As String = _visor.GetNomImgsVisor
+        Assert.Equal(3, nombres.Length)
+        Dim tiff As Integer = Array.FindIndex(nombres, Function(n) n.EndsWith("c.tif"))
+
+        _visor.DoLasttImg()
+        Assert.Equal(nombres(2), _visor.NombreImg)
+        _visor.DoPreviousImg()
+        Assert.Equal(nombres(1), _visor.NombreImg)
+        _visor.DoFirstImg()
+        Assert.Equal(nombres(0), _visor.NombreImg)
+        _visor.DoNextImg()
+        Assert.Equal(nombres(1), _visor.NombreImg)
+
+        ' miniaturas: una por imagen y una por página del TIFF; al elegir la de la 2ª página se ve esa página
+        Dim panel As Control = _visor.Controls.Find("Table", True)(0)
+        Assert.Equal(5, panel.Controls.Count)
+        _visor.NavegaSeleccio(tiff + 1)
+        Assert.Equal(New Size(60, 40), Tamano())
+        Dim paginas As ToolStripComboBox = CType(Boton("tscboSelTif"), ToolStripComboBox)
+        Assert.Equal(3, paginas.Items.Count)
+        paginas.Text = "1"
+        Assert.Equal(Color.Blue.ToArgb(), CType(PbImage.Image, Bitmap).GetPixel(5, 5).ToArgb())
+        Boton("tsbTifPost").PerformClick()
+        Assert.Equal("2", paginas.Text)
+        Assert.Equal(Color.Yellow.ToArgb(), CType(PbImage.Image, Bitmap).GetPixel(5, 5).ToArgb())
+
+        _visor.LoadImg(New String() {Path.Combine(_dir, "b.png"), Path.Combine(_dir, "a.png")})
+        Assert.Equal(New Size(120, 80), Tamano())
+        Assert.Equal(2, _visor.GetImgsVisor.Length)
+
+        _visor.LoadImg(New Byte()() {File.ReadAllBytes(Path.Combine(_dir, "a.png"))})
+        Assert.Equal(New Size(300, 200), Tamano())
+        Assert.Equal(New Size(300, 200), Image.FromStream(New MemoryStream(_visor.GetImgMostrada)).Size)
+    End Sub
+
+    <Fact>
+    Public Sub Zoom_ajustes_giro_volteo_deshacer_rehacer_e_historial()
+        Abrir(historial:=True)
+        _visor.LoadImg(New String() {Path.Combine(_dir, "a.png")})
+        Dim ancho As Integer = PbImage.Width
+        _visor.DoZoomIn()
+        Assert.True(PbImage.Width > ancho, "zoom in")
+        _visor.DoZoomOut()
+        _visor.DoZoomOut()
+        Assert.True(PbImage.Width < ancho, "zoom out")
+        _visor.DoFitWidth()
+        Dim panelImg As Control = PbImage.Parent
+        Assert.InRange(PbImage.Width, panelImg.Width - 2, panelImg.Width + 2)
+        _visor.DoFitNormal()
+        Assert.Equal(300, PbImage.Width)
+        _visor.DoZoomQ1()
+        Assert.True(PbImage.Height > panelImg.Height)
+        _visor.DoFitHeight()
+        Assert.InRange(PbImage.Height, panelImg.Height - 20, panelImg.Height + 2)
+
+        _visor.DoRotate90()
+        Assert.Equal(New Size(200, 300), Tamano())
+        Menu("mnuImage", "mnuImageFlip", "mnuImageFlipHz").PerformClick()
+        Assert.True(Boton("tsbUndo").Enabled)
+        Boton("tsbUndo").PerformClick()
+        Boton("tsbUndo").PerformClick()
+        Assert.Equal(New Size(300, 200), Tamano())
+        Assert.False(Boton("tsbUndo").Enabled)
+        Boton("tsbRedo").PerformClick()
+        Assert.Equal(New Size(200, 300), Tamano())
+
+        ' historial: Original, giro y volteo; borrar desde el giro deja solo la original
+        Dim hist As Form = Application.OpenForms.OfType(Of frmFloatingHistory)().First()
+        Dim lista As ListView = CType(hist.Controls.Find("lvHistory", True)(0), ListView)
+        Assert.Equal(3, lista.Items.Count)
+        lista.Items(1).Focused = True
+        CType(hist.Controls.Find("tsHistory", True)(0), ToolStrip).Items("tsbHistDel").PerformClick()
+        Assert.Equal(1, lista.Items.Count)
+        Assert.Equal(New Size(300, 200), Tamano())
+    End Sub
+
+    Private Sub Arrastrar(ByVal desde As Point, ByVal hasta As Point)
+        Dim invocar = Sub(nombre As String, p As Point) GetType(Control).GetMethod(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(PbImage, New Object() {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+        invocar("OnMouseDown", desde)
+        invocar("OnMouseMove", hasta)
+        invocar("OnMouseUp", hasta)
+    End Sub
+
+    <Fact>
+    Public Sub Recorte_con_la_seleccion_y_zonas_marcadas()
+        Abrir()
+        _visor.LoadImg(New String() {Path.Combine(_dir, "a.png")})
+        _visor.DoFitNormal()
+        Arrastrar(New Point(10, 10), New Point(110, 60))
+        Dim zona As String = "zona"
+        Dim col As Color
+        Dim rect As Rectangle
+        Assert.True(_visor.afegirRectangleZones(zona, col, rect))
+        Assert.Equal(New Rectangle(10, 10, 100, 50), rect)
+
+        Dim cols() As Color = _visor.afegirRectanglesZones(New Rectangle() {New Rectangle(200, 100, 50, 50)}, New String() {"b"}, True)
+        Dim pintado As New Bitmap(PbImage.Width, PbImage.Height)
+        PbImage.DrawToBitmap(pintado, New Rectangle(Point.Empty, pintado.Size))
+        Assert.Equal(cols(0).ToArgb(), pintado.GetPixel(200, 125).ToArgb())
+        _visor.eliminarRectangleZones(1)
+        PbImage.DrawToBitmap(pintado, New Rectangle(Point.Empty, pintado.Size))
+        Assert.Equal(Color.Red.ToArgb(), pintado.GetPixel(200, 125).ToArgb())
+        _visor.resetRectangleZones()
+
+        Menu("mnuEdit", "mnuEditCrop").PerformClick()
+        Assert.Equal(New Size(100, 50), Tamano())
+        Assert.True(Boton("tsbUndo").Enabled)
+        ' sin selección (menos de 10 píxeles) no se recorta
+        Arrastrar(New Point(5, 5), New Point(8, 8))
+        Assert.False(Menu("mnuEdit", "mnuEditCrop").Enabled)
+    End Sub
+
+    <Theory>
+    <InlineData(Lang.Castellano, "&Archivo", "es-ES")>
+    <InlineData(Lang.Catalan, "&Fitxer", "ca-ES")>
+    <InlineData(Lang.Ingles, "&File", "en-GB")>
+    Public Sub Idioma_de_menus_y_botones(ByVal idioma As Lang, ByVal archivo As String, ByVal cultura As String)
+        Abrir(idioma)
+        Assert.Equal(archivo, Menu("mnuFile").Text)
+        Assert.Equal(cultura, Threading.Thread.CurrentThread.CurrentUICulture.Name)
+    End Sub
+
+    <Fact>
+    Public Sub Plugin_de_la_carpeta_recibe_la_imagen_y_devuelve_una_version()
+        Dim plugins As String = Path.Combine(_dir, "plugins")
+        Directory.CreateDirectory(plugins)
+        Dim fuente As String =
+            "using System.Drawing; using System.Windows.Forms; using Galvelor.Viewer.IInterfaces;" &
+            "public class Girar : IPlugin {" &
+            " public IHost Host { get; set; } public string Name { get { return ""Girar""; } }" &
+            " public event IPlugin.TrabajoCompletadoEventHandler TrabajoCompletado;" &
+            " public void Initialize() { var m = new ToolStripMenuItem(""Girar""); m.Name = ""Girar"";" &
+            "  m.Click += (s, e) => { var b = new Bitmap(Host.GetImage()); b.RotateFlip(RotateFlipType.Rotate90FlipNone); Host.SetImage(b); TrabajoCompletado(true); };" &
+            "  Host.AddMenu(new[] { m }, true); } }"
+        Dim opciones As New CodeDom.Compiler.CompilerParameters(New String() {"System.dll", "System.Drawing.dll", "System.Windows.Forms.dll", GetType(Galvelor.Viewer.IHost.Host).Assembly.Location}, Path.Combine(plugins, "Girar.dll"))
+        Dim res = New Microsoft.CSharp.CSharpCodeProvider().CompileAssemblyFromSource(opciones, fuente)
+        Assert.Empty(res.Errors)
+
+        Abrir(pluginsDir:=plugins)
+        _visor.LoadImg(New String() {Path.Combine(_dir, "a.png")})
+        Menu("mnuPlugins", "Girar").PerformClick()
+        Assert.Equal(New Size(200, 300), Tamano())
+        Boton("tsbUndo").PerformClick()
+        Assert.Equal(New Size(300, 200), Tamano())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If _frm IsNot Nothing Then _frm.Dispose()
+        Try
+            Directory.Delete(_dir, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+End Class
