@@ -4,9 +4,6 @@ using System.Runtime.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.IO;
 
-using Galvelor.GARRATRA.Zip4;
-using Galvelor.alviLia.NetTramitBase;
-using Galvelor.alviLia.NetTramitBaseInterfaces;
 namespace Galvelor.AlviLia.MiroRen
 {
 	// DELEGADOS DE FORMULVALOR ( !!! DEBEN COINCIDIR CON DELEGADOS DE FULL,VISUAL, CAMP, FORMULCAMP
@@ -309,7 +306,7 @@ namespace Galvelor.AlviLia.MiroRen
             binaryWriter2nd.Write(identificaBinari);
             this.GetObjectData(binaryWriter2nd);
             ms2.Position = 0;
-            Galvelor.GARRATRA.Zip4.BZip2Alg.Compress(ms2, os, false, 9);
+            Galvelor.GARRATRA.Zip.BZip2.Compress(ms2, os, 9);
             binaryWriter2nd.Close();
             ms2.Dispose();
         }
@@ -323,7 +320,7 @@ namespace Galvelor.AlviLia.MiroRen
             binaryWriter2nd.Write(identificaBinari);
             this.GetObjectData(binaryWriter2nd);
             ms2.Position = 0;
-            string resultado = Galvelor.GARRATRA.Zip4.BZip2Alg.Compress(ms2, 9);
+            string resultado = Galvelor.GARRATRA.Zip.BZip2.Compress(ms2, 9);
             binaryWriter2nd.Close();
             ms2.Dispose();
             return resultado;
@@ -339,7 +336,7 @@ namespace Galvelor.AlviLia.MiroRen
 
             try
             {
-                Galvelor.GARRATRA.Zip4.BZip2Alg.Decompress(ism, ms2, false);
+                Galvelor.GARRATRA.Zip.BZip2.Decompress(ism, ms2);
             }
             catch (Exception ex)
             {
@@ -416,7 +413,7 @@ namespace Galvelor.AlviLia.MiroRen
 
             try
             {
-                Galvelor.GARRATRA.Zip4.BZip2Alg.Decompress(str, ms2);
+                Galvelor.GARRATRA.Zip.BZip2.Decompress(str, ms2);
             }
             catch (Exception ex)
             {

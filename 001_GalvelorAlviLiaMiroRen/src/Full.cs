@@ -162,7 +162,7 @@ namespace Galvelor.AlviLia.MiroRen
             for (int idxVisu = 0; idxVisu < visuals.Count; idxVisu++)
             {
                 if (!formulari.HayVisual(this.GetVisual(idxVisu).NHashCamps, this.GetVisual(idxVisu).NomCamp, this.NumPag))
-                    this.GetVisual(idxVisu).VisuStr = "";
+                    this.GetVisual(idxVisu).set_VisuStr("");
             }
         }
         public EParsingExceptionID ExcepcioCompilacioVisualitzable 

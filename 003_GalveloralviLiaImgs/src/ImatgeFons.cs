@@ -55,9 +55,6 @@ namespace Galvelor.alviLia.Imgs
                 angle.ToTurns();
 
                 System.Runtime.CompilerServices.Unsafe.NullRef<int>();
-
-                Fizzler.Token t = new Fizzler.Token();
-                string.IsNullOrEmpty(t.Text);
             }
             catch { }
         }

@@ -8,6 +8,27 @@ Public Enum eRESULTADO_EVALUACION
  NO_EVALUABLE = -1
     NO_COMPILADA = -2
     CONDICION_INCUMPLIDA = 2
+    ' Otras grafías de los llamadores
+    VERDADERO = CIERTO
+    Cumplida = CIERTO
+    Cumplido = CIERTO
+    NoCumplida = FALSO
+    Incumplido = FALSO
+    ERROR_EVALUACION = NO_EVALUABLE
+    ErrEval = NO_EVALUABLE
+    NA = NO_EVALUABLE
+    NoEvaluable = NO_EVALUABLE
+    NoEvaluada = NO_EVALUABLE
+    VARIABLE_SIN_VALOR = NO_EVALUABLE
+    ERROR_COMPILACION = NO_COMPILADA
+    ErrCompila = NO_COMPILADA
+    [ERROR] = NO_COMPILADA
+    ErrorEnExpresion = NO_COMPILADA
+    NoEvaluado = NO_COMPILADA
+    ReglaNoLanzada = CONDICION_INCUMPLIDA
+    ErrorEnCondiciones = CONDICION_INCUMPLIDA
+    ObligatorioNoEvaluado = CONDICION_INCUMPLIDA
+    ELIMINADA = CONDICION_INCUMPLIDA
 End Enum
 
 Public Class clsCompiladorExpresiones
@@ -326,8 +347,8 @@ Public Class clsDesgloseExpresiones
             If compena Then ' Si estamos dentro de un trozo interno de una función ...
                 ' Nested parentheses are counted so that the blanking stops at the parenthesis
                 ' that closes the call itself.
-                If tt.tipus = Token.EtipusToken.pareX Then nps += 1
-                If tt.tipus = Token.EtipusToken.parenT Then
+                If tt.tipus = Token.EtipusToken.tt_PARENTESIS_O Then nps += 1
+                If tt.tipus = Token.EtipusToken.tt_PARENTESIS_T Then
                     nps = nps - 1
                 End If
                 If nps = 0 Then ' Si la función termina aquí ...

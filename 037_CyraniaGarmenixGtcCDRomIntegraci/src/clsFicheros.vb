@@ -101,13 +101,13 @@ Public Class clsFicheros
 
     Public Shared Function Comprimir(ByVal strDatos As String) As String
 
-        Return Galvelor.GARRATRA.Zip4.BZip2Alg.Compress(strDatos, 64000)
+        Return Galvelor.GARRATRA.Zip.BZip2.Compress(strDatos, 64000)
 
     End Function
 
     Public Shared Function Descomprimir(ByVal strDatos As String) As String
 
-        Return Galvelor.GARRATRA.Zip4.BZip2Alg.Decompress(strDatos)
+        Return Galvelor.GARRATRA.Zip.BZip2.Decompress(strDatos)
 
     End Function
 

@@ -1,0 +1,143 @@
+#!/usr/bin/env python3
+"""Genera el juego de metadatos de ejemplo que leen los lectores de disco de esta parte.
+
+Cada fichero .alviLia es el DiffGram XML del DataSet tipado (049) comprimido con BZip2 y en Base64,
+como lo deja clsFicheros.Comprimir (037). Los nombres son los de clsFicheros. Ejercicio actual:
+cAnyo_PublicacionCD (2024) + 1 para el CBA y + 2 para el CBT; plan contable 2007.
+
+    python3 generar.py        (deja los ficheros en Cuestionarios/ y CNAE25/, junto a este script)
+"""
+import base64
+import bz2
+import json
+import os
+from xml.sax.saxutils import escape
+
+AQUI = os.path.dirname(os.path.abspath(__file__))
+PLAN = 2007
+CBA, CBT = 2025, 2026
+COMUN = {"FECHA_MODIFICACION": "2024-10-01T00:00:00", "USU_MODIFICACION": "GENERAR"}
+
+
+def diffgram(dataset, espacio, tablas):
+    filas = []
+    for tabla, registros in tablas:
+        for n, reg in enumerate(registros):
+            comun = {} if tabla == "GEM_JERARQUIA_AAEE" else COMUN
+            campos = "".join("<%s>%s</%s>" % (k, escape(str(v)), k) for k, v in {**reg, **comun}.items() if v is not None)
+            filas.append('<%s diffgr:id="%s%d" msdata:rowOrder="%d">%s</%s>' % (tabla, tabla, n + 1, n, campos, tabla))
+    return ('<diffgr:diffgram xmlns:msdata="urn:schemas-microsoft-com:xml-msdata" '
+            'xmlns:diffgr="urn:schemas-microsoft-com:xml-diffgram-v1"><%s xmlns="%s">%s</%s></diffgr:diffgram>'
+            % (dataset, espacio, "".join(filas), dataset))
+
+
+def escribir(carpeta, nombre, texto):
+    os.makedirs(os.path.join(AQUI, carpeta), exist_ok=True)
+    comprimido = base64.b64encode(bz2.compress(texto.encode("utf-8"), 9)).decode("ascii")
+    with open(os.path.join(AQUI, carpeta, nombre), "w", newline="") as f:
+        f.write(comprimido)
+
+
+# ---- Claves: (tipo, [(clave, descripción, tipo de clave, importe, subtipos)]) -------------------
+CLAVES = {
+    "CBA": [(1, "Denominación social", 0, None, "NR"),
+            (100, "Activo no corriente", 4, -1, "NR"),
+            (200, "Activo corriente", 4, -1, "NR"),
+            (300, "Total activo", 4, -1, "NR"),
+            (400, "Total patrimonio neto y pasivo", 4, -1, "NR"),
+            (500, "Cifra de negocios", 4, -1, "N")],
+    "CBT": [(1, "Denominación social", 0, None, "T"),
+            (100, "Cifra de negocios del trimestre", 4, -1, "T"),
+            (200, "Gastos de personal del trimestre", 4, -1, "T"),
+            (300, "Número medio de empleados", 1, None, "T")],
+}
+SUBTIPOS = {"CBA": [("N", "Normal"), ("R", "Reducido")], "CBT": [("T", "Trimestral")]}
+
+
+def fila_clave(tipo, clave, desc, tipo_clave, importe, ejercicio):
+    return {"ID": clave, "COD_PLAN_CONTABLE": PLAN, "COD_TIPO_CUESTIONARIO": tipo, "COD_CLAVE": clave,
+            "COD_EJERCICIO": ejercicio - 1, "DESCRIPCION": desc, "AYUDA": "Ayuda de la clave %d" % clave,
+            "COD_CONFIDENCIALIDAD": 2, "EXTERNA": 0, "TEMPORAL": 0, "COD_TIPO_CLAVE": tipo_clave,
+            "DECIMALES": 2 if tipo_clave == 4 else None, "IMPORTE": importe, "ACUMULABLE": importe,
+            "LONG_MAX": 200 if tipo_clave == 0 else None, "EXPORTABLE_DRE": 0}
+
+
+for tipo, ejercicio in (("CBA", CBA), ("CBT", CBT)):
+    claves = [fila_clave(tipo, c, d, t, i, ejercicio) for c, d, t, i, _ in CLAVES[tipo]]
+    subtipos = [{"COD_TIPO_CUESTIONARIO": tipo, "COD_SUBTIPO_CUESTIONARIO": s, "NOMBRE_LARGO": n}
+                for s, n in SUBTIPOS[tipo]]
+    enlaces = [{"COD_PLAN_CONTABLE": PLAN, "COD_TIPO_CUESTIONARIO": tipo, "COD_SUBTIPO_CUESTIONARIO": s,
+                "COD_CLAVE": c} for c, _, _, _, subs in CLAVES[tipo] for s in subs]
+    escribir("Cuestionarios", "Claves_%s_Plan%d.alviLia" % (tipo, PLAN),
+             diffgram("DSTClaves", "http://tempuri.org/DSTClaves.xsd",
+                      [("GTC_T_CLAVES", claves), ("GTC_T_SUBTIPOS_CUESTIONARIO", subtipos),
+                       ("GTC_T_CLAVES_SUBTIPOS_CUEST", enlaces)]))
+
+# ---- Workflows: un conjunto de reglas por subtipo ----------------------------------------------
+REGLAS = {
+    "CBA": [("R1", "C300 = C100 + C200", "El total activo es la suma del activo no corriente y el corriente"),
+            ("R2", "C300 = C400", "El total activo es igual al total patrimonio neto y pasivo")],
+    "CBT": [("R1", "C100 >= 0", "La cifra de negocios no puede ser negativa"),
+            ("R2", "C300 >= 0", "El número medio de empleados no puede ser negativo")],
+}
+for tipo, subtipo, ejercicio in (("CBA", "N", CBA), ("CBA", "R", CBA), ("CBT", "T", CBT)):
+    k = {"COD_PLAN_CONTABLE": PLAN, "COD_TIPO_CUESTIONARIO": tipo, "COD_EJERCICIO": ejercicio,
+         "COD_SUBTIPO_CUESTIONARIO": subtipo}
+    cjt = {**k, "COD_VERSION": 1, "ES_DE_REGLAS": -1, "COD_CONJUNTO": "CUADRE"}
+    reglas = [{**k, "COD_VERSION": 1, "ES_REGLA": -1, "COD_REGLARELACION": cod, "ID_REGREL": n + 1, "EXPRESION": expr,
+               "DESC_REGLARELACION": desc, "MOTIVO_MODIFICACION": "Alta"} for n, (cod, expr, desc) in enumerate(REGLAS[tipo])]
+    nombre = ("Workflow_%s_%s_%d.alviLia" % (tipo, subtipo, ejercicio) if tipo == "CBA"
+              else "Workflow_%s_%d.alviLia" % (tipo, ejercicio))
+    escribir("Cuestionarios", nombre, diffgram("DSTWorkflowDepuracion", "http://tempuri.org/XSDWorkflowDepuracion.xsd", [
+        ("GTC_T_WORKFLOWS", [{**k, "COD_WORKFLOW": "DEPURACION", "TIPO": 1}]),
+        ("GTC_T_CONJUNTOS", [{**cjt, "ID_CONJUNTO": 1, "ES_OBLIGATORIO": -1, "ES_EXTERNO": 0, "ACCESO_CONCEPTOS": 0,
+                              "ORDEN_AYUDA_ACTIVA": 0, "ACCESO_DATOS_EXTERNOS": 0}]),
+        ("GTC_T_WORKFLOW_CONJUNTOS", [{**cjt, "COD_WORKFLOW": "DEPURACION", "ORDEN": 1}]),
+        ("GTC_T_REGLASRELACIONES", reglas),
+        ("GTC_T_EXPRESIONCONJUNTOS", [{**cjt, "ID": n + 1, "COD_REGLARELACION": r["COD_REGLARELACION"], "ORDEN": n + 1}
+                                      for n, r in enumerate(reglas)])]))
+
+# ---- Importaciones pregrabadas: valor de cada clave importada ------------------------------------
+for tipo, ejercicio, formulas in (("CBA", CBA, [(100, "C100"), (200, "C200"), (300, "C100 + C200")]),
+                                  ("CBT", CBT, [(100, "C100")])):
+    k = {"COD_PLAN_CONTABLE": PLAN, "COD_TIPO_CUESTIONARIO": tipo, "COD_EJERCICIO": ejercicio,
+         "COD_TIPO_IMPORTACION": "PreGrabado"}
+    claves = [fila_clave(tipo, c, d, t, i, ejercicio) for c, d, t, i, _ in CLAVES[tipo] if c in dict(formulas)]
+    escribir("Cuestionarios", "ImpPreg_%s_%d.alviLia" % (tipo, ejercicio),
+             diffgram("DSTImportaciones", "http://tempuri.org/XSDImportaciones.xsd", [
+                 ("GTC_T_CLAVES", claves),
+                 ("GTC_T_TIPOS_IMPORTACION", [{**k, "DESCRIPCION": "Datos pregrabados", "COD_PLAN_CONTABLE_RELACIONAR": PLAN,
+                                               "COD_TIPO_CUESTIONARIRELACIONAR": tipo,
+                                               "COD_EJERCICIO_RELACIONAR": ejercicio - 1}]),
+                 ("GTC_T_IMPORTACIONES", [{**k, "COD_CLAVE": c, "EXPRESION": e} for c, e in formulas])]))
+
+# ---- Visualizaciones: las páginas del cuestionario y las claves de cada una (texto JSON) ----------
+PAGINAS = {"CBA": [("Identificación", ["C1"]), ("Balance", ["C100", "C200", "C300", "C400"]),
+                   ("Cuenta de pérdidas y ganancias", ["C500"])],
+           "CBT": [("Identificación", ["C1"]), ("Datos del trimestre", ["C100", "C200", "C300"])]}
+for tipo, subtipo, ejercicio in (("CBA", "N", CBA), ("CBA", "R", CBA), ("CBT", "T", CBT)):
+    paginas = [{"pagina": n + 1, "titulo": t, "claves": [c for c in cs if subtipo in
+                                                          next(s for cl, _, _, _, s in CLAVES[tipo] if "C%d" % cl == c)]}
+               for n, (t, cs) in enumerate(PAGINAS[tipo])]
+    visual = {"tipo": tipo, "subtipo": subtipo, "ejercicio": ejercicio, "paginas": [p for p in paginas if p["claves"]]}
+    nombre = ("Visual_%s_%s_%d.alviLia" % (tipo, subtipo, ejercicio) if tipo == "CBA"
+              else "Visual_%s_%d.alviLia" % (tipo, ejercicio))
+    escribir("Cuestionarios", nombre, json.dumps(visual, ensure_ascii=False, indent=1))
+
+# ---- Jerarquía de actividades (CNAE, 4 dígitos) ---------------------------------------------------
+SECTORES = [("0111", "Cultivo de cereales, leguminosas y semillas oleaginosas", "01", "Agricultura", "A", "Primario"),
+            ("1071", "Fabricación de pan y de productos frescos de panadería", "10", "Industria alimentaria", "C", "Industria"),
+            ("4711", "Comercio al por menor en establecimientos no especializados", "47", "Comercio al por menor", "G", "Comercio"),
+            ("6201", "Actividades de programación informática", "62", "Servicios informáticos", "J", "Información y comunicaciones"),
+            ("6202", "Actividades de consultoría informática", "62", "Servicios informáticos", "J", "Información y comunicaciones")]
+filas = [{"CNAE": c, "NOMBRE_CORTO_CNAE": d[:40], "NOMBRE_LARGO_CNAE": d, "SECTOR": s, "NOMBRE_LARGO_SECTOR": ds,
+          "GSECTOR": g, "NOMBRE_LARGO_GSECTOR": dg} for c, d, s, ds, g, dg in SECTORES]
+texto = diffgram("DSTJerarquiaAAEE", "http://tempuri.org/DSTJerarquiaAAEE.xsd", [("GEM_JERARQUIA_AAEE", filas)])
+# Plan 2007, actividades (CB), 3 dígitos: la del CBA de 2025 en adelante; la misma para CNAE-2025.
+escribir("Cuestionarios", "JerarquiasAAEE_2025_CB_3.alviLia", texto)
+escribir("CNAE25", "JerarquiasAAEE_2025.alviLia", texto)
+
+# Correspondencia CNAE-2009 -> CNAE-2025 (texto JSON sin comprimir)
+with open(os.path.join(AQUI, "CNAE25", "datosCNAE25.json"), "w", encoding="utf-8", newline="") as f:
+    json.dump({"dicc09a25": [{"c9": "0111", "c25": ["0111"]}, {"c9": "1071", "c25": ["1071"]},
+                             {"c9": "4711", "c25": ["4711"]}, {"c9": "6201", "c25": ["6201", "6202"]}]}, f, indent=1)
