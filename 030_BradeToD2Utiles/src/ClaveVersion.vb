@@ -6,8 +6,8 @@ Imports Newtonsoft.Json
 
 Public Class ClaveVersion
 
-    Private Shared ReadOnly KEY As Byte() = Convert.FromBase64String("<CLAVE_AES_BASE64>")
-    Private Shared ReadOnly IV As Byte() = Convert.FromBase64String("<IV_AES_BASE64>")
+    Private Shared ReadOnly KEY As Byte() = Convert.FromBase64String("LOAAZSXVJ0gR1G79Cj7Pyo1/CoYASj8xyPu6VjkO9fs=")
+    Private Shared ReadOnly IV As Byte() = Convert.FromBase64String("nvqU38iMw5N8TRXTLU/lGw==")
 
     Public Class DatosClaveVersion
         Public Property Hash As String

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Galvelor.GARRATRA.Zip4
 Imports Galvelor.GARRATRA.Zip
 
 Public Class Comprimir
@@ -20,9 +19,8 @@ Public Class Comprimir
     End Sub
 
     Public Shared Function DescomprimirEnMemoria(ByVal inStream As IO.Stream) As Dictionary(Of String, Byte())
-        ' Decompresses with the Zip4 library, while compression above uses Zip. Entries are keyed
-        ' by their path inside the archive.
-        Return Galvelor.GARRATRA.Zip4.MemoryZip.DesComprime(inStream)
+        ' Entries are keyed by their path inside the archive.
+        Return Galvelor.GARRATRA.Zip.MemoryZip.DesComprime(inStream)
     End Function
 
 End Class

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports IO = System.IO
 Imports System.Xml.Linq
 Imports System.Xml.Schema
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 
 ''' <summary>
 ''' Checks a zipped ESEF package in two ways: the catalog and package metadata files must be

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 Imports Galvelor.InlineXbrl
 
 Public Class DocISPXP
@@ -9,12 +9,12 @@ Public Class DocISPXP
         Try
             Dim bytesXHTML As Byte() = Nothing
             Using fs As Stream = New FileStream(ficheroZIP, FileMode.Open, FileAccess.Read)
-                bytesXHTML = Galvelor.GARRATRA.Zip4.MemoryZip.DesComprimeFichero("ISPXP.XHTML", fs)
+                bytesXHTML = Galvelor.GARRATRA.Zip.MemoryZip.DesComprimeFichero("ISPXP.XHTML", fs)
             End Using
             Dim bytesPDF As Byte() = Nothing
 
             Using fs As Stream = New FileStream(ficheroZIP, FileMode.Open, FileAccess.Read)
-                bytesPDF = Galvelor.GARRATRA.Zip4.MemoryZip.DesComprimeFichero("ISPXP.PDF", fs)
+                bytesPDF = Galvelor.GARRATRA.Zip.MemoryZip.DesComprimeFichero("ISPXP.PDF", fs)
             End Using
 
             If bytesXHTML Is Nothing AndAlso bytesPDF Is Nothing AndAlso esObligatorio = False Then

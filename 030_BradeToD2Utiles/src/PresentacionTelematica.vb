@@ -6,7 +6,7 @@ Public Class PresentacionTelematica
 
 #Region "Obtención de nombres de fichero"
     Public Shared Function ObtenerReferencia(registro As String, esConsolidado As Boolean, CIF As String, Ejercicio As Integer) As String
-        registro.PadLeft(5, "0"c)
+        registro = registro.PadLeft(5, "0"c)
         Dim ref As String
         ref = registro & CIF & Ejercicio
         If esConsolidado Then

@@ -59,7 +59,7 @@ Public Class UtilesClaveVersion
         Return CalculaClaveVersion(infoClaves)
     End Function
     Public Shared Function CalculaClaveVersion(infoClaves As ClavesD2Persistencia.InfoClavesD2) As ClaveVersion
-        Dim fv As New FormulValor(New Cyrania.CuestCyrania.IdFormulCyrania)
+        Dim fv As New FormulValor(New Galvelor.AlviLia.Cyrania.CuestCyrania.IdFormulCyrania)
         For Each clave As KeyValuePair(Of String, String) In infoClaves.Claves
             Dim valorCampo As ValorCampExpr
             valorCampo = New ValorCampExpr(clave.Value)

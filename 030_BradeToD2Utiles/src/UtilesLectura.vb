@@ -1,4 +1,4 @@
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 Imports BradeTo.D2.Comunes.DataSets
 Public Class UtilesLectura
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports Galvelor.GARRATRA.Zip
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem
 
 ''' <summary>
 ''' Caches shared by every caller for the life of the process: CNAE lists keyed by fiscal year,

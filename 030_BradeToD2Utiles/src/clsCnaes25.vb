@@ -1,4 +1,4 @@
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem
 Imports Galvelor.GARRATRA.Zip
 
 ''' <summary>

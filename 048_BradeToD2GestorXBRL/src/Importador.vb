@@ -4,8 +4,8 @@ Public Class Importador
 
 #Region "Miembros Privados"
 
-    Private _infoInstancia As Galvelor.GARRATRA.XBRL.Negocio.DadesTipusQuestionari
-    Private _importadorXBRL As Galvelor.GARRATRA.XBRL.Negocio.Importacio
+    Private _infoInstancia As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
+    Private _importadorXBRL As Cyrania.CDRom.XBRL.Negocio.Importacio
     Private _claveValorInstancia As Dictionary(Of String, String)
     Private _listaClaveValorInstancia As Dictionary(Of Integer, Dictionary(Of String, String))
 
@@ -27,7 +27,7 @@ Public Class Importador
     ''' <param name="instancia"></param>
     ''' <remarks></remarks>
     Public Sub New(ByVal instancia As System.IO.MemoryStream)
-        _importadorXBRL = New Galvelor.GARRATRA.XBRL.Negocio.Importacio(instancia)
+        _importadorXBRL = New Cyrania.CDRom.XBRL.Negocio.Importacio(instancia)
         Inicializa()
     End Sub
 
@@ -38,7 +38,7 @@ Public Class Importador
     ''' <param name="xmlDoc"></param>
     ''' <remarks></remarks>
     Public Sub New(ByVal xmlDoc As System.Xml.XmlDocument)
-        _importadorXBRL = New Galvelor.GARRATRA.XBRL.Negocio.Importacio(xmlDoc)
+        _importadorXBRL = New Cyrania.CDRom.XBRL.Negocio.Importacio(xmlDoc)
         Inicializa()
     End Sub
 
@@ -52,8 +52,8 @@ Public Class Importador
 
 #Region "Funciones Publico"
 
-    Public Function CargaInfoInstancia(ByVal rutaFicheroTiposCuestionario As String, ByVal directorioFicheroConversion As String) As Galvelor.GARRATRA.XBRL.Negocio.DadesTipusQuestionari
-        _infoInstancia = New Galvelor.GARRATRA.XBRL.Negocio.DadesTipusQuestionari()
+    Public Function CargaInfoInstancia(ByVal rutaFicheroTiposCuestionario As String, ByVal directorioFicheroConversion As String) As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
+        _infoInstancia = New Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari()
         _infoInstancia = _importadorXBRL.ObtenirInfoDocument(rutaFicheroTiposCuestionario, directorioFicheroConversion)
 
         Return _infoInstancia
@@ -64,7 +64,7 @@ Public Class Importador
     End Function
 
     Public Function CargaDatosInstancia(ByVal dsClaves As DataSetsCDRom.Metadatos.DSTClaves) As List(Of stClaveNoImportada)
-        Dim dadesImportacio As Galvelor.GARRATRA.XBRL.Negocio.DadesImportacioNode
+        Dim dadesImportacio As Cyrania.CDRom.XBRL.Negocio.DadesImportacioNode
         Dim idClau As Decimal
         Dim codiCamp As String
         Dim valorCamp As String
@@ -81,7 +81,7 @@ Public Class Importador
         End If
 
         _listaClaveValorInstancia = New Dictionary(Of Integer, Dictionary(Of String, String))()
-        dadesImportacio = New Galvelor.GARRATRA.XBRL.Negocio.DadesImportacioNode()
+        dadesImportacio = New Cyrania.CDRom.XBRL.Negocio.DadesImportacioNode()
 
         CargarMetadatosClaves(dsClaves)
 
@@ -179,7 +179,7 @@ Public Class Importador
 
             ' Each call gets a fresh node object rather than reusing the previous one.
             dadesImportacio = Nothing
-            dadesImportacio = New Galvelor.GARRATRA.XBRL.Negocio.DadesImportacioNode()
+            dadesImportacio = New Cyrania.CDRom.XBRL.Negocio.DadesImportacioNode()
         End While
 
         ' Only page 0 backs ObtenerCampoValor and DameClavesCuestionario. If the report gave no

@@ -36,7 +36,7 @@ Dim bOk As Boolean
 Dim subTipo As BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos
 Dim infoD2 As New BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia.InfoClavesD2
 Dim importLoc As New Importador(instanciaXBRL)
-Dim xx As Galvelor.GARRATRA.XBRL.Negocio.DadesTipusQuestionari
+Dim xx As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
 
 ' The metadata folder depends on the metadata year. A version subfolder replaces it
 ' only when that subfolder exists, and otherwise the base folder is used silently.
@@ -92,7 +92,7 @@ infoCuest.COD_PLAN_CONTABLE = planContable
 infoCuest.COD_TIPO_CUESTIONARIO = tipoCuestionario
 infoCuest.COD_SUBTIPO_CUESTIONARIO = Comunes.DataSets.SubtipoCuest.NombreCorto(subTipo)
 infoCuest.COD_EJERCICIO_METADATOS = ejercicioMetaInfo
-Dim tabCfgClaves As BradeTo.D2.DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(infoCuest, versionMetadatos)
+Dim tabCfgClaves As DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(infoCuest, versionMetadatos)
 ' The returned list becomes the caller's list of keys that were not imported. It is
 ' filled only once the checks above have passed.
 listaClavesNoImportadas = importLoc.CargaDatosInstancia(tabCfgClaves)
@@ -156,7 +156,7 @@ End Function
         Dim subTipo As BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos
         Dim infoD2 As New BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia.InfoClavesD2
         Dim importLoc As New Importador(instanciaXBRL)
-        Dim xx As Galvelor.GARRATRA.XBRL.Negocio.DadesTipusQuestionari
+        Dim xx As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
 
         Dim rutaMetadatos As String = BradeTo.D2.Utiles.Ficheros.DameRutaMetadatos(ejercicioMetaInfo) & "\"
         If versionMetadatos <> String.Empty Then
@@ -204,7 +204,7 @@ End Function
         infoCuest.COD_PLAN_CONTABLE = planContable
         infoCuest.COD_TIPO_CUESTIONARIO = tipoCuestionario
         infoCuest.COD_EJERCICIO_METADATOS = ejercicioMetaInfo
-        Dim tabCfgClaves As BradeTo.D2.DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(infoCuest, versionMetadatos)
+        Dim tabCfgClaves As DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(infoCuest, versionMetadatos)
         listaClavesNoImportadas = importLoc.CargaDatosInstancia(tabCfgClaves)
 
         ' The code below assumes the list has at least one element, because element 0 is the
@@ -301,7 +301,7 @@ End Function
     ''' instance declares none, a plain Exception with no message is thrown.
     ''' </summary>
     Public Function DameAñoTaxonomia(xmlDoc As XmlDocument, ejerDeposito As Integer) As Integer
-        Dim lista As List(Of String) = New Galvelor.GARRATRA.XBRL.Negocio.Importacio(xmlDoc).ObtenirUrisTaxonomies()
+        Dim lista As List(Of String) = New Cyrania.CDRom.XBRL.Negocio.Importacio(xmlDoc).ObtenirUrisTaxonomies()
 
         Dim uriTaxonomia As String
         If lista.Count > 0 Then

@@ -1,7 +1,6 @@
 Imports System.Collections.Generic
 
 Imports BradeTo.D2.Comunes.DataSets
-Imports BradeTo.D2.DataSetsCDRom
 
 
 Public Class Utils

@@ -8,6 +8,34 @@ Public Class SubtipoCuest
         Consolidado = 4
         ConsolidadoESEF = 5
         Emprendedor = 6
+        ConsolidadoPequeña = 7
+        CuentasIndividuales = 8
+        ESEF = 9
+        EntidadSinFinesLucro = 10
+        Extraordinaria = 11
+        GrupoConsolidable = 12
+        GrupoPrincipal = 13
+        Individual = 14
+        IndividualPP = 15
+        InstanciaPresentacionSinXBRL = 16
+        InstanciaQuedaResueltoElDepositoSinXBRL = 17
+        NormalGARRATRA = 18
+        Pyme = 19
+        PymeCML = 20
+        PymeGARRATRA = 21
+        Convencional = 22
+        Extendido = 23
+        ConvConsolidado = 24
+        SinModelo = 25
+        Segmentado = 26
+        F7 = 27
+        exDS = 28
+        SINGULAR = 29
+        SEPARACION_RESPONSABILIDADES = 30
+        ConsolidadaESEF = 31
+        ConsoNorm = 32
+        ConsoAb = 33
+        CC_PV = 34
     End Enum
 
     ''' <summary>

@@ -1,5 +1,4 @@
-Imports BradeTo.D2.DataSetsCDRom
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos
 Imports BradeTo.D2.Utiles
 Imports Galvelor.AlviLia
 
@@ -169,7 +168,7 @@ Friend Class Persistencia
   ''' 19/05/2009  Creado
   ''' </history>
   ''' --------------------------------------------------------------------- 
-  Friend Shared Function EstaActiva(ByVal clave As BradeTo.D2.DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow, ByVal ejercicio As Integer) As Boolean
+  Friend Shared Function EstaActiva(ByVal clave As DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow, ByVal ejercicio As Integer) As Boolean
     ' A zero or negative fiscal year turns off filtering, so every key counts as active.
     If ejercicio <= 0 Then
       Return True ' Si no nos dan el ejercicio siempre retornamos true

@@ -1,0 +1,38 @@
+Imports System.IO
+Imports System.Xml
+Imports BradeTo.D2.Depuracion.Interfaz
+Imports BradeTo.D2.Utiles
+
+''' <summary>
+''' Pasa las claves de un depósito a una instancia XBRL con la plantilla y los ficheros de
+''' conversión que TiposCuestionario.xml da para su tipo: la entrada cuyo CodigoTipo es
+''' &lt;tipo&gt;_&lt;subtipo&gt;, con "+M" detrás del subtipo si la memoria es normalizada.
+''' </summary>
+Public Class Exportador
+
+    Public Function ExportarClavesCuestionario(ByVal idCuest As InfoCuest, ByVal claves As Dictionary(Of String, String),
+                                               ByVal fechaInicioAnterior As DateTime, ByVal fechaCierreAnterior As DateTime,
+                                               ByVal fechaInicioActual As DateTime, ByVal fechaCierreActual As DateTime) As XmlDocument
+        Dim carpeta As String = Ficheros.DameRutaMetadatos(idCuest.COD_EJERCICIO_METADATOS)
+        Dim codigoTipo As String = idCuest.COD_TIPO_CUESTIONARIO & "_" & idCuest.COD_SUBTIPO_CUESTIONARIO & If(idCuest.MEMORIA_NORMALIZADA, "+M", "")
+
+        Dim exportacion As New Cyrania.CDRom.XBRL.Negocio.Exportacio
+        Dim tipo As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari = exportacion.ObtenirInfoDocumentExportar(codigoTipo, Path.Combine(carpeta, "TiposCuestionario.xml"))
+        If tipo.CodiTipus = String.Empty Then
+            Throw New Exception("No hay plantilla XBRL para el tipo de cuestionario " & codigoTipo)
+        End If
+
+        exportacion.InicialitzarGeneracioDocument(Path.Combine(carpeta, tipo.PlantillaExportacio), Path.Combine(carpeta, tipo.FitxerConversio),
+                                                  Path.Combine(carpeta, tipo.FitxerConversioLlistes),
+                                                  fechaInicioAnterior.ToString("yyyy-MM-dd"), fechaCierreAnterior.ToString("yyyy-MM-dd"),
+                                                  fechaInicioActual.ToString("yyyy-MM-dd"), fechaCierreActual.ToString("yyyy-MM-dd"))
+        For Each clave As KeyValuePair(Of String, String) In claves
+            exportacion.EstablirValorCamp(clave.Key, clave.Value)
+        Next
+
+        Dim documento As XmlDocument = Nothing
+        exportacion.FinalitzarGeneracioDocument(documento)
+        Return documento
+    End Function
+
+End Class
