@@ -65,7 +65,7 @@ Public Class CabeceraPiePag
 
             Dim rect As iTextSharp.text.Rectangle = doc.PageSize
             ' Each component is expected in 0–255.
-            cb.SetColorFill(New iTextSharp.text.Color(colorFonsR, colorFonsG, colorFonsB))
+            cb.SetColorFill(New iTextSharp.text.BaseColor(colorFonsR, colorFonsG, colorFonsB))
             ' Covers the whole page size, margins included.
             cb.Rectangle(rect.Left, rect.Bottom, rect.Width, rect.Height)
             cb.Fill()

@@ -5,7 +5,15 @@ Imports iTextSharp.text.pdf
 ''' Builds one PDF in memory. Call InicialitzarPDF once, then one Insertar call per page, then
 ''' FinalitzarPDF, and read the result from PdfOnMemory.
 ''' </summary>
-Public Class EvneniaAfegirContingut
+Public Class SytaRioCrea
+
+    ''' <summary>
+    ''' Both build a plain PDF; HASH_IMAGENES names the image pages that carry the fingerprint text.
+    ''' </summary>
+    Public Enum eTipoPDF
+        PDF = 0
+        HASH_IMAGENES = 1
+    End Enum
 
     Enum eTipofuente
         ARIAL = 0
@@ -60,13 +68,13 @@ Public Class EvneniaAfegirContingut
     Private Sub CreaPDFA(ByVal wrt As PdfWriter)
 
         Dim ccICC As PdfICCBased
-        Dim colorProfile As ICC_Profile
+        Dim colorProfile As IccProfile
         Dim intentDictionary As PdfDictionary = New PdfDictionary(PdfName.OUTPUTINTENT)
 
         intentDictionary.Put(PdfName.OUTPUTCONDITIONIDENTIFIER, New PdfString("sRGB IEC61966-2.1"))
         intentDictionary.Put(PdfName.INFO, New PdfString("sRGB IEC61966-2.1"))
-        intentDictionary.Put(PdfName.S, PdfName.GTS_PDFA1)
-        colorProfile = ICC_Profile.GetInstance(My.Resources.srgb)
+        intentDictionary.Put(PdfName.S, PdfName.GtsPdfa1)
+        colorProfile = IccProfile.GetInstance(My.Resources.srgb)
         ccICC = New PdfICCBased(colorProfile)
         ' The ICC stream is written without its /Alternate entry, so the output intent carries
         ' only the embedded sRGB profile.
@@ -76,13 +84,18 @@ Public Class EvneniaAfegirContingut
 
     End Sub
 
+    ''' <summary>
+    ''' The form 010 and 054 call. Neither type is PDF/A, whose conformance forbids the layers this
+    ''' class draws in; datosAdicionales is taken for the callers' form and read by nothing.
+    ''' </summary>
+    Public Function InicialitzarPDF(ByVal tipoPDF As eTipoPDF, ByVal Autor As String, ByVal Titulo As String, ByVal Asunto As String, ByVal PalabrasClave As String, ByVal Aplicacion As String, ByVal datosAdicionales As Object) As Int32
+        Return InicialitzarPDF(False, Autor, Titulo, Asunto, PalabrasClave, Aplicacion)
+    End Function
+
     Public Function InicialitzarPDF(ByVal esPDFA As Boolean, ByVal Autor As String, ByVal Titulo As String, ByVal Asunto As String, ByVal PalabrasClave As String, ByVal Aplicacion As String) As Int32
 
         Try
             pdfMS = New System.IO.MemoryStream
-            ' Document.Compress is shared, so this turns on compression for every Document in the
-            ' process, not only this one.
-            Document.Compress = True
             docPdf = New Document
             wtr = PdfWriter.GetInstance(docPdf, pdfMS)
             wtr.SetFullCompression()
@@ -112,7 +125,14 @@ Public Class EvneniaAfegirContingut
 
     End Function
 
-    Public Function InsertarImatgeIText(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of EvneniaTextePosicio), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
+    ''' <summary>
+    ''' One page holding only the image, sized as InsertarImatgeIText sizes it.
+    ''' </summary>
+    Public Function InsertarImatge(ByVal imatgeMemStr As System.IO.MemoryStream, Optional ByVal dimensionsPagina As eTamanoPagina = eTamanoPagina.TamanoImg, Optional ByVal prefixeEtiqueta As String = "", Optional ByVal etiquetaImatge As String = "") As Integer
+        Return InsertarImatgeIText(imatgeMemStr, Nothing, dimensionsPagina, prefixeEtiqueta, etiquetaImatge)
+    End Function
+
+    Public Function InsertarImatgeIText(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of Estructuras.TextoPosicion), Optional ByVal dimensionsPagina As eTamanoPagina = eTamanoPagina.TamanoImg, Optional ByVal prefixeEtiqueta As String = "", Optional ByVal etiquetaImatge As String = "") As Integer
 
         Try
 
@@ -168,7 +188,7 @@ Public Class EvneniaAfegirContingut
 
     End Function
 
-    Public Function InsertarImatgeJpg2000IText(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of EvneniaTextePosicio), ByVal dimensionsPagina As eTamanoPagina, ByVal resolucioPantalla As Boolean, ByVal xResolution As Int32, ByVal yResolution As Int32,
+    Public Function InsertarImatgeJpg2000IText(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of Estructuras.TextoPosicion), ByVal dimensionsPagina As eTamanoPagina, ByVal resolucioPantalla As Boolean, ByVal xResolution As Int32, ByVal yResolution As Int32,
                                                  ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
 
         Try
@@ -223,7 +243,7 @@ Public Class EvneniaAfegirContingut
 
     End Function
 
-    Public Function InsertarImatgeIRectangles(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of EvneniaTextePosicio), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
+    Public Function InsertarImatgeIRectangles(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of Estructuras.TextoPosicion), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
 
         Try
 
@@ -256,7 +276,7 @@ Public Class EvneniaAfegirContingut
 
     End Function
 
-    Public Function InsertarImatgeITexteIRectangles(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of EvneniaTextePosicio), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
+    Public Function InsertarImatgeITexteIRectangles(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of Estructuras.TextoPosicion), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
 
         Try
 
@@ -294,7 +314,7 @@ Public Class EvneniaAfegirContingut
     ''' This writes text onto the current page without starting a new one. It uses this image only
     ''' for its resolution.
     ''' </summary>
-    Public Function InsertarText(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of EvneniaTextePosicio), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
+    Public Function InsertarText(ByVal imatgeMemStr As System.IO.MemoryStream, ByVal llistaParaules As System.Collections.Generic.List(Of Estructuras.TextoPosicion), ByVal dimensionsPagina As eTamanoPagina, ByVal prefixeEtiqueta As String, ByVal etiquetaImatge As String) As Integer
 
         Try
 
@@ -484,7 +504,7 @@ Public Class EvneniaAfegirContingut
 
 #Region "Funcions privades"
 
-    Private Sub InsertarImatgeIText(ByVal imatge As System.IO.MemoryStream, ByVal dimensionsPagina As eTamanoPagina, ByVal textePosicio As System.Collections.Generic.List(Of EvneniaTextePosicio))
+    Private Sub InsertarImatgeIText(ByVal imatge As System.IO.MemoryStream, ByVal dimensionsPagina As eTamanoPagina, ByVal textePosicio As System.Collections.Generic.List(Of Estructuras.TextoPosicion))
 
         Try
 
@@ -510,8 +530,7 @@ Public Class EvneniaAfegirContingut
                 imgItext = iTextSharp.text.Image.GetInstance(imatgeMemStr.ToArray())
             Catch ex As Exception
                 Dim imgSolucionaErrorIText As System.Drawing.Image = System.Drawing.Image.FromStream(imatgeMemStr)
-                Dim cFond As iTextSharp.text.Color = Nothing
-                imgItext = iTextSharp.text.Image.GetInstance(imgSolucionaErrorIText, cFond)
+                imgItext = Utils.ImatgeIText(imgSolucionaErrorIText)
                 imgSolucionaErrorIText.Dispose()
             End Try
 
@@ -556,7 +575,7 @@ Public Class EvneniaAfegirContingut
     ''' Each non-blank word is fitted to its box and written with the same point conversion as the
     ''' image. Mode 3 gives invisible, selectable text for the searchable layer.
     ''' </summary>
-    Private Function InsertarText(ByRef cb As PdfContentByte, ByVal textePosicio As System.Collections.Generic.List(Of EvneniaTextePosicio)) As Integer
+    Private Function InsertarText(ByRef cb As PdfContentByte, ByVal textePosicio As System.Collections.Generic.List(Of Estructuras.TextoPosicion)) As Integer
 
         Try
 
@@ -571,7 +590,7 @@ Public Class EvneniaAfegirContingut
 
             If Not textePosicio Is Nothing Then
 
-                For Each evneniaText As EvneniaTextePosicio In textePosicio
+                For Each evneniaText As Estructuras.TextoPosicion In textePosicio
 
                     text = evneniaText.Text
                     puntPdf = evneniaText.Rect
@@ -726,11 +745,11 @@ Public Class EvneniaAfegirContingut
 
     End Function
 
-    Private Function InsertarRectangles(ByRef cb As PdfContentByte, ByVal llistaParaules As System.Collections.Generic.List(Of EvneniaTextePosicio)) As Integer
+    Private Function InsertarRectangles(ByRef cb As PdfContentByte, ByVal llistaParaules As System.Collections.Generic.List(Of Estructuras.TextoPosicion)) As Integer
 
         Try
 
-            For Each textPos As EvneniaTextePosicio In llistaParaules
+            For Each textPos As Estructuras.TextoPosicion In llistaParaules
 
                 InsertarRectangle(cb, textPos.Rect)
 

@@ -456,10 +456,9 @@ Public Class EvneniaTabla
                 ' may have moved.
                 imgItext = iTextSharp.text.Image.GetInstance(imatgeMemStr.ToArray())
             Catch ex As Exception
-                Dim colorFondo As iTextSharp.text.Color = Nothing
                 ' Used when iText cannot parse the bytes: the image is built from the
-                ' System.Drawing copy, with no transparent colour.
-                imgItext = iTextSharp.text.Image.GetInstance(imgSDW, colorFondo)
+                ' System.Drawing copy.
+                imgItext = Utils.ImatgeIText(imgSDW)
             End Try
 
             ' Aspect ratio is kept. For example, 1000 x 500 becomes 320 x 160, using the smaller

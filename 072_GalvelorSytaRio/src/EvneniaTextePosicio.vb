@@ -1,10 +1,11 @@
+Namespace Estructuras
 ''' <summary>
 ''' Holds one text item positioned over a page image; Rect uses System.Drawing integer coordinates.
 ''' </summary>
-Public Class EvneniaTextePosicio
+Public Class TextoPosicion
     Private _text As String
     Private _rect As System.Drawing.Rectangle
-    Private _fuenteTipo As eTipofuente
+    Private _fuenteTipo As TipoFuente.eTipofuente
     Private _fuenteTamano As Integer
     Private _textVisibe As Boolean
     Private _textEscribir As Boolean
@@ -37,11 +38,11 @@ Public Class EvneniaTextePosicio
         End Set
     End Property
 
-    Public Property FuenteTipo As eTipofuente
+    Public Property FuenteTipo As TipoFuente.eTipofuente
         Get
             Return Me._fuenteTipo
         End Get
-        Set(value As eTipofuente)
+        Set(value As TipoFuente.eTipofuente)
             Me._fuenteTipo = value
         End Set
 
@@ -78,8 +79,8 @@ Public Class EvneniaTextePosicio
     ''' Rect is a structure and Text an immutable string, so the clone shares nothing the original
     ''' can change.
     ''' </summary>
-    Public Function Clonar() As EvneniaTextePosicio
-        Dim mText As New EvneniaTextePosicio
+    Public Function Clonar() As TextoPosicion
+        Dim mText As New TextoPosicion
         mText.FuenteTamano = Me.FuenteTamano
         mText.FuenteTipo = Me.FuenteTipo
         mText.Rect = Me.Rect
@@ -90,6 +91,16 @@ Public Class EvneniaTextePosicio
         Return mText
     End Function
 
+    ''' <summary>
+    ''' Scales the pixel measures (the box and the rise) when the page image is resized by factor.
+    ''' </summary>
+    Public Sub Escalar(ByVal factor As Double)
+        Me._rect = New System.Drawing.Rectangle(CInt(_rect.X * factor), CInt(_rect.Y * factor), CInt(_rect.Width * factor), CInt(_rect.Height * factor))
+        Me._textElevacion = CInt(_textElevacion * factor)
+    End Sub
+End Class
+
+Public Class TipoFuente
     ''' <summary>
     ''' Values run 0 to 4 in this order, so a new instance starts as ARIAL; reordering changes the
     ''' stored numbers.
@@ -102,3 +113,4 @@ Public Class EvneniaTextePosicio
         SYMBOL
     End Enum
 End Class
+End Namespace

@@ -1,5 +1,5 @@
 Public Class EvneniaTextePosicioImatge
-    Private _textePosicio As List(Of EvneniaTextePosicio)
+    Private _textePosicio As List(Of Estructuras.TextoPosicion)
     Private _pathImg As String
     Private _dimensionsPagina As eTamanoPagina
 
@@ -12,11 +12,11 @@ Public Class EvneniaTextePosicioImatge
         End Set
     End Property
 
-    Public Property TextePosicio As List(Of EvneniaTextePosicio)
+    Public Property TextePosicio As List(Of Estructuras.TextoPosicion)
         Get
             Return Me._textePosicio
         End Get
-        Set(value As List(Of EvneniaTextePosicio))
+        Set(value As List(Of Estructuras.TextoPosicion))
             Me._textePosicio = value
         End Set
     End Property
@@ -37,7 +37,7 @@ Public Class EvneniaTextePosicioImatge
         Dim nouTextePosImg As New EvneniaTextePosicioImatge
         nouTextePosImg.DimensionsPagina = Me.DimensionsPagina
         nouTextePosImg.PathImg = Me.PathImg
-        nouTextePosImg.TextePosicio = New List(Of EvneniaTextePosicio)
+        nouTextePosImg.TextePosicio = New List(Of Estructuras.TextoPosicion)
         ' Each item is cloned, so changing an item in the copy does not touch the original list.
         For x = 0 To Me.TextePosicio.Count - 1
             nouTextePosImg.TextePosicio.Add(Me.TextePosicio.Item(x).Clonar)

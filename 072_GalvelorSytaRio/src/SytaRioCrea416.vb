@@ -130,9 +130,6 @@ Public Class SytaRioCrea416
             Dim pageSizeSetted As Boolean
 
             pdfDoc.Open()
-            ' Document.Compress is a shared flag, so setting it affects every document built in
-            ' the process.
-            Document.Compress = True
 
             Do While ArrImgs.MoveNext
                 infoimg = CStr(ArrImgs.Current)
@@ -143,10 +140,9 @@ Public Class SytaRioCrea416
                     ' disposed as soon as it has been converted.
                     MyImage = Image.GetInstance(infoimg)
                 Catch ex As Exception
-                    Dim MyColor As iTextSharp.text.Color = Nothing
                     Dim myItextImage As Drawing.Image
                     myItextImage = Drawing.Image.FromFile(infoimg)
-                    MyImage = iTextSharp.text.Image.GetInstance(myItextImage, MyColor)
+                    MyImage = Utils.ImatgeIText(myItextImage)
                     myItextImage.Dispose()
                 End Try
 
@@ -269,10 +265,9 @@ Public Class SytaRioCrea416
                     ' stream instead.
                     MyImage = iTextSharp.text.Image.GetInstance(infoimg.GetBuffer)
                 Catch ex As Exception
-                    Dim MyColor As iTextSharp.text.Color = Nothing
                     Dim myItextImage As Drawing.Image
                     myItextImage = Drawing.Image.FromStream(infoimg)
-                    MyImage = iTextSharp.text.Image.GetInstance(myItextImage, MyColor)
+                    MyImage = Utils.ImatgeIText(myItextImage)
                     myItextImage.Dispose()
                 End Try
 
@@ -400,11 +395,11 @@ Public Class SytaRioCrea416
 
         Dim PdfReaderACorrer As PdfReader = New PdfReader(Pdf)
         Dim formOriginal As AcroFields = PdfReaderACorrer.AcroFields
-        Dim Campos As Hashtable = formOriginal.Fields
+        Dim Campos As System.util.INullValueDictionary(Of String, AcroFields.Item) = formOriginal.Fields
         Dim campo As String = Nothing
 
         ObtenerCampoValorPDF = New Generic.List(Of EvneniaCampoValor)()
-        ' Hashtable order is not defined, so the list can come out in a different order from the
+        ' Dictionary order is not defined, so the list can come out in a different order from the
         ' form's fields.
         For Each campo In Campos.Keys
             Dim RegCampoValor As EvneniaCampoValor
@@ -528,8 +523,8 @@ Public Class SytaRioCrea416
         Dim NumCamp As Integer = 0
         Dim ConceAct As String = Concepte
 
-        Dim TipusFontTitol As EvneniaTextePosicio.eTipofuente
-        TipusFontTitol = EvneniaTextePosicio.eTipofuente.ARIAL
+        Dim TipusFontTitol As Estructuras.TipoFuente.eTipofuente
+        TipusFontTitol = Estructuras.TipoFuente.eTipofuente.ARIAL
         CrearBaseFont(TipusFontTitol)
 
         ' Fields are looked up by the plain name first, then by the name plus "A" and a four-digit
@@ -602,7 +597,8 @@ Public Class SytaRioCrea416
 
             ' *** FINAL BLOC SI TÉ CHECKBOX ***
 
-            formModificado.RegenerateField(ConceAct)
+            ' A checkbox rebuilt above is no longer among the form's fields and has nothing to regenerate.
+            If formModificado.GetFieldItem(ConceAct) IsNot Nothing Then formModificado.RegenerateField(ConceAct)
             NumCamp = NumCamp + 1
             ConceAct = Concepte & "A" & NumCamp.ToString.PadLeft(4, "0"c)
         Loop
@@ -629,17 +625,17 @@ Public Class SytaRioCrea416
         tf.Text = texto
 
     End Sub
-    Private Sub CrearBaseFont(ByVal TipoFuenteRebuda As EvneniaTextePosicio.eTipofuente)
+    Private Sub CrearBaseFont(ByVal TipoFuenteRebuda As Estructuras.TipoFuente.eTipofuente)
         Select Case TipoFuenteRebuda
             ' ARIAL selects the built-in Helvetica, so no font file is read. Values not listed
             ' here leave _bf as it was.
-            Case EvneniaTextePosicio.eTipofuente.ARIAL
+            Case Estructuras.TipoFuente.eTipofuente.ARIAL
                 CrearFontHELVETICA()
-            Case EvneniaTextePosicio.eTipofuente.COURIER
+            Case Estructuras.TipoFuente.eTipofuente.COURIER
                 CrearFontCOURIER()
-            Case EvneniaTextePosicio.eTipofuente.SYMBOL
+            Case Estructuras.TipoFuente.eTipofuente.SYMBOL
                 CrearFontSYMBOL()
-            Case EvneniaTextePosicio.eTipofuente.TIMES_ROMAN
+            Case Estructuras.TipoFuente.eTipofuente.TIMES_ROMAN
                 CrearFontTIMES_ROMAN()
         End Select
     End Sub
@@ -725,7 +721,6 @@ Public Class SytaRioCrea416
         Try
             pdfMS = New System.IO.MemoryStream
 
-            Document.Compress = True
 
             docPdf = New Document
             wtr = PdfWriter.GetInstance(docPdf, pdfMS)
@@ -832,8 +827,7 @@ Public Class SytaRioCrea416
             Try
                 imgItext = iTextSharp.text.Image.GetInstance(imatgeMemStr.ToArray)
             Catch ex As Exception
-                Dim MyColor As iTextSharp.text.Color = Nothing
-                imgItext = iTextSharp.text.Image.GetInstance(imgSDW, MyColor)
+                imgItext = Utils.ImatgeIText(imgSDW)
             End Try
 
             ' INICI Canvi de mida de pàgina
@@ -875,17 +869,19 @@ Public Class SytaRioCrea416
     Private Sub CreaPDFA(ByVal wrt As PdfWriter)
 
         ' Builds the output intent that PDF/A-1 requires, naming sRGB and embedding the ICC
-        ' profile read from the file below. That file must exist, or GetInstance throws.
+        ' profile kept in the resources.
         Dim dic As New PdfDictionary(PdfName.OUTPUTINTENT)
         dic.Put(PdfName.OUTPUTCONDITIONIDENTIFIER, New PdfString("sRGB IEC61966-2.1"))
         dic.Put(PdfName.INFO, New PdfString("sRGB IEC61966-2.1"))
-        dic.Put(PdfName.S, PdfName.GTS_PDFA1)
+        dic.Put(PdfName.S, PdfName.GtsPdfa1)
 
-        Dim icc As ICC_Profile = ICC_Profile.GetInstance("C:\Galvelor\SytaRio\SytaRio.root\SytaRio\srgb.profile")
+        Dim icc As IccProfile = IccProfile.GetInstance(My.Resources.srgb)
         Dim ip As New PdfICCBased(icc)
         ip.Remove(PdfName.ALTERNATE)
         dic.Put(PdfName.DESTOUTPUTPROFILE, wrt.AddToBody(ip).IndirectReference)
         wrt.ExtraCatalog.Put(PdfName.OUTPUTINTENTS, New PdfArray(dic))
+        ' PDF/A also needs the XMP metadata, built from the document info set before Open.
+        wrt.CreateXmpMetadata()
     End Sub
     Private Sub AfegirPropertiesDoc(ByVal esPdfa As Boolean, ByVal autor As String, ByVal Titulo As String, ByVal Asunto As String, _
                          ByVal PalabrasClave As String, ByVal Creador As String)
@@ -911,8 +907,8 @@ Public Class SytaRioCrea416
         Dim dic As New PdfDictionary(PdfName.OUTPUTINTENT)
         dic.Put(PdfName.OUTPUTCONDITIONIDENTIFIER, New PdfString("sRGB IEC61966-2.1"))
         dic.Put(PdfName.INFO, New PdfString("sRGB IEC61966-2.1"))
-        dic.Put(PdfName.S, PdfName.GTS_PDFA1)
-        Dim icc As ICC_Profile = ICC_Profile.GetInstance("C:\tmp\srgb.profile")
+        dic.Put(PdfName.S, PdfName.GtsPdfa1)
+        Dim icc As IccProfile = IccProfile.GetInstance("C:\tmp\srgb.profile")
 
         Dim ip As New PdfICCBased(icc)
         ip.Remove(PdfName.ALTERNATE)
@@ -944,8 +940,8 @@ Public Class SytaRioCrea416
     Private Sub GetFirma()
 
         ' Get private key from certificate
-        Dim provider As Security.Cryptography.RSACryptoServiceProvider = _
-                                New Security.Cryptography.RSACryptoServiceProvider()
+        Dim provider As System.Security.Cryptography.RSACryptoServiceProvider = _
+                                New System.Security.Cryptography.RSACryptoServiceProvider()
         ' Get cert from store
         Dim certStore As Microsoft.Web.Services.Security.X509.X509CertificateStore _
                     = Microsoft.Web.Services.Security.X509.X509CertificateStore.CurrentUserStore("My")
@@ -953,7 +949,7 @@ Public Class SytaRioCrea416
 
         Dim cert As Microsoft.Web.Services.Security.X509.X509Certificate
         cert = certStore.Certificates(0)
-        Dim privParams As Security.Cryptography.RSAParameters = cert.Key.ExportParameters(True)
+        Dim privParams As System.Security.Cryptography.RSAParameters = cert.Key.ExportParameters(True)
         provider.ImportParameters(privParams)
 
     End Sub
@@ -973,8 +969,8 @@ Public Class SytaRioCrea416
 
         Dim cert As Microsoft.Web.Services.Security.X509.X509Certificate
         cert = certStore.Certificates(0)
-        Dim signProvider As New Security.Cryptography.RSACryptoServiceProvider()
-        Dim pubParams As Security.Cryptography.RSAParameters = cert.Key.ExportParameters(False)
+        Dim signProvider As New System.Security.Cryptography.RSACryptoServiceProvider()
+        Dim pubParams As System.Security.Cryptography.RSAParameters = cert.Key.ExportParameters(False)
         signProvider.ImportParameters(pubParams)
 
         ' Verify signature

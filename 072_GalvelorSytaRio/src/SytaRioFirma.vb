@@ -16,7 +16,6 @@ Imports System.Security.Cryptography.PKCS
 
 Imports Org.BouncyCastle.X509
 Imports Org.BouncyCastle.Crypto
-Imports Org.BouncyCastle.Crypto.Tls
 
 
 Imports Org.BouncyCastle.Pkcs
@@ -32,13 +31,13 @@ Public Class SytaRioFirma
 
     Public Class MetaData
 
-        Shared _info As New Collections.Hashtable
-        Public Shared Property Info() As Collections.Hashtable
+        Shared _info As New System.util.NullValueDictionary(Of String, String)
+        Public Shared Property Info() As System.util.INullValueDictionary(Of String, String)
             Get
                 Return _info
             End Get
 
-            Set(ByVal value As Collections.Hashtable)
+            Set(ByVal value As System.util.INullValueDictionary(Of String, String))
                 _info = value
             End Set
         End Property
@@ -73,7 +72,7 @@ Public Class SytaRioFirma
             End Set
         End Property
 
-        Public Function GetMetada() As Hashtable
+        Public Function GetMetada() As System.util.INullValueDictionary(Of String, String)
             Return _info
         End Function
 
@@ -139,7 +138,7 @@ Public Class SytaRioFirma
 
         ' carreguem en un array tots els certificats de la store, llavors haurem de cercar amb quin podem desxifrar
         Dim bcertstore As New Org.BouncyCastle.X509.X509CertificateParser
-        Dim bcerts As New ArrayList
+        Dim bcerts As New List(Of Org.BouncyCastle.X509.X509Certificate)
 
         For Each mSign As Microsoft.Web.Services.Security.X509.X509Certificate In certificates
             Dim cert As Org.BouncyCastle.X509.X509Certificate
@@ -151,7 +150,7 @@ Public Class SytaRioFirma
         Dim PdfRdrAcroFieldsFile As RandomAccessFileOrArray = Nothing
         Dim PdfRdr As PdfReader = Nothing
         Dim PdfAFields As AcroFields
-        Dim firmanames As ArrayList
+        Dim firmanames As IList(Of String)
 
         PdfRdrAcroFieldsFile = _
           New RandomAccessFileOrArray("c:\tmp\Signada.out.pdf")
@@ -204,7 +203,7 @@ Public Class SytaRioFirma
 
         ' carreguem en un array tots els certificats de la store, llavors haurem de cercar amb quin podem desxifrar
         Dim bcertstore As New Org.BouncyCastle.X509.X509CertificateParser
-        Dim bcerts As New ArrayList
+        Dim bcerts As New List(Of Org.BouncyCastle.X509.X509Certificate)
 
         For Each mSign As Microsoft.Web.Services.Security.X509.X509Certificate In certificates
             Dim cert As Org.BouncyCastle.X509.X509Certificate
@@ -216,7 +215,7 @@ Public Class SytaRioFirma
         Dim PdfRdrAcroFieldsFile As RandomAccessFileOrArray = Nothing
         Dim PdfRdr As PdfReader = Nothing
         Dim PdfAFields As AcroFields
-        Dim firmanames As ArrayList
+        Dim firmanames As IList(Of String)
 
         PdfRdrAcroFieldsFile = _
           New RandomAccessFileOrArray("c:\prova.out.pdf")
@@ -270,7 +269,7 @@ Public Class SytaRioFirma
 
         ' carreguem en un array tots els certificats de la store, llavors haurem de cercar amb quin podem desxifrar
         Dim bcertstore As New Org.BouncyCastle.X509.X509CertificateParser
-        Dim bcerts As New ArrayList
+        Dim bcerts As New List(Of Org.BouncyCastle.X509.X509Certificate)
 
         For Each mSign As Microsoft.Web.Services.Security.X509.X509Certificate In certificates
             Dim cert As Org.BouncyCastle.X509.X509Certificate
@@ -282,7 +281,7 @@ Public Class SytaRioFirma
         Dim PdfRdrAcroFieldsFile As RandomAccessFileOrArray = Nothing
         Dim PdfRdr As PdfReader = Nothing
         Dim PdfAFields As AcroFields
-        Dim firmanames As ArrayList
+        Dim firmanames As IList(Of String)
 
         PdfRdrAcroFieldsFile = _
           New RandomAccessFileOrArray(pathPDF)
@@ -335,7 +334,7 @@ Public Class SytaRioFirma
 
         ' carreguem en un array tots els certificats de la store, llavors haurem de cercar amb quin podem desxifrar
         Dim bcertstore As New Org.BouncyCastle.X509.X509CertificateParser
-        Dim bcerts As New ArrayList
+        Dim bcerts As New List(Of Org.BouncyCastle.X509.X509Certificate)
 
         For Each mSign As Microsoft.Web.Services.Security.X509.X509Certificate In certificates
             Dim cert As Org.BouncyCastle.X509.X509Certificate
@@ -347,10 +346,10 @@ Public Class SytaRioFirma
         Dim PdfRdrAcroFieldsFile As RandomAccessFileOrArray = Nothing
         Dim PdfRdr As PdfReader = Nothing
         Dim PdfAFields As AcroFields
-        Dim firmanames As ArrayList
+        Dim firmanames As IList(Of String)
 
         PdfRdrAcroFieldsFile = _
-          New RandomAccessFileOrArray(PdfMemStr)
+          New RandomAccessFileOrArray(PdfMemStr, False)
 
         PdfRdr = New PdfReader(PdfRdrAcroFieldsFile, Nothing)
         PdfAFields = PdfRdr.AcroFields
@@ -400,7 +399,7 @@ Public Class SytaRioFirma
 
         ' carreguem en un array tots els certificats de la store, llavors haurem de cercar amb quin podem desxifrar
         Dim bcertstore As New Org.BouncyCastle.X509.X509CertificateParser
-        Dim bcerts As New ArrayList
+        Dim bcerts As New List(Of Org.BouncyCastle.X509.X509Certificate)
 
         For Each mSign As Microsoft.Web.Services.Security.X509.X509Certificate In certificates
             Dim cert As Org.BouncyCastle.X509.X509Certificate
@@ -410,7 +409,7 @@ Public Class SytaRioFirma
         Next
 
         Dim PdfAFields As AcroFields
-        Dim firmanames As ArrayList
+        Dim firmanames As IList(Of String)
 
         PdfAFields = PdfRdr.AcroFields
         firmanames = PdfAFields.GetSignatureNames
@@ -461,7 +460,7 @@ Public Class SytaRioFirma
             PdfAppearance = PdfStamp.SignatureAppearance
 
             ' indiquem la firma en el PDF
-            PdfAppearance.SetCrypto(myCert.Akp, myCert.Chain, Nothing, PdfSignatureAppearance.WINCER_SIGNED)
+            PdfAppearance.SetCrypto(myCert.Akp, myCert.Chain, Nothing, PdfSignatureAppearance.WincerSigned)
 
             ' damunt informació sobre la firma
             PdfAppearance.Reason = SigRazon
@@ -510,7 +509,7 @@ Public Class SytaRioFirma
             Dim PdfRdr As PdfReader = Nothing
 
             PdfRdrAcroFieldsFile = _
-              New RandomAccessFileOrArray(inputPDF)
+              New RandomAccessFileOrArray(inputPDF, False)
 
             PdfRdr = New PdfReader(PdfRdrAcroFieldsFile, Nothing)
 
@@ -522,7 +521,7 @@ Public Class SytaRioFirma
             PdfAppearance = PdfStamp.SignatureAppearance
 
             ' indiquem la firma en el PDF
-            PdfAppearance.SetCrypto(myCert.Akp, myCert.Chain, Nothing, PdfSignatureAppearance.WINCER_SIGNED)
+            PdfAppearance.SetCrypto(myCert.Akp, myCert.Chain, Nothing, PdfSignatureAppearance.WincerSigned)
 
             ' damunt informació sobre la firma
             PdfAppearance.Reason = SigRazon
@@ -541,7 +540,7 @@ Public Class SytaRioFirma
 
             PdfStamp.Close()
 
-            System.IO.File.WriteAllBytes("C:\firmat.pdf", outputPDF.ToArray)
+            System.IO.File.WriteAllBytes(System.IO.Path.Combine(System.IO.Path.GetTempPath(), "firmat.pdf"), outputPDF.ToArray)
 
             Return outputPDF
 
@@ -597,7 +596,7 @@ Public Class SytaRioFirma
 
             ' visible?
             PdfAppearance.SetVisibleSignature(New iTextSharp.text.Rectangle(100, 200, 50, 250), 1, Nothing)
-            PdfAppearance.SetCrypto(myCert.Akp, myCert.Chain, Nothing, PdfSignatureAppearance.WINCER_SIGNED)
+            PdfAppearance.SetCrypto(myCert.Akp, myCert.Chain, Nothing, PdfSignatureAppearance.WincerSigned)
 
             PdfStamp.Close()
 
@@ -729,11 +728,11 @@ Public Class SytaRioFirma
             _chain(0) = pbe
 
 
-            pkcs12Store = New Pkcs12Store
+            pkcs12Store = New Pkcs12StoreBuilder().Build()
 
 
             ' añadimos el certificat al stream pkcs12
-            pkcs12Store = New Pkcs12Store
+            pkcs12Store = New Pkcs12StoreBuilder().Build()
             pkcs12Store.GetCertificate("IdClauPublica")
             aliasname = String.Empty
 
@@ -982,7 +981,7 @@ Public Class SytaRioFirma
 
 
                 Dim PdfAFields As AcroFields
-                Dim firmanames As ArrayList
+                Dim firmanames As IList(Of String)
 
                 PdfAFields = PdfR.AcroFields
                 firmanames = PdfAFields.GetSignatureNames
@@ -999,7 +998,7 @@ Public Class SytaRioFirma
                      PdfAFields.TotalRevisions.ToString)
                     i = 1 ' per sortir del bucle
                     Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
-                    Dim CertsRevocatList As System.Collections.ArrayList = pkcs7.SigningCertificate.IssuerDN.GetValues
+                    Dim CertsRevocatList As IList(Of String) = pkcs7.SigningCertificate.IssuerDN.GetValueList
                     Dim Certslist As System.Collections.IEnumerator
 
                     Certslist = CertsRevocatList.GetEnumerator
@@ -1082,11 +1081,11 @@ Public Class SytaRioFirma
         Private Sub processaCert()
             Dim aliasname As String = String.Empty
 
-            Dim pkcs12Store As New Pkcs12Store
+            Dim pkcs12Store As Pkcs12Store = New Pkcs12StoreBuilder().Build()
             Dim chain() As X509CertificateEntry
 
             Dim fis1 As Stream = New System.IO.FileStream(_path, FileMode.Open, FileAccess.Read)
-            pkcs12Store = New Pkcs12Store(fis1, _password.ToCharArray)
+            pkcs12Store.Load(fis1, _password.ToCharArray)
 
             ' This will find the first key.
             For Each aliasname In pkcs12Store.Aliases

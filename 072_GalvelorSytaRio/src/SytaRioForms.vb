@@ -44,7 +44,7 @@ Public Class SytaRioForms
     End Try
     Dim reader As PdfReader = New PdfReader(Pdf)
     Dim form As AcroFields = reader.AcroFields
-    Dim fields As Hashtable = form.Fields
+    Dim fields As System.util.INullValueDictionary(Of String, AcroFields.Item) = form.Fields
     Dim pecampo As String = Nothing
     Dim cv As List(Of EvneniaCampoValor) = New List(Of EvneniaCampoValor)
     Dim estructura As IEnumerator = fields.Keys.GetEnumerator
@@ -67,7 +67,7 @@ Public Class SytaRioForms
     Try
       Dim reader As PdfReader = New PdfReader(Pdf)
       Dim form As AcroFields = reader.AcroFields
-      Dim fields As Hashtable = form.Fields
+      Dim fields As System.util.INullValueDictionary(Of String, AcroFields.Item) = form.Fields
       Dim pecampo As String = Camp
       Dim cv As New EvneniaCampoValor
       If Len(Camp) > 0 Then
@@ -143,7 +143,8 @@ Public Class SytaRioForms
       Catch ex As Exception
 
       End Try
-      formModificado.RegenerateField(NomCampCheck)
+      ' A checkbox rebuilt above is no longer among the form's fields and has nothing to regenerate.
+      If formModificado.GetFieldItem(NomCampCheck) IsNot Nothing Then formModificado.RegenerateField(NomCampCheck)
       cont = cont + 1
       NomCampCheck = Concepte & "A" & cont.ToString.PadLeft(4, "0"c)
     End While

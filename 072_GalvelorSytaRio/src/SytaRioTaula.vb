@@ -18,9 +18,6 @@ Public Class SytaRioTaula
         Try
 
             pdfMS = New System.IO.MemoryStream()
-            ' Compress is a shared setting on Document, so it applies to every document created
-            ' afterwards in the process, not just this one.
-            Document.Compress = True
             docPdf = New iTextSharp.text.Document(PageSize.A4)
             ' Creamos el objeto PdfWriter
             wtr = PdfWriter.GetInstance(docPdf, pdfMS)

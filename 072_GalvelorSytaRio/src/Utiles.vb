@@ -1309,14 +1309,14 @@ Public Class Utiles
 
     ''' <summary>
     ''' Maps each field's full name to its current value as a string. The keys come from a
-    ''' hashtable, so they are unique and their order is arbitrary.
+    ''' dictionary, so they are unique and their order is arbitrary.
     ''' </summary>
     Public Shared Function ObtenerCampoValorPDF(Pdf As String) As Dictionary(Of String, String)
 
         Dim reader As New iTextSharp.text.pdf.PdfReader(Pdf)
 
         Dim af As AcroFields = reader.AcroFields
-        Dim flds As Hashtable = af.Fields
+        Dim flds As System.util.INullValueDictionary(Of String, AcroFields.Item) = af.Fields
 
         Dim name As String = Nothing
         Dim CamposForm As New Dictionary(Of String, String)
@@ -1451,7 +1451,7 @@ Public Class Utiles
         Dim output As New MemoryStream()
         output.SetLength(0)
 
-        Dim signaturesNames As ArrayList = reader.AcroFields.GetSignatureNames()
+        Dim signaturesNames As IList(Of String) = reader.AcroFields.GetSignatureNames()
         Dim form As AcroFields = reader.AcroFields
         ' GetSignatureNames returns only signed fields, so empty signature fields stay in the
         ' output.

@@ -222,9 +222,6 @@ Public Class Utils
         Try
             pdfMS = New MemoryStream
 
-            ' Document.Compress is shared, so this setting applies to every document created
-            ' afterwards.
-            Document.Compress = True
             docPdf = New Document
             wtr = PdfWriter.GetInstance(docPdf, pdfMS)
 
@@ -275,9 +272,7 @@ Public Class Utils
                 ' converted.
                 Dim img As System.Drawing.Image
                 img = System.Drawing.Image.FromStream(imatgeMemStr)
-                Dim col As iTextSharp.text.Color
-                col = Nothing
-                imgItext = iTextSharp.text.Image.GetInstance(img, col)
+                imgItext = ImatgeIText(img)
                 img.Dispose()
             End Try
 
@@ -417,14 +412,33 @@ Public Class Utils
 
 
 #Region " METODES SHARED "
+
+    ''' <summary>
+    ''' An image that only System.Drawing decodes, handed to iText as PNG bytes.
+    ''' </summary>
+    Friend Shared Function ImatgeIText(ByVal imatge As System.Drawing.Image) As iTextSharp.text.Image
+        Dim png As New MemoryStream
+        imatge.Save(png, System.Drawing.Imaging.ImageFormat.Png)
+        Return iTextSharp.text.Image.GetInstance(png.ToArray)
+    End Function
    
 #End Region
 
 
 End Class
 
-Public Enum eTamanoPagina
-    A4 = 0
-    A3 = 1
-    TamanoImg = 9
-End Enum
+Namespace Estructuras
+Public Class TipoTamanoPagina
+    ''' <summary>
+    ''' Any value other than A4 or A3 sizes the page to the image; Autoajustar and MidaPagina are the
+    ''' names other callers give that size.
+    ''' </summary>
+    Public Enum eTamanoPagina
+        A4 = 0
+        A3 = 1
+        TamanoImg = 9
+        Autoajustar = TamanoImg
+        MidaPagina = TamanoImg
+    End Enum
+End Class
+End Namespace
