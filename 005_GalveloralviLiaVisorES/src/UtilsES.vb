@@ -20,7 +20,7 @@ Friend Class UtilsES
   Public Shared Sub AfegeixCamps(pagina As Pagina, evneniaFull As Full, _
                                  omplirValorsPerDefecteEnLoad As Boolean)
 
-    Dim camp As Camp
+    Dim camp As Negocio.Camp
     For i As Integer = 0 To evneniaFull.NumVisuals - 1
       Dim evneniaVisual As Visual = evneniaFull.GetVisual(i)
 

@@ -11,6 +11,21 @@ Public Class NetTramitPrint
         Pequeno
         Normal
         Grande
+        ' Other spellings used by the batch and agent callers; all of them ask for the wider spacing
+        MaximoInt = Grande
+        ESTDos = Grande
+        SEPARACION_PX1 = Grande
+        Aumentado = Grande
+        Separacion = Grande
+    End Enum
+
+    ''' <summary>
+    ''' Special pages to rasterize. The value is handed on as the print type (tipImp):
+    ''' SIN_PAGINAS_ESPECIALES exports every page, MARGINAL_INFERIOR only the pages marked for print type 4.
+    ''' </summary>
+    Public Enum ePrintPaginasEspeciales
+        SIN_PAGINAS_ESPECIALES = -1
+        MARGINAL_INFERIOR = 4
     End Enum
 
     Private _aplicacio As New Aplicacion

@@ -36,11 +36,16 @@ Public Class Aplicacion
         Visor = 0
         Imprimir = 1
         GenerarFitxerImatge = 2
+        ' Other spellings used by the page painting
+        PintarControlsAmbCamps = Visor
+        PintarNomesControlsAmbCamps = Imprimir
+        PintarControlsNoDefinits = GenerarFitxerImatge
     End Enum
 
     Enum eOrientacioSplit
         Horitzontal = 0
         Vertical = 1
+        Horizontal = Horitzontal
     End Enum
 
     Private _toolBars As Galvelor.alviLia.Visor.Base.ToolBarCollection
@@ -71,6 +76,8 @@ Public Class Aplicacion
         Petit
         Normal
         Gran
+        Pequeno = Petit
+        Grande = Gran
     End Enum
     Private _espaiPintarTexte As eEspaiPintarTexte = eEspaiPintarTexte.Normal
 

@@ -239,12 +239,20 @@ Public Class Camp
 		ErrorNif
 		ErrorDNI
 		ErrorNoModificable
+		' Other spellings used by the field editors
+		OK = NoError
+		saltaAvaluacioExpressions = NoErrorModificat
+		OkFerCanvi = NoErrorNoModificat
+		ErrorDiccionari = ErrorNoDiccionari
+		ErrorRangNoValid = ErrorRangMaximMinim
+		ErrorDecimalMassaLlargs = ErrorReal
 	End Enum
 
 	Public Enum eEstat
 		NoModificable
 		ModificableActivable
 		ModificableNoActivable
+		Inicial = ModificableActivable
 	End Enum
 
 	Public Enum eTamanyFont
@@ -252,6 +260,11 @@ Public Class Camp
 		Petita
 		SuperPetita
 		Gran
+		' Spellings of the page painting's font table, in the same order
+		Petits = Normal
+		Normals = Petita
+		Grossos = SuperPetita
+		Enormes = Gran
 	End Enum
 
 	Public Enum eTipusFont
@@ -260,6 +273,7 @@ Public Class Camp
 		TimesNewRoman
 		CodiBarres1D
 		CodiBarres2D
+		tipusFontUndefined = -1
 	End Enum
 
 	Public Enum eEstilFont
@@ -267,6 +281,8 @@ Public Class Camp
 		Negreta
 		Italica
 		Subratllat
+		Regular = Normal
+		Subratllada = Subratllat
 	End Enum
 
 	Public Enum eColor
@@ -289,6 +305,18 @@ Public Class Camp
            NumericDecimal
            CifNif
            Data
+           ' Other spellings used by the field editors
+           Text = Alfanumeric
+           TCaracters = Alfanumeric
+           Enter = NumericEnter
+           TEnter = NumericEnter
+           [Integer] = NumericEnter
+           Camp_integer = NumericEnter
+           Numero = NumericDecimal
+           [Decimal] = NumericDecimal
+           Camp_numero = NumericDecimal
+           Dato = Data
+           Lletres = CifNif
        End Enum
 
        Public Enum eTipusEditorCamp
@@ -298,6 +326,12 @@ Public Class Camp
            Boto
            Check
            EditorTexteScrollable
+           ' Other spellings used by the field editors
+           Texte = EditorTexte
+           Llista = Combo
+           Creu = Check
+           TexteScrollable = EditorTexteScrollable
+           BotoCommand = Boto
        End Enum
 
        Public ReadOnly Property Estat() As eEstat

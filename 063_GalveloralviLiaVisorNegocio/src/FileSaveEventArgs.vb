@@ -14,7 +14,7 @@ Public Class FileSaveEventArgs
 
     ''' <summary>
     ''' Each shorter overload forwards to the next one, adding one default. The defaults are 200
-    ''' dpi, tipImp -1, a single page rather than all pages, and no watermark.
+    ''' dpi, tipImp -1, only the visible pages rather than all pages, and no watermark.
     ''' </summary>
     Public Sub New(ByVal fileName As String, ByVal tipus As eTipusExportacio)
         Me.New(fileName, tipus, 200)

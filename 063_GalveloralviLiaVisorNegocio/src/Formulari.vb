@@ -264,13 +264,13 @@ Public Class Formulari
 					indexNouCamp = Form.LocalitzaActivable(pagAct, campAct - 1, -1)
 				End If
 			Case eTipusMovimentCamps.ProximitatAmunt
-				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.Amunt)
+				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.e_ED_Amunt)
 			Case eTipusMovimentCamps.ProximitatAvall
-				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.Avall)
+				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.e_ED_Avall)
 			Case eTipusMovimentCamps.ProximitatDreta
-				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.Dreta)
+				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.e_ED_Dreta)
 			Case eTipusMovimentCamps.ProximitatEsquerra
-				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.Esquerra)
+				indexNouCamp = LocalitzaCampPerProximitat(pagAct, campAct, Full.EDireccio.e_ED_Esquerra)
 		End Select
 
 		' -1 from Seguent or Anterior turns into a page change, or into the first/last-page
@@ -519,8 +519,8 @@ Public Class MemSaveEventArgs
 	Public incloureMarcaAigua As Boolean
 
 	''' <summary>
-	''' The constructor chain fills in the defaults: 200 dpi, print type -1, only the current
-	''' page, and no watermark.
+	''' The constructor chain fills in the defaults: 200 dpi, print type -1, only the visible
+	''' pages, and no watermark.
 	''' </summary>
 	Public Sub New(tipus As eTipusExportacio)
 		Me.New(tipus, 200)
@@ -577,6 +577,11 @@ Public Class NodeArbreNavegacio
 		Arrel = 1
 		Branca = 2
 		Fulla = 3
+		' Other spellings used by the viewer's tree; ElementRecuperable is a kind this model never reports
+		Camp = Fulla
+		ElementNormal = Branca
+		ElementRelacionat = Fulla
+		ElementRecuperable = 4
 	End Enum
 
 #Region "Properties"

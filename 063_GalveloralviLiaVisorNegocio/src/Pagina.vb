@@ -2,8 +2,6 @@ Imports Galvelor.alviLia.Visor.Base
 Imports System.IO
 Imports System.Drawing
 
-Imports Galvelor.alviLia.NetTramitBase
-Imports Galvelor.alviLia.NetTramitBase.Enums
 
 ''' <summary>
 ''' Page of a form built over an MiroRen.Full. It exposes the page's images, fields and working
@@ -51,6 +49,15 @@ Public Class Pagina
     Public ReadOnly Property StreamMarcaAigua() As MemoryStream
         Get
             Return _full.Formul.MarcaAigua
+        End Get
+    End Property
+
+    'Imatge de la marca d'aigua (EMF) del formulari; Nothing si no en té
+    Public ReadOnly Property ImatgeMarcaAigua() As Imaging.Metafile
+        Get
+            If StreamMarcaAigua Is Nothing Then Return Nothing
+            StreamMarcaAigua.Position = 0
+            Return New Imaging.Metafile(StreamMarcaAigua)
         End Get
     End Property
 
@@ -158,7 +165,7 @@ Public Class Pagina
     Public Sub RecalcularVisualsActivables()
         ' Calls Activable on every visual of the page; a page with no visuals does nothing.
         For i As Integer = 0 To _full.NumVisuals - 1
-            Dim contenidor As Visual = _full.GetVisual(i)
+            Dim contenidor As MiroRen.Visual = _full.GetVisual(i)
             contenidor.Activable()
         Next
     End Sub

@@ -8,6 +8,11 @@ Public Class ResultatEvaluacio
         ErrorCompilant
         ErrorEvaluant
         Excepcio
+        ' Other spellings used by the calculator
+        Ok = Correcte
+        AmbExit = Correcte
+        ErrorCompilacio = ErrorCompilant
+        ErrorEvaluacio = ErrorEvaluant
     End Enum
 
     Public tipusResultat As eResultatEvaluacio

@@ -6,6 +6,11 @@ Public Enum eTipusMovimentCamps
     ProximitatAvall
     ProximitatDreta
     ProximitatEsquerra
+    ' Other spellings used by the viewer
+    Amunt = ProximitatAmunt
+    Avall = ProximitatAvall
+    Cap_Dreta = ProximitatDreta
+    Cap_Esquerra = ProximitatEsquerra
 End Enum
 
 ''' <summary>
@@ -18,4 +23,10 @@ Public Enum eResultatMovimentCamps
     PaginaAnterior
     UltimaPagina
     PrimeraPagina
+    ' Other spellings used by the viewer
+    GrupPosat = CampCanviat
+    IntentCanviPagina = PaginaSeguent
+    IntentCanviPaginaRetroces = PaginaAnterior
+    IntentMoureCampSeguentCapDalt = UltimaPagina
+    IntentMoureCampAnteriorCapAmunt = PrimeraPagina
 End Enum

@@ -1,6 +1,5 @@
 Imports Galvelor.alviLia.Visor.Base
 Imports Galvelor.alviLia.Expresions
-Imports Galvelor.alviLia.NetTramitBaseInterfaces
 
 
 ''' <summary>
@@ -10,4 +9,5 @@ Public Enum eTipusExportacio
     Tiff
     TiffDithering
     Png
+    TiffDiz = TiffDithering
 End Enum

@@ -6,4 +6,13 @@ Public Enum eTipusPosicionamentScrollbar
     HorizontalDreta
     VerticalAmunt
     VerticalAvall
+    ' Other spellings used by the viewer
+    Esquerra = HorizontalEsquerra
+    Dreta = HorizontalDreta
+    Amunt = VerticalAmunt
+    Avall = VerticalAvall
+    LimitEsquerra = HorizontalEsquerra
+    LimitDreta = HorizontalDreta
+    LimitAmunt = VerticalAmunt
+    LimitAvall = VerticalAvall
 End Enum

@@ -6,4 +6,12 @@ Public Enum eTipusZoomAjustament
     Amplada
     Alcada
     Millor
+    ' Other spellings used by the viewer
+    Cap = NoAjustar
+    CapAjustament = NoAjustar
+    NoAdaptar = NoAjustar
+    ZoomNormal = NoAjustar
+    AjustarAmplada = Amplada
+    AjustarAlcada = Alcada
+    AjustarPagina = Millor
 End Enum

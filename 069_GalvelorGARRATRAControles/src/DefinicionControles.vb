@@ -13,4 +13,8 @@ Public Enum Estados
     Insercion
     Modificacion
     ModificacionMultiple
+    Inicializado
+    EDIT_BROWSER_TRANSITION
+    LECTURA = Consulta
+    Deshabilitado = Consulta
 End Enum

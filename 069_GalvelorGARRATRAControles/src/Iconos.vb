@@ -43,4 +43,21 @@ Public Enum Iconos
 	MensajePregunta
 	OrdenAsc
 	OrdenDesc
+	EnviarMail
+	PresentacionTelematica
+	ReportePDF
+	Telematica
+	' Otros nombres de los iconos de arriba (DameIcono busca el recurso por el nombre).
+	Abrir = BotonAbrir
+	Atras = FlechaIzquierda
+	boton_arrow_left = FlechaIzquierda
+	Siguiente = FlechaDerecha
+	boton_arrow_right = FlechaDerecha
+	Cerrar = BotonCerrar
+	Guardar = BotonGuardar
+	Imprimir = FuncImprimir
+	Nuevo = BotonInsertar
+	Informacion = MensajeInformacion
+	ObservacionClaro16 = MensajeInformacion
+	Question = MensajePregunta
 End Enum

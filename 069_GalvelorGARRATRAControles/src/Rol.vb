@@ -6,4 +6,7 @@ Public Enum Rol
 	UsuarioAvanzado
 	Administrador
 	SuperAdministrador
+	Editor
+	Lector
+	NoAutorizado
 End Enum

@@ -3,7 +3,6 @@ Imports System.Windows.Forms
 Imports System.Xml
 Imports Galvelor.GARRATRA.Controles.Persistencia
 Imports Galvelor.GARRATRA.Controles.Persistencia.ConfiguracionXML
-Imports Galvelor.GARRATRA.Controles.ExtensionesGraficas
 Imports System.ComponentModel.Design
 Imports Galvelor.GARRATRA.Controles.BarraNavegacion
 

@@ -182,6 +182,56 @@ Namespace Botones
             Cerrar
             Aplicar
             SinTipo
+            ' Estilos y acciones sin icono ni texto propios: se pintan como SinTipo.
+            Grande
+            Gris
+            Verde
+            Normal
+            Candidato
+            AccionUsuario
+            Principal
+            Secundario
+            Primario
+            Neutro
+            Menor
+            Estandar
+            Simple
+            Desplegable
+            Actualizar
+            Comprobar
+            Desasociar
+            ' Otros nombres de los tipos de arriba.
+            Nuevo = Insertar
+            Anadir = Insertar
+            Borrar = Eliminar
+            Editar = Modificar
+            Ver = Consultar
+            Salir = Cerrar
+            Volver = Cancelar
+            CancelaSalir = Cancelar
+            Cancelar_16x16 = Cancelar
+            btnCancel = Cancelar
+            btnSave = Aceptar
+            Grabar = Aceptar
+            Confirmar = Aceptar
+            Ejecutar = Aceptar
+            Aptacion = Aceptar
+            AceptarConDesplegable = Aceptar
+            Lupa = Buscar
+            BotonBuscar = Buscar
+            Seleccionar = Buscar
+            Browse = Buscar
+            BuscarArchivo = Buscar
+            BuscarFichero = Buscar
+            BuscarCarpeta = Buscar
+            Examinar = Buscar
+            ExaminarArchivo = Buscar
+            ExaminarFichero = Buscar
+            Examinar_Carpeta_16x16 = Buscar
+            ElegirCarpeta = Buscar
+            BotonCarpeta = Buscar
+            CarpetaAsociada = Buscar
+            AbrirDocumento = Buscar
         End Enum
         Private mTipoBoton As TipologiaBoton
         <DefaultValue(GetType(TipologiaBoton), "SinTipo")> _

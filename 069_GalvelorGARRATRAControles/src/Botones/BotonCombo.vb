@@ -26,9 +26,9 @@ Namespace Botones
             ' Ajustes predeterminados en el botón para acercarlo al de Office
             Me.UseCompatibleTextRendering = False
             Me.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowAndShrink
-            Me.TextAlign = ContentAlignment.MiddleLeft
+            Me.TextAlign = Drawing.ContentAlignment.MiddleLeft
             Me.TextImageRelation = TextImageRelation.ImageBeforeText
-            Me.ImageAlign = ContentAlignment.MiddleLeft
+            Me.ImageAlign = Drawing.ContentAlignment.MiddleLeft
 
             ' Ajustes predeterminados para eliminamos el efecto 'over' que se produce al ponernos sobre
             ' el botón normal y corriente.

@@ -3,6 +3,7 @@ Imports Galvelor.GARRATRA.Controles.TextBoxes
 
 
 Namespace GestorMensajes
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public NotInheritable Class Mensaje
     Inherits Formulario.Formulario
 

@@ -47,6 +47,22 @@ Public NotInheritable Class Mensaje
         ''' Cancelar
         ''' </summary>
         Cancelar = 2
+
+        ' Otros nombres de las mismas respuestas.
+        Sí = Si
+        SiAceptar = Si
+        Yes = Si
+        Afirmativo = Si
+        NoCancelar = No
+        Negativo = No
+        Reintentar = Cancelar
+        Cancel = Cancelar
+    End Enum
+    ''' <summary>
+    ''' Botones de una pregunta
+    ''' </summary>
+    Public Enum Botones
+        SiNo
     End Enum
     ''' <summary>
     ''' Tipos de mensajes
@@ -443,6 +459,17 @@ Public NotInheritable Class Mensaje
     Public Shared Function MostrarPregunta(ByVal texto As String, ByVal propietario As IWin32Window) As Respuesta
         ' Resource title, default No, no Cancelar.
         Return MostrarPregunta(texto, Respuesta.No, propietario)
+    End Function
+    ''' <summary>
+    ''' Muestra un mensaje de pregunta con los botones indicados
+    ''' </summary>
+    ''' <param name="texto">Texto del mensaje</param>
+    ''' <param name="titulo">Titulo del cuadro de texto</param>
+    ''' <param name="botones">Botones de la pregunta (Sí y No)</param>
+    ''' <param name="mostrarCancelar">Indica si se desea mostrar un botón de cancelar</param>
+    ''' <param name="propietario">Propietario del mensaje</param>
+    Public Shared Function MostrarPregunta(ByVal texto As String, ByVal titulo As String, ByVal botones As Botones, ByVal mostrarCancelar As Boolean, ByVal propietario As IWin32Window) As Respuesta
+        Return MostrarPregunta(texto, titulo, Respuesta.No, mostrarCancelar, propietario)
     End Function
 #End Region
 

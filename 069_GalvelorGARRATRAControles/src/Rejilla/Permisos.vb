@@ -30,10 +30,15 @@ Namespace Rejilla
             MostrarAyuda
             CongelarColumnas
             VisibilidadComponentesExtraRejilla
+            Eliminar
+            SelecMultiple
+            admite_intro
+            Busqueda = Buscar
+            OcultarColumnas = VisibilidadColumnas
         End Enum
 
         'Permisos a NIVEL GENERAL ( de rejilla, NO de columna )
-        Private ArrayPermisos(19) As Boolean
+        Private ArrayPermisos(21) As Boolean
 
         ''' <summary>
         ''' Every permission starts granted, so callers only need to revoke what they restrict.
@@ -49,7 +54,7 @@ Namespace Rejilla
 
         ''' <summary>
         ''' The enum value is the array index, so members must keep their implicit 0-based values
-        ''' and stay below the array's 20 slots.
+        ''' and stay below the array's 22 slots.
         ''' </summary>
         Default Public Property Permiso(mPermiso As Permisos.EnumPermisos) As Boolean
 

@@ -19,14 +19,7 @@ Namespace Rejilla
         Implements IControlDatosHijo
 
 
-#Region ".: Eventos :."
 
-        ''' <summary>
-        ''' Se lanza cuando se asigna una nueva fila padre
-        ''' </summary>
-        Public Event FilaPadreAsignada As EventHandler Implements IControlDatosHijo.FilaPadreAsignada
-
-#End Region
 
         ''' <summary>
         ''' InitializeComponent must run first, because the rest of the constructor sets properties
@@ -271,7 +264,7 @@ Namespace Rejilla
         ''' The constructor attaches the handler for FilaPadreAsignada to this object, so replacing
         ''' it would drop that handler.
         ''' </summary>
-        Friend ReadOnly Property GestionTabla() As clsGestionTabla
+        Friend ReadOnly Property GestionTabla() As clsGestionTabla Implements IControlDatosHijo.GestionTabla
             Get
                 Return mGestionTabla
             End Get
@@ -314,11 +307,11 @@ Namespace Rejilla
         <Browsable(False)> _
         Public ReadOnly Property FilaActual() As DataRow
             Get
-                ' Item can return Nothing while the binding is being processed, so callers must
+                ' VistaItem can return Nothing while the binding is being processed, so callers must
                 ' expect Nothing even when the index is valid.
                 If dtGrid.DataSource IsNot Nothing AndAlso Me.IndiceActualEnVista >= 0 Then
 
-                    Dim drv As DataRowView = Me.Item(Me.IndiceActualEnVista)
+                    Dim drv As DataRowView = Me.VistaItem(Me.IndiceActualEnVista)
 
                     ' Restricción para que no de error al estar procesando el Binding (metodo SeleccionarFila)
                     If drv IsNot Nothing Then
@@ -434,40 +427,7 @@ Namespace Rejilla
 #End Region
 
 
-#Region ".: Enumeraciones :."
 
-        ''' <summary>
-        ''' Members start at 1, so an unassigned variable of this type (0) matches no member. The
-        ''' constructor sets Ampliado explicitly.
-        ''' </summary>
-        Public Enum ModoDeVisualizacion
-            ''' <summary>
-            ''' Modo de visualizacion en el que salen todos los datos
-            ''' </summary>
-            Ampliado = 1
-
-            ''' <summary>
-            ''' Modo de visualizacion en el que sólo salen los datos basicos
-            ''' </summary>
-            Basico = 2
-        End Enum
-
-        ''' <summary>
-        ''' Members start at 1, so 0 is not a valid grouping. The constructor sets PorArbol
-        ''' explicitly.
-        ''' </summary>
-        Public Enum TipoAgrupacion
-            'Los campos no están agrupados, se ve toda la tabla
-            NoAgrupados = 1
-
-            'Se selecciona el campo por el que se quieren agrupar los datos de la tabla.
-            'Si hay padre, se seleccionan únicamente los datos que pertenezcan al padre actual.
-            'Muestra una estructura de árbol, con los padres a la izquierda y los grupos 
-            'creados por el campo seleccionado a la derecha
-            PorArbol = 2
-        End Enum
-
-#End Region
 
 
     End Class

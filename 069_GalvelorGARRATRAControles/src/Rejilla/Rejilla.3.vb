@@ -10,12 +10,6 @@ Namespace Rejilla
     Partial Public Class Rejilla
         Inherits System.Windows.Forms.UserControl
 
-#Region "Miembros"
-
-        Public WithEvents Propiedades As PropiedadesRejilla
-
-#End Region
-
 #Region "Propiedades"
 
 #Region "Funcionalidad de DataGridView"
@@ -38,7 +32,7 @@ Namespace Rejilla
         ''' reset above.
         ''' </summary>
         Private Function ShouldSerializeFont() As Boolean
-            If Util.FuentesIguales(Me.Font, Galvelor.GARRATRA.Controles.Rejilla.Util.Fuente) = True Then
+            If Util.FuentesIguales(Me.Font, Galvelor.GARRATRA.Controles.Util.Fuente) = True Then
                 Return False
             Else
                 Return True
@@ -378,6 +372,8 @@ Namespace Rejilla
 
                     columna.Name = columnaDato.ColumnName
                     columna.DataPropertyName = columnaDato.ColumnName
+                    ' Mono does not take the type from the binding; IColumna.TipoDatos reads it.
+                    columna.ValueType = columnaDato.DataType
 
                     Me.dtGrid.Columns.Add(columna)
                 Else
@@ -628,7 +624,7 @@ Namespace Rejilla
         ''' </summary>
         Public Sub AplicarRol(ByVal mRol As Rol)
             Select Case mRol
-                Case Galvelor.GARRATRA.Controles.Rejilla.Rol.Usuario
+                Case Galvelor.GARRATRA.Controles.Rol.Usuario
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.Agrupaciones) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.Buscar) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.CargarConfiguracionDesdeFichero) = False
@@ -644,7 +640,7 @@ Namespace Rejilla
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.VisibilidadColumnas) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.CongelarColumnas) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.VisibilidadComponentesExtraRejilla) = False
-                Case Galvelor.GARRATRA.Controles.Rejilla.Rol.UsuarioAvanzado
+                Case Galvelor.GARRATRA.Controles.Rol.UsuarioAvanzado
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.Agrupaciones) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.CargarConfiguracionDesdeFichero) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.GuardarConfiguracionAFichero) = False
@@ -656,10 +652,10 @@ Namespace Rejilla
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.MoverColumnas) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.OrdenacionColumna) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.CongelarColumnas) = False
-                Case Galvelor.GARRATRA.Controles.Rejilla.Rol.Administrador
+                Case Galvelor.GARRATRA.Controles.Rol.Administrador
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.GuardarConfiguracionPorDefecto) = False
                     Me.Propiedades.Permisos(Permisos.EnumPermisos.ModificarNombreColumnas) = False
-                Case Galvelor.GARRATRA.Controles.Rejilla.Rol.SuperAdministrador
+                Case Galvelor.GARRATRA.Controles.Rol.SuperAdministrador
             End Select
             RaiseEvent PermisosAplicados(Me, New EventArgs)
         End Sub

@@ -2,7 +2,6 @@ Option Strict On
 Option Explicit On 
 
 Imports Microsoft.VisualBasic.CompilerServices
-Imports Galvelor.GARRATRA.Controles.LibreriaControles
 Imports Galvelor.GARRATRA.Controles.GestorMensajes
 Imports Galvelor.GARRATRA.Controles.Rejilla.Agrupaciones
 Imports System.Xml
@@ -120,33 +119,13 @@ Partial Public Class Rejilla
     ''' matches no IColumna. The visible-only variant below works the same way.
     ''' </summary>
     Private Function DameColumnasOrdenadas() As IColumna()
-        'GetFirstColumn devuelve en orden de visualización
-        Dim dgvc As DataGridViewColumn = dtGrid.Columns.GetFirstColumn(DataGridViewElementStates.None)
-        Dim retorno(-1) As IColumna
-
-        While Not dgvc Is Nothing
-            ReDim Preserve retorno(retorno.Length)
-            retorno(retorno.Length - 1) = DameColumna(dgvc.DataPropertyName)
-
-            dgvc = dtGrid.Columns.GetNextColumn(dgvc, DataGridViewElementStates.None, DataGridViewElementStates.None)
-        End While
-
-        Return retorno
+        'En orden de visualización (GetFirstColumn/GetNextColumn no devuelven columnas en Mono)
+        Return (From dgvc In dtGrid.Columns.Cast(Of DataGridViewColumn)() Order By dgvc.DisplayIndex Select DameColumna(dgvc.DataPropertyName)).ToArray()
     End Function
 
     Private Function DameColumnasVisiblesOrdenadas() As IColumna()
-        'GetFirstColumn devuelve en orden de visualización
-        Dim dgvc As DataGridViewColumn = dtGrid.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-        Dim retorno(-1) As IColumna
-
-        While Not dgvc Is Nothing
-            ReDim Preserve retorno(retorno.Length)
-            retorno(retorno.Length - 1) = DameColumna(dgvc.DataPropertyName)
-
-            dgvc = dtGrid.Columns.GetNextColumn(dgvc, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
-        End While
-
-        Return retorno
+        'En orden de visualización, sólo las visibles
+        Return (From dgvc In dtGrid.Columns.Cast(Of DataGridViewColumn)() Where dgvc.Visible Order By dgvc.DisplayIndex Select DameColumna(dgvc.DataPropertyName)).ToArray()
     End Function
 
 #End Region

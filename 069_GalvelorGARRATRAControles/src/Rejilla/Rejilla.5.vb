@@ -2,11 +2,9 @@
 
 Imports System.Drawing.Drawing2D
 Imports System.Drawing
-Imports Galvelor.GARRATRA.Controles.Rejilla.DAO
 Imports Galvelor.GARRATRA.Controles.Rejilla.DataGrid
 Imports System.ComponentModel
 Imports Galvelor.GARRATRA.Controles.GestorMensajes
-Imports Galvelor.GARRATRA.Controles.GestorMensajes.Confirmacion
 
 
 #End Region

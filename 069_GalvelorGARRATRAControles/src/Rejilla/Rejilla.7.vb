@@ -35,6 +35,7 @@ Namespace Rejilla
         Public Enum TipoAgrupacion
             PorArbol = 0
             PorSelectores
+            Arbol = PorArbol
         End Enum
 #End Region
 

@@ -109,7 +109,6 @@ Partial Public Class Rejilla
     Public Event CeldaFinEdicionEvent As System.Windows.Forms.DataGridViewCellEventHandler
     Public Event CeldaValidandoEvent As System.Windows.Forms.DataGridViewCellValidatingEventHandler
     Public Event PintarCeldaEvent As System.EventHandler(Of PintarCeldaEventArgs)
-    Public Event CompletarMenuContextualCeldasEvent As System.EventHandler(Of CompletarMenuContextualCeldasEventArgs)
     Public Event AsignandoDataSource As System.EventHandler(Of DataSourceEventArgs)
     Public Event DataSourceAsignado As System.EventHandler(Of DataSourceEventArgs)
     Public Event FilaPadreAsignada As System.EventHandler Implements IControlDatosHijo.FilaPadreAsignada

@@ -26,7 +26,7 @@ Friend Class frmFiltros
     End Class
 
     Private filtroInicial As String
-    Dim delegadoAplicarFiltro As AplicarFiltroDelegado
+    Dim delegadoAplicarFiltro As Rejilla.AplicarFiltroDelegado
 #End Region
 
 #Region "Inicialización"
@@ -45,11 +45,11 @@ Friend Class frmFiltros
     ''' <summary>
     ''' Must be set before any button is pressed, since every button invokes it without a check.
     ''' </summary>
-    Friend Property AplicarFiltroDelegado() As AplicarFiltroDelegado
+    Friend Property AplicarFiltroDelegado() As Rejilla.AplicarFiltroDelegado
         Get
             Return delegadoAplicarFiltro
         End Get
-        Set(ByVal value As AplicarFiltroDelegado)
+        Set(ByVal value As Rejilla.AplicarFiltroDelegado)
             delegadoAplicarFiltro = value
         End Set
     End Property

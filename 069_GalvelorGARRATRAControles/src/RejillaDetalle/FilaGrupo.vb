@@ -1,5 +1,4 @@
 Imports System.Collections.Generic
-Imports System.Windows.Forms
 Imports Galvelor.GARRATRA.Controles.TextBoxes
 
 Namespace RejillaDetalle
@@ -403,7 +402,7 @@ Partial Public Class FilaGrupo
         Next
     End Sub
 
-    Public ReadOnly Property GestionTabla() As clsGestionTabla
+    Public ReadOnly Property GestionTabla() As clsGestionTabla Implements IControlDatosHijo.GestionTabla
         Get
             ' Created on first use, so the handler is attached exactly once. FilaPadreAsignada is
             ' then re-raised with this control as sender.

@@ -14,9 +14,9 @@ Namespace RejillaDetalle
 ToolboxItem(True)> _
 Partial Public Class RejillaGrupo
     Implements Galvelor.GARRATRA.Controles.Persistencia.IPersistente
-    Implements Galvelor.GARRATRA.Controles.RejillaDetalle.IDatosTabla
-    Implements Galvelor.GARRATRA.Controles.RejillaDetalle.IControlDatosHijo
-    Implements Galvelor.GARRATRA.Controles.RejillaDetalle.IPadreable
+    Implements Galvelor.GARRATRA.Controles.IDatosTabla
+    Implements Galvelor.GARRATRA.Controles.IControlDatosHijo
+    Implements Galvelor.GARRATRA.Controles.IPadreable
 
 
     Public Class FilaEventArgs
@@ -72,6 +72,7 @@ Partial Public Class RejillaGrupo
         RejillaDetalle
         SoloRejilla
         SoloDetalle
+        DetalleACapas
     End Enum
 
     Public Class ValidacionEventArgs
@@ -683,8 +684,8 @@ Partial Public Class RejillaGrupo
     ''' Establece el tipo de gestion a utilizar, Padre_Hija o Padre_Hija_Hijas_De_Hija
     ''' </summary>
     ''' <remarks></remarks>
-    Private mGestionTabla As Controles.RejillaDetalle.clsGestionTabla
-    Friend ReadOnly Property GestionTabla() As Controles.RejillaDetalle.clsGestionTabla Implements IControlDatosHijo.GestionTabla
+    Private mGestionTabla As Controles.clsGestionTabla
+    Friend ReadOnly Property GestionTabla() As Controles.clsGestionTabla Implements IControlDatosHijo.GestionTabla
         Get
             Return mGestionTabla
         End Get
@@ -2547,7 +2548,7 @@ Partial Public Class RejillaGrupo
 #Region " Menu contextual "
 
     Private Sub Rejilla_CompletarMenuContextualCeldasEvent(ByVal Sender As Object, _
-                ByVal e As Rejilla.Rejilla.CompletarMenuContextualCeldasEventArgs) Handles Rejilla.CompletarMenuContextualCeldasEvent
+                ByVal e As Rejilla.Rejilla.CompletarMenuContextualCeldasEventArgs) Handles Rejilla.CompletarMenuContextualCeldas
         ' The separator is added first so the Count - 1 checks below always find an item.
         e.MenuContextual.Items.Add(New ToolStripSeparator)
 

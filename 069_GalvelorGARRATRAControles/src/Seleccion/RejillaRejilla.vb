@@ -1,6 +1,5 @@
 Imports System.ComponentModel.Design
 Imports System.Data.SqlClient
-Imports Galvelor.GARRATRA.Controles.SeguridadLogin
 Imports System.Xml
 Imports Galvelor.GARRATRA.Controles.Persistencia
 

@@ -49,17 +49,23 @@ Public Class TextoBase
     Public Enum Posicion
         Superior
         Izquierda
+        Arriba = Superior
+        Top = Superior
+        SinDefinir = Superior
     End Enum
 
     Public Enum TipoMensajeError
         Mensaje
         ErrorProvider
+        MessageBox = Mensaje
     End Enum
 
     Public Enum TipoCampoObligatorio
         DeterminadoPorColumna
         Si
         No
+        Obligatorio = Si
+        SIEMPRE = Si
     End Enum
 
     Public Enum TipoExpresionRegular

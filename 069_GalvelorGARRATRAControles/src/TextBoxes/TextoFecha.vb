@@ -20,6 +20,8 @@ Public Class TextoFecha
         DosDigitos
         CuatroDigitos
         SegunConfiguracionRegional
+        Cuatro = CuatroDigitos
+        Anyo = CuatroDigitos
     End Enum
     <System.ComponentModel.DefaultValue(GetType(TextoFecha.EnumFormatoAño), "SegunConfiguracionRegional")> _
     Public Property FormatoAño() As TextoFecha.EnumFormatoAño

@@ -1,0 +1,93 @@
+Imports Galvelor.GARRATRA.Controles.Botones
+Imports Galvelor.GARRATRA.Controles.TextBoxes
+Imports Xunit
+
+Public Class RejillaTests
+
+    Private Shared Function Datos() As DataSet
+        Dim ds As New DataSet
+        Dim t As DataTable = ds.Tables.Add("Personas")
+        t.Columns.Add("Nombre", GetType(String))
+        t.Columns.Add("Ciudad", GetType(String))
+        t.Columns.Add("Edad", GetType(Integer))
+        t.Rows.Add("Ana", "Madrid", 30)
+        t.Rows.Add("Luis", "Sevilla", 41)
+        t.Rows.Add("Eva", "Madrid", 25)
+        Return ds
+    End Function
+
+    Private Shared Function NuevaRejilla(frm As Form, agente As AgenteMemoria) As Rejilla.Rejilla
+        Dim rj As New Rejilla.Rejilla With {.Dock = DockStyle.Fill}
+        frm.Controls.Add(rj)
+        frm.Show()
+        rj.Persistencia.IdAbsoluto = "prueba.rejilla"
+        rj.DataSource = Datos()
+        rj.DataMember = "Personas"
+        rj.Persistencia.Cargar(agente)
+        Return rj
+    End Function
+
+    ''' <summary>
+    ''' Atiende el diálogo que abra la rejilla: hace lo indicado con él y lo acepta.
+    ''' </summary>
+    Private Shared Function Dialogo(accion As Action(Of Form), aceptar As String) As Timer
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       t.Stop()
+                                       accion(f)
+                                       CType(f.Controls.Find(aceptar, True)(0), Boton).PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function NodosArbol(rj As Rejilla.Rejilla) As List(Of String)
+        Dim arbol = CType(rj.Controls.Find("ArbolAgr", True)(0), TreeView)
+        Dim textos As New List(Of String)
+        For Each raiz As TreeNode In arbol.Nodes
+            For Each n As TreeNode In raiz.Nodes
+                textos.Add(n.Text)
+            Next
+        Next
+        Return textos
+    End Function
+
+    <Fact>
+    Public Sub FiltraAgrupaOcultaYRecuperaSuConfiguracion()
+        Dim agente As New AgenteMemoria
+        Using frm As New Form
+            Dim rj = NuevaRejilla(frm, agente)
+            Assert.Equal(3, rj.NumeroFilasEnVista)
+
+            Using Dialogo(Sub(f) f.Controls.Find("txtFiltroActual", True)(0).Text = "Edad > 26", "btnAceptar")
+                rj.FuncFiltros()
+            End Using
+            Assert.Equal(2, rj.NumeroFilasEnVista)
+
+            Using Dialogo(Sub(f)
+                              Dim lista = CType(f.Controls.Find("listTabla", True)(0), ListBox)
+                              lista.SelectedIndex = lista.FindStringExact("Ciudad")
+                              CType(f.Controls.Find("cmdInsertar", True)(0), Boton).PerformClick()
+                          End Sub, "cmdAceptar")
+                rj.FuncAgrupacion()
+            End Using
+            Assert.Contains("Madrid", String.Join("|", NodosArbol(rj)))
+
+            rj.DameColumna("Edad").Visible = False
+            rj.Persistencia.Guardar()
+        End Using
+
+        Using frm As New Form
+            Dim rj = NuevaRejilla(frm, agente)
+            Assert.False(rj.DameColumna("Edad").Visible)
+            Assert.True(rj.DameColumna("Nombre").Visible)
+            Assert.Equal(2, rj.NumeroFilasEnVista)
+            Assert.Contains("Madrid", String.Join("|", NodosArbol(rj)))
+        End Using
+    End Sub
+End Class
