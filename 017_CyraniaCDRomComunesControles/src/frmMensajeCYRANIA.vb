@@ -15,6 +15,12 @@ Public Class frmMensajeCYRANIA
     Public Enum eTipoMensaje As Integer
         MensajeSiNo
         MensajeAceptar
+
+        ' Otros nombres con que lo llaman: la pregunta lleva Sí/No, los avisos Aceptar.
+        Pregunta = MensajeSiNo
+        Informativo = MensajeAceptar
+        Informacion = MensajeAceptar
+        exclamación = MensajeAceptar
     End Enum
 #End Region
 

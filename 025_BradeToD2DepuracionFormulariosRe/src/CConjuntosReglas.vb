@@ -6,7 +6,7 @@ Imports Galvelor.AlviLia.Expresions
 
 Imports BradeTo.D2.Comunes.DataSets
 Imports BradeTo.D2.Depuracion.Interfaz
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos
 
 ''' <summary>
 ''' Ordered list of rule sets for one questionnaire workflow, sorted by iOrden, with an index by

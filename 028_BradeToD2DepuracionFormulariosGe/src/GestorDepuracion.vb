@@ -1,7 +1,7 @@
-Imports BradeTo.D2.DataSetsCDRom
-Imports BradeTo.D2.DataSetsCDRom.Depuracion
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
-Imports BradeTo.D2.DataSetsCDRom.Dominios
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Dominios
 
 Imports BradeTo.D2.Depuracion.Formularios.Cache
 Imports BradeTo.D2.Depuracion.Formularios.ReglasFormulas
@@ -54,7 +54,7 @@ Public Class GestorDepuracion
         DameSitu = iSitu
     End Function
     '
-    Public Function DameResultadosTest(ByVal idCuest As InfoCuest, modificable As Boolean, conjuntosActivos As List(Of String)) As BradeTo.D2.DataSetsCDRom.Depuracion.DSTResultadoTest
+    Public Function DameResultadosTest(ByVal idCuest As InfoCuest, modificable As Boolean, conjuntosActivos As List(Of String)) As DSTResultadoTest
         Dim dsResult As New DSTResultadoTest
 
         Dim dsInstCuest As DSTInstCuestD2 = Me.DameDsInstCuestEmpresa(idCuest.COD_ID_EMPRESA, modificable)

@@ -1,12 +1,7 @@
-Imports Galvelor.alviLia.Expedientes
 Imports BradeTo.D2.Depuracion.Formularios.Cache
-Imports BradeTo.D2.DataSetsCDRom.T0
 Imports BradeTo.D2.Depuracion.Formularios.ReglasFormulas
-Imports BradeTo.D2.Depuracion.Interfaz.ObservacionesValidacionCDRom
 Imports BradeTo.D2.Comunes.DataSets
 Imports Galvelor.GARRATRA.Trazas
-Imports BradeTo.D2.D41.Formularios.GestorFormularios
-Imports Galvelor.alviLia.Compilador.EvaluadorExpresiones
 Public Class singletonGestorDepuracion
 	Private Shared pGestorDepuracionApp As Formularios.GestorDepuracion.GestorDepuracion
 

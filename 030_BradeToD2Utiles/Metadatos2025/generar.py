@@ -16,7 +16,11 @@ CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 
           (11021, 'Año de cierre del ejercicio', 1, 0, 0), (11022, 'Mes de cierre', 1, 0, 0), (11023, 'Día de cierre', 1, 0, 0),
           (2001, 'CNAE 2009', 0, 0, 0), (2014, 'CNAE 2025', 0, 0, 0), (9001, 'Unidad: euros', 1, 0, 0),
           (10000, 'Total activo', 4, 2, -1), (11000, 'Activo no corriente', 4, 2, -1),
-          (8081010, 'Clave de letras', 0, 0, 0), (8081210, 'Código 2D', 0, 0, 0), (8081220, 'Clave de versión', 0, 0, 0)]
+          (8081010, 'Clave de letras', 0, 0, 0), (8081210, 'Código 2D', 0, 0, 0), (8081220, 'Clave de versión', 0, 0, 0),
+          (9000000, 'Memoria normalizada', 1, 0, 0), (8080807, 'Informe de gestión', 1, 0, 0), (8080809, 'Autocartera', 1, 0, 0),
+          (8080817, 'Informe de auditoría', 1, 0, 0), (8080834, 'Documento ESEF', 1, 0, 0), (8080838, 'Documento ISPXP', 1, 0, 0),
+          (8080827, 'Titular real declarado', 1, 0, 0), (8230001, 'Titular real: denominación', 0, 0, 0), (8234002, 'Titular real: fecha del cambio', 0, 0, 0),
+          (8220010, 'Covid: solicitud de ERTE', 0, 0, 0), (831001, 'Servicios a terceros: número de clientes', 1, 0, 0)]
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_CLAVE=c, COD_EJERCICIO=2008,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t, DECIMALES=dec, IMPORTE=imp, GUARDAR_CEROS=0, EXPORTABLE_DRE=0, USU_MODIFICACION='D2',
                                     LONG_MAX=4000)) for i, (c, d, t, dec, imp) in enumerate(CLAVES)]
@@ -44,3 +48,64 @@ jerarquia('JerarquiasAAEE_2025.alviLia', [
     ('4711', 'COMERCIO AL POR MENOR NO ESPECIALIZADO, CON PREDOMINIO DE PRODUCTOS ALIMENTICIOS, BEBIDAS Y TABACO', 'G', 'COMERCIO AL POR MAYOR Y AL POR MENOR'),
     ('6210', 'ACTIVIDADES DE PROGRAMACION INFORMATICA', 'K', 'TELECOMUNICACIONES, PROGRAMACION INFORMATICA Y SERVICIOS DE INFORMACION'),
     ('6920', 'ACTIVIDADES DE CONTABILIDAD, TENEDURIA DE LIBROS, AUDITORIA Y ASESORIA FISCAL', 'M', 'ACTIVIDADES PROFESIONALES, CIENTIFICAS Y TECNICAS')])
+
+# Workflow de depuración del depósito CBB N 2025 (DSTWorkflowDepuracion): un conjunto de relaciones
+# obligatorias (sus incumplimientos son errores) y otro de recomendadas (avisos), con una condición.
+# Las funciones ValidaCIF, ValidaCNAE y EstaVacio son de 012, que se carga por la configuración ReglasD2/RelacionesD2.
+K = dict(COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_EJERCICIO=2025, COD_SUBTIPO_CUESTIONARIO='N')
+MOD = dict(FECHA_MODIFICACION='2025-01-01T00:00:00', USU_MODIFICACION='D2')
+# (conjunto, obligatorio, [(código, expresión, descripción, SITU, condición)])
+CONJUNTOS = [('OBLIGATORIAS', -1, [('O1', 'ValidaCIF(C1010) = 1', 'El CIF de la sociedad no es válido', 1, None),
+                                   ('O2', 'EstaVacio(C1020) = 0', 'Falta la denominación social', 1, None)]),
+             ('RECOMENDADAS', 0, [('R1', 'ValidaCNAE(C2001) = 1', 'El CNAE de la actividad no es válido', 2, None),
+                                  ('R2', 'EstaVacio(C11000) = 0', 'Con total activo, falta el activo no corriente', 3, 'ACTIVO')])]
+filas, id_regrel = [], 0
+filas.append(fila('GTC_T_WORKFLOWS', dict(K, COD_WORKFLOW='DEPURACION', TIPO=1, **MOD)))
+filas.append(fila('GTC_T_CONDICIONES', dict(K, COD_VERSION=1, COD_CONDICION='ACTIVO', EXPRESION_CONDICION='EstaVacio(C10000) = 0',
+                                            DESC_CONDICION='Hay activo en @EJERACT', **MOD)))
+for n, (cjt, obligatorio, reglas) in enumerate(CONJUNTOS):
+    c = dict(K, COD_VERSION=1, ES_DE_REGLAS=0, COD_CONJUNTO=cjt)
+    filas.append(fila('GTC_T_CONJUNTOS', dict(c, ID_CONJUNTO=n + 1, ES_OBLIGATORIO=obligatorio, ES_EXTERNO=0, ACCESO_CONCEPTOS=0,
+                                              ORDEN_AYUDA_ACTIVA=0, ACCESO_DATOS_EXTERNOS=0, **MOD)))
+    filas.append(fila('GTC_T_WORKFLOW_CONJUNTOS', dict(c, COD_WORKFLOW='DEPURACION', ORDEN=n + 1, **MOD)))
+    for m, (cod, expr, desc, situ, cond) in enumerate(reglas):
+        id_regrel += 1
+        filas.append(fila('GTC_T_REGLASRELACIONES', dict(K, COD_VERSION=1, ES_REGLA=0, COD_REGLARELACION=cod, ID_REGREL=id_regrel,
+                                                         EXPRESION=expr, DESC_REGLARELACION=desc,
+                                                         DESC_CONCEPTO=desc, MOTIVO_MODIFICACION='Alta', **MOD)))
+        e = dict(c, ID=id_regrel, COD_REGLARELACION=cod, ORDEN=m + 1, SITU=situ, **MOD)
+        if cond:
+            e.update(COD_CONDICION=cond, ASOCIADA_AL_SI=-1)
+        filas.append(fila('GTC_T_EXPRESIONCONJUNTOS', e))
+alvilia('Workflow_CBB_N_2025.alviLia', '<DSTWorkflowDepuracion xmlns="http://tempuri.org/XSDWorkflowDepuracion.xsd">%s</DSTWorkflowDepuracion>' % ''.join(filas))
+
+# Conversión XBRL ⇄ claves (lectores de 062): tipos de cuestionario, tabla de conversión, listas y plantilla.
+TAX = 'http://ejemplo.test/pgc2007/cbb/2025'
+CONV = [('p:CIF', 1010), ('p:Denominacion', 1020), ('p:TotalActivo', 10000), ('p:ActivoNoCorriente', 11000), ('p:CuentasEnEuros', 9001)]
+with open('TiposCuestionario.xml', 'w', encoding='utf-8') as f:
+    f.write('<TiposCuestionario><TipoCuestionario><Taxonomia>%s</Taxonomia><CodigoTipo>CBB_N</CodigoTipo>'
+            '<SubtipoCuestionario>N</SubtipoCuestionario><DescripcionTipo>Depósito normal</DescripcionTipo>'
+            '<FicheroConversion>Conversion_CBB_N.xml</FicheroConversion><FicheroConversionListas>ConversionListas.xml</FicheroConversionListas>'
+            '<PlantillaExportacion>Plantilla_CBB_N.xml</PlantillaExportacion>'
+            '<Namespaces><Namespace><Id>p</Id><Localizacion>%s</Localizacion></Namespace></Namespaces>'
+            '</TipoCuestionario></TiposCuestionario>' % (TAX, TAX))
+with open('Conversion_CBB_N.xml', 'w', encoding='utf-8') as f:
+    f.write('<Conversion>%s</Conversion>' % ''.join(
+        '<Clave><CodigoXBRL>%s</CodigoXBRL><CodigoCampo>%d</CodigoCampo><Rol>ACTUAL</Rol>%s</Clave>'
+        % (x, c, '<ListaConversion>SINO</ListaConversion>' if c == 9001 else '') for x, c in CONV))
+with open('ConversionListas.xml', 'w', encoding='utf-8') as f:
+    f.write('<ConversionListas><Lista><Nombre>SINO</Nombre><Valor><CodigoLista>1</CodigoLista><CodigoXBRL>true</CodigoXBRL></Valor>'
+            '<Valor><CodigoLista>0</CodigoLista><CodigoXBRL>false</CodigoXBRL></Valor></Lista></ConversionListas>')
+def contexto(i, ini, fin):
+    return ('<xbrli:context id="%s"><xbrli:entity><xbrli:identifier scheme="http://www.ejemplo.test/cif"></xbrli:identifier></xbrli:entity>'
+            '<xbrli:period><xbrli:startDate>@FECHA_INICIO_%s@</xbrli:startDate><xbrli:endDate>@FECHA_CIERRE_%s@</xbrli:endDate></xbrli:period></xbrli:context>' % (i, ini, fin))
+with open('Plantilla_CBB_N.xml', 'w', encoding='utf-8') as f:
+    f.write('<xbrli:xbrl xmlns:xbrli="http://www.xbrl.org/2003/instance" xmlns:link="http://www.xbrl.org/2003/linkbase" '
+            'xmlns:xlink="http://www.w3.org/1999/xlink" xmlns:iso4217="http://www.xbrl.org/2003/iso4217" xmlns:p="%s">'
+            '<link:schemaRef xlink:type="simple" xlink:href="%s/cbb-n.xsd"/>%s%s'
+            '<xbrli:unit id="EUR"><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>'
+            '<p:CIF contextRef="ACT"></p:CIF><p:Denominacion contextRef="ACT"></p:Denominacion>'
+            '<p:TotalActivo contextRef="ACT" unitRef="EUR" decimals="2"></p:TotalActivo>'
+            '<p:ActivoNoCorriente contextRef="ACT" unitRef="EUR" decimals="2"></p:ActivoNoCorriente>'
+            '<p:CuentasEnEuros contextRef="ACT"></p:CuentasEnEuros></xbrli:xbrl>'
+            % (TAX, TAX, contexto('ACT', 'ACTUAL', 'ACTUAL'), contexto('ANT', 'ANTERIOR', 'ANTERIOR')))

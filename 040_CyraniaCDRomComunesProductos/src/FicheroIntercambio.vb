@@ -1,7 +1,7 @@
 Imports Cyrania.CDRom.Comunes.Datos.DataSets.Bd
 Imports Galvelor.GARRATRA.EncriptadorDesencriptador
 Imports System.IO
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 Imports System.Text
 Public Class FicheroIntercambio
 

@@ -5,4 +5,9 @@ Public Enum eTipoProducto
     Estudio = 2
     EstudioCifrado = 3
 
+    ' Otros nombres con que lo leen los llamadores
+    CD = Duplicado
+    EstudiosIndividuales = EstudioCifrado
+    DeclaracionCatastrale = Estudio
+
 End Enum

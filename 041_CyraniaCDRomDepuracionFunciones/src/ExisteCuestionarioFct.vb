@@ -125,7 +125,7 @@ Public Class ExisteCuestionarioFct
     Public Overrides Function SemanticCheck(ByVal pos As Integer, ByVal excepcions As IList, ByVal varMap As Galvelor.AlviLia.IVariableMap, ByVal nbArgs As Integer, ByVal pArg() As Galvelor.AlviLia.IValorCampExpr, ByVal iArg As System.Collections.IList) As Boolean
 
 
-        If iArg.Count <> 3 Then
+        If iArg.Count < 2 OrElse iArg.Count > 3 Then
             MathFunction.LoadException(excepcions, Expresions.EParsingExceptionID.INCORRECT_NB_OF_ARGUMENTS, pos, getSymbol, "No existe ninguna función con este número de argumentos")
             Return False
         End If

@@ -26,6 +26,8 @@ Public Class Exportador
                                                   Path.Combine(carpeta, tipo.FitxerConversioLlistes),
                                                   fechaInicioAnterior.ToString("yyyy-MM-dd"), fechaCierreAnterior.ToString("yyyy-MM-dd"),
                                                   fechaInicioActual.ToString("yyyy-MM-dd"), fechaCierreActual.ToString("yyyy-MM-dd"))
+        ' Los importes del depósito van en euros, como los pide ObtenerD2: sin multiplicar.
+        exportacion.Potencia10MultiplicacioImports = 0
         For Each clave As KeyValuePair(Of String, String) In claves
             exportacion.EstablirValorCamp(clave.Key, clave.Value)
         Next

@@ -810,7 +810,7 @@ Public Class NetTramitNet
     Private Sub Visor1_NodeEpigrafSelect(ByVal nodeEpigraf As Negocio.NodeArbreNavegacio, e As CancelEventArgs) Handles Visor1.NodeEpigrafSelect
         ' The event is raised only when the node's item is selected. e is passed through so a
         ' handler can cancel the selection.
-        If nodeEpigraf.ItemBase.Selected Then
+        If nodeEpigraf.Selected Then
             RaiseEvent NodoArbolSeleccionado(nodeEpigraf, e)
         End If
     End Sub

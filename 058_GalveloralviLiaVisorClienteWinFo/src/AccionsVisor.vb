@@ -138,7 +138,7 @@ Public Class AccionsVisor
         Dim posPagina As Integer = numPagina - 1
         If (Not _aplicacio.ActiveFormulario Is Nothing) AndAlso _
            (posPagina >= 0) AndAlso (posPagina < _aplicacio.ActiveFormulario.Pagines.Count) AndAlso _
-           (_aplicacio.ActiveFormulario.Pagines(posPagina).Visualitzable) Then
+           (_aplicacio.ActiveFormulario.Pagines.Item(posPagina).Visualitzable) Then
             _aplicacio.ActiveFormulario.Pagines(posPagina).Show()
         End If
     End Sub

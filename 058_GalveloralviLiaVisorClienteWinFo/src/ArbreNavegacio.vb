@@ -32,7 +32,9 @@ Public Class ArbreNavegacio
 
         Dim rect As Rectangle = e.Bounds
         rect.Offset(2, 0)
-        TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, rect, e.Node.ForeColor)
+        ' A node without its own font is drawn in the tree's font.
+        Dim nodeFont As Font = If(e.Node.NodeFont, Me.Font)
+        TextRenderer.DrawText(e.Graphics, e.Node.Text, nodeFont, rect, e.Node.ForeColor)
 
         Dim additionalIconDrawn = False
         ' The help icon is drawn only when an icon image is set and the node's business item has
@@ -65,9 +67,9 @@ Public Class ArbreNavegacio
                 ' highlight does not stretch under the icon.
                 cad = cad.Substring(0, cad.Length - 8)
             End If
-            rect2.Width = TextRenderer.MeasureText(e.Graphics, cad, e.Node.NodeFont).Width + 4
+            rect2.Width = TextRenderer.MeasureText(e.Graphics, cad, nodeFont).Width + 4
             e.Graphics.FillRectangle(SystemBrushes.Highlight, rect2)
-            TextRenderer.DrawText(e.Graphics, cad, e.Node.NodeFont, rect2, SystemColors.HighlightText)
+            TextRenderer.DrawText(e.Graphics, cad, nodeFont, rect2, SystemColors.HighlightText)
         End If
     End Sub
 

@@ -84,14 +84,14 @@ Partial Public MustInherit Class ControlBase
 
 
     ''' <summary>S'ha canviat de pàgina o de zoom</summary>
-    Public Overridable Sub CanviaLocalitzacio(ByVal rect As Rectangle, ByVal zoom As Double)
+    Public Overridable Sub CanviaLocalitzacio(ByVal rect As Rectangle, ByVal zoom As Double) Implements IEditorCamp.CanviaLocalitzacio
         ' The tooltip rectangle is fixed when it is created, so a page or zoom change discards
         ' it. The Disposed handler clears the field. The base class does not restart the
         ' timer.
         If toolTip IsNot Nothing Then toolTip.Dispose()
     End Sub
 
-    Public Sub TancaEditor()
+    Public Sub TancaEditor() Implements IEditorCamp.TancaEditor
         ' Focus goes to the parent before disposal so it is not left on a disposed control.
         ' Disposal also closes the help window and the tooltip through ControlBase_Disposed.
         Me.Parent.Focus()
@@ -265,7 +265,7 @@ Partial Public MustInherit Class ControlBase
     ''' <param name="mostrarMissatge">Indica si s'ha de mostrar el missatge d'error corresponent
     ''' si hi ha hagut algun error</param>
     ''' <returns>True si la validació ha estat correcte i no s'ha de cancel.lar el fet que es deixi de mostrar el control d'edició</returns>
-    Public Function ValidarValor(ByVal mostrarMissatge As Boolean, ByRef cancel As Boolean) As Boolean
+    Public Function ValidarValor(ByVal mostrarMissatge As Boolean, ByRef cancel As Boolean) As Boolean Implements IEditorCamp.ValidarValor
         Dim m As String
 
         ' While validation is switched off, any value is accepted and nothing is written to

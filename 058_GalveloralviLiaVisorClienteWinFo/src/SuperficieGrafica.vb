@@ -223,7 +223,7 @@ Public Class SuperficieGrafica
     End Function
 
     Public Function ObtenirRectangleClientCamp(camp As Negocio.Camp) As Rectangle
-        Dim objCamp As Visor.ObjectesGrafics.CampGrafic, rect As Rectangle, g As Graphics
+        Dim objCamp As CampGrafic, rect As Rectangle, g As Graphics
         Dim p As Point
         Dim punts(0 To 1) As Point
 
@@ -243,9 +243,10 @@ Public Class SuperficieGrafica
             'Pasamos las coordenadas en unidades de documento
             punts(0) = objCamp.Posicio
             punts(1) = New Point(objCamp.Amplada, objCamp.Alcada)
-            ' TransformPoints applies the same world-to-device transform as painting, scroll
-            ' offset included.
-            g.TransformPoints(CoordinateSpace.Device, CoordinateSpace.World, punts)
+            ' The world transform is the same world-to-device transform as painting, scroll
+            ' offset included (screen page units are device pixels). libgdiplus does not
+            ' implement Graphics.TransformPoints, so the matrix maps the points.
+            g.Transform.TransformPoints(punts)
 
             'Pasamos al graphicsunit normal
             punts(1).X -= p.X
@@ -339,7 +340,7 @@ Public Class SuperficieGrafica
 
                 punts(0) = New Point(objCamp.X, objCamp.Y)
                 punts(1) = New Point(objCamp.X + objCamp.Amplada, objCamp.Y + objCamp.Alcada)
-                g.TransformPoints(CoordinateSpace.Device, CoordinateSpace.World, punts)
+                g.Transform.TransformPoints(punts)
 
                 rect = New Rectangle(punts(0).X, punts(0).Y, punts(1).X - punts(0).X, punts(1).Y - punts(0).Y)
                 ' The invalidated area is repainted later through Paint, while Pinta draws the

@@ -255,8 +255,10 @@ Public Class Visor
   Private Sub btnMinimitzarArbre_FontChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMinimitzarArbre.FontChanged
     If btnMinimitzarArbre.Font.FontFamily.Name <> "Marlett" Then
       ' Setting Font raises FontChanged again. The family-name check stops the second call from
-      ' recursing.
-      btnMinimitzarArbre.Font = New Font(New FontFamily("Marlett"), 6.5, FontStyle.Regular, GraphicsUnit.Point, CType(2, Byte))
+      ' recursing; where Marlett is not installed the font falls back to another family, and it is
+      ' not set, or every call would recurse.
+      Dim marlett As New Font(New FontFamily("Marlett"), 6.5, FontStyle.Regular, GraphicsUnit.Point, CType(2, Byte))
+      If marlett.FontFamily.Name = "Marlett" Then btnMinimitzarArbre.Font = marlett
     End If
   End Sub
 

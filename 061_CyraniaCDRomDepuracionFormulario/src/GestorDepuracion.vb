@@ -517,12 +517,12 @@ Public Class GestorDepuracion
             continuar = True
             Select Case resultado
                 Case Galvelor.AlviLia.CompiladorExpresiones.eRESULTADO_EVALUACION.Cumplida
-                    resultadoTest = enumResultadoTest.Satisfecha
-                ' In a rule set, a rule evaluating as NoCumplida still counts as Satisfecha. Only
+                    resultadoTest = enumResultadoTest.Cumplida
+                ' In a rule set, a rule evaluating as NoCumplida still counts as Cumplida. Only
                 ' relation sets turn NoCumplida into incumplida.
                 Case Galvelor.AlviLia.CompiladorExpresiones.eRESULTADO_EVALUACION.NoCumplida
                     If esDeReglas Then
-                        resultadoTest = enumResultadoTest.Satisfecha
+                        resultadoTest = enumResultadoTest.Cumplida
                     Else
                         resultadoTest = enumResultadoTest.incumplida
                     End If
@@ -537,7 +537,7 @@ Public Class GestorDepuracion
             End Select
 
             'Si estamos depurando con la BD_IQY y las relaciones/reglas están satisfechas no hay resultados
-            If continuar AndAlso (guardarCumplidas OrElse (esDeReglas AndAlso resultadoTest = enumResultadoTest.NoEvaluada) OrElse (Not esDeReglas AndAlso resultadoTest <> enumResultadoTest.Satisfecha)) Then
+            If continuar AndAlso (guardarCumplidas OrElse (esDeReglas AndAlso resultadoTest = enumResultadoTest.NoEvaluada) OrElse (Not esDeReglas AndAlso resultadoTest <> enumResultadoTest.Cumplida)) Then
                 rowResRelacion = dsResultadosTest.CDROM_RESULTADO_REGRELS.NewCDROM_RESULTADO_REGRELSRow
                 rowResRelacion.COD_ID_EMPRESA = idCuest.COD_ID_EMPRESA
                 rowResRelacion.COD_TIPO_CUESTIONARIO = idCuest.COD_TIPO_CUESTIONARIO

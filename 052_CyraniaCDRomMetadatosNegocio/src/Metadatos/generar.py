@@ -11,6 +11,7 @@ import base64
 import bz2
 import json
 import os
+import re
 from xml.sax.saxutils import escape
 
 AQUI = os.path.dirname(os.path.abspath(__file__))
@@ -73,19 +74,26 @@ for tipo, ejercicio in (("CBA", CBA), ("CBT", CBT)):
                       [("GTC_T_CLAVES", claves), ("GTC_T_SUBTIPOS_CUESTIONARIO", subtipos),
                        ("GTC_T_CLAVES_SUBTIPOS_CUEST", enlaces)]))
 
-# ---- Workflows: un conjunto de reglas por subtipo ----------------------------------------------
+# ---- Workflows: un conjunto de relaciones por subtipo ------------------------------------------
+# (código, expresión, descripción, SITU si se incumple, condición a que se asocia o None)
 REGLAS = {
-    "CBA": [("R1", "C300 = C100 + C200", "El total activo es la suma del activo no corriente y el corriente"),
-            ("R2", "C300 = C400", "El total activo es igual al total patrimonio neto y pasivo")],
-    "CBT": [("R1", "C100 >= 0", "La cifra de negocios no puede ser negativa"),
-            ("R2", "C300 >= 0", "El número medio de empleados no puede ser negativo")],
+    "CBA": [("R1", "C300 = C100 + C200", "El total activo es la suma del activo no corriente y el corriente", 2, None),
+            ("R2", "C300 = C400", "El total activo es igual al total patrimonio neto y pasivo", 1, None),
+            ("R3", "C500 > 0", "Con activo, la cifra de negocios es positiva", 3, "ACTIVO")],
+    "CBT": [("R1", "C100 >= 0", "La cifra de negocios no puede ser negativa", 1, None),
+            ("R2", "C300 >= 0", "El número medio de empleados no puede ser negativo", 2, None)],
 }
+CONDICIONES = {"ACTIVO": ("C300 > 0", "Hay activo")}
 for tipo, subtipo, ejercicio in (("CBA", "N", CBA), ("CBA", "R", CBA), ("CBT", "T", CBT)):
     k = {"COD_PLAN_CONTABLE": PLAN, "COD_TIPO_CUESTIONARIO": tipo, "COD_EJERCICIO": ejercicio,
          "COD_SUBTIPO_CUESTIONARIO": subtipo}
-    cjt = {**k, "COD_VERSION": 1, "ES_DE_REGLAS": -1, "COD_CONJUNTO": "CUADRE"}
-    reglas = [{**k, "COD_VERSION": 1, "ES_REGLA": -1, "COD_REGLARELACION": cod, "ID_REGREL": n + 1, "EXPRESION": expr,
-               "DESC_REGLARELACION": desc, "MOTIVO_MODIFICACION": "Alta"} for n, (cod, expr, desc) in enumerate(REGLAS[tipo])]
+    cjt = {**k, "COD_VERSION": 1, "ES_DE_REGLAS": 0, "COD_CONJUNTO": "CUADRE"}
+    # Las relaciones con claves que el subtipo no tiene no van en su workflow.
+    claves = {"C%d" % c for c, _, _, _, subs in CLAVES[tipo] if subtipo in subs}
+    lista = [r for r in REGLAS[tipo] if set(re.findall(r"C\d+", r[1])) <= claves]
+    reglas = [{**k, "COD_VERSION": 1, "ES_REGLA": 0, "COD_REGLARELACION": cod, "ID_REGREL": n + 1, "EXPRESION": expr,
+               "DESC_REGLARELACION": desc, "MOTIVO_MODIFICACION": "Alta"} for n, (cod, expr, desc, _, _) in enumerate(lista)]
+    condiciones = sorted({c for *_, c in lista if c})
     nombre = ("Workflow_%s_%s_%d.alviLia" % (tipo, subtipo, ejercicio) if tipo == "CBA"
               else "Workflow_%s_%d.alviLia" % (tipo, ejercicio))
     escribir("Cuestionarios", nombre, diffgram("DSTWorkflowDepuracion", "http://tempuri.org/XSDWorkflowDepuracion.xsd", [
@@ -93,9 +101,12 @@ for tipo, subtipo, ejercicio in (("CBA", "N", CBA), ("CBA", "R", CBA), ("CBT", "
         ("GTC_T_CONJUNTOS", [{**cjt, "ID_CONJUNTO": 1, "ES_OBLIGATORIO": -1, "ES_EXTERNO": 0, "ACCESO_CONCEPTOS": 0,
                               "ORDEN_AYUDA_ACTIVA": 0, "ACCESO_DATOS_EXTERNOS": 0}]),
         ("GTC_T_WORKFLOW_CONJUNTOS", [{**cjt, "COD_WORKFLOW": "DEPURACION", "ORDEN": 1}]),
+        ("GTC_T_CONDICIONES", [{**k, "COD_VERSION": 1, "COD_CONDICION": c, "EXPRESION_CONDICION": CONDICIONES[c][0],
+                                "DESC_CONDICION": CONDICIONES[c][1]} for c in condiciones]),
         ("GTC_T_REGLASRELACIONES", reglas),
-        ("GTC_T_EXPRESIONCONJUNTOS", [{**cjt, "ID": n + 1, "COD_REGLARELACION": r["COD_REGLARELACION"], "ORDEN": n + 1}
-                                      for n, r in enumerate(reglas)])]))
+        ("GTC_T_EXPRESIONCONJUNTOS", [{**cjt, "ID": n + 1, "COD_REGLARELACION": r[0], "ORDEN": n + 1, "SITU": r[3],
+                                       "COD_CONDICION": r[4], "ASOCIADA_AL_SI": -1 if r[4] else None}
+                                      for n, r in enumerate(lista)])]))
 
 # ---- Importaciones pregrabadas: valor de cada clave importada ------------------------------------
 for tipo, ejercicio, formulas in (("CBA", CBA, [(100, "C100"), (200, "C200"), (300, "C100 + C200")]),
