@@ -629,7 +629,7 @@ namespace Bradeto.IURE.Entidades
             infoFormulario.Claves = new Dictionary<string, string>();
             // The key list is copied into a dictionary, so a repeated code in the list would throw
             // on Add.
-            foreach (string codclave in CodigoClave.DameCodigosClaveDel2D())
+            foreach (string codclave in BradeTo.D2.Comunes.DataSets.CodigoClave.DameCodigosClaveDel2D())
             {
                 infoFormulario.Claves.Add(codclave, DameClave(codclave));
             }

@@ -26,6 +26,14 @@ namespace Bradeto.IURE.Dominios {
       FicherosPregeneracionNoExisten = 217,
       DirectorioDestinoNoSePuedeBorrar = 218,
       FicheroPDFYaFirmado=224,
+      ENVIO_ErrorAlForzarGrabarrFormulAntesEnvio = 219,
+      ENVIO_ErrorSobreciertaCategoria = 220,
+      // Otras grafías de los llamadores
+      CARGAR_CampoNoCargado = ClaveNoImportada,
+      CARGA_EXCEPCION = NoControlado,
+      FALTAN_OBLIG = ReglasObligatorias,
+      PDF_FIRMADO = FicheroPDFYaFirmado,
+      PDF_HUELLA_PRESENTE = IncluidoHuellaEnCAFYaContieneHuella,
     };
 
     private static Dictionary<Int32, string> descripciones;
@@ -55,6 +63,8 @@ namespace Bradeto.IURE.Dominios {
         descripciones[(Int32)enumErrores.FicherosPregeneracionNoExisten] = "No existen los ficheros de pregeneración.";
         descripciones[(Int32)enumErrores.DirectorioDestinoNoSePuedeBorrar] = "No se puede borrar del directorio de destino.";
         descripciones[(Int32)enumErrores.FicheroPDFYaFirmado] = "No se puede incluir la huella digital en un fichero PDF firmado digitalmente.";
+        descripciones[(Int32)enumErrores.ENVIO_ErrorAlForzarGrabarrFormulAntesEnvio] = "No se ha podido grabar el formulario antes del envío.";
+        descripciones[(Int32)enumErrores.ENVIO_ErrorSobreciertaCategoria] = "Error no controlado al generar el envío.";
         return descripciones;
       }
     }

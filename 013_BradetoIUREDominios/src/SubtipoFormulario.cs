@@ -3,7 +3,7 @@ namespace Bradeto.IURE.Dominios {
   using System.Collections.Generic;
 
   public class SubtipoFormulario {
-    public enum enumSubtipoFormulario { ActTR=0 };
+    public enum enumSubtipoFormulario { ActTR=0, ActualizacionTitularReal = ActTR };
 
     private static Dictionary<Int32, string> descripciones;
     public static Dictionary<Int32, string> Descripciones

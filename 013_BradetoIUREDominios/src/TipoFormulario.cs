@@ -3,7 +3,7 @@ namespace Bradeto.IURE.Dominios {
   using System.Collections.Generic;
 
   public class TipoFormulario {
-    public enum enumTipoFormulario { ActTR = 0 };
+    public enum enumTipoFormulario { ActTR = 0, ActualizacionTitularReal = ActTR, AltaRegistrosMercantiles = ActTR, BRADETO = ActTR };
 
     private static Dictionary<Int32, string> descripciones;
     public static Dictionary<Int32, string> Descripciones

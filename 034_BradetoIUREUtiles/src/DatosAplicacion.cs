@@ -11,6 +11,9 @@ namespace Bradeto.IURE.Utiles
 
         private static string GetRutaCarpetaPublica()
         {
+            // En Linux la carpeta común de datos (/usr/share) no admite escritura: se usa la del usuario.
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+                return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData);
             return Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData);
         }
 

@@ -20,7 +20,7 @@ namespace Bradeto.IURE.Utiles
 
         public static void CopiarFichero(string carpetaDestino, string nombre, byte[] contenido, string extensionesPosibles, List<Warning> listaWarnings)
         {
-            if (!RutaDentroDeCarpeta(carpetaDestino, carpetaDestino + nombre))
+            if (!RutaDentroDeCarpeta(carpetaDestino, System.IO.Path.Combine(carpetaDestino, nombre)))
             {
                 listaWarnings.Add(new Warning(102, "El fichero '" + nombre + "' no tiene un nombre válido. No se va a importar."));
                 return;
@@ -33,7 +33,7 @@ namespace Bradeto.IURE.Utiles
 
                 if (ValidacionFicheros.ArchivoValido(nombre, (System.IO.Stream)myStream, ref msgError))
                 {
-                    System.IO.FileStream fs = new System.IO.FileStream(carpetaDestino + nombre, System.IO.FileMode.CreateNew, System.IO.FileAccess.Write);
+                    System.IO.FileStream fs = new System.IO.FileStream(System.IO.Path.Combine(carpetaDestino, nombre), System.IO.FileMode.CreateNew, System.IO.FileAccess.Write);
                     fs.Write(contenido, 0, contenido.Length);
                     fs.Close();
                 }

@@ -21,7 +21,7 @@ namespace Bradeto.IURE.Utiles
             foreach (string dir in Directory.GetDirectories(rutaMetadatos))
             {
                 string DirName = Path.GetFileName(dir);
-                foreach (string f in Directory.GetFiles(dir, "*.alvilia"))
+                foreach (string f in Directory.GetFiles(dir, "*.alviLia"))
                 {
                     if (Path.GetFileName(f).ToUpper().StartsWith(K_INICIOCLAVES + TipoFormulario.Nombres[(int)tipo].ToUpper()))
                     {

@@ -191,7 +191,7 @@ namespace Bradeto.IURE.Utiles
 
         private static bool TiffJpegValido(TIFFDocument tifDocument)
         {
-            if (tifDocument.Pages[0].PageTIFFInfo.Compression == TIFFInfo.TIFFCompression.JPEG || tifDocument.Pages[0].PageTIFFInfo.Compression == TIFFInfo.TIFFCompression.New_JPEG)
+            if (tifDocument.Pages[0].PageTIFFInfo.Compression == TIFFInfo.TIFFCompression.JPEGTIFF_OLD || tifDocument.Pages[0].PageTIFFInfo.Compression == TIFFInfo.TIFFCompression.JPEGTIFF_JPEG)
             {
                 List<byte[]> lstJpgs = new List<byte[]>();
                 if (tifDocument.ExtraerJpgs(lstJpgs) != lstJpgs.Count)

@@ -1,11 +1,10 @@
 Imports Galvelor.AlviLia.Cyrania.CuestCyrania
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos
 Imports Bradeto.IURE.Comunes.DataSets
 Imports Galvelor.AlviLia
 Imports Bradeto.IURE.Comunes.DataSets.Persistencia
 Imports System.Data
 Imports System.Xml
-Imports BradeTo.D2.DataSetsCDRom
 Imports BradeTo.D2.Depuracion.Interfaz
 
 ''' <summary>

@@ -2,13 +2,13 @@ Imports System.Text
 Imports BradeTo.D2.Depuracion.Interfaz
 Imports Bradeto.IURE.Depuracion.Formularios.Cache
 Imports Bradeto.IURE.Comunes.DataSets
-Imports Bradeto.IURE.Depuracion.Formularios.ReglasFormulas
+Imports BradeTo.D2.Depuracion.Formularios.ReglasFormulas
 Imports Bradeto.IURE.Utiles
 Imports Galvelor.GARRATRA.Trazas.L4N
-Imports BradeTo.D2.DataSetsCDRom.Metadatos
-Imports BradeTo.D2.DataSetsCDRom.Depuracion
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
 Imports Galvelor.AlviLia.CompiladorExpresiones
-Imports BradeTo.D2.DataSetsCDRom
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom
 
 
 ''' <summary>
