@@ -85,7 +85,7 @@ Public Class ImportadorAlviLia
 
         Dim nodo As XmlNode = nodos.Item(orden)
 
-        clave = nodo.Attributes.Item("evneniaCode").InnerText
+        clave = nodo.Attributes.ItemOf("evneniaCode").InnerText
         valor = nodo.InnerText
 
     End Sub
@@ -108,8 +108,8 @@ Public Class ImportadorAlviLia
 
         Dim nodo As XmlNode = nodos.Item(orden)
 
-        regla = nodo.Attributes.Item("n_test").InnerText
-        texto = nodo.Attributes.Item("explicacion").InnerText
+        regla = nodo.Attributes.ItemOf("n_test").InnerText
+        texto = nodo.Attributes.ItemOf("explicacion").InnerText
 
     End Sub
 

@@ -45,8 +45,8 @@ Public Class ImportadorDocumentosAlviLia
 
         Dim nodo As XmlNode = nodos.Item(orden)
 
-        nombreFichero = nodo.Attributes.Item("evneniaAttachmentName").InnerText
-        Dim sTamano As String = nodo.Attributes.Item("evneniaAttachmentSize").InnerText
+        nombreFichero = nodo.Attributes.ItemOf("evneniaAttachmentName").InnerText
+        Dim sTamano As String = nodo.Attributes.ItemOf("evneniaAttachmentSize").InnerText
         Dim iTamano As Double
         ' A non-numeric or missing size value yields 0.
         If Double.TryParse(sTamano, iTamano) Then
@@ -54,8 +54,8 @@ Public Class ImportadorDocumentosAlviLia
         Else
             tamano = 0
         End If
-        fechaFichero = ConvertirVCal2DateTime(nodo.Attributes.Item("evneniaAttachmentDate").InnerText)
-        categoria = nodo.Attributes.Item("evneniaAttachmentCategoria").InnerText
+        fechaFichero = ConvertirVCal2DateTime(nodo.Attributes.ItemOf("evneniaAttachmentDate").InnerText)
+        categoria = nodo.Attributes.ItemOf("evneniaAttachmentCategoria").InnerText
 
         Return Convert.FromBase64String(nodo.InnerText)
     End Function

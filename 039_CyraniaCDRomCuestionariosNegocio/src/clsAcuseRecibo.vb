@@ -1,5 +1,5 @@
 Imports System.IO
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 Imports Cyrania.CDRom.Depuracion.Interfaz
 Imports iTextSharp.text.pdf
 

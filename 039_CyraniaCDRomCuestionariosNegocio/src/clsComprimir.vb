@@ -1,4 +1,4 @@
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 
 Public Class clsComprimir
 

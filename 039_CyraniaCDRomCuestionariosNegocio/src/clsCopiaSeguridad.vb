@@ -272,4 +272,20 @@ Public Class clsCopiaSeguridadWebApi
         Return Newtonsoft.Json.JsonConvert.SerializeObject(listaAdj)
     End Function
 
+    Public Shared Function Json2ListaEmpresa(ByVal json As String) As List(Of clsCopiaApiEmpresa)
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of clsCopiaApiEmpresa))(json)
+    End Function
+    Public Shared Function Json2ListaEmpresaCBT(ByVal json As String) As List(Of clsCopiaApiEmpresaCBT)
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of clsCopiaApiEmpresaCBT))(json)
+    End Function
+    Public Shared Function Json2ListaCampo(ByVal json As String) As List(Of clsCopiaApiCampo)
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of clsCopiaApiCampo))(json)
+    End Function
+    Public Shared Function Json2ListaExplicaciones(ByVal json As String) As List(Of String())
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of String()))(json)
+    End Function
+    Public Shared Function Json2ListaAdjunto(ByVal json As String) As List(Of clsCopiaApiAdjunto)
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of clsCopiaApiAdjunto))(json)
+    End Function
+
 End Class

@@ -64,7 +64,7 @@ Public Class clsCopiaSeguridadWebGenera
             Dim zip() As Byte
             ' The zip is only written after every entry has been built, so a failure while
             ' building writes no file.
-            zip = Galvelor.GARRATRA.Zip4.MemoryZip.Comprime(ficherosCopia, Galvelor.GARRATRA.Zip4.MemoryZip.NIVELES_COMProMISO.IGUAL)
+            zip = Galvelor.GARRATRA.Zip.MemoryZip.Comprime(ficherosCopia, Galvelor.GARRATRA.Zip.MemoryZip.NIVELES_COMProMISO.IGUAL)
             ' sino hay errores...
             System.IO.File.WriteAllBytes(ficheroCopia, zip)
             Return True

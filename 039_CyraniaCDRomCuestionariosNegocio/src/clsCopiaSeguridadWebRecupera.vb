@@ -60,7 +60,7 @@ Public Class clsCopiaSeguridadWebRecupera
             prefijoFicherosCopia = clsCopiaSeguridadWebApi.PrefijoFicherosCopia(idCuest)
 
             'Del fichero zip obtenemos las diferentes entradas
-            entradasZip = Galvelor.GARRATRA.Zip4.MemoryZip.DesComprime(IO.File.ReadAllBytes(ficheroCopia))
+            entradasZip = Galvelor.GARRATRA.Zip.MemoryZip.DesComprime(IO.File.ReadAllBytes(ficheroCopia))
 
             'Comprobamos que cada entrada del zip comienza por el prefijo que corresponde al identificador de la empresa, y subtipo de cuestionario
             For Each nomFicheroZip In entradasZip.Keys

@@ -533,8 +533,8 @@ Public NotInheritable Class clsDatosGlobales
             ' CNAE25.
             Dim cambioCnaes As Boolean = _idCuest.COD_EJERCICIO < 2025
             ' Posibles valores de cambioCnaes = VERDADERO: Siempre del ejercicio 2020 al 2024 y FALSO, siempre a partir de 2025
-            .tipo = If(cambioCnaes, IDJerarquiaCnaes.eTipoCnae.CNAE09, IDJerarquiaCnaes.eTipoCnae.CNAE25)
-            .nivel = IDJerarquiaCnaes.eNivelCnae.Tercero
+            .tipo = IDJerarquiaCnaes.eTipoCnae.actividades
+            .nivel = IDJerarquiaCnaes.eNivelCnae.Niveles_3_Digitos
         End With
 
         ' Asks for the third-level hierarchy of the current year. _dsCnaes stays Nothing until

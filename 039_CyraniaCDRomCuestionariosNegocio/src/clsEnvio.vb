@@ -9,7 +9,7 @@ Imports Galvelor.alviLia.Cyrania.CuestCyrania
 Imports System.IO
 
 Imports Galvelor.GARRATRA.EncriptadorDesencriptador
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 
 ''' <summary>
 ''' Builds the encrypted DAT and ATT files for a questionnaire submission in a temporary directory
@@ -350,7 +350,7 @@ Public Class clsEnvio
 	''' Only files that exist are added; names are relative to directorioFicheros.
 	''' </summary>
 	Private Shared Sub ComprimeFicheros(directorioFicheros As String, listaNombreFicheros As List(Of String), rutaFicheroSalida As String)
-		Dim zipper As MakeZip = New Galvelor.GARRATRA.Zip4.MakeZip()
+		Dim zipper As MakeZip = New Galvelor.GARRATRA.Zip.MakeZip()
 		For Each nombreFichero In listaNombreFicheros
 			If IO.File.Exists(Path.Combine(directorioFicheros, nombreFichero)) Then
 				zipper.AddFileIn(nombreFichero)

@@ -47,10 +47,10 @@ Public Class clsEnvioITW
 	''' matches, so "CN=AB" also matches "CN=ABC"; an empty filter matches everything. Returns
 	''' Nothing when the user cancels or selects nothing.
 	''' </summary>
-	Public Shared Function SeleccionarCertificado(CNIssuer As String, OIssuer As String, tittle As String, msg As String, Optional ConClavePrivada As Boolean = True, Optional NoCaducado As Boolean = True) As Security.Cryptography.X509Certificates.X509Certificate2
-		Dim store As New Security.Cryptography.X509Certificates.X509Store(Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
-		store.Open(Security.Cryptography.X509Certificates.OpenFlags.ReadOnly)
-		Dim unique As New Security.Cryptography.X509Certificates.X509Certificate2Collection
+	Public Shared Function SeleccionarCertificado(CNIssuer As String, OIssuer As String, tittle As String, msg As String, Optional ConClavePrivada As Boolean = True, Optional NoCaducado As Boolean = True) As System.Security.Cryptography.X509Certificates.X509Certificate2
+		Dim store As New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
+		store.Open(System.Security.Cryptography.X509Certificates.OpenFlags.ReadOnly)
+		Dim unique As New System.Security.Cryptography.X509Certificates.X509Certificate2Collection
 		For Each cert In store.Certificates
 			Dim coincideCNIssuer As Boolean = False
 			Dim coincideOIssuer As Boolean = False
@@ -75,14 +75,20 @@ Public Class clsEnvioITW
 				End If
 			End If
 		Next
-		Dim results As Security.Cryptography.X509Certificates.X509Certificate2Collection = Security.Cryptography.X509Certificates.X509Certificate2UI.SelectFromCollection(unique, tittle, msg, Security.Cryptography.X509Certificates.X509SelectionFlag.SingleSelection)
+		Dim results As System.Security.Cryptography.X509Certificates.X509Certificate2Collection
+		Try
+			results = System.Security.Cryptography.X509Certificates.X509Certificate2UI.SelectFromCollection(unique, tittle, msg, System.Security.Cryptography.X509Certificates.X509SelectionFlag.SingleSelection)
+		Catch ex As NotImplementedException
+			' Mono no tiene el selector de Windows.
+			results = frmSeleccionCertificado.SelectFromCollection(unique, tittle, msg)
+		End Try
 		If results.Count > 0 Then
 			Return results.Item(0)
 		Else
 			Return Nothing
 		End If
 	End Function
-	Public Shared Function ConectarITWCyrania(urlConectar As String, cert As Security.Cryptography.X509Certificates.X509Certificate2) As Boolean
+	Public Shared Function ConectarITWCyrania(urlConectar As String, cert As System.Security.Cryptography.X509Certificates.X509Certificate2) As Boolean
 		Dim rs As String
 		Try
 			ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls13 Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls
@@ -105,7 +111,7 @@ Public Class clsEnvioITW
 	''' The return value only says whether the call completed. tienePermiso holds the service's
 	''' answer and is left unchanged when the call fails.
 	''' </summary>
-	Public Shared Function TienePermisoUpload(urlWS As String, cert As Security.Cryptography.X509Certificates.X509Certificate2, esPersonaJuridica As Boolean, ByRef tienePermiso As Boolean) As Boolean
+	Public Shared Function TienePermisoUpload(urlWS As String, cert As System.Security.Cryptography.X509Certificates.X509Certificate2, esPersonaJuridica As Boolean, ByRef tienePermiso As Boolean) As Boolean
 		Dim wsFileTransfer As New srvFileTransfer.FileTransferV1
 		'Establecemos parametros de check
 		Dim process As String = DameProceso(esPersonaJuridica)
@@ -126,7 +132,7 @@ Public Class clsEnvioITW
 	''' <summary>
 	''' True means upload raised no exception; the returned hash and error text are not examined.
 	''' </summary>
-	Public Shared Function SubirFichero(urlWS As String, cert As Security.Cryptography.X509Certificates.X509Certificate2, nombreFichero As String, contenido() As Byte, esPersonaJuridica As Boolean) As Boolean
+	Public Shared Function SubirFichero(urlWS As String, cert As System.Security.Cryptography.X509Certificates.X509Certificate2, nombreFichero As String, contenido() As Byte, esPersonaJuridica As Boolean) As Boolean
 		Dim wsFileTransfer As New srvFileTransfer.FileTransferV1
 		'Establecemos parametros de check
 		Dim process As String = DameProceso(esPersonaJuridica)

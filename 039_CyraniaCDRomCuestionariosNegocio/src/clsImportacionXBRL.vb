@@ -31,6 +31,8 @@ Public Class clsImportacionXBRL
     Public Enum enumEjercicioImportacion
         Actual
         Todo
+        ' Otra grafía de los llamadores
+        Todos = Todo
     End Enum
 
     Private _idCuest As IDInstCuest
@@ -486,7 +488,7 @@ Public Class clsImportacionXBRL
         idImportacion.COD_PLAN_CONTABLE = _idCuest.COD_PLAN_CONTABLE
         idImportacion.COD_EJERCICIO = _idCuest.COD_EJERCICIO
         idImportacion.COD_TIPO_CUESTIONARIO = _idCuest.COD_TIPO_CUESTIONARIO
-        idImportacion.COD_TIPO = IDImportacion.eTipoImportacion.Pregrabados
+        idImportacion.COD_TIPO = IDImportacion.eTipoImportacion.PreGrabado
         Dim dsTImportaciones = clsDatosGlobales.ImportadorPregrabado.DameImportacion(idImportacion)
         For Each dr As DSTImportaciones.GTC_T_IMPORTACIONESRow In dsTImportaciones.GTC_T_IMPORTACIONES
             ' Each formula is keyed by C plus COD_CLAVE. Dictionary.Add throws if a code

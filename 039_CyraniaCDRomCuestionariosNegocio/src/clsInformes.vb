@@ -16,12 +16,17 @@ Imports gestorDepuracion = Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion
 Public Class clsInformes
   Public Enum eFormatoInforme
     PDF
+    ' Otra grafía de los llamadores
+    ePDF = PDF
   End Enum
 
   Public Enum eTipoInforme
     RelacionesIncumplidas
     Sugerencias
     AyudaDepuracion
+    ' Otras grafías de los llamadores
+    eInformeRelacionesIncumplidas = RelacionesIncumplidas
+    verificacion = RelacionesIncumplidas
   End Enum
 
   ''' <summary>

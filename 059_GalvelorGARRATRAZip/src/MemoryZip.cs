@@ -9,6 +9,9 @@ namespace Galvelor.GARRATRA.Zip
 {
     public static class MemoryZip
     {
+        // Compression level as a balance between speed and size (SetLevel 0-9).
+        public enum NIVELES_COMProMISO { IGUAL = 6 }
+
         public static void Comprime(Dictionary<string, Stream> listaComprimir, int nivelComp, Stream outStream)
         {
             using (Stream Mydest = outStream)

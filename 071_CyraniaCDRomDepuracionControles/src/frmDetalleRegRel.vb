@@ -1,5 +1,4 @@
 Imports System.Text
-Imports Galvelor.GARRATRA.Controles.Rejilla
 Imports Galvelor.GARRATRA.Controles
 Imports Galvelor.AlviLia.MiroRen
 
@@ -11,7 +10,6 @@ Imports Cyrania.CDRom.Depuracion.Interfaz
 Imports Cyrania.CDRom.Depuracion.Formularios
 Imports Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion
 Imports Galvelor.AlviLia
-Imports Galvelor.AlviLia.NetTramitNet
 
 Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ejecuta directamente
     Inherits Formulario.Formulario
@@ -1096,7 +1094,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         objXmlConfig = New Persistencia.ConfiguracionXML.XMLConfig(config)
 
         If configDepuracion.guardarPersistenciaSoloAdministrador Then
-            If singletonPersistencia.Instancia.ObtenerRol = Rol.administrador OrElse singletonPersistencia.Instancia.ObtenerRol = Rol.superusuario Then
+            If singletonPersistencia.Instancia.ObtenerRol = Rol.administrador OrElse singletonPersistencia.Instancia.ObtenerRol = Rol.SuperAdministrador Then
                 Return False
             End If
         End If

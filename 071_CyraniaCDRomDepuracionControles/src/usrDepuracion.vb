@@ -14,8 +14,8 @@ Public Class usrDepuracion
   ''' Height of the form area above the results panel, restored when the panel is maximized again.
   ''' </summary>
   Private panelAltura As Integer
-  Private Const chrMaximitzar As Char = "2"c
-  Private Const chrMinimitzar As Char = "0"c
+  Private ReadOnly chrMaximitzar As Char = "2"c
+  Private ReadOnly chrMinimitzar As Char = "0"c
 
 #End Region
 
@@ -28,7 +28,15 @@ Public Class usrDepuracion
     ' The button glyphs come from the Marlett symbol font (charset 2), so chrMinimitzar and
     ' chrMaximitzar only show as icons when this font is set.
     If Me.btnMinimitzarDepuracio.Font.FontFamily.Name <> "Marlett" Then
-      Me.btnMinimitzarDepuracio.Font = New Font(New FontFamily("Marlett"), 6.5!, FontStyle.Regular, GraphicsUnit.Point, CType(2, Byte))
+      Dim marlett As New FontFamily("Marlett")
+      If marlett.Name = "Marlett" Then
+        Me.btnMinimitzarDepuracio.Font = New Font(marlett, 6.5!, FontStyle.Regular, GraphicsUnit.Point, CType(2, Byte))
+      Else
+        ' Where Marlett is not installed (Linux) another font stands in for it, which would show
+        ' the digits: the glyphs are then taken from the button's own font.
+        chrMinimitzar = "_"c
+        chrMaximitzar = ChrW(&H25A1)
+      End If
     End If
     Me.btnMinimitzarDepuracio.Text = chrMinimitzar
     ' Starts at the designer splitter distance (115), which is the height the first restore

@@ -1,4 +1,3 @@
-Imports Galvelor.GARRATRA.Importes
 Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
 Imports Cyrania.CDRom.Comunes.Importes
 Imports Cyrania.CDRom.Depuracion.Formularios.ReglasFormulas

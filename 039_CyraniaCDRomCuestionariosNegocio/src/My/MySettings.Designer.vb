@@ -20,7 +20,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://203.0.113.10:53050/itw_www/services/FileTransferV1")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:53050/itw_www/services/FileTransferV1")>  _
         Public ReadOnly Property Cyrania_CDRom_Cuestionarios_Negocio_srvFileTransfer_FileTransferV1() As String
             Get
                 Return CType(Me("Cyrania_CDRom_Cuestionarios_Negocio_srvFileTransfer_FileTransferV1"),String)
