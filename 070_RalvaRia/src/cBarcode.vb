@@ -36,7 +36,7 @@ Public Class cBarCode
         barcode.BarHeight = 36
 
         Dim imgBarCode As System.Drawing.Image
-        imgBarCode = barcode.CreateDrawingImage(Color.Black, Color.White)
+        imgBarCode = Image.FromStream(New IO.MemoryStream(barcode.CreateDrawingImage(Color.Black, Color.White).Encode(SkiaSharp.SKEncodedImageFormat.Png, 100).ToArray()))
         Return imgBarCode
     End Function
 End Class

@@ -106,9 +106,9 @@ Friend Class cFirmaeDoc
                 Xml.EscribeTexto(xmlDatos_PRIVADO)
 
 
-                'Coger los valores de RENTERIX-eDoc
-                fm_Xml.LeeNodo(Tramite.eDocEntrada.strXml, "RENTERIX-eDoc", xmlnodoeDoc)
-                'Coger los valores de RENTERIX-eDoc/Documentos
+                'Coger los valores de CORPME-eDoc
+                fm_Xml.LeeNodo(Tramite.eDocEntrada.strXml, "CORPME-eDoc", xmlnodoeDoc)
+                'Coger los valores de CORPME-eDoc/Documentos
                 fm_Xml.LeeNodo(xmlnodoeDoc, "Documentos", xmlnodoDocumentos)
 
                 'Escribir el Nodo Documentos

@@ -816,7 +816,7 @@ Friend Class cTramite
     ''' Codes without a mapped message, such as ErrorFirmaEnvio, keep the given description
     ''' unchanged. arg1 and arg2 are used only for the maximum size message.
     ''' </summary>
-    Public Sub AsignaRespuesta(ByVal codrespuesta As eCodigoRespuesta, ByVal descripcion As String, Optional ByVal arg1 As Object = Nothing, Optional ByVal arg2 As Object = Nothing)
+    Public Sub AsignaRespuesta(ByVal codrespuesta As eCodigoRespuesta, Optional ByVal descripcion As String = "", Optional ByVal arg1 As Object = Nothing, Optional ByVal arg2 As Object = Nothing)
         Dim codmensaje As String = String.Empty
         _CodigoRespuesta = codrespuesta
         Select Case _CodigoRespuesta

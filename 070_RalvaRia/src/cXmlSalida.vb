@@ -88,7 +88,7 @@ Class cXmlSalida
 	''' reports each chunk's byte count to vProgreso before encoding it.
 	''' </summary>
 	Public Function EscribeFichero(ByVal pathFicheroBinario As String, _
-																 ByRef vProgreso As cProgreso) As Boolean
+																 Optional ByRef vProgreso As cProgreso = Nothing) As Boolean
 		Dim vOK As Boolean = True
 
 		Dim vCrypto As New ToBase64Transform
@@ -182,7 +182,7 @@ Class cXmlSalida
 		EscribeTexto("</" & NombreNodo & ">")
 	End Sub
 
-	Public Sub EscribeInicioNodo(ByVal NombreNodo As String, ByVal CerrarNombreNodo As Boolean)
+	Public Sub EscribeInicioNodo(ByVal NombreNodo As String, Optional ByVal CerrarNombreNodo As Boolean = False)
 		Dim inicio As String = "<" & NombreNodo
 		If CerrarNombreNodo Then inicio &= ">"
 		EscribeTexto(inicio)

@@ -1,5 +1,4 @@
 Imports RalvaRia.Util
-Imports CORPMEeFirma
 
 Friend Class frmConfirmarEnvio
 

@@ -1,5 +1,4 @@
 Imports System.Threading
-Imports RalvaRia.CORPMEEFirma
 Imports RalvaRia.Util
 Partial Class frmProgreso
     Const kMaximoProgress As Integer = 100
@@ -565,7 +564,7 @@ Partial Class frmProgreso
         ' Guarda el valor de reintentable del envío en una variable local
         Me._envioreintentable = _comunicaciones.EnvioReintentable
         ' Guarda el resultado del servidor en una propiedad del formulario
-        If Me._codigorespuesta = cComunicaciones.eCodigoRespuesta.OK Then
+        If Me._codigorespuesta = cComunicaciones.eCodigoRespuesta.Correcto Then
             ' DescripcionError is only set on failure. After a success it keeps its initial empty
             ' value.
             Me._resultadoenvio = True

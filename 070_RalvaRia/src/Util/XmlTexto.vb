@@ -347,7 +347,7 @@ End Function
   'Escribir en el fichero:
   Public Sub EscribeAtributo(ByVal NombreAtributo As String, _
                              ByVal ValorAtributo As String, _
-                             ByVal CerrarNombreNodo As Boolean)
+                             Optional ByVal CerrarNombreNodo As Boolean = False)
     ' Name and value are trimmed, but the value is not escaped.
     _Cad &= " " & NombreAtributo.Trim & "=""" & ValorAtributo.Trim & """"
     If CerrarNombreNodo Then _Cad &= ">"
@@ -372,12 +372,12 @@ End Function
   ''' With CerrarNombreNodo False the tag stays open for EscribeAtributo. Close it through
   ''' EscribeAtributo or EscribeFinNombreNodo.
   ''' </summary>
-  Public Sub EscribeInicioNodo(ByVal NombreNodo As String, ByVal CerrarNombreNodo As Boolean)
+  Public Sub EscribeInicioNodo(ByVal NombreNodo As String, Optional ByVal CerrarNombreNodo As Boolean = False)
     _Cad &= "<" & NombreNodo
     If CerrarNombreNodo Then _Cad &= ">"
   End Sub
 
-  Public Sub EscribeNodo(ByVal NombreNodo As String, ByVal ValorNodo As String, ByVal EsContenidoSimple As Boolean)
+  Public Sub EscribeNodo(ByVal NombreNodo As String, ByVal ValorNodo As String, Optional ByVal EsContenidoSimple As Boolean = False)
     EscribeInicioNodo(NombreNodo, True)
     EscribeTexto(ValorNodo, EsContenidoSimple)
     EscribeFinNodo(NombreNodo)
