@@ -1,5 +1,5 @@
 using static BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia;
-using BradeTo.GrafosTR.Estructuras;
+using BradeTo.GrafosTR.Desposito2InfoTR;
 using BradeTo.RD2.Recepcion;
 using BradeTo.RD2.Proceso;
 using Bradeto.IURE.Comunes.DataSets;
@@ -18,10 +18,12 @@ namespace BradeTo.GrafosTR.LectorDepositos
 		/// </summary>
 		/// <param name="ficherozIP"></param>
 		/// <param name="mensajeError"></param>
+		/// <param name="imagenesTR">Páginas TR (PG61) rasterizadas, para el PDF del grafo (InfoTR2Pdf.GeneraPDF)</param>
 		/// <returns></returns>
-		public static InfoTR DameInfoTRDeZip(System.IO.Stream ficherozIP, out string mensajeError, bool generarpaginasTR, int resolucionPaginasTR)
+		public static InfoParticipacionesTR DameInfoTRDeZip(System.IO.Stream ficherozIP, out string mensajeError, bool generarpaginasTR, int resolucionPaginasTR, out List<byte[]> imagenesTR)
 		{
             mensajeError = "";
+            imagenesTR = new List<byte[]>();
             try
 			{
                 string Nif = "";
@@ -32,7 +34,6 @@ namespace BradeTo.GrafosTR.LectorDepositos
 				if (mensajeError != "")
 				{ return null; }
 
-				var imagenesTR = new List<byte[]>();
                 if (generarpaginasTR)
                 {
                     imagenesTR = DameImagenesPaginasTR(ficherozIP, resolucionPaginasTR);
@@ -40,11 +41,11 @@ namespace BradeTo.GrafosTR.LectorDepositos
 
                 if (esD2)
 				{
-					return DameInfoTRDeXMLD2(xmlDoc, out mensajeError, imagenesTR);
+					return DameInfoTRDeXMLD2(xmlDoc, out mensajeError);
 				}
 				else
 				{
-					return DameInfoTRDeXMLIure(xmlDoc, out mensajeError, imagenesTR);
+					return DameInfoTRDeXMLIure(xmlDoc, out mensajeError);
 				}
 			}
 			catch (Exception exc)
@@ -53,15 +54,13 @@ namespace BradeTo.GrafosTR.LectorDepositos
 			}
 		}
 
-		public static InfoTR DameInfoTRDeXMLD2(XmlDocument xmlDoc, out string mensajeError, List<byte[]> imagenesTR)
+		public static InfoParticipacionesTR DameInfoTRDeXMLD2(XmlDocument xmlDoc, out string mensajeError)
 		{
 			mensajeError = "";
 			try
 			{
 				InfoClavesD2 InfoClaves = BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia.ConsultarXML(xmlDoc, true, false, false, false, false, false);
-				InfoTR infoTR = BradeTo.GrafosTR.Deposito2InfoTR.LectorTR.DameInfoTR(InfoClaves.RazonSocial, InfoClaves.CIF, InfoClaves.EjercicioDepos, InfoClaves.Claves, xmlDoc, out mensajeError, imagenesTR);
-
-				return infoTR;
+				return DameInfoTR(InfoClaves.Claves, InfoClaves.EjercicioDepos, out mensajeError);
 			}
 			catch (Exception exc)
 			{
@@ -70,15 +69,13 @@ namespace BradeTo.GrafosTR.LectorDepositos
 			}
 		}
 
-		public static InfoTR DameInfoTRDeXMLIure(XmlDocument xmlDoc, out string mensajeError, List<byte[]> imagenesTR)
+		public static InfoParticipacionesTR DameInfoTRDeXMLIure(XmlDocument xmlDoc, out string mensajeError)
 		{
 			mensajeError = "";
 			try
 			{
 				Persistencia.InfoFormulario InfoClaves = Persistencia.ConsultarXML(xmlDoc, true);
-				InfoTR infoTR = BradeTo.GrafosTR.Deposito2InfoTR.LectorTR.DameInfoTR(InfoClaves.RazonSocial, InfoClaves.CIF, InfoClaves.Ejercicio, InfoClaves.Claves, xmlDoc, out mensajeError, imagenesTR);
-
-				return infoTR;
+				return DameInfoTR(InfoClaves.Claves, InfoClaves.Ejercicio, out mensajeError);
 			}
 			catch (Exception exc)
 			{
@@ -87,6 +84,16 @@ namespace BradeTo.GrafosTR.LectorDepositos
 			}
 		}
 
+
+		/// <summary>
+		/// Grafo TR de las claves del depósito; si la carga se detiene en una fila, null y su motivo en mensajeError.
+		/// </summary>
+		static InfoParticipacionesTR DameInfoTR(Dictionary<string, string> claves, int ejercicio, out string mensajeError)
+		{
+			var infoTR = new InfoParticipacionesTR();
+			mensajeError = infoTR.LlenarInfo(claves, ejercicio) ? "" : string.Join(" ", infoTR.Incidencias.Select(i => i.Descripcion));
+			return mensajeError == "" ? infoTR : null;
+		}
 
 		public static List<byte[]> DameImagenesPaginasTRDeXMLD2(XmlDocument xmlDoc, int resolucionPaginasTR)
 		{

@@ -1,7 +1,6 @@
 Imports Galvelor.AlviLia
 Imports Galvelor.AlviLia.MiroRen
-Imports Galvelor.AlviLia.NetTramitBaseInterfaces
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 Imports BradeTo.D2.Comunes
 Imports BradeTo.D2.Comunes.DataSets
 Imports BradeTo.D2.Depuracion.Formularios.Cache
@@ -9,7 +8,7 @@ Imports BradeTo.D2.Depuracion.Formularios.GestorDepuracion
 Imports BradeTo.D2.Depuracion.Formularios.GestorVisualizacion
 Imports BradeTo.D2.Depuracion.Interfaz
 Imports BradeTo.D2.Utiles
-Imports BradeTo.GrafosTR.Deposito2InfoTR
+Imports BradeTo.GrafosTR.Desposito2InfoTR
 Imports BradeTo.GrafosTR.Estructuras
 Imports BradeTo.RD2.Recepcion
 Imports BradeTo.GrafosTR.InfoTR2PDF
@@ -766,7 +765,8 @@ Public Class Agente
 
     Public Shared Function TieneDocumento(ByVal strmZIPOrigen As Stream, ByVal NombreDocumento As String) As Boolean
         Dim ficheros As List(Of String)
-        ficheros = MemoryZip.NombresFichero(strmZIPOrigen)
+        If strmZIPOrigen.CanSeek Then strmZIPOrigen.Seek(0, SeekOrigin.Begin)
+        ficheros = MemoryZip.DesComprime(strmZIPOrigen).Keys.ToList
         For Each n As String In ficheros
             ' Only the entry names are upper-cased, so NombreDocumento must be given in upper
             ' case. The match is on the prefix, so "ACCIONES" also matches "acciones.pdf".
@@ -913,7 +913,7 @@ Public Class Agente
         Dim p As New Process
         p.StartInfo.UseShellExecute = False
         p.StartInfo.RedirectStandardOutput = True
-        p.StartInfo.FileName = Ficheros.DameRutaEnsamblado() & "\BradeTo.RD2.RasterizaDocs.exe"
+        p.StartInfo.FileName = Path.Combine(Ficheros.DameRutaEnsamblado(), "BradeTo.RD2.RasterizaDocs.exe")
 
         ' The arguments are one pipe-separated string in a fixed order that the executable splits.
         ' A "|" inside any path would shift every later field. Booleans are written as
@@ -1303,14 +1303,14 @@ Public Class Agente
             Dim imagenes As List(Of Byte()) = New List(Of Byte())
             imagenes = paginasRasterizadas.Values.ToList
 
-            Dim xmlDoc As XmlDocument = New XmlDocument
-            xmlDoc = ClavesD2Persistencia.GenerarXML(info, True, True)
-            Dim info_TR As InfoTR = New InfoTR
-            info_TR = LectorTR.DameInfoTR(info.RazonSocial, info.CIF, info.EjercicioDepos, info.Claves, xmlDoc, mensaje, imagenes)
-            ' A non-empty message from LectorTR stops the step before any PDF is written.
-            If Not String.IsNullOrEmpty(mensaje) Then Exit Sub
+            Dim info_TR As InfoParticipacionesTR = New InfoParticipacionesTR
+            ' A load that stops on a bad row gives its reason as the message, before any PDF is written.
+            If Not info_TR.LlenarInfo(info.Claves, info.EjercicioDepos) Then
+                mensaje = String.Join(" ", info_TR.Incidencias.Select(Function(i) i.Descripcion))
+                Exit Sub
+            End If
             info_TR.ProcesaGrafo()
-            Dim byte_PDF As Byte() = New GestorPdf().GeneraPDF(info_TR)
+            Dim byte_PDF As Byte() = InfoTR2Pdf.GeneraPDF(info_TR, imagenes)
             If Not Directory.Exists(dirSalida) Then
                 Directory.CreateDirectory(dirSalida)
             End If

@@ -4,7 +4,7 @@ Imports BradeTo.D2.Depuracion.Formularios.Cache
 Imports BradeTo.D2.Depuracion.Interfaz
 Imports BradeTo.D2.Utiles
 Imports Galvelor.AlviLia
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 Imports BradeTo.D2.Depuracion.Formularios.GestorVisualizacion
 Imports Galvelor.alviLia.NetTramitPrint
 
@@ -69,7 +69,7 @@ Public Class IntegracionRD2
         Using MStream As New MemoryStream(fichero)
             XmlDoc.Load(MStream)
         End Using
-        Dim ClavesD2 As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XmlDoc)
+        Dim ClavesD2 As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XmlDoc, True)
         ' With no questionnaire type in the keys, the type defaults to the exDS long name,
         ' which gives SubtipoCuest.Parse a value for the check below.
         If ClavesD2.TipoCuestionario = "" Then
@@ -250,7 +250,7 @@ Public Class MemoriaNormal
             ' Leemos el XML del depósito
             Dim XmlD2Memoria As System.Xml.XmlDocument = LeeDepositoXML(FicheroXML)
 
-            Dim InfoClaves As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XmlD2Memoria)
+            Dim InfoClaves As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XmlD2Memoria, True)
             Dim XbrlReplicablesD2 As List(Of System.Xml.XmlDocument) = Nothing
             Dim XbrlMemoria As System.Xml.XmlDocument = Nothing
             ' This also sets EjercicioMetadatos from the taxonomy year, possibly adjusted for
@@ -303,7 +303,7 @@ Public Class MemoriaNormal
         XmlDoc.Load(Msal)
         Msal.Close()
         ' -1 means the taxonomy is not recognized.
-        ejercicioMetadatos = Traductor.DameAñoTaxonomia(XmlDoc)
+        ejercicioMetadatos = Traductor.DameAñoTaxonomia(XmlDoc, -1)
         If ejercicioMetadatos = -1 Then
             Throw New Exception("Taxonomía no reconocida. " & msgError)
         End If
@@ -313,7 +313,7 @@ Public Class MemoriaNormal
         '#360 Podemos controlar el caso en el que llamamos con año de Metadatos = 2015 y el origen es un D2 con año de Metadatos menor o igual a 2014 y el XBRL Traducido. Las taxonomias son diferentes, sobre todo, el PGC es incompatible
         If ejercicioMetadatos >= 2010 AndAlso ejercicioMetadatos < 2016 Then
             'Comprobamos si el ejercicio de Metadatos es D2 o no. Al comprobarlo por el ejercicio deposito de D2 directamente, nos cubrimos si un usuario importa en 2015 un PYME de D2 de 2014, con plan contable y llame a la traduccion con un ejercicio de 2015. Se traduce a 2014.
-            Dim clavesD2 As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XBRLMemoria)
+            Dim clavesD2 As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XBRLMemoria, True)
             ' For a 2010–2015 taxonomy, the deposit year from the translated XBRL wins, capped
             ' at EjercicioAplicacion. For example, taxonomy 2015 with a 2014 deposit loads
             ' with 2014.
@@ -342,8 +342,8 @@ Public Class MemoriaNormal
         ' throws.
         Dim filePath As Stream = New FileStream(ficheroZIP, FileMode.Open, FileAccess.Read)
         Try
-            ficheroXML = Galvelor.GARRATRA.Zip4.MemoryZip.DesComprimeFichero("deposito.XML", filePath)
-            ficheroXBRL = Galvelor.GARRATRA.Zip4.MemoryZip.DesComprimeFichero("deposito.XBRL", filePath)
+            ficheroXML = Galvelor.GARRATRA.Zip.MemoryZip.DesComprimeFichero("deposito.XML", filePath)
+            ficheroXBRL = Galvelor.GARRATRA.Zip.MemoryZip.DesComprimeFichero("deposito.XBRL", filePath)
             If ficheroXML IsNot Nothing AndAlso ficheroXBRL IsNot Nothing Then
                 estructuraCorrecta = True
             Else

@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports System.IO
 
-Imports Galvelor.GARRATRA.Zip4
+Imports Galvelor.GARRATRA.Zip
 
 Imports Galvelor.AlviLia
 
@@ -202,7 +202,7 @@ Public Class Utiles
         ' The archive is only recompressed, at level 9, when the deposit XML or the TITULARREAL
         ' entry was found.
         If nombreDep <> String.Empty OrElse nombreTR <> String.Empty Then
-            ZipFlei = Galvelor.GARRATRA.Zip4.MemoryZip.Comprime(FicherosZipOriginal, 9)
+            ZipFlei = Galvelor.GARRATRA.Zip.MemoryZip.Comprime(FicherosZipOriginal, 9)
 
         Else
             ' With nothing changed, the input array itself is returned, not a copy.
@@ -498,7 +498,7 @@ Public Class Utiles
             xmlDocXBRL.Load(strm)
         End Using
 
-        ejercicioMetadatos = GestorXBRL.DameAñoTaxonomia(xmlDocXBRL)
+        ejercicioMetadatos = GestorXBRL.DameAñoTaxonomia(xmlDocXBRL, -1)
 
         ' -1 from DameAñoTaxonomia means the taxonomy year was not recognised.
         If ejercicioMetadatos = -1 Then
@@ -731,7 +731,7 @@ Public Class Utiles
 
         ' Each key gets a "C" prefix, so code 8081220 becomes variable C8081220, the name the
         ' FormulValor overload reads.
-        Dim FV As FormulValor = New FormulValor(New Cyrania.CuestCyrania.IdFormulCyrania)
+        Dim FV As FormulValor = New FormulValor(New Galvelor.AlviLia.Cyrania.CuestCyrania.IdFormulCyrania)
 
         For Each elto As KeyValuePair(Of String, String) In infoClaves.Claves
 

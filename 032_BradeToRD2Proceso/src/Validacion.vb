@@ -1,7 +1,7 @@
 Imports BradeTo.D2.Comunes
 Imports BradeTo.D2.Depuracion.Formularios.Cache
 Imports BradeTo.D2.Depuracion.Interfaz
-Imports BradeTo.D2.DataSetsCDRom.Depuracion
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
 
 
 Friend Class Validacion

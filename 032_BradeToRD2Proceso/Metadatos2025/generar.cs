@@ -1,0 +1,38 @@
+// Genera Visual_CBB_N.alviLia, la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
+// rasteriza: páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real), A4 a 150 ppp con
+// fondo SVG y un campo por clave de Claves_CBB_2025 (030). Se ejecuta con el intérprete C# de Mono desde esta carpeta:
+//   B=../src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
+//          -r:$B/Galvelor.AlviLia.Cyrania.CuestCyrania.dll -r:System.Drawing generar.cs
+using System.Drawing;
+using System.IO;
+using Galvelor.AlviLia;
+using Galvelor.AlviLia.MiroRen;
+
+var paginas = new[] {
+    new { nom = "PG1", titulo = "Identificación de la sociedad y balance", claves = new[] { "C1010", "C1020", "C2001", "C9001", "C10000", "C11000" } },
+    new { nom = "PG27", titulo = "Autocartera", claves = new[] { "C8080809" } },
+    new { nom = "PG61", titulo = "Identificación del titular real", claves = new[] { "C8080827", "C8230001", "C8234002" } } };
+var fv = new FormulValor(new Galvelor.AlviLia.Cyrania.CuestCyrania.IdFormulCyrania());
+var f = new Formul("CBB_N");
+for (int i = 0; i < paginas.Length; i++)
+{
+    var svg = "<svg xmlns=\"http://www.w3.org/2000/svg\" width=\"210mm\" height=\"297mm\" viewBox=\"0 0 1240 1754\">" +
+              "<text x=\"100\" y=\"70\" font-size=\"36\">" + paginas[i].titulo + "</text>";
+    for (int j = 0; j < paginas[i].claves.Length; j++)
+        svg += "<text x=\"100\" y=\"" + (150 + 80 * j) + "\" font-size=\"24\">" + paginas[i].claves[j] + "</text>";
+    svg += "</svg>";
+    f.AddFull(new Full());
+    f.GetFull(i).SetFons(new Rectangle(0, 0, 1240, 1754), new MemoryStream(System.Text.Encoding.UTF8.GetBytes(svg)));
+    f.GetFull(i).NomFull = paginas[i].nom;
+    foreach (var clave in paginas[i].claves)
+    {
+        var v = new ValorCampExpr();
+        v.Init(clave, "", EVisuTipus.e_VT_TEXTE);
+        fv.AddVar(v);
+    }
+}
+int idx = f.AddFormulValor(fv);
+for (int i = 0; i < paginas.Length; i++)
+    for (int j = 0; j < paginas[i].claves.Length; j++)
+        f.NewVisual(i, paginas[i].claves[j], idx).Pos = new Rectangle(400, 120 + 80 * j, 700, 40);
+File.WriteAllText("Visual_CBB_N.alviLia", f.SerializeBinary());
