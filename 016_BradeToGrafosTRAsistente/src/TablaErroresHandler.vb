@@ -152,7 +152,7 @@ Public Class TablaErroresHandler
                 _grid.SuspendLayout()
                 Try
                     _grid.Rows.Clear()
-                    For Each err In errores
+                    For Each err As ErrorItemPublic In errores
                         Dim rowIndex As Integer = _grid.Rows.Add()
                         _grid.Rows(rowIndex).Cells(0).Value = err.Icon
                         _grid.Rows(rowIndex).Cells(1).Value = err.Mensaje

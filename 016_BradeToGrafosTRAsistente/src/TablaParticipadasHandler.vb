@@ -80,8 +80,8 @@ Public Class TablaParticipadasHandler
 
         ' Fast update path: update all cells, clear only if participant/dep changed
         If _lastParticipanteDocumento IsNot Nothing AndAlso _lastParticipanteDocumento = participante.Documento Then
-            ' If row count is zero but should not be (e.g., new participant after remove)
-            If _grid.Rows.Count = 0 Then
+            ' If the rows no longer match the companies (e.g. a company added or removed)
+            If _grid.Rows.Count <> _info.Empresas.Count Then
                 ' force rapid full rebuild for new participant
                 _lastParticipanteDocumento = Nothing
                 ' The recursion stops after one level, because with the document cleared the
