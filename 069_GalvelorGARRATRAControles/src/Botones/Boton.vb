@@ -804,7 +804,16 @@ Namespace Botones
         ''' </summary>
         Private Sub Resituar()
             If Me.AutoSize Then
-                Me.Size = New Size(btnBoton.Size.Width + Me.Padding.Left + Me.Padding.Right, btnBoton.Size.Height + Me.Padding.Top + Me.Padding.Bottom)
+                ' Sólo las medidas que no fija el acoplamiento: si no, acoplamiento y tamaño se disputan el control.
+                Dim medida As New Size(btnBoton.Size.Width + Me.Padding.Left + Me.Padding.Right, btnBoton.Size.Height + Me.Padding.Top + Me.Padding.Bottom)
+                If Me.Dock = DockStyle.Fill Then
+                ElseIf Me.Dock = DockStyle.Left Or Me.Dock = DockStyle.Right Then
+                    Me.Width = medida.Width
+                ElseIf Me.Dock = DockStyle.Top Or Me.Dock = DockStyle.Bottom Then
+                    Me.Height = medida.Height
+                Else
+                    Me.Size = medida
+                End If
                 btnBoton.Location = New Point(Me.Padding.Left, Me.Padding.Top)
             End If
         End Sub
