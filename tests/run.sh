@@ -3,8 +3,6 @@
 set -u
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
-# Un solo servidor X para todas las pruebas.
-[ -n "${DISPLAY:-}" ] || exec xvfb-run -a -s "-screen 0 1280x1024x24" bash "$(pwd)/tests/run.sh" "$@"
 dotnet build Solucion.sln -nologo -v q -clp:ErrorsOnly || exit 1
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 total=0; fallos=0; ensamblados=0; rc=0
@@ -13,7 +11,7 @@ for dir in tests/*.Tests; do
   dll="$dir/bin/Debug/net48/$nombre.dll"
   [ -f "$dll" ] || { echo "falta $dll"; rc=1; continue; }
   ensamblados=$((ensamblados + 1))
-  salida=$(timeout 900 mono "$runner" "$dll" -noshadow -nologo 2>&1); r=$?
+  salida=$(timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -nologo 2>&1); r=$?
   echo "$salida"
   resumen=$(echo "$salida" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
   [ -n "$resumen" ] || { rc=1; continue; }

@@ -295,6 +295,8 @@ Public Class clsCuestionario
     Public Shared Function ObtenerClavesImportesNegativos(ByVal idCuest As IDInstCuest) As List(Of String)
         Dim resultado As New List(Of String)
         Dim conjunto As ConjuntoReglas = GestorDepuracion.singletonGestorDepuracion.Instancia.ObtenerConjuntoCuestionario(idCuest, clsDatosGlobales.ConjuntoReglasClavesNegativas, True)
+        ' The CBT has no such rule set (its code is empty), and so no keys.
+        If conjunto Is Nothing Then Return resultado
 
         For Each regla As ReglaRelacion In conjunto
             ' Dependencies are completed before ClavesUtilizadas is read. Keys appear once

@@ -50,9 +50,10 @@ Public Class clsInformesPDF
             ' The 10-point margins are replaced by SetMargins below (left 40, right 50, top 50,
             ' bottom 40) before the document is opened.
             Dim documento As New Document(PageSize.A4, 10, 10, 10, 10)
-            ' FileMode.Create overwrites an existing file of the same name; the stream is closed
-            ' through documento.Close.
-            PdfWriter.GetInstance(documento, New FileStream(nombreFicheroInforme, FileMode.Create))
+            ' FileMode.Create overwrites an existing file of the same name; documento.Close does not
+            ' close the stream, so it is closed after it.
+            Dim salida As New FileStream(nombreFicheroInforme, FileMode.Create)
+            PdfWriter.GetInstance(documento, salida)
             documento.SetMargins(40, 50, 50, 40)
             ' Header and footer are set before Open, so the first page already carries them.
             documento.Header = CrearHeaderAyudaDepuracion()
@@ -62,6 +63,7 @@ Public Class clsInformesPDF
                 documento.Add(_dtAyudasDepuracion)
             End If
             documento.Close()
+            salida.Close()
         Catch ex As Exception
             Throw ex
         End Try
@@ -164,7 +166,8 @@ Public Class clsInformesPDF
             _dsSugerenciasLocal = dsSugerencias
             BuscarSugerencias()
             Dim documento As New Document(PageSize.A4, 10, 10, 10, 10)
-            PdfWriter.GetInstance(documento, New FileStream(nombreFicheroInforme, FileMode.Create))
+            Dim salida As New FileStream(nombreFicheroInforme, FileMode.Create)
+            PdfWriter.GetInstance(documento, salida)
             documento.SetMargins(40, 50, 50, 40)
             documento.Header = CrearHeaderInfSugerencias()
             documento.Footer = CrearFooter()
@@ -173,6 +176,7 @@ Public Class clsInformesPDF
                 documento.Add(_dtSugerencias)
             End If
             documento.Close()
+            salida.Close()
         Catch ex As Exception
             Throw ex
         End Try
@@ -318,7 +322,8 @@ Public Class clsInformesPDF
             ' Landscape, so the three-column rule tables get the width computed in
             ' IniDtReglasBasicas.
             Dim documento As New Document(PageSize.A4.Rotate, 10, 10, 10, 10)
-            PdfWriter.GetInstance(documento, New FileStream(nombreFicheroInforme, FileMode.Create))
+            Dim salida As New FileStream(nombreFicheroInforme, FileMode.Create)
+            PdfWriter.GetInstance(documento, salida)
             documento.SetMargins(40, 50, 50, 30)
             documento.Header = CrearHeaderInfDepuracion()
             documento.Footer = CrearFooter()
@@ -347,6 +352,7 @@ Public Class clsInformesPDF
             End If
 
             documento.Close()
+            salida.Close()
 
         Catch ex As Exception
             Throw ex

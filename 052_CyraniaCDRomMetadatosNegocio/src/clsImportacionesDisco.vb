@@ -19,10 +19,9 @@ Public Class clsImportacionesDisco
 
     Private Function ObtenerNombreFicheroMetadatos(idImportacion As Interfaz.IDImportacion) As String
         Dim nombreFichero As String = String.Empty
-        ' Only PreGrabado imports resolve a file name. For any other type, no name is built
-        ' before the existence check.
+        ' Las importaciones pregrabadas y las del año anterior leen sus definiciones del mismo fichero.
         Select Case idImportacion.COD_TIPO
-            Case Interfaz.IDImportacion.eTipoImportacion.PreGrabado
+            Case Interfaz.IDImportacion.eTipoImportacion.PreGrabado, Interfaz.IDImportacion.eTipoImportacion.AnioAnterior
                 nombreFichero = Garmenix.Gtc.CDRom.IntegracionMetadatos.clsFicheros.ObtenerFicheroMetadatosPregrabado(Comunes.AccesoRecursos.DirectoriosCuestionarios.MetadatosCuestionarios, idImportacion.COD_TIPO_CUESTIONARIO, idImportacion.COD_EJERCICIO.ToString())
         End Select
         If Not System.IO.File.Exists(nombreFichero) Then Throw New Exception($"{My.Resources.Missatges.FicheroMetadatosInexistente} {nombreFichero}")

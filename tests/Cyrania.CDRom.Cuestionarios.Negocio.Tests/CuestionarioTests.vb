@@ -2,7 +2,6 @@ Imports System.IO
 Imports Cyrania.CDRom.Comunes.Utils.Enumeraciones
 Imports Cyrania.CDRom.Cuestionarios.Negocio
 Imports Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion
-Imports Galvelor.AlviLia
 Imports Xunit
 
 Public Class CuestionarioTests
@@ -55,13 +54,8 @@ Public Class CuestionarioTests
 
         Using New Entorno(enumTipoCuestionario.CBT)
             Dim id = clsDatosGlobales.IdCuest
-            ' Las claves de activación y fecha de cierre (InfoCuestionarios) en el formulario del trimestre.
+            ' Las claves de activación y fecha de cierre (InfoCuestionarios) están en los metadatos del CBT.
             Dim fv = singletonGestorDepuracion.Instancia.DameFormulsGlob.DameFormulValor(id, True)
-            For Each clave In {clsDatosGlobales.ClaveActivarTrimestre, clsDatosGlobales.ClaveFechaCierreTrimestre}
-                Dim camp As New ValorCampExpr()
-                camp.Init(clave, Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion.TIPO_NUMERICO)
-                fv.SetCamp(camp)
-            Next
             clsCuestionario.ActivarTrimestre(id)
             Assert.True(clsCuestionario.TrimestreActivado(id, 1))
             Assert.False(clsCuestionario.TrimestreActivado(id, 2))

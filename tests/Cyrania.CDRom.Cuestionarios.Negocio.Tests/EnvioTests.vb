@@ -28,6 +28,8 @@ Public Class EnvioTests
             Dim ficheroDatos = Path.Combine(clsComunesAlviLia.ObtenerRutaDatos(id), "20251.ET.xml")
             Assert.Equal(File.ReadAllBytes(ficheroDatos), contenido("20251.ET.xml"))
             Assert.Contains("CODIGO", File.ReadAllText(ficheroDatos))
+            ' El ATT lleva los adjuntos, entre ellos el XBRL del cuestionario.
+            Assert.Contains("20251.XBRL", Text.Encoding.UTF8.GetString(ServicioITW.Servicio.Descifrar(File.ReadAllBytes(rutaAtt), ClavePrivada)))
             Dim zip As String = Nothing
             Assert.True(clsEnvio.GeneraFicheroZIP(rutaDat, rutaAtt, zip))
             Assert.Equal(File.ReadAllBytes(rutaDat), MemoryZip.DesComprime(File.ReadAllBytes(zip))(idDat))

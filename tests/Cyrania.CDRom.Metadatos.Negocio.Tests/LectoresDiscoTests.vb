@@ -48,7 +48,7 @@ Public Class LectoresDiscoTests
     End Sub
 
     <Fact>
-    Public Sub ImportacionPregrabadaYSoloPregrabada()
+    Public Sub ImportacionPregrabadaYDelAnoAnterior()
         Dim lector As IImportaciones = New clsImportacionesDisco()
         Dim id As New IDImportacion With {.COD_TIPO = IDImportacion.eTipoImportacion.PreGrabado, .COD_TIPO_CUESTIONARIO = "CBA",
                                           .COD_EJERCICIO = 2025, .COD_PLAN_CONTABLE = 2007}
@@ -57,6 +57,8 @@ Public Class LectoresDiscoTests
         Assert.Equal(3, formulas.Count)
 
         id.COD_TIPO = IDImportacion.eTipoImportacion.AnioAnterior
+        Assert.Equal(3, lector.DameImportacion(id).GTC_T_IMPORTACIONES.Count)
+        id.COD_EJERCICIO = 2030
         Dim ex = Assert.Throws(Of Exception)(Sub() lector.DameImportacion(id))
         Assert.StartsWith("No existe el fichero de metadatos", ex.Message)
     End Sub

@@ -5,7 +5,7 @@ Cada fichero .alviLia es el DiffGram XML del DataSet tipado (049) comprimido con
 como lo deja clsFicheros.Comprimir (037). Los nombres son los de clsFicheros. Ejercicio actual:
 cAnyo_PublicacionCD (2024) + 1 para el CBA y + 2 para el CBT; plan contable 2007.
 
-    python3 generar.py        (deja los ficheros en Cuestionarios/ y CNAE25/, junto a este script)
+    python3 generar.py        (deja los ficheros en Cuestionarios/, CNAE25/ y XBRL/, junto a este script)
 """
 import base64
 import bz2
@@ -53,6 +53,28 @@ CLAVES = {
             (300, "Número medio de empleados", 1, None, "T")],
 }
 SUBTIPOS = {"CBA": [("N", "Normal"), ("R", "Reducido")], "CBT": [("T", "Trimestral")]}
+# Claves especiales que nombra InfoCuestionarios (039): CNAE, ventanas de desglose, correo, LEI y marcas
+# del programa. (clave, descripción, tipo de clave); las de tipo 4 son importes.
+ESPECIALES = {
+    "CBA": [(2, "CIF de la empresa", 0), (600, "CNAE-2009 de la actividad principal", 0), (601, "CNAE-2025 de la actividad principal", 0),
+            (701, "Desglose de activos", 4), (702, "Pasivos vinculados", 4), (703, "Operaciones interrumpidas", 4),
+            (705, "Ingresos de carácter financiero", 4), (706, "Deterioro por enajenaciones", 4),
+            (707, "Planes de remuneración a empleados", 4), (709, "Trabajos para otras empresas", 4),
+            (800, "Correo electrónico de contacto", 0), (801, "Código LEI", 0),
+            (900, "Cálculo automático de partidas", 1), (901, "Cálculo automático activado alguna vez", 1),
+            (902, "Procedencia de la importación (cuestionario)", 1), (903, "Procedencia de la importación (D2)", 1),
+            (904, "Procede de la colaboración", 1), (930, "Año de cierre de las cuentas", 1),
+            (931, "Mes de cierre de las cuentas", 1), (932, "Día de cierre de las cuentas", 1),
+            (940, "Ayuda: manual CNAE-2009", 1), (941, "Ayuda: manual CNAE-2025", 1),
+            (942, "Ayuda: correspondencia CNAE-2009 a CNAE-2025", 1)],
+    "CBT": [(2, "CIF de la empresa", 0), (701, "Operaciones interrumpidas", 4), (800, "Correo electrónico de contacto", 0), (801, "Código LEI", 0),
+            (910, "Trimestre activado", 1), (911, "Fecha de cierre del trimestre", 1),
+            (912, "Ha regularizado la contabilidad", 1), (913, "Datos erráticos por hechos extraordinarios", 1),
+            (914, "Trimestre de envío", 1), (915, "Trimestre modificado", 1), (916, "Procede de la colaboración", 1),
+            (920, "Sugerencias", 0)],
+}
+for tipo, lista in ESPECIALES.items():
+    CLAVES[tipo] += [(c, d, t, -1 if t == 4 else None, "NR" if tipo == "CBA" else "T") for c, d, t in lista]
 
 
 def fila_clave(tipo, clave, desc, tipo_clave, importe, ejercicio):
@@ -152,3 +174,80 @@ escribir("CNAE25", "JerarquiasAAEE_2025.alviLia", texto)
 with open(os.path.join(AQUI, "CNAE25", "datosCNAE25.json"), "w", encoding="utf-8", newline="") as f:
     json.dump({"dicc09a25": [{"c9": "0111", "c25": ["0111"]}, {"c9": "1071", "c25": ["1071"]},
                              {"c9": "4711", "c25": ["4711"]}, {"c9": "6201", "c25": ["6201", "6202"]}]}, f, indent=1)
+
+# ---- XBRL (062): tipos de cuestionario, tablas de conversión, listas y plantillas de exportación ----
+# Los leen clsExportacionXBRL / clsImportacionXBRL (039) en DirectoriosCuestionarios.MetadatosXBRL.
+# CBAN/CBAR: el propio cuestionario anual; PGCN/PGCR: el depósito de cuentas (D2, taxonomía de
+# 030/Metadatos2025), que se convierte al subtipo del cuestionario con conversionCNA (normal) o
+# conversionCRA (reducido). DA: datos adicionales del envío (instrucciones, explicaciones, validación).
+XBRL = os.path.join(AQUI, "XBRL")
+os.makedirs(XBRL, exist_ok=True)
+CB = "http://ejemplo.test/cb/2025"
+PGC = "http://ejemplo.test/pgc2007/cbb"
+TIPOS = [("CBAN", "N", CB + "/cba-n", "conversionCBA.xml", "plantillaCBAN.xml", "cba", CB + "/cba"),
+         ("CBAR", "R", CB + "/cba-r", "conversionCBA.xml", "plantillaCBAR.xml", "cba", CB + "/cba"),
+         ("PGCN", "N", PGC + "/2025", "conversionCNA.xml", "", "p", PGC + "/2025"),
+         ("PGCR", "R", PGC + "-a/2025", "conversionCRA.xml", "", "p", PGC + "-a/2025")]
+
+
+def guardar(nombre, texto):
+    with open(os.path.join(XBRL, nombre), "w", encoding="utf-8", newline="") as f:
+        f.write(texto)
+
+
+def conversion(filas):
+    return "<Conversion>%s</Conversion>" % "".join(
+        "<Clave><CodigoXBRL>%s</CodigoXBRL><CodigoCampo>%s</CodigoCampo><Rol>ACTUAL</Rol>%s</Clave>"
+        % (x, c, "".join("<%s>%s</%s>" % (k, v, k) for k, v in extra.items())) for x, c, extra in filas)
+
+
+guardar("tiposCuestionario.xml", "<TiposCuestionario>%s</TiposCuestionario>" % "".join(
+    "<TipoCuestionario><Taxonomia>%s</Taxonomia><CodigoTipo>%s</CodigoTipo><SubtipoCuestionario>%s</SubtipoCuestionario>"
+    "<FicheroConversion>%s</FicheroConversion><FicheroConversionListas>conversionListas.xml</FicheroConversionListas>"
+    "<PlantillaExportacion>%s</PlantillaExportacion><Namespaces><Namespace><Id>%s</Id><Localizacion>%s</Localizacion>"
+    "</Namespace></Namespaces></TipoCuestionario>" % (tax, cod, sub, conv, pla, pre, ns)
+    for cod, sub, tax, conv, pla, pre, ns in TIPOS))
+guardar("conversionListas.xml", "<ConversionListas><Lista><Nombre>SINO</Nombre><Valor><CodigoLista>1</CodigoLista>"
+        "<CodigoXBRL>true</CodigoXBRL></Valor><Valor><CodigoLista>0</CodigoLista><CodigoXBRL>false</CodigoXBRL></Valor>"
+        "</Lista></ConversionListas>")
+# Claves del cuestionario (sin la C) en XBRL; los importes van en euros (la plantilla multiplica por 1000).
+HECHOS = [("cba:Denominacion", 1, 0), ("cba:ActivoNoCorriente", 100, 1), ("cba:ActivoCorriente", 200, 1),
+          ("cba:TotalActivo", 300, 1), ("cba:TotalPatrimonioNetoPasivo", 400, 1), ("cba:CifraNegocios", 500, 1),
+          ("cba:CNAE2009", 600, 0), ("cba:CNAE2025", 601, 0), ("cba:CorreoElectronico", 800, 0),
+          ("cba:CodigoLEI", 801, 0), ("cba:Identificacion", "IDENTIFICACION", 0)]
+guardar("conversionCBA.xml", conversion([(x, c, {}) for x, c, _ in HECHOS]))
+# Del depósito: p:CuentasEnEuros marca las unidades (EUROS) para pasar los importes a miles.
+DEPOSITO = [("p:Denominacion", 1, {}), ("p:ActivoNoCorriente", 100, {}), ("p:TotalActivo", 300, {}),
+            ("p:CIF", 2, {}), ("p:CuentasEnEuros", "EUROS", {"ListaConversion": "SINO"})]
+guardar("conversionCNA.xml", conversion(DEPOSITO))
+guardar("conversionCRA.xml", conversion(DEPOSITO))
+guardar("conversionDA.xml", conversion(
+    [(x, x, {}) for x in ("NOMBRE_APLICACION", "VERSION_APLICACION", "CODIGO_SECRETO")] +
+    [("da:TipoCuestionario", "TIPO_CUESTIONARIO", {}), ("da:ImportaDatosContables", "IMPORTA_DATOS_CONTABLES", {}),
+     ("da:IncumpleValidaciones", "INCUMPLE_VALIDACIONES", {}), ("da:Identificacion", "IDENTIFICACION", {}),
+     ("da:CodigoRegla", "CODIGO_REGLA", {"Tupla": "da:Explicacion"}),
+     ("da:ExplicacionRegla", "EXPLICACION_REGLA", {"Tupla": "da:Explicacion"})]))
+
+
+def plantilla(esquema, prefijo, ns, hechos, cabecera=""):
+    return ('%s<xbrli:xbrl xmlns:xbrli="http://www.xbrl.org/2003/instance" xmlns:link="http://www.xbrl.org/2003/linkbase" '
+            'xmlns:xlink="http://www.w3.org/1999/xlink" xmlns:iso4217="http://www.xbrl.org/2003/iso4217" xmlns:%s="%s">'
+            '<link:schemaRef xlink:type="simple" xlink:href="%s"/><xbrli:context id="ACT"><xbrli:entity>'
+            '<xbrli:identifier scheme="http://ejemplo.test/cif"></xbrli:identifier></xbrli:entity><xbrli:period>'
+            '<xbrli:startDate>@FECHA_INICIO_ACTUAL@</xbrli:startDate><xbrli:endDate>@FECHA_CIERRE_ACTUAL@</xbrli:endDate>'
+            '</xbrli:period></xbrli:context><xbrli:unit id="EUR"><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>'
+            '%s</xbrli:xbrl>' % (cabecera, prefijo, ns, esquema, hechos))
+
+
+for cod, sub, tax, _, pla, _, _ in TIPOS[:2]:
+    hechos = "".join('<%s contextRef="ACT"%s></%s>' % (x, ' unitRef="EUR" decimals="0"' if importe else "", x)
+                     for x, c, importe in HECHOS if c != 500 or sub == "N")
+    guardar(pla, plantilla(tax + "/cba.xsd", "cba", CB + "/cba", hechos))
+for sub in "NR":
+    guardar("plantillaDA%s.xml" % sub, plantilla(
+        CB + "/da-%s/da.xsd" % sub.lower(), "da", CB + "/da",
+        '<da:TipoCuestionario contextRef="ACT"></da:TipoCuestionario><da:ImportaDatosContables contextRef="ACT">'
+        '</da:ImportaDatosContables><da:IncumpleValidaciones contextRef="ACT"></da:IncumpleValidaciones>'
+        '<da:Identificacion contextRef="ACT"></da:Identificacion><da:Explicacion><da:CodigoRegla contextRef="ACT">'
+        '</da:CodigoRegla><da:ExplicacionRegla contextRef="ACT"></da:ExplicacionRegla></da:Explicacion>',
+        "<?NOMBRE_APLICACION ?><?VERSION_APLICACION ?><?CODIGO_SECRETO ?>"))
