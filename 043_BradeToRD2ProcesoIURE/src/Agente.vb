@@ -1,4 +1,3 @@
-Imports BradeTo.RD2.Recepcion
 Imports Galvelor.AlviLia
 Imports Galvelor.AlviLia.MiroRen
 Imports System.IO
@@ -68,7 +67,7 @@ Imports BradeTo.GrafosTR
             If HuellaDigital.Length = 26 Then
                 HuellaDigitalGenerada = CalculoMD5.ObtnerMD5(RutaDepositoZip)
             Else
-                HuellaDigitalGenerada = CalculoSHA256.ObtnerSHA256Base64(RutaDepositoZip)
+                HuellaDigitalGenerada = Bradeto.IURE.Utiles.CalculoSHA256.ObtnerSHA256Base64(RutaDepositoZip)
             End If
 
             If HuellaDigitalGenerada = HuellaDigital Then
@@ -511,7 +510,7 @@ Imports BradeTo.GrafosTR
         myProcess.StartInfo.RedirectStandardOutput = True
 
         ' The helper executable must sit in the same directory as this assembly.
-        myProcess.StartInfo.FileName = BradeTo.D2.Utiles.Ficheros.DameRutaEnsamblado() & "\BradeTo.RD2.RasterizaDocs.exe"
+        myProcess.StartInfo.FileName = Path.Combine(BradeTo.D2.Utiles.Ficheros.DameRutaEnsamblado(), "BradeTo.RD2.RasterizaDocs.exe")
         ' The helper gets its settings as one "|"-separated string, and their order must match
         ' what it expects. Booleans are sent as "True"/"False", and a "|" inside any path
         ' would shift every later field.
@@ -845,20 +844,12 @@ Imports BradeTo.GrafosTR
 
 
 
-            Dim infoFormularioXML As New XmlDocument
+            Dim myInfoTR As New BradeTo.GrafosTR.Desposito2InfoTR.InfoParticipacionesTR
 
-            infoFormularioXML = Persistencia.GenerarXML(infoGeneralDoc, True, True)
-            Dim myInfoTR As New BradeTo.GrafosTR.Estructuras.InfoTR
-
-            myInfoTR = BradeTo.GrafosTR.Deposito2InfoTR.LectorTR.DameInfoTR(infoGeneralDoc.RazonSocial,
-                                                                       infoGeneralDoc.CIF,
-                                                                       infoGeneralDoc.EjercicioMetadatos,
-                                                                       infoGeneralDoc.Claves,
-                                                                       infoFormularioXML, mensaje, ListadoImagenes)
-
-            ' A message from DameInfoTR means the chart data is not valid, so no PDF is
-            ' written and the message goes back to the caller.
-            If Not String.IsNullOrEmpty(mensaje) Then
+            ' A load that stops on a bad row means the chart data is not valid, so no PDF is
+            ' written and its reason goes back to the caller as the message.
+            If Not myInfoTR.LlenarInfo(infoGeneralDoc.Claves, infoGeneralDoc.EjercicioMetadatos) Then
+                mensaje = String.Join(" ", myInfoTR.Incidencias.Select(Function(i) i.Descripcion))
                 'Importante, si hemos generado un error generando el Grafo de Transparencia no debe generar el fichero,
                 'lo cual puede ocurrir porque esta mal y si esta mal no se debe mandar el Grafo upd
                 Return
@@ -866,8 +857,7 @@ Imports BradeTo.GrafosTR
             'Si el info tr se ha generado correctamente seguimos haciendo cosas
             myInfoTR.ProcesaGrafo()
 
-            Dim gestorPdf = New BradeTo.GrafosTR.InfoTR2PDF.GestorPdf()
-            Dim pdfGrafoTr = gestorPdf.GeneraPDF(myInfoTR)
+            Dim pdfGrafoTr = BradeTo.GrafosTR.InfoTR2PDF.InfoTR2Pdf.GeneraPDF(myInfoTR, ListadoImagenes)
 
             'Si no existe el directorio se crea
             If Not Directory.Exists(dirSalida) Then

@@ -2,17 +2,14 @@ Imports System.IO
 Imports System.Xml
 
 Imports Galvelor.AlviLia
-Imports Galvelor.AlviLia.Primitivos
 Imports Galvelor.GARRATRA.Zip
 
 Imports BradeTo.D2.Depuracion.Interfaz
-Imports BradeTo.D2.DataSets
-Imports BradeTo.D2.DataSetsCDRom.Depuracion
+Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
 Imports BradeTo.D2.Utiles
 
 
 Imports BradeTo.RD2
-Imports BradeTo.RD2.Recepcion
 
 Imports Bradeto.IURE.Utiles
 Imports Bradeto.IURE.Comunes.DataSets.Persistencia
@@ -160,7 +157,7 @@ Public Class Utiles
     Private Shared Function ObtenerUltimoEjercicioMetadatos(ByVal ejercicioMetadatos As Integer) As Integer
 
 
-        Dim RutaRetVal As String = Ficheros.DameRutaMetadatos(ejercicioMetadatos)
+        Dim RutaRetVal As String = Bradeto.IURE.Utiles.Ficheros.DameRutaMetadatos(ejercicioMetadatos)
 
         Dim RetVal As Integer
 
@@ -385,9 +382,9 @@ Friend Class Validacion
                             ByRef ReglasRecomendadas As String)
         ' Results are read only after the rules have run for this form on the shared
         ' singleton.
-        GestorDepuracion.singletonGestorDepuracion.Instancia.PasarReglasCuestionario(idInstCuest, True, Nothing, False)
+        singletonGestorDepuracion.Instancia.PasarReglasCuestionario(idInstCuest, True, Nothing, False)
 
-        Dim dsResultadoTest As DSTResultadoTest = GestorDepuracion.singletonGestorDepuracion.Instancia.DameResultadosTest(idInstCuest, False, New List(Of String))
+        Dim dsResultadoTest As DSTResultadoTest = singletonGestorDepuracion.Instancia.DameResultadosTest(idInstCuest, False, New List(Of String))
 
         ReglasObligatorias = TrataReglasObligatorias(idInstCuest.COD_SUBTIPO_CUESTIONARIO, dsResultadoTest)
 

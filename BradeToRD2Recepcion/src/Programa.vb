@@ -1,9 +1,11 @@
 Imports System.IO
 Imports BradeTo.RD2.Proceso
+Imports Galvelor.GARRATRA.Zip
 
 ''' <summary>
-''' Hace de la recepción de depósitos: crea el agente de proceso D2, le pasa el ZIP del depósito que se le
-''' da y muestra lo que devuelve la validación y la rasterización (páginas, GrafoTR.pdf, .flei.zip, .version).
+''' Hace de la recepción de depósitos: crea el agente de proceso D2, o el IURE para un ZIP con formulario.XML, le
+''' pasa el ZIP del depósito que se le da y muestra lo que devuelve la validación y la rasterización (páginas,
+''' GrafoTR.pdf y, en D2, .flei.zip y .version).
 ''' Uso: BradeTo.RD2.Recepcion.exe deposito.zip [carpeta de salida]
 ''' </summary>
 Module Programa
@@ -16,7 +18,13 @@ Module Programa
         Dim zip As String = Path.GetFullPath(args(0))
         Dim salida As String = If(args.Length > 1, Path.GetFullPath(args(1)), Path.ChangeExtension(zip, Nothing))
 
-        Dim agente As iAgente = New Agente()
+        ' Los dos agentes atienden las mismas llamadas, cada uno con su interfaz iAgente.
+        Dim agente As Object
+        If MemoryZip.DesComprimeFichero("formulario.XML", File.ReadAllBytes(zip)) IsNot Nothing Then
+            agente = New BradeTo.RD2.ProcesoIURE.Agente()
+        Else
+            agente = New Agente()
+        End If
 
         Dim estructura As String = "", claveLetras As String = "", obligatorias As String = "", recomendadas As String = ""
         Dim xbrl As String = "", depositoXML As String = "", descripcionError As String = ""

@@ -1,8 +1,9 @@
 // Stand-in for BradeTo.RD2.RasterizaDocs.exe, the outside rasterizer that the RD2 processing agents (032, 043)
 // start beside their assembly. It takes one argument "zip|aprobacion|destino|ppp|subtipo|huella|dithering|ocrColor|
 // enMemoria|pdfESEF", writes every page of the documents attached to the deposit ZIP (TIFF, JPEG, PNG, BMP, GIF and
-// PDF, rendered with PDFium) as <DOCUMENTO><página de 4 cifras>.tif in the destination folder at the given resolution,
-// and answers on standard output "1|huella|color|error|error…". It reads no fingerprint from the documents (the
+// PDF, rendered with PDFium; every entry but deposito.* and the IURE formulario.*) as <DOCUMENTO><página de 4
+// cifras>.tif in the destination folder at the given resolution, and answers on standard output
+// "1|huella|color|error|error…". It reads no fingerprint from the documents (the
 // huella field stays empty), applies no dithering and checks nothing against the approval folder; with ocrColor
 // it reports the colour of the first page (1 black and white, 2 colour, 3 grey), otherwise 0.
 using System;
@@ -34,7 +35,8 @@ namespace BradeTo.RD2.RasterizaDocs
                 var documentos = new List<KeyValuePair<string, byte[]>>();
                 using (var zip = File.OpenRead(p[0]))
                     foreach (var entrada in MemoryZip.DesComprime(zip))
-                        if (!entrada.Key.StartsWith("deposito.", StringComparison.OrdinalIgnoreCase))
+                        if (!entrada.Key.StartsWith("deposito.", StringComparison.OrdinalIgnoreCase) &&
+                            !entrada.Key.StartsWith("formulario.", StringComparison.OrdinalIgnoreCase))
                             documentos.Add(entrada);
                 if (p.Length > 9 && p[9] != "")
                     documentos.Add(new KeyValuePair<string, byte[]>(Path.GetFileName(p[9]), File.ReadAllBytes(p[9])));

@@ -1,0 +1,89 @@
+Imports System.Drawing
+Imports System.IO
+Imports Bradeto.IURE.Comunes.DataSets
+Imports BradeTo.RD2.ProcesoIURE
+Imports Galvelor.GARRATRA.Zip
+Imports Xunit
+
+Public Class AgenteTests
+
+    ''' <summary>
+    ''' ZIP de un formulario IURE ATR de 2026 (formulario.XML sin Registro Mercantil y con un titular real) con un
+    ''' documento adjunto de una página, o sin formulario.XML.
+    ''' </summary>
+    Private Shared Function Formulario(ByVal carpeta As String, ByVal conXML As Boolean) As String
+        Dim info As New Persistencia.InfoFormulario With {.CIF = "B12345674", .RazonSocial = "Empresa SA", .TipoCuestionario = "ATR",
+            .SubtipoCuestionario = "ATR", .Ejercicio = 2026, .EjercicioMetadatos = 2026, .Version = "1.0"}
+        info.Claves = New Dictionary(Of String, String) From {{"1010", "B12345674"}, {"1020", "Empresa SA"}, {"1024", "28001"},
+            {"8080827", "1"}, {"8080829", "1"}, {"8230001", "GARCIA LOPEZ, JUAN"}, {"8230004", "12345678Z"}, {"8230008", "30"}}
+        Dim ficheros As New Dictionary(Of String, Byte())
+        If conXML Then
+            Using ms As New MemoryStream
+                Persistencia.GenerarXML(info, True, True).Save(ms)
+                ficheros.Add("formulario.XML", ms.ToArray)
+            End Using
+        End If
+        Using bmp As New Bitmap(200, 100), ms As New MemoryStream
+            Graphics.FromImage(bmp).Clear(Color.Red)
+            bmp.Save(ms, Imaging.ImageFormat.Tiff)
+            ficheros.Add("TITULARREAL.tif", ms.ToArray)
+        End Using
+        Dim zip As String = Path.Combine(carpeta, "form.zip")
+        File.WriteAllBytes(zip, MemoryZip.Comprime(ficheros, 9))
+        Return zip
+    End Function
+
+    Private Shared Function CarpetaTemporal() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
+    <Fact>
+    Public Sub FormularioSeValidaYSeRasteriza()
+        Dim carpeta As String = CarpetaTemporal()
+        Dim zip As String = Formulario(carpeta, True)
+        Dim salida As String = Directory.CreateDirectory(Path.Combine(carpeta, "salida")).FullName
+        Dim agente As iAgente = New Agente()
+
+        Dim estructura As String = "", letras As String = "x", obligatorias As String = "", recomendadas As String = ""
+        Dim xbrl As String = "", xml As String = "", errorValidacion As String = ""
+        agente.Validacion(zip, estructura, letras, obligatorias, recomendadas, xbrl, xml, errorValidacion)
+        Assert.Equal("", errorValidacion)
+        Assert.Equal("1", estructura)
+        Assert.Equal("", letras)
+        Assert.Equal("ATRE|O3|Falta el Registro Mercantil|" & vbCrLf, obligatorias)
+        Assert.Equal("ATRE|R2|Con titular real declarado, falta su nombre|" & vbCrLf, recomendadas)
+        Assert.Contains("<Codigo>8230001</Codigo>", xml)
+
+        Dim erroresDocs As String = Nothing, errorRasterizacion As String = Nothing
+        agente.RasterizarDeposito(zip, "", salida, erroresDocs, errorRasterizacion)
+        Assert.Equal("", errorRasterizacion)
+        Assert.Equal("", erroresDocs)
+        ' Las páginas del formulario llevan el título de su página en la visualización IURE (046); no hay .flei.zip ni .version.
+        Assert.Equal({"Datos de la sociedad0001.tif", "GrafoTR.pdf", "Presentación0003.tif", "TITULARREAL0001.tif", "Titular real0002.tif"},
+                     Directory.GetFiles(salida).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray)
+        Using bmp As New Bitmap(Path.Combine(salida, "Titular real0002.tif"))
+            Assert.Equal(2480, bmp.Width)      ' A4 a 300 ppp
+        End Using
+        Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(salida, "GrafoTR.pdf")), 0, 4))
+    End Sub
+
+    <Fact>
+    Public Sub ZipSinFormularioXMLSeRechaza()
+        Dim carpeta As String = CarpetaTemporal()
+        Dim zip As String = Formulario(carpeta, False)
+        Dim salida As String = Directory.CreateDirectory(Path.Combine(carpeta, "salida")).FullName
+        Dim agente As iAgente = New Agente()
+
+        Dim estructura As String = "", letras As String = "", obligatorias As String = "x", recomendadas As String = "x"
+        Dim xbrl As String = "", xml As String = "x", errorValidacion As String = ""
+        agente.Validacion(zip, estructura, letras, obligatorias, recomendadas, xbrl, xml, errorValidacion)
+        Assert.Equal("0", estructura)
+        Assert.Equal({"", "", ""}, {obligatorias, recomendadas, xml})
+
+        Dim erroresDocs As String = "", errorRasterizacion As String = ""
+        agente.RasterizarDeposito(zip, "", salida, erroresDocs, errorRasterizacion)
+        Assert.Contains("Estructura del depósito incorrecta", errorRasterizacion)
+        Assert.Empty(Directory.GetFiles(salida))
+    End Sub
+
+End Class
