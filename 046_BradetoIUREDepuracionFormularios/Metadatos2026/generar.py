@@ -69,10 +69,11 @@ alvilia('Workflow_%s_%s_%d.alviLia' % (TIPO, SUBTIPO, EJER),
         '<DSTWorkflowDepuracion xmlns="http://tempuri.org/XSDWorkflowDepuracion.xsd">%s</DSTWorkflowDepuracion>' % ''.join(filas))
 
 # Visualización del formulario: páginas y claves de cada una.
-PAGINAS = [('Datos de la sociedad', [1010, 1020, 1022, 1023, 1024, 1025, 8081001]),
-           ('Titular real', [8080827, 8080829, 8080828, 8210001, 8210002, 8210003, 8210004, 8234001, 8234002]),
-           ('Presentación', [8081010, 8081211, 8081205])]
+# Las páginas se llaman PG<número>; la del titular real es la PG61, como en los depósitos D2.
+PAGINAS = [(1, 'Datos de la sociedad', [1010, 1020, 1022, 1023, 1024, 1025, 8081001]),
+           (61, 'Titular real', [8080827, 8080829, 8080828, 8210001, 8210002, 8210003, 8210004, 8234001, 8234002]),
+           (62, 'Presentación', [8081010, 8081211, 8081205])]
 alvilia('Visual_%s_%s.alviLia' % (TIPO, SUBTIPO), json.dumps(
     {'tipo': TIPO, 'subtipo': SUBTIPO, 'ejercicio': EJER,
-     'paginas': [{'pagina': n + 1, 'titulo': t, 'claves': ['C%d' % c for c in cs]} for n, (t, cs) in enumerate(PAGINAS)]},
+     'paginas': [{'pagina': n, 'titulo': t, 'claves': ['C%d' % c for c in cs]} for n, t, cs in PAGINAS]},
     ensure_ascii=False))

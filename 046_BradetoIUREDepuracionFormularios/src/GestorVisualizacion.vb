@@ -58,11 +58,11 @@ Namespace Global.Bradeto.IURE.Depuracion.Formularios.GestorVisualizacion
 
             For Each pagina As JObject In visualizacion("paginas")
                 Dim full As New Full()
-                full.NomFull = pagina.Value(Of String)("titulo")
+                full.NomFull = "PG" & pagina.Value(Of String)("pagina")
                 Dim numFull As Integer = formul.AddFull(full)
                 Dim svg As New System.Text.StringBuilder
                 svg.AppendFormat("<svg xmlns=""http://www.w3.org/2000/svg"" width=""210mm"" height=""297mm"" viewBox=""0 0 {0} {1}"">", ANCHO_PAGINA, ALTO_PAGINA)
-                svg.AppendFormat("<text x=""{0}"" y=""{0}"" font-size=""40"">{1}</text>", MARGEN, Security.SecurityElement.Escape(full.NomFull))
+                svg.AppendFormat("<text x=""{0}"" y=""{0}"" font-size=""40"">{1}</text>", MARGEN, Security.SecurityElement.Escape(pagina.Value(Of String)("titulo")))
                 ' Las claves que el cuestionario no tiene en su ejercicio no se muestran.
                 Dim fila As Integer = 0
                 For Each clave As JToken In pagina("claves")

@@ -58,10 +58,10 @@ Public Class AgenteTests
         agente.RasterizarDeposito(zip, "", salida, erroresDocs, errorRasterizacion)
         Assert.Equal("", errorRasterizacion)
         Assert.Equal("", erroresDocs)
-        ' Las páginas del formulario llevan el título de su página en la visualización IURE (046); no hay .flei.zip ni .version.
-        Assert.Equal({"Datos de la sociedad0001.tif", "GrafoTR.pdf", "Presentación0003.tif", "TITULARREAL0001.tif", "Titular real0002.tif"},
+        ' Las páginas del formulario se llaman PG<número> (visualización IURE de 046); no hay .flei.zip ni .version.
+        Assert.Equal({"GrafoTR.pdf", "PG10001.tif", "PG610002.tif", "PG620003.tif", "TITULARREAL0001.tif"},
                      Directory.GetFiles(salida).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray)
-        Using bmp As New Bitmap(Path.Combine(salida, "Titular real0002.tif"))
+        Using bmp As New Bitmap(Path.Combine(salida, "PG610002.tif"))
             Assert.Equal(2480, bmp.Width)      ' A4 a 300 ppp
         End Using
         Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(salida, "GrafoTR.pdf")), 0, 4))
