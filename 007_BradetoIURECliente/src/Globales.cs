@@ -1,5 +1,4 @@
 using Bradeto.IURE.Utiles;
-using Bradeto.IURE.Utiles.dsDatosAplicacionTableAdapters;
 using System.IO;
 
 

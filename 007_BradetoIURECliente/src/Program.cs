@@ -37,7 +37,7 @@ namespace Bradeto.IURE.Cliente
             }
             catch (Exception ex)
             {
-                Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarError(ex);
+                Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarError(ex, null);
             }
         }
 
@@ -67,7 +67,7 @@ namespace Bradeto.IURE.Cliente
             }
             catch (Exception ex)
             {
-                Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarError(ex);
+                Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarError(ex, null);
                 MostrarSeleccion();
             }
             finally

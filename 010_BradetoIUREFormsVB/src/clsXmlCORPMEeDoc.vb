@@ -111,9 +111,9 @@ Public Class clsXmlCORPMEeDoc
         ' of the component's defaults.
         If PruebasEnvio Then
             ' Utilizar como Primer parámetro el código que distingue el desarrollo de la aplicación de los otros proyectos que se integran con ralvaRia
-            FirmarEnviarFormulario = ObjEnvioDocsCORPME.FirmaEnvioDesarrollo(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString(), ConstanteTipoSolicitud, PathXmlEntrada, True, CodRetorno, XmlRetorno, My.Settings.TestConstanteCodigoRegistro, My.Settings.TestConstanteURLBaseServicio, My.Settings.TestConstanteLDAPHost, String.Empty, String.Empty)
+            FirmarEnviarFormulario = ObjEnvioDocsCORPME.FirmaEnvioDesarrollo(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString(), ConstanteTipoSolicitud, PathXmlEntrada, True, False, CodRetorno, XmlRetorno, My.Settings.TestConstanteCodigoRegistro, My.Settings.TestConstanteURLBaseServicio, My.Settings.TestConstanteLDAPHost, String.Empty, String.Empty)
         Else
-            FirmarEnviarFormulario = ObjEnvioDocsCORPME.FirmaEnvio(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString(), ConstanteTipoSolicitud, PathXmlEntrada, True, CodRetorno, XmlRetorno)
+            FirmarEnviarFormulario = ObjEnvioDocsCORPME.FirmarEnviar(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString(), ConstanteTipoSolicitud, PathXmlEntrada, True, False, CodRetorno, XmlRetorno)
         End If
 
         'Guardamos el XML de retorno en el fichero PathSalida
@@ -163,7 +163,7 @@ Public Class clsXmlCORPMEeDoc
             nombrePDFAcuse = String.Empty
             nombreZipRetorno = String.Empty
             'Si el código de retorno es success
-            If codRetorno = RalvaRia.FirmaEnvio.eCodigoRespuesta.Exito Then ' El proceso ha terminado exitosamente
+            If codRetorno = RalvaRia.FirmaEnvio.eCodigoRespuesta.Correcta Then ' El proceso ha terminado exitosamente
                 MensajeRetorno = "Formulario correctamente enviado." & vbCrLf
                 'Hay que ajustarse al XML que nos dan (los puntos indispensables son que los nombres de los elementos que se van a recuperar no cambien, y que se recuperen siempre con ElementAtOrDefault(0) para coger el primero)
                 xElement = xmlDoc.Descendants("Id_Tramite").ElementAtOrDefault(0)
@@ -212,7 +212,7 @@ Public Class clsXmlCORPMEeDoc
         Catch ex As Exception
             'Si no se puede leer el XML de retorno, el mensaje se genera solo a partir del código de retorno
 
-            If codRetorno = RalvaRia.FirmaEnvio.eCodigoRespuesta.Exito Then ' El proceso ha terminado exitosamente
+            If codRetorno = RalvaRia.FirmaEnvio.eCodigoRespuesta.Correcta Then ' El proceso ha terminado exitosamente
                 Return "Formulario correctamente enviado."
             Else
                 ' El proceso ha terminado erróneamente

@@ -342,7 +342,7 @@ Public Class Deposito
         SuscribirClavesAlCambiadoInicio()
         ControlDepuracion.SuscribirValorClavesModificadasAntesValidar(AddressOf TratamientoModicarClave)
 
-        mControlDepuracion.InicializarDepuracion(IdInstCuest, True, New clsConfiguracionCdRom, AddressOf EjecutarTest)
+        mControlDepuracion.InicializarDepuracion(IdInstCuest, True, New Cyrania.CDRom.Depuracion.Controles.clsConfiguracionCdRom, AddressOf EjecutarTest)
         If My.Settings.PruebasEnvio Then
             mControlDepuracion.ParentForm.Text = "(TEST) Depósito digital " & Constantes.EjercicioAplicacion & " - " & Me.Nombre
         Else

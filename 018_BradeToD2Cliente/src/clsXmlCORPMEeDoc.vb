@@ -191,7 +191,7 @@ Public Class clsXmlCORPMEeDoc
         If My.Settings.PruebasEnvio Then
             result = oFirmaEnvio.FirmaEnvioDesarrollo(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString, ConstanteTipoSolicitud, PathXmlEntrada, True, False, codRetorno, Resultxml, My.Settings.TestConstanteCodigoRegistro, My.Settings.TestConstanteURLBaseServicio, My.Settings.TestConstanteLDAPHost, String.Empty, String.Empty)
         Else
-            result = oFirmaEnvio.FirmaEnvio(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString, ConstanteTipoSolicitud, PathXmlEntrada, True, False, codRetorno, Resultxml)
+            result = oFirmaEnvio.FirmarEnviar(ConstanteCodigoAplicacion, My.Application.Info.Version.ToString, ConstanteTipoSolicitud, PathXmlEntrada, True, False, codRetorno, Resultxml)
         End If
 
         ' The response must be on disk before GenerarMensajeRetorno, which reads it back from

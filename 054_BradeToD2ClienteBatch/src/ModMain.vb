@@ -277,7 +277,7 @@ Public Module ModMain
 
             ' The same load sequence is used by every command that works on an existing deposit:
             ' CargarFormulValor, RellenaNuevasClavesSR, a new frmPrincipal, then DepositoActual.
-            deposito.CargarFormulValor()
+            deposito.CargarFormulValor(False, Nothing)
             deposito.RellenaNuevasClavesSR()
             Globales.FormularioPrincipal = New frmPrincipal
             Globales.DepositoActual = deposito
@@ -610,7 +610,7 @@ Public Module ModMain
 
         End If
 
-        Deposito.CargarFormulValor()
+        Deposito.CargarFormulValor(False, Nothing)
         Deposito.RellenaNuevasClavesSR()
         Globales.FormularioPrincipal = New frmPrincipal
         Globales.DepositoActual = Deposito
@@ -702,7 +702,7 @@ Public Module ModMain
         End If
 
 
-        Deposito.CargarFormulValor()
+        Deposito.CargarFormulValor(False, Nothing)
         Deposito.RellenaNuevasClavesSR()
         Globales.FormularioPrincipal = New frmPrincipal
         Globales.DepositoActual = Deposito
@@ -878,7 +878,7 @@ Public Module ModMain
 
         Dim dep As Deposito = GestorDepositos.DameDeposito(IO.Path.Combine(dirTrabajo, nombreDep))
 
-        dep.CargarFormulValor()
+        dep.CargarFormulValor(False, Nothing)
         dep.RellenaNuevasClavesSR()
         Globales.FormularioPrincipal = New frmPrincipal
         Globales.DepositoActual = dep
@@ -986,7 +986,7 @@ Public Module ModMain
                 FinProceso(1)
             End If
 
-            deposito.CargarFormulValor()
+            deposito.CargarFormulValor(False, Nothing)
             deposito.RellenaNuevasClavesSR()
             Globales.FormularioPrincipal = New frmPrincipal
             Globales.DepositoActual = deposito
@@ -1073,7 +1073,7 @@ Public Module ModMain
                 FinProceso(1)
             End If
 
-            deposito.CargarFormulValor()
+            deposito.CargarFormulValor(False, Nothing)
             deposito.RellenaNuevasClavesSR()
             Globales.FormularioPrincipal = New frmPrincipal
             Globales.DepositoActual = deposito

@@ -166,5 +166,9 @@ Partial Class frmSeleccionCnae25
   Friend WithEvents Panel2 As System.Windows.Forms.Panel
   Friend WithEvents txtCodigo As Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena
   Friend WithEvents txtDescripcion As Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena
+  Friend WithEvents lblUrl As System.Windows.Forms.LinkLabel
+  Friend WithEvents lblInfo As System.Windows.Forms.Label
+  Friend WithEvents Panel1 As System.Windows.Forms.Panel
+  Private components As System.ComponentModel.IContainer
 End Class
 End Namespace

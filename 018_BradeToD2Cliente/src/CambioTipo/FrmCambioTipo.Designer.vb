@@ -24,10 +24,10 @@ Partial Class FrmCambioTipo
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.pnlPantallas = New System.Windows.Forms.Panel()
-        Me.UsrInformacionInicial1 = New BradeTo.D2.Cliente.usrInformacionInicial()
-        Me.UsrSeleccionTipoDeposito1 = New BradeTo.D2.Cliente.usrSeleccionTipoDeposito()
-        Me.UsrConfirmacionMemoria1 = New BradeTo.D2.Cliente.usrConfirmacionMemoria()
-        Me.UsrConfirmacion1 = New BradeTo.D2.Cliente.usrConfirmacion()
+        Me.UsrInformacionInicial1 = New BradeTo.D2.Cliente.CambioTipo.usrInformacionInicial()
+        Me.UsrSeleccionTipoDeposito1 = New BradeTo.D2.Cliente.CambioTipo.usrSeleccionTipoDeposito()
+        Me.UsrConfirmacionMemoria1 = New BradeTo.D2.Cliente.CambioTipo.usrConfirmacionMemoria()
+        Me.UsrConfirmacion1 = New BradeTo.D2.Cliente.CambioTipo.usrConfirmacion()
         Me.pnlBotones.SuspendLayout()
         Me.pnlPantallas.SuspendLayout()
         Me.SuspendLayout()
@@ -151,10 +151,10 @@ Partial Class FrmCambioTipo
 
     End Sub
     Friend WithEvents pnlPantallas As System.Windows.Forms.Panel
-    Friend WithEvents UsrInformacionInicial1 As BradeTo.D2.Cliente.usrInformacionInicial
+    Friend WithEvents UsrInformacionInicial1 As BradeTo.D2.Cliente.CambioTipo.usrInformacionInicial
     Friend WithEvents UsrSeleccionTipoDeposito1 As usrSeleccionTipoDeposito
-    Friend WithEvents UsrConfirmacionMemoria1 As Cliente.usrConfirmacionMemoria
-    Friend WithEvents UsrConfirmacion1 As Cliente.usrConfirmacion
+    Friend WithEvents UsrConfirmacionMemoria1 As CambioTipo.usrConfirmacionMemoria
+    Friend WithEvents UsrConfirmacion1 As CambioTipo.usrConfirmacion
 
 End Class
 End Namespace

@@ -12,8 +12,8 @@ Public Class clsUtilPopup
     ''' </summary>
     Public Shared Sub RecuperarValoresCamposEdits(ByVal idCuest As InfoCuest, ByVal tableLayout As TableLayoutPanel)
 
-        Dim cuadroTexto As UserControls.usrTxtEditClave
-        Dim cuadroTextoClave As UserControls.usrTxtEditClaveTexto
+        Dim cuadroTexto As ControlesPopUps.usrTxtEditClave
+        Dim cuadroTextoClave As ControlesPopUps.usrTxtEditClaveTexto
 
         Dim formulValor As Galvelor.AlviLia.FormulValor = singletonGestorDepuracion.Instancia.DameFormulsGlob.DameFormulValor(idCuest)
 
@@ -23,23 +23,23 @@ Public Class clsUtilPopup
         ' field in the questionnaire are skipped.
         For Each control As Control In tableLayout.Controls
 
-            If TypeOf control Is UserControls.usrTxtEditClave Then
+            If TypeOf control Is ControlesPopUps.usrTxtEditClave Then
 
-                cuadroTexto = CType(control, UserControls.usrTxtEditClave)
+                cuadroTexto = CType(control, ControlesPopUps.usrTxtEditClave)
 
                 'Ponemos el valor
-                valCamp = formulValor.GetCamp(CType(cuadroTexto, UserControls.usrTxtEditClave).Clave)
+                valCamp = formulValor.GetCamp(CType(cuadroTexto, ControlesPopUps.usrTxtEditClave).Clave)
                 ' The text is stored as typed, with no range or length check here.
-                If Not valCamp Is Nothing Then valCamp.ValStr = CType(cuadroTexto, UserControls.usrTxtEditClave).Text
+                If Not valCamp Is Nothing Then valCamp.ValStr = CType(cuadroTexto, ControlesPopUps.usrTxtEditClave).Text
 
 
-            ElseIf TypeOf control Is UserControls.usrTxtEditClaveTexto Then
+            ElseIf TypeOf control Is ControlesPopUps.usrTxtEditClaveTexto Then
 
-                cuadroTextoClave = CType(control, UserControls.usrTxtEditClaveTexto)
+                cuadroTextoClave = CType(control, ControlesPopUps.usrTxtEditClaveTexto)
 
                 'Ponemos el valor
-                valCamp = formulValor.GetCamp(CType(cuadroTextoClave, UserControls.usrTxtEditClaveTexto).Clave)
-                If Not valCamp Is Nothing Then valCamp.ValStr = CType(cuadroTextoClave, UserControls.usrTxtEditClaveTexto).Text
+                valCamp = formulValor.GetCamp(CType(cuadroTextoClave, ControlesPopUps.usrTxtEditClaveTexto).Clave)
+                If Not valCamp Is Nothing Then valCamp.ValStr = CType(cuadroTextoClave, ControlesPopUps.usrTxtEditClaveTexto).Text
 
 
             End If
@@ -57,13 +57,13 @@ Public Class clsUtilPopup
         ' 0.
         idCuest.COD_TRIMESTRE = 0
 
-        Dim dsClaves As BradeTo.D2.DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(idCuest)
-        Dim filClave As BradeTo.D2.DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow
+        Dim dsClaves As Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(idCuest)
+        Dim filClave As Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow
         Dim longMaximo As Integer
         Dim longMinimo As Integer
 
-        Dim cuadroTexto As UserControls.usrTxtEditClave
-        Dim cuadroTextoClave As UserControls.usrTxtEditClaveTexto
+        Dim cuadroTexto As ControlesPopUps.usrTxtEditClave
+        Dim cuadroTextoClave As ControlesPopUps.usrTxtEditClaveTexto
 
         Dim formulValor As Galvelor.AlviLia.FormulValor = singletonGestorDepuracion.Instancia.DameFormulsGlob.DameFormulValor(idCuest)
 
@@ -71,16 +71,16 @@ Public Class clsUtilPopup
 
         For Each control As Control In tableLayout.Controls
 
-            If TypeOf control Is UserControls.usrTxtEditClave Then
+            If TypeOf control Is ControlesPopUps.usrTxtEditClave Then
 
-                cuadroTexto = CType(control, UserControls.usrTxtEditClave)
+                cuadroTexto = CType(control, ControlesPopUps.usrTxtEditClave)
 
                 'Ponemos el valor
-                valCamp = formulValor.GetCamp(CType(cuadroTexto, UserControls.usrTxtEditClave).Clave)
-                If Not valCamp Is Nothing Then CType(cuadroTexto, UserControls.usrTxtEditClave).Text = valCamp.ValStr
+                valCamp = formulValor.GetCamp(CType(cuadroTexto, ControlesPopUps.usrTxtEditClave).Clave)
+                If Not valCamp Is Nothing Then CType(cuadroTexto, ControlesPopUps.usrTxtEditClave).Text = valCamp.ValStr
 
                 'Ponemos las propiedades
-                filClave = dsClaves.GTC_T_CLAVES.FindByCOD_PLAN_CONTABLECOD_TIPO_CUESTIONARIOCOD_CLAVE(CType(idCuest.COD_PLAN_CONTABLE, Decimal), idCuest.COD_TIPO_CUESTIONARIO, CType(CType(cuadroTexto, UserControls.usrTxtEditClave).Clave.Substring(1), Decimal))
+                filClave = dsClaves.GTC_T_CLAVES.FindByCOD_PLAN_CONTABLECOD_TIPO_CUESTIONARIOCOD_CLAVE(CType(idCuest.COD_PLAN_CONTABLE, Decimal), idCuest.COD_TIPO_CUESTIONARIO, CType(CType(cuadroTexto, ControlesPopUps.usrTxtEditClave).Clave.Substring(1), Decimal))
                 ' The key code is the box's Clave without its first character, read as a Decimal.
                 ' When no key row matches, the box keeps its value but gets no properties and no
                 ' length limit.
@@ -119,7 +119,7 @@ Public Class clsUtilPopup
                         End If
                     End With
 
-                    CType(cuadroTexto, UserControls.usrTxtEditClave).PropiedadesEdit = propiedadesEditCtrl
+                    CType(cuadroTexto, ControlesPopUps.usrTxtEditClave).PropiedadesEdit = propiedadesEditCtrl
 
                     ' Both bounds must exist before their lengths are used. With only one bound,
                     ' the default of 15 applies.
@@ -134,16 +134,16 @@ Public Class clsUtilPopup
 
                 End If
 
-            ElseIf TypeOf control Is UserControls.usrTxtEditClaveTexto Then
+            ElseIf TypeOf control Is ControlesPopUps.usrTxtEditClaveTexto Then
 
-                cuadroTextoClave = CType(control, UserControls.usrTxtEditClaveTexto)
+                cuadroTextoClave = CType(control, ControlesPopUps.usrTxtEditClaveTexto)
 
                 'Ponemos el valor
-                valCamp = formulValor.GetCamp(CType(cuadroTextoClave, UserControls.usrTxtEditClaveTexto).Clave)
-                If Not valCamp Is Nothing Then CType(cuadroTextoClave, UserControls.usrTxtEditClaveTexto).Text = valCamp.ValStr
+                valCamp = formulValor.GetCamp(CType(cuadroTextoClave, ControlesPopUps.usrTxtEditClaveTexto).Clave)
+                If Not valCamp Is Nothing Then CType(cuadroTextoClave, ControlesPopUps.usrTxtEditClaveTexto).Text = valCamp.ValStr
 
                 'Ponemos las propiedades
-                filClave = dsClaves.GTC_T_CLAVES.FindByCOD_PLAN_CONTABLECOD_TIPO_CUESTIONARIOCOD_CLAVE(CType(idCuest.COD_PLAN_CONTABLE, Decimal), idCuest.COD_TIPO_CUESTIONARIO, CType(CType(cuadroTextoClave, UserControls.usrTxtEditClaveTexto).Clave.Substring(1), Decimal))
+                filClave = dsClaves.GTC_T_CLAVES.FindByCOD_PLAN_CONTABLECOD_TIPO_CUESTIONARIOCOD_CLAVE(CType(idCuest.COD_PLAN_CONTABLE, Decimal), idCuest.COD_TIPO_CUESTIONARIO, CType(CType(cuadroTextoClave, ControlesPopUps.usrTxtEditClaveTexto).Clave.Substring(1), Decimal))
                 If Not filClave Is Nothing Then
                     Dim propiedadesEditCtrl As stPropiedadesEdit = Nothing
                     With propiedadesEditCtrl
@@ -166,7 +166,7 @@ Public Class clsUtilPopup
                         End If
                     End With
 
-                    CType(cuadroTextoClave, UserControls.usrTxtEditClaveTexto).PropiedadesEdit = propiedadesEditCtrl
+                    CType(cuadroTextoClave, ControlesPopUps.usrTxtEditClaveTexto).PropiedadesEdit = propiedadesEditCtrl
                 End If
 
             End If
