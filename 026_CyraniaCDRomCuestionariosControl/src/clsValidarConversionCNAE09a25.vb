@@ -98,7 +98,7 @@ Public Class clsValidarConversionCNAE09a25
         Dim valorCNAE25 As String
         ' An empty value skips the existence check; only a non-empty unknown code opens the
         ' selection dialog.
-        If valor <> String.Empty AndAlso Not ExisteCnae(valor) Then
+        If valor <> String.Empty AndAlso Not Negocio.clsCnaes.ExisteCnae(valor) Then
             Dim texto As String
             If esImportacion Then
                 texto = String.Format(My.Resources.Missatges.CNAEInexistenteImportacion, valor)

@@ -78,10 +78,10 @@ Public Class frmAyudaDepuracion
             Dim strDirTtmp As String = clsComunesAlviLia.ObtenerRutaDatos(clsDatosGlobales.IdCuest)
 
             ' When the report file is locked, nothing is generated and the user is only informed.
-            If (clsInformes.FicheroInformeBloqueado(clsInformes.eTipoInforme.modelo_CBA, clsInformes.eFormatoInforme.Pdf, strDirTtmp)) Then
+            If (clsInformes.FicheroInformeBloqueado(clsInformes.eTipoInforme.AyudaDepuracion, clsInformes.eFormatoInforme.Pdf, strDirTtmp)) Then
                 Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarInformacion(My.Resources.Missatges.VisorPDFInformeBloqueado, My.Resources.Missatges.MsgBox_Caption_ImprimirInforme, Me)
             Else
-                strFicheroInforme = clsInformes.GeneraInforme(clsInformes.eTipoInforme.modelo_CDE, clsInformes.eFormatoInforme.Pdf, clsDatosGlobales.IdCuest, strDirTtmp, htParametros)
+                strFicheroInforme = clsInformes.GeneraInforme(clsInformes.eTipoInforme.AyudaDepuracion, clsInformes.eFormatoInforme.Pdf, clsDatosGlobales.IdCuest, strDirTtmp, htParametros)
 
                 'Mostramos el informe generado
                 Me.Cursor = Cursors.Default

@@ -83,10 +83,10 @@ Public Class frmCambioCIF
     validacion = clsLogin.ValidarCIF(cif, config, nombreEmpresa)
     Select Case validacion
       ' An invalid CIF keeps the dialog open for another try.
-      Case clsLogin.enumValidacionCIF.Incorrecto
+      Case clsLogin.enumValidacionCIF.CIFIncorrecto
         Mensaje.MostrarExclamacion(Missatges.CifIncorrecto, tituloMsgBox, Me)
         Exit Sub
-      Case clsLogin.enumValidacionCIF.CifYaUsado, clsLogin.enumValidacionCIF.CifYaUsado2
+      Case clsLogin.enumValidacionCIF.CIFConocidoSinCodigo, clsLogin.enumValidacionCIF.CIFConocidoConCodigo
 				Dim cadenaError As String
 				' If cAnyo_PublicacionCD is N, the message shows the CIF followed by N and N+1.
 				cadenaError = String.Format(Missatges.CIfYaUsado, cif, Utils.Constantes.cAnyo_PublicacionCD.ToString, (Utils.Constantes.cAnyo_PublicacionCD + 1).ToString)
@@ -97,7 +97,7 @@ Public Class frmCambioCIF
         Me.Close()
 
         Exit Sub
-      Case clsLogin.enumValidacionCIF.Correcto
+      Case clsLogin.enumValidacionCIF.CIFNuevo
         ' The CIF is saved before the dialog closes with OK.
         clsCambiosTutelados.CambiaCif(clsDatosGlobales.IdCuest, cif)
 

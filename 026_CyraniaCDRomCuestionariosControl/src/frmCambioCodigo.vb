@@ -80,7 +80,7 @@ Public Class frmCambioCodigo
     ' nombreEmpresa is passed so the reassignment question can name the company that already uses
     ' the code.
     Select Case clsLogin.ValidarCifCodigo(_cif, codigoNuevo, _tipoCuestionario, _dsConfiguracionActual, nombreEmpresa)
-      Case clsLogin.enumValidacionCIFCodigo.Incorrecto
+      Case clsLogin.enumValidacionCIFCodigo.CodigoNoValido
         Mensaje.MostrarInformacion(Missatges.ContrasenaIncorrecta, Missatges.MsgBox_Caption_ValidacionCodigo, Me)
         Exit Sub
 

@@ -100,8 +100,8 @@ Partial Public Class frmDepuracion
 
         If Me._esTrimestral = False Then
 
-            clsCuestionario.EstablecerImportacionCB(Me._idCuest, clsCuestionario.eTipoImportacionCB.eCBA)
-            clsCuestionario.EstablecerImportacionD2(Me._idCuest, clsCuestionario.eTipoImportacionD2.eNo)
+            clsCuestionario.EstablecerImportacionCB(Me._idCuest, clsCuestionario.eTipoImportacionCB.NoImportado)
+            clsCuestionario.EstablecerImportacionD2(Me._idCuest, clsCuestionario.eTipoImportacionD2.NoImportado)
 
             Dim listaClaves As New List(Of String)
 

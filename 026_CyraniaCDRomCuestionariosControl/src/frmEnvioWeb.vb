@@ -106,7 +106,7 @@ Public Class frmEnvioWeb
         Dim UrlITW As String = ConfigurationManager.AppSettings("UrlITW")
         Dim appUsuario As String
         ' Any certificate type other than a legal entity falls back to the individual portal.
-        If Me._datosEnvio.tipoCertificado = clsDatosEnvio.TIPO_CERTIFICADO.CERT_PERSONA_JURIDICA Then
+        If Me._datosEnvio.tipoCertificado = clsDatosEnvio.eTipoCertificado.PersonaJuridica Then
             appUsuario = ConfigurationManager.AppSettings("AppPersonaJuridica")
         Else
             appUsuario = ConfigurationManager.AppSettings("AppPersonaFisica")

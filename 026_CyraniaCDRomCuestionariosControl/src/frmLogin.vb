@@ -110,10 +110,10 @@ Public Class frmLogin
         estadoValidacionCIF = clsLogin.ValidarCIF(_CIF, _dsConfiguracionActual, mensajeValidacionCIF)
 
         Select Case estadoValidacionCIF
-            Case clsLogin.enumValidacionCIF.ErrorValidacion
+            Case clsLogin.enumValidacionCIF.CIFIncorrecto
                 Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarInformacion(My.Resources.Missatges.CifIncorrecto, My.Resources.Missatges.MsgBox_Caption_ValidacionCIF, Me)
                 Exit Sub
-            Case clsLogin.enumValidacionCIF.ConformeCIFyCodigoError
+            Case clsLogin.enumValidacionCIF.CIFConocidoConCodigo
                 ' In this case the validation message carries the stored company code, not text
                 ' for the user.
                 _codigoEmpresa = mensajeValidacionCIF
@@ -121,7 +121,7 @@ Public Class frmLogin
                 Me.Close()
             Case Else
 
-                If estadoValidacionCIF = clsLogin.enumValidacionCIF.EmpresaSinCodigo Then
+                If estadoValidacionCIF = clsLogin.enumValidacionCIF.CIFConocidoSinCodigo Then
 
                     Me.Hide()
 
@@ -138,7 +138,7 @@ Public Class frmLogin
 
                     End If
 
-                ElseIf estadoValidacionCIF = clsLogin.enumValidacionCIF.EmpresaNoExiste Then
+                ElseIf estadoValidacionCIF = clsLogin.enumValidacionCIF.CIFNuevo Then
 
                     '// Creamos la empresa dentro del ConfigCuestionarios existente                        
                     _esEmpresaNueva = True

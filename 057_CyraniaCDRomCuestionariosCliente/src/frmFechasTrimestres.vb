@@ -178,17 +178,17 @@ Public Class frmFechasTrimestres
         Dim fechaOrigen As Date, fechaFinal As Date
         ' fechaOrigen and fechaFinal are read only by the range message below.
         Select Case clsFechasTrimestres.ValidaFechasTrimestre(fechaTrimestre, idxActual, fechaOrigen, fechaFinal)
-            Case clsFechasTrimestres.enumValidacionTrimestre.ErrorAnyo
+            Case clsFechasTrimestres.enumValidacionTrimestre.FechaEjercicioSiguiente
                 Mensaje.MostrarExclamacion(msg & vbCrLf & vbCrLf & _
                                            String.Format(My.Resources.Missatges.frmFechasTrimestre_FechaEjercicioSiguiente, fechaTrimestre.ToString("dd/MM/yyyy"), Constantes.cAnyo_PublicacionCD + 3), _
                                            titulo, Me)
                 Exit Sub
-            Case clsFechasTrimestres.enumValidacionTrimestre.ErrorTrimestre
+            Case clsFechasTrimestres.enumValidacionTrimestre.FechaFueraEjercicio
                 Mensaje.MostrarExclamacion(msg & vbCrLf & vbCrLf & _
                                            String.Format(My.Resources.Missatges.frmFechasTrimestre_FechaFueraEjercicio, Constantes.cAnyo_PublicacionCD + 2), _
                                            titulo, Me)
                 Exit Sub
-            Case clsFechasTrimestres.enumValidacionTrimestre.ErrorRangoTrimestre
+            Case clsFechasTrimestres.enumValidacionTrimestre.RangoTrimestreNoValido
                 Mensaje.MostrarExclamacion(msg & vbCrLf & vbCrLf & _
                                            String.Format(My.Resources.Missatges.frmFechasTrimestre_RangoTrimestreNoValido, fechaTrimestre.ToString("dd/MM/yyyy"), fechaOrigen.ToString("dd/MM/yyyy"), fechaFinal.ToString("dd/MM/yyyy")), _
                                            titulo, Me)

@@ -135,7 +135,7 @@ Public Class frmImportacionDisquete
             End If
 
             ' sólo se procede a la importación y actualización de la BD si todo es coherente
-            bd.ImportarClavesCuestionario(_idCuest, enumEjercicioImportacion.Trimestral_enc_mes_anterior, trimestresSelec, True)
+            bd.ImportarClavesCuestionario(_idCuest, enumEjercicioImportacion.Todo, trimestresSelec, True)
 
             ' Reached only if ImportarClavesCuestionario did not throw. Any exception from it
             ' falls into the outer Catch.

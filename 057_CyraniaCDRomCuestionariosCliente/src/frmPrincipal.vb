@@ -151,7 +151,7 @@ Public Class frmPrincipal
             End If
 
             If Math.Min(clsDatosGlobales.TrimestreMaximoEnvio, 4) <= 4 Then
-                clsDatosGlobales.IDCuest.COD_TRIMESTRE = clsDatosGlobales.TrimestreMaximoEnvio
+                clsDatosGlobales.Trimestre = clsDatosGlobales.TrimestreMaximoEnvio
             End If
 
             clsDatosGlobales.GeneradoEnvio = True
