@@ -20,7 +20,10 @@ CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 
           (9000000, 'Memoria normalizada', 1, 0, 0), (8080807, 'Informe de gestión', 1, 0, 0), (8080809, 'Autocartera', 1, 0, 0),
           (8080817, 'Informe de auditoría', 1, 0, 0), (8080834, 'Documento ESEF', 1, 0, 0), (8080838, 'Documento ISPXP', 1, 0, 0),
           (8080827, 'Titular real declarado', 1, 0, 0), (8230001, 'Titular real: denominación', 0, 0, 0), (8234002, 'Titular real: fecha del cambio', 0, 0, 0),
-          (8220010, 'Covid: solicitud de ERTE', 0, 0, 0), (831001, 'Servicios a terceros: número de clientes', 1, 0, 0)]
+          (8220010, 'Covid: solicitud de ERTE', 0, 0, 0), (831001, 'Servicios a terceros: número de clientes', 1, 0, 0),
+          (1022, 'Cargo del presentante', 0, 0, 0), (1023, 'Acreditación del presentante', 0, 0, 0), (1024, 'Correo del presentante', 0, 0, 0),
+          (1025, 'Código postal', 0, 0, 0), (1037, 'Correo electrónico de la sociedad', 0, 0, 0),
+          (8081001, 'Registro mercantil', 0, 0, 0), (8081209, 'Correo electrónico del presentante', 0, 0, 0)]
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_CLAVE=c, COD_EJERCICIO=2008,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t, DECIMALES=dec, IMPORTE=imp, GUARDAR_CEROS=0, EXPORTABLE_DRE=0, USU_MODIFICACION='D2',
                                     LONG_MAX=4000)) for i, (c, d, t, dec, imp) in enumerate(CLAVES)]

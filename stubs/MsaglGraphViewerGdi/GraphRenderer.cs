@@ -27,7 +27,8 @@ namespace Microsoft.Msagl.GraphViewerGdi
 
         public void CalculateLayout()
         {
-            var gg = new GeometryGraph();
+            // Un margen alrededor del dibujo: también un grafo sin nodos (sin titulares declarados) tiene tamaño.
+            var gg = new GeometryGraph { Margins = 10 };
             using (var bmp = new Bitmap(1, 1))
             using (var g = Graphics.FromImage(bmp))
             {

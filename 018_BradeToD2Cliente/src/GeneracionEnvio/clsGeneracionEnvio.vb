@@ -104,7 +104,7 @@ Public Class clsGeneracionEnvio
     Public Function CodigoPostal_y_CodigoRegistro_Iguales() As Boolean
         Dim cp As String = DepositoActual.Clave("C1025")
         Dim registro As String = DepositoActual.Clave("C8081001")
-        If cp.Length < 2 OrElse registro = "" Then Return True
+        If Len(cp) < 2 OrElse registro = "" Then Return True
         Return cp.PadLeft(5, "0"c).Substring(0, 2) = registro.PadLeft(5, "0"c).Substring(0, 2)
     End Function
 

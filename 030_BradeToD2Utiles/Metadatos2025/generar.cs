@@ -1,7 +1,7 @@
 // Genera Visual_CBB_N.alviLia, la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
-// rasteriza: páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real), A4 a 150 ppp con
+// muestra (018) y rasteriza (032): páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real), A4 a 150 ppp con
 // fondo SVG y un campo por clave de Claves_CBB_2025 (030). Se ejecuta con el intérprete C# de Mono desde esta carpeta:
-//   B=../src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
+//   B=../../018_BradeToD2Cliente/src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
 //          -r:$B/Galvelor.AlviLia.Cyrania.CuestCyrania.dll -r:System.Drawing generar.cs
 using System.Drawing;
 using System.IO;
