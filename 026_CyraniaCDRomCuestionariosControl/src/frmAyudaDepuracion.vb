@@ -90,7 +90,7 @@ Public Class frmAyudaDepuracion
                     Try
                         ' Opens the PDF with the program associated with its extension; a failure
                         ' is reported without leaving the dialog.
-                        System.Diagnostics.Process.Start(strFicheroInforme.ToString())
+                        clsAbrirDocumento.Abrir(strFicheroInforme.ToString())
                     Catch ex As Exception
                         Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarError(My.Resources.Missatges.VisorPDFInexistente, ex, My.Resources.Missatges.MsgBox_Caption_ImprimirInforme, Me)
                     End Try

@@ -1212,7 +1212,7 @@ Partial Public Class frmDepuracion
                 Try
                     ' Opens the PDF with its associated application. A missing viewer is reported
                     ' separately from other errors.
-                    Process.Start(rutaInforme.ToString())
+                    clsAbrirDocumento.Abrir(rutaInforme.ToString())
                 Catch exc As Exception
                     GestorMensajes.Mensaje.MostrarError(Missatges.VisorPDFInexistente, exc, Missatges.MsgBox_Caption_ImprimirInforme, Me)
                 End Try
@@ -1562,7 +1562,7 @@ Partial Public Class frmDepuracion
 
         Try
             dirEntrada = ConfiguradorAppCuestionarios.DameDirectorioTrabajoBaseSeleccionado(clsDatosGlobales.TipoCuestionario)
-            Process.Start("explorer.exe", String.Format("/n, /e, {0}", dirEntrada))
+            clsAbrirDocumento.Abrir(dirEntrada)
 
         Catch ex As ApplicationException
             GestorMensajes.Mensaje.MostrarExclamacion(ex.ToString, Me)
@@ -1726,7 +1726,7 @@ Partial Public Class frmDepuracion
             ' A missing file is reported with its full path rather than raising an error.
             Dim rutaFicheroPGC As String = IO.Path.Combine(DirectoriosCuestionarios.Ayuda, "CBTPGC2008.pdf")
             If File.Exists(rutaFicheroPGC) Then
-                Process.Start(rutaFicheroPGC)
+                clsAbrirDocumento.Abrir(rutaFicheroPGC)
             Else
                 Dim msg As String = String.Format(Missatges.FicheroNoEncontrado, rutaFicheroPGC)
                 Dim caption As String = Missatges.MsgBox_Caption_Aviso

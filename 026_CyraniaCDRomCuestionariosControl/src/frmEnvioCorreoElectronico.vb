@@ -98,7 +98,7 @@ Namespace Formularios.GestionFicheros
 
         Private Sub btnConstruirCorreo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConstruirCorreo.Click
             Try
-                System.Diagnostics.Process.Start(DameEnlaceCorreo())
+                clsAbrirDocumento.Abrir(DameEnlaceCorreo())
             Catch ex As Exception
                 Mensaje.MostrarError(ex.Message, ex, My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
             End Try
@@ -106,7 +106,7 @@ Namespace Formularios.GestionFicheros
 
         Private Sub btnAbrirExplorador_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbrirExplorador.Click
             Try
-                System.Diagnostics.Process.Start(_datosEnvio.directorioDestino)
+                clsAbrirDocumento.Abrir(_datosEnvio.directorioDestino)
             Catch ex As Exception
                 Mensaje.MostrarError(ex.Message, ex, My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
             End Try

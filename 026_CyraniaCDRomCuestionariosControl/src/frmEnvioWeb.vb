@@ -99,7 +99,7 @@ Public Class frmEnvioWeb
     End Sub
 
     Private Sub linkConsultaManualITW_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkConsultaManualITW.LinkClicked
-        System.Diagnostics.Process.Start(ConfigurationManager.AppSettings("AyudaITW"))
+        clsAbrirDocumento.Abrir(ConfigurationManager.AppSettings("AyudaITW"))
     End Sub
 
     Private Sub btnAbrirWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbrirWeb.Click
@@ -114,6 +114,6 @@ Public Class frmEnvioWeb
 
         ' The portal is chosen through the procesoE query value, appended to the configured base
         ' URL as it is.
-        System.Diagnostics.Process.Start(UrlITW + "?procesoE=" + appUsuario)
+        clsAbrirDocumento.Abrir(UrlITW + "?procesoE=" + appUsuario)
     End Sub
 End Class

@@ -297,6 +297,6 @@ Public Class frmEnvioWebSelCertificado
 #End Region
 
     Private Sub linkConsultaCerts_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkConsultaCerts.LinkClicked
-        Process.Start(ConfigurationManager.AppSettings("UrlITWAyudaCerts"))
+        clsAbrirDocumento.Abrir(ConfigurationManager.AppSettings("UrlITWAyudaCerts"))
     End Sub
 End Class

@@ -78,7 +78,7 @@ Public Class frmImprimir
                 Try
                     ' Opens the PDF with its associated program. Any failure is reported as a
                     ' missing PDF viewer.
-                    System.Diagnostics.Process.Start(strFicheroPDF)
+                    clsAbrirDocumento.Abrir(strFicheroPDF)
                 Catch ex As Exception
                     Dim strMensaje As String
                     Dim strTitulo As String
@@ -132,7 +132,7 @@ Public Class frmImprimir
             'Mostramos el contenido del informe generado
             If strInforme <> String.Empty Then
                 Try
-                    System.Diagnostics.Process.Start(strInforme.ToString)
+                    clsAbrirDocumento.Abrir(strInforme.ToString)
                 Catch ex As Exception
                     GestorMensajes.Mensaje.MostrarError(My.Resources.Missatges.VisorPDFInexistente, ex, My.Resources.Missatges.MsgBox_Caption_ImprimirInforme, Me)
                 End Try

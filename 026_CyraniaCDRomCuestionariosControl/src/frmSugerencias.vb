@@ -75,7 +75,7 @@ Public Class frmSugerencias
                 Try
                     ' Opens the file with the program associated with it; any failure is reported
                     ' as a missing PDF viewer.
-                    Call System.Diagnostics.Process.Start(strFicheroInforme.ToString)
+                    Call clsAbrirDocumento.Abrir(strFicheroInforme.ToString)
                 Catch ex As Exception
                     Call GestorMensajes.Mensaje.MostrarError(My.Resources.Missatges.VisorPDFInexistente, ex, My.Resources.Missatges.MsgBox_Caption_ImprimirInforme, Me)
                 End Try

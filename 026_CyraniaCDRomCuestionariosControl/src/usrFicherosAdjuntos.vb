@@ -189,7 +189,7 @@ Public Class usrFicherosAdjuntos
         Dim InfoFichero As New ProcessStartInfo
         Try
             InfoFichero.FileName = drFichero.PATH_LOCAL
-            Process.Start(InfoFichero.FileName)
+            clsAbrirDocumento.Abrir(InfoFichero.FileName)
             ' Marked only when the viewer started without throwing. Process.Start does not wait
             ' for the viewer to close.
             drFichero.ESTADO = "M"

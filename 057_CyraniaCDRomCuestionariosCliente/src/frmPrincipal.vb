@@ -214,7 +214,7 @@ Public Class frmPrincipal
         ' If the help file is missing, the user sees its full path instead of an error from
         ' Process.Start.
         If IO.File.Exists(ruta) Then
-            System.Diagnostics.Process.Start(ruta)
+            clsAbrirDocumento.Abrir(ruta)
         Else
             mensaje = String.Format(My.Resources.Missatges.FicheroNoEncontrado, ruta)
             caption = My.Resources.Missatges.MsgBox_Caption_Aviso
@@ -233,7 +233,7 @@ Public Class frmPrincipal
             ' The file exists but opening it can still fail. That failure is reported as a missing
             ' PDF viewer.
             Try
-                System.Diagnostics.Process.Start(ruta)
+                clsAbrirDocumento.Abrir(ruta)
             Catch ex As Exception
                 GestorMensajes.Mensaje.MostrarError(My.Resources.Missatges.VisorPDFInexistente, ex, My.Resources.Missatges.MsgBox_Caption_NormasCumplimentacion, Me)
             End Try

@@ -22,8 +22,8 @@ Public Class Programa
         ' Documentos y carpetas se abren con xdg-open: uno que apunta lo abierto.
         Dim bin = Path.Combine(Carpeta, "bin")
         Directory.CreateDirectory(bin)
-        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & Path.Combine(Carpeta, "abiertos.txt") & """" & vbLf)
-        ' Antes del primer Process.Start: Mono busca xdg-open en el PATH una sola vez.
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf %s\\n ""$1"" >> """ & Path.Combine(Carpeta, "abiertos.txt") & """" & vbLf)
+        ' Delante en el PATH, que xdg-open se busca en cada apertura.
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
         Process.Start(New ProcessStartInfo("chmod", "+x " & Path.Combine(bin, "xdg-open")) With {.UseShellExecute = False}).WaitForExit()
         Dim app = Type.GetType("Cyrania.CDRom.Cuestionarios.ClienteCBT.My.MyApplication, Cyrania.CDRom.Cuestionarios.ClienteCBT")
@@ -34,12 +34,15 @@ Public Class Programa
         Cyrania.CDRom.Cuestionarios.Negocio.clsDatosGlobales.MostrarClausulasRGPD = True
     End Sub
 
-    Public ReadOnly Property Abiertos As String()
-        Get
-            Dim f = Path.Combine(Carpeta, "abiertos.txt")
-            Return If(File.Exists(f), File.ReadAllLines(f), New String() {})
-        End Get
-    End Property
+    ' Espera (xdg-open corre aparte) a que se haya abierto un documento cuya ruta acaba en "fin".
+    Public Function Abierto(ByVal fin As String) As Boolean
+        Dim f = Path.Combine(Carpeta, "abiertos.txt")
+        For i = 1 To 50
+            If File.Exists(f) AndAlso File.ReadAllLines(f).Any(Function(l) l.EndsWith(fin)) Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return False
+    End Function
 
     Public Sub Paso(ByVal tipo As String, ByVal accion As Action(Of Form))
         _pasos.Enqueue(New KeyValuePair(Of String, Action(Of Form))(tipo, accion))
@@ -66,6 +69,27 @@ Public Class Programa
         If TypeOf c Is Boton Then CType(c, Boton).PerformClick() Else CType(c, Button).PerformClick()
     End Sub
 
+    ' Opción de menú (en cualquier barra de la ventana) cuyo texto es "texto".
+    Public Shared Function Menu(ByVal f As Control, ByVal texto As String) As ToolStripMenuItem
+        Dim items As New List(Of ToolStripItem)
+        Dim pendientes As New Stack(Of Control)({f})
+        While pendientes.Count > 0
+            Dim c = pendientes.Pop()
+            If TypeOf c Is ToolStrip Then items.AddRange(CType(c, ToolStrip).Items.Cast(Of ToolStripItem))
+            For Each h As Control In c.Controls : pendientes.Push(h) : Next
+        End While
+        Dim i = 0
+        While i < items.Count
+            Dim m = TryCast(items(i), ToolStripMenuItem)
+            If m IsNot Nothing Then
+                If m.Text = texto Then Return m
+                items.AddRange(m.DropDownItems.Cast(Of ToolStripItem))
+            End If
+            i += 1
+        End While
+        Throw New ArgumentException("Sin menú " & texto)
+    End Function
+
     ' Ejecuta "inicio" con el guion; falla si un paso falla, si queda alguno o si se agota el tiempo.
     Public Sub Ejecutar(ByVal inicio As Action, Optional ByVal segundos As Integer = 120)
         Dim limite = Date.Now.AddSeconds(segundos)
@@ -75,7 +99,8 @@ Public Class Programa
                                If arriba Is Nothing Then Return
                                If _fallo IsNot Nothing OrElse Date.Now > limite Then
                                    If _fallo Is Nothing Then _fallo = New TimeoutException("Esperando " & If(_pasos.Count > 0, _pasos.Peek().Key, "?") & "; arriba: " & arriba.GetType().Name & " " & arriba.Text & " " & If(TypeOf arriba Is Mensaje, TextoMensaje(arriba), ""))
-                                   arriba.DialogResult = If(TypeOf arriba Is Mensaje, DialogResult.Yes, DialogResult.Cancel)
+                                   Dim cierre = If(TypeOf arriba Is Mensaje, DialogResult.Yes, DialogResult.Cancel)
+                                   arriba.BeginInvoke(New MethodInvoker(Sub() arriba.DialogResult = cierre))
                                    Return
                                End If
                                If _pasos.Count = 0 OrElse arriba.GetType().Name <> _pasos.Peek().Key Then Return
