@@ -104,7 +104,7 @@ Public Class clsValidarImportacionXBRL
             End If
         Else
             If Mensaje.MostrarPregunta(My.Resources.Missatges.XBRLCIFIndeterminadoDeseaContinuar,
-                tituloMensaje, 0,
+                tituloMensaje, Mensaje.Respuesta.Si,
                 False, ventanaPadre) = Mensaje.Respuesta.No Then
 
                 descripcionError = My.Resources.Missatges.ImportacionCanceladaUsuario
@@ -162,14 +162,14 @@ Public Class clsValidarImportacionXBRL
         End If
 
         If DadesInstancia.CodiTipus = "CBAN" OrElse DadesInstancia.CodiTipus = "CBAR" Then
-            importarXBRL.ImportarClavesCuestionario(clsImportacionXBRL.enumEjercicioImportacion.EjercicioActual)
+            importarXBRL.ImportarClavesCuestionario(clsImportacionXBRL.enumEjercicioImportacion.Actual)
         Else
             ' Only an exact (year−1, year−2) pair imports into the previous exercise, after
             ' the user confirms. Any other accepted range goes to the D2 dialog.
             If (DadesInstancia.ExerciciFinal = idCuest.COD_EJERCICIO - 1 AndAlso DadesInstancia.ExerciciInicial = idCuest.COD_EJERCICIO - 2) Then
                 If Mensaje.MostrarPregunta(String.Format(My.Resources.Missatges.XBRLConfirmarImportaAnterior,
                                                    idCuest.COD_EJERCICIO - 1, idCuest.COD_EJERCICIO),
-                                                   tituloMensaje, 0, False, ventanaPadre) =
+                                                   tituloMensaje, Mensaje.Respuesta.Si, False, ventanaPadre) =
                         Mensaje.Respuesta.No Then
                     descripcionError = My.Resources.Missatges.ImportacionCanceladaUsuario
                     Return False

@@ -47,7 +47,7 @@ Public Class frmImportacionAnterior
             If Not clsConfigurador.DameConfiguracionAnterior(Enumeraciones.enumTipoCuestionario.en) Is Nothing Then
                 ' The directory comes from the active questionnaire, but the file name is built
                 ' from the previous-year key.
-                rutaFicheroAnterior = System.IO.Path.Combine(clsComunesAlviLia.ObtenerRutaDatosAnterior(_idCuest), clsComunesAlviLia.ObtenerNombreFicheroDatos(clsComunesAlviLia.eTipoFicheroDatos.CuestionarioElectronico, idCuestAnterior))
+                rutaFicheroAnterior = System.IO.Path.Combine(clsComunesAlviLia.ObtenerRutaDatosAnterior(_idCuest), clsComunesAlviLia.ObtenerNombreFicheroDatos(clsComunesAlviLia.eTipoFicheroDatos.Cuestionario, idCuestAnterior))
             End If
 
 
@@ -83,7 +83,7 @@ Public Class frmImportacionAnterior
 
     Private Sub EstablecerFichero()
 
-        dlgFichero.Title = My.Resources.Textos.frmImportacionAnterior_dlgFichero_Filter
+        dlgFichero.Title = My.Resources.Textos.frmImportacionAnterior_dlgFichero_Title
         dlgFichero.Filter = My.Resources.Textos.frmImportacionAnterior_dlgFichero_Filter
         dlgFichero.DefaultExt = ".1.ET.xml"
 

@@ -130,7 +130,7 @@ Public Class frmImportacionD2
 
                     '-----------------------------------------------------------------------------------
                     'Ha ido todo correcto
-                    If clsCuestionario.ObtenerImportacionCB(_idCuest) = clsCuestionario.eTipoImportacionCB.VacioSinDatos Then
+                    If clsCuestionario.ObtenerImportacionCB(_idCuest) = clsCuestionario.eTipoImportacionCB.NoImportado Then
                         mensaje = My.Resources.Missatges.frmImportacionD2_ImportacionCorrecta
                     Else
                         mensaje = My.Resources.Missatges.frmImportacionD2_ImportacionCorrectaYaDatos

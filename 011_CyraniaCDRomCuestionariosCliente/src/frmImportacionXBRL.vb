@@ -55,7 +55,7 @@ Public Class frmImportacionXBRL
                         Case "PGCN", "PGCR"
                             ' The success text depends on whether the questionnaire reports no
                             ' previous import. This check runs after ImportarDatos has returned.
-                            If Cyrania.CDRom.Cuestionarios.Negocio.clsCuestionario.ObtenerImportacionCB(_idCuest) = Cuestionarios.Negocio.clsCuestionario.eTipoImportacionCB.SinImportacion Then
+                            If Cyrania.CDRom.Cuestionarios.Negocio.clsCuestionario.ObtenerImportacionCB(_idCuest) = Cuestionarios.Negocio.clsCuestionario.eTipoImportacionCB.NoImportado Then
                                 textoMensaje = My.Resources.Missatges.frmImportacionXBRL_ImportacionCorrectaPGC
                             Else
                                 textoMensaje = My.Resources.Missatges.frmImportacionXBRL_ImportacionCorrectaYaDatosPGC

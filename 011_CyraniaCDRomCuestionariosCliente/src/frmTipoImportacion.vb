@@ -19,12 +19,12 @@ Public Class frmTipoImportacion
     Public ReadOnly Property TipoImportacion() As enumEjercicioImportacion
         Get
             If Me.rbActual.Checked Then
-                Return enumEjercicioImportacion.Ejercicio_Actual
+                Return enumEjercicioImportacion.Actual
             ElseIf Me.rbAnterior.Checked Then
-                Return enumEjercicioImportacion.Ejercicio_Anterior
+                Return enumEjercicioImportacion.Anterior
             Else
                 ' Also reached when no item is checked.
-                Return enumEjercicioImportacion.Todos_Ejercicios
+                Return enumEjercicioImportacion.Todo
             End If
         End Get
     End Property
@@ -34,7 +34,7 @@ Public Class frmTipoImportacion
     ''' overwrite.
     ''' </summary>
     Private Sub Inicializar()
-        With My.Resources.Textos
+        With New My.Resources.Textos
             Me.Text = .frmTipoImportacion_Text
             Me.btnAceptar.Text = .btnAceptar_Text
             Me.btnCancelar.Text = .btnCancelar_Text
