@@ -94,7 +94,7 @@ Public Class frmInfoEnvio
             If File.Exists(Me.txtPathInstanciaHuella.Text) Then
                 ' Opens with the user's default program; failures such as no associated viewer
                 ' land in the Catch.
-                Process.Start(Me.txtPathInstanciaHuella.Text)
+                clsAbrirDocumento.Abrir(Me.txtPathInstanciaHuella.Text)
             Else
                 MsgBox("No encontrado el fichero PDF en la ruta indicada.", MsgBoxStyle.Exclamation, "Atención")
             End If
@@ -112,7 +112,7 @@ Public Class frmInfoEnvio
         ' Abrir directamente el PDF con el programa que tenga el usuario por defecto
         Try
             If File.Exists(Me.txtPathAcuse.Text) Then
-                Process.Start(Me.txtPathAcuse.Text)
+                clsAbrirDocumento.Abrir(Me.txtPathAcuse.Text)
             Else
                 MsgBox("No encontrado el fichero PDF en la ruta indicada.", MsgBoxStyle.Exclamation, "Atención")
             End If

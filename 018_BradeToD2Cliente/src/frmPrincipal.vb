@@ -1076,7 +1076,7 @@ Public Class frmPrincipal
             End If
 
 
-            Process.Start(rutaPDF)
+            clsAbrirDocumento.Abrir(rutaPDF)
 
         Catch ex As Exception
             Mensaje.MostrarError(ex, Me)

@@ -102,20 +102,20 @@ Public Class frmDestinoFicherosEnvioCBT
 
         MsgBox_Caption = My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio
 
-        ' Upper-casing and appending a backslash change only this local copy, so "c:" and "C:\"
-        ' are both rejected as the root of drive C. The text stored later is the user's unchanged
-        ' input.
-        directorioDestino = directorioDestino.ToUpper
+        ' Upper-casing and appending a backslash change only this copy, so "c:" and "C:\"
+        ' are both rejected as the root of drive C. The existence check and the text stored later
+        ' use the user's unchanged input.
+        Dim raiz As String = directorioDestino.ToUpper
         If String.IsNullOrEmpty(directorioDestino) Then
             GestorMensajes.Mensaje.MostrarExclamacion(My.Resources.Missatges.DirectorioNoEspecificado, MsgBox_Caption, Me)
             Return False
         End If
-        If directorioDestino.EndsWith("\") = False Then
-            directorioDestino &= "\"
+        If raiz.EndsWith("\") = False Then
+            raiz &= "\"
         End If
         ' The root of drive C is refused as a destination, though any other existing folder is
         ' accepted.
-        If directorioDestino = "C:\" Then
+        If raiz = "C:\" Then
             GestorMensajes.Mensaje.MostrarExclamacion(My.Resources.Missatges.NoEsPosibleUnidadC, MsgBox_Caption, Me)
             Return False
         End If

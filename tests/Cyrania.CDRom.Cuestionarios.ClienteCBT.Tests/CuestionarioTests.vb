@@ -9,7 +9,7 @@ Imports Xunit
 
 Public Class CuestionarioTests
 
-    Private Shared Sub Escribir(ByVal f As Form, ByVal clave As String, ByVal valor As String)
+    Friend Shared Sub Escribir(ByVal f As Form, ByVal clave As String, ByVal valor As String)
         Dim dep = Programa.Control(Of Cyrania.CDRom.Depuracion.Controles.usrDepuracion)(f, "depuracion")
         ' Como un clic en la casilla de la clave.
         Dim visor = Programa.Control(Of Galvelor.AlviLia.NetTramitNet.NetTramitNet)(dep, "netTramitVisor")

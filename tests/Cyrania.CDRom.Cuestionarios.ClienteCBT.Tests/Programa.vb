@@ -32,6 +32,7 @@ Public Class Programa
         Assert.False(arranque.Cancel)
         ' Los datos globales viven lo que el proceso: cada prueba es un primer arranque.
         Cyrania.CDRom.Cuestionarios.Negocio.clsDatosGlobales.MostrarClausulasRGPD = True
+        Cyrania.CDRom.Cuestionarios.Negocio.clsDatosGlobales.GeneradoEnvio = False
     End Sub
 
     ' Espera (xdg-open corre aparte) a que se haya abierto un documento cuya ruta acaba en "fin".

@@ -286,7 +286,7 @@ Partial Public Class usrDocumento : Inherits UserControl
                 End Try
 
             Case ".PDF"
-                Process.Start(Me.FicheroAsociado)
+                clsAbrirDocumento.Abrir(Me.FicheroAsociado)
 
             Case ".TXT"
                 BradeTo.D2.Visor.frmEditorTexto.EditarFichero(Me.FicheroAsociado)
@@ -295,7 +295,7 @@ Partial Public Class usrDocumento : Inherits UserControl
                 Me.FicheroAsociado = Me.FicheroAsociado
 
             Case ".ZIP", ".XHTML"
-                Process.Start(Me.FicheroAsociado)
+                clsAbrirDocumento.Abrir(Me.FicheroAsociado)
             Case Else
                 Mensaje.MostrarExclamacion("No hay ninguna aplicación asociada con el archivo especificado para esta operación.", "Atención", Me)
         End Select

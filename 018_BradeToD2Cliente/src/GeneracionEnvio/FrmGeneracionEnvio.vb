@@ -182,7 +182,7 @@ Public Class FrmGeneracionEnvio
             info.FechaEnvio = Date.Now
             info.MensajeAPIRenterix = mensajeRetorno
             info.Referencia = referencia
-            info.PathPdfAcuse = pathAcuse
+            info.PathPdfAcuse = Path.Combine(carpeta, pathAcuse)
             info.PathPdfHuella = ficheroPDFEnvio
             info.PathZip = Path.Combine(carpeta, clsGeneracionEnvio.ObtenerNombreZIP())
             info.Telematicacompleta = UsrInfoInicialBis1.TelematicaCompleta
@@ -204,7 +204,7 @@ Public Class FrmGeneracionEnvio
 
     Private Sub AbrirPDF(ByVal ruta As String)
         Try
-            Process.Start(ruta)
+            clsAbrirDocumento.Abrir(ruta)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "ERROR al abrir el PDF")
         End Try

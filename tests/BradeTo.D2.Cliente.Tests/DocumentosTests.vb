@@ -1,0 +1,78 @@
+Imports System.IO
+Imports BradeTo.D2.Cliente
+Imports BradeTo.D2.Cliente.Documentos
+Imports Xunit
+
+Public Class DocumentosTests
+
+    Private Shared Function Documento(ByVal f As Control, ByVal nombre As String) As usrDocumento
+        Dim pendientes As New Stack(Of Control)({f})
+        While pendientes.Count > 0
+            Dim c = pendientes.Pop()
+            If TypeOf c Is usrDocumento AndAlso CType(c, usrDocumento).NombreDocumento = nombre Then Return CType(c, usrDocumento)
+            For Each h As Control In c.Controls : pendientes.Push(h) : Next
+        End While
+        Throw New ArgumentException("Sin documento " & nombre)
+    End Function
+
+    ' Un TIF de 60x60 en gris sin comprimir con su resolución (Mono no la escribe al guardar un Bitmap).
+    Private Shared Sub EscribirTif(ByVal fichero As String, ByVal ppp As Integer)
+        Dim etiquetas = {256, 60, 257, 60, 258, 8, 259, 1, 262, 1, 273, 174, 277, 1, 278, 60, 279, 3600, 282, 158, 283, 166, 296, 2}
+        Using w As New BinaryWriter(File.Create(fichero))
+            w.Write(New Byte() {73, 73, 42, 0}) : w.Write(8) : w.Write(CShort(12))
+            For i = 0 To etiquetas.Length - 1 Step 2
+                w.Write(CShort(etiquetas(i))) : w.Write(CShort(If(etiquetas(i) >= 282 AndAlso etiquetas(i) <= 283, 5, If(etiquetas(i) = 273 OrElse etiquetas(i) = 279, 4, 3))))
+                w.Write(1) : w.Write(etiquetas(i + 1))
+            Next
+            w.Write(0) : w.Write(ppp) : w.Write(1) : w.Write(ppp) : w.Write(1)
+            w.Write(Enumerable.Repeat(CByte(255), 3600).ToArray())
+        End Using
+    End Sub
+
+    ' Gestión de documentos: adjuntar el informe de auditoría con el asistente (un TIF de más de 300 ppp rechazado,
+    ' luego un PDF) y quitarlo.
+    <Fact>
+    Public Sub AdjuntarYQuitarDocumento()
+        Using g As New Guion()
+            Dim tif = Path.Combine(g.Carpeta, "auditoria.tif")
+            EscribirTif(tif, 600)
+            Dim pdf = Path.Combine(g.Carpeta, "auditoria.pdf")
+            File.WriteAllText(pdf, "%PDF-1.4" & vbLf & "1 0 obj<</Type/Catalog/Pages 2 0 R>>endobj" & vbLf & "2 0 obj<</Type/Pages/Kids[3 0 R]/Count 1>>endobj" & vbLf &
+                              "3 0 obj<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 200]>>endobj" & vbLf & "trailer<</Root 1 0 R>>" & vbLf & "%%EOF")
+            Dim adjunto = ""
+            ArranqueTests.NuevoDeposito(g)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Gestión de documentos").PerformClick())
+            g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(Documento(f, "AUDITORIA"), "btnAdjuntar"))
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             CType(Guion.Miembro(f, "UsrSeleccionTipoFichero1.rbTIF"), Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem).Checked = True
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = tif
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Assert.Contains("supera los 300", CType(Guion.Miembro(f, "UsrError1.lblError"), Control).Text)
+                                             Guion.Pulsar(f, "btnAnterior")
+                                             Guion.Pulsar(f, "btnAnterior")
+                                             CType(Guion.Miembro(f, "UsrSeleccionTipoFichero1.rbPDF"), Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem).Checked = True
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = pdf
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               adjunto = Documento(f, "AUDITORIA").FicheroAsociado
+                                               Assert.Equal(File.ReadAllText(pdf), File.ReadAllText(adjunto))
+                                               Guion.Pulsar(Documento(f, "AUDITORIA"), "btnDesasociar")
+                                           End Sub)
+            g.Mensaje("¿Está seguro de querer quitar el documento asociado?")
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Assert.Equal("", Documento(f, "AUDITORIA").FicheroAsociado)
+                                               Assert.False(File.Exists(adjunto))
+                                               Guion.Pulsar(f, "btnCerrar")
+                                           End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
+            g.Ejecutar(30)
+            Assert.EndsWith("AUDITORIA.pdf", adjunto)
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,56 @@
+Imports System.IO
+Imports BradeTo.D2.Cliente
+Imports BradeTo.D2.Utiles
+Imports Xunit
+
+Public Class EnvioTests
+
+    ' Depósito del asistente con denominación social y correos (cumple las obligatorias); generar huella digital
+    ' guardando al pedirlo.
+    Public Shared Sub GenerarHuella(ByVal g As Guion)
+        ArranqueTests.NuevoDeposito(g)
+        g.Paso("frmPrincipal", Sub(f)
+                                   Globales.DepositoActual("C1020") = "EMPRESA DE PRUEBA SA"
+                                   Globales.DepositoActual("C1037") = "empresa@ejemplo.es"
+                                   Globales.DepositoActual("C8081209") = "presentante@ejemplo.es"
+                                   Globales.DepositoActual("C8081001") = "28001"
+                                   Globales.DepositoActual("C1025") = "28001"
+                                   Globales.DepositoActual.MarcarComoModificado()
+                                   Guion.Menu(f, "Generar huella digital...").PerformClick()
+                               End Sub)
+        g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
+        g.Mensaje("Antes de continuar debe guardar los cambios")
+        g.Paso("FrmGeneracionEnvio", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
+    End Sub
+
+    ' Generar huella digital: el asistente escribe en Presentacion el paquete zip, la huella y el PDF de la instancia
+    ' con la huella, que abre; la presentación queda habilitada.
+    <Fact>
+    Public Sub GenerarHuellaDigital()
+        Using g As New Guion()
+            GenerarHuella(g)
+            g.Paso("FrmGeneracionEnvio", Sub(f)
+                                             Assert.Contains("Se ha generado la huella digital", Guion.Control(Of Control)(f, "lbInfo").Text)
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmPrincipal", Sub(f)
+                                       Assert.True(Guion.Menu(f, "Presentación depósito digital...").Enabled)
+                                       Guion.Menu(f, "Salir").PerformClick()
+                                   End Sub)
+            g.Ejecutar(60)
+            Dim presentacion = Path.Combine(PathTrabajo.pathDirTrabajoBatch, "DEP1", "Presentacion")
+            Dim huella = File.ReadAllText(Path.Combine(presentacion, "Huella.txt")).Trim()
+            Assert.NotEmpty(huella)
+            Dim zip = Directory.GetFiles(presentacion, "*.zip").Single()
+            Assert.True(File.Exists(zip.Replace(".zip", ".InstanciaHuella.pdf")))
+            Assert.True(File.Exists(Path.Combine(presentacion, "DEPOSITO.XML.previo")))
+            Using paquete = IO.Compression.ZipFile.OpenRead(zip)
+                Assert.Contains(paquete.Entries, Function(e) e.Name.ToUpper() = "DEPOSITO.XML")
+            End Using
+            Threading.Thread.Sleep(500)
+            Assert.EndsWith(".InstanciaHuella.pdf", g.Abiertos.Single())
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,54 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Threading
+Imports Cyrania.CDRom.Cuestionarios.ClienteCBT
+Imports Cyrania.CDRom.Cuestionarios.Negocio
+Imports Xunit
+
+Public Class EnvioTests
+
+    ' Envío BE por correo: destino y trimestre, ficheros generados y copiados, enlace mailto, oferta de copia
+    ' de seguridad y paso al trimestre siguiente.
+    <Fact>
+    Public Sub EnvioPorCorreo()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Using p As New Programa
+            Dim destino = Path.Combine(p.Carpeta, "envio")
+            Directory.CreateDirectory(destino)
+            InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
+            p.Paso("frmDepuracion", Sub(f)
+                                        CuestionarioTests.Escribir(f, "C100", "5")
+                                        Programa.Menu(f, "Guardar").PerformClick()
+                                        f.Close()
+                                    End Sub)
+            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Paso("frmDepuracion", Sub(f) f.Close())
+            p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnEnvioBE"))
+            p.Paso("frmDestinoFicherosEnvioCBT", Sub(f)
+                                                     Programa.Control(Of Control)(f, "txtDirectorioDestino").Text = destino
+                                                     Programa.Pulsar(f, "btnSiguiente")
+                                                 End Sub)
+            p.Paso("frmSeleccionTipoEnvio", Sub(f)
+                                                Programa.Control(Of RadioButton)(f, "rbCorreoElectronico").Checked = True
+                                                Programa.Pulsar(f, "btnSiguiente")
+                                            End Sub)
+            p.Paso("frmEnvioCorreoElectronico", Sub(f)
+                                                    Dim ficheros = Programa.Control(Of Control)(f, "txtFicheros").Text.Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+                                                    Assert.Single(ficheros)
+                                                    Assert.True(File.Exists(ficheros(0)) AndAlso ficheros(0).StartsWith(destino))
+                                                    Programa.Pulsar(f, "btnConstruirCorreo")
+                                                    Assert.True(p.Abierto(Uri.EscapeDataString(destino) & "."))
+                                                    Programa.Pulsar(f, "btnFinalizar")
+                                                End Sub)
+            p.Mensaje("¿Ha enviado los ficheros por correo electrónico?")
+            p.Mensaje("copia de seguridad", DialogResult.No)
+            p.Paso("frmPrincipal", Sub(f)
+                                       Assert.Equal(2, clsDatosGlobales.TrimestreMaximoEnvio)
+                                       Programa.Pulsar(f, "btnSalir")
+                                   End Sub)
+            p.Mensaje("")
+            p.Ejecutar(Sub() Application.Run(New frmInicial))
+        End Using
+    End Sub
+
+End Class
