@@ -29,6 +29,7 @@ CLAVES = [(1010, 'CIF de la sociedad', 1), (1020, 'Denominación social', 1), (1
           (8210001, 'Titular real: NIF', 1), (8210002, 'Titular real: nombre y apellidos', 1), (8210003, 'Titular real: nacionalidad', 1),
           (8210004, 'Titular real: porcentaje de participación', 2), (8234001, 'Titular real: cargo', 1), (8234002, 'Fecha del cambio en los titulares reales', 1)]
 CLAVES += [(8081000 + n, 'Nombre del otro documento %d' % (n - 10), 1) for n in range(11, 100)]
+CLAVES += [(p + f * 10 + 5, 'Tabla III del titular real: documento de la sociedad %d' % (f + 1), 1) for p in (8230201, 8232001) for f in range(40)]
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO=TIPO, COD_CLAVE=c, COD_EJERCICIO=EJER,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t,
                                     DECIMALES=2 if t == 2 else 0, IMPORTE=0, GUARDAR_CEROS=-1, EXPORTABLE_DRE=0, USU_MODIFICACION='IURE',

@@ -3,8 +3,10 @@ using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Text;
 using System.Windows.Forms;
 using Bradeto.IURE.Comunes.DataSets;
+using Bradeto.IURE.Entidades;
 using Xunit;
 
 namespace Bradeto.IURE.Cliente.Tests
@@ -46,6 +48,124 @@ namespace Bradeto.IURE.Cliente.Tests
             t.Start();
         }
 
+        /// <summary>Carpeta F1 del directorio de trabajo con su FORMULARIO.XML.</summary>
+        private static string CrearFormulario(string razonSocial)
+        {
+            string form = Path.Combine(Utiles.DatosAplicacion.GetRutaDirectorioTrabajoDefecto(), "F1");
+            Directory.CreateDirectory(form);
+            Persistencia.InfoFormulario info = new Persistencia.InfoFormulario
+            {
+                CIF = "B12345674", RazonSocial = razonSocial, Descripcion = "Prueba", TipoCuestionario = "ATR", SubtipoCuestionario = "ATR",
+                Ejercicio = 2026, EjercicioMetadatos = 2026, Version = "1.0",
+                Claves = new Dictionary<string, string> { { "1010", "B12345674" }, { "1020", razonSocial }, { "1023", "Madrid" }, { "8081001", "28" } }
+            };
+            Persistencia.GenerarXML(info, true, false).Save(Path.Combine(form, "FORMULARIO.XML"));
+            return form;
+        }
+
+        /// <summary>Abre F1 desde la selección y muestra la ventana principal, como Program.</summary>
+        private static FrmPrincipal AbrirPrincipal()
+        {
+            Globales.FormPrincipal = new FrmPrincipal();
+            using (FrmSeleccion sel = new FrmSeleccion())
+            {
+                sel.Show();
+                sel.dgvFormularios.CurrentCell = sel.dgvFormularios.Rows[0].Cells[0];
+                sel.btnAbrir.PerformClick();
+            }
+            Globales.FormPrincipal.Show();
+            return Globales.FormPrincipal;
+        }
+
+        /// <summary>Escribe en un campo del formulario como el usuario en el visor.</summary>
+        private static void Escribir(FrmPrincipal frm, string clave, string valor)
+        {
+            Galvelor.AlviLia.NetTramitNet.NetTramitNet visor = frm.Depuracion.NetTramitNet;
+            visor.SituarCampo(visor.Formulario.GetIdFV(0), clave);
+            visor.Controls.Find("txtEdicio", true).First(c => c.Visible).Text = valor;
+            Assert.True(frm.Depuracion.GuardaValorCampoActivo(true));
+        }
+
+        private static string[] Validacion(FrmPrincipal frm)
+        {
+            string[] lista = null;
+            using (new Usuario().Y("FrmValidacion", v => { lista = ((FrmValidacion)v).lvResultados.Items.Cast<ListViewItem>().Select(i => i.Text + " " + i.SubItems[1].Text).ToArray(); v.Close(); }))
+                frm.mnuValidar.PerformClick();
+            return lista;
+        }
+
+        private static int TrabajosImpresion()
+        {
+            Process p = Process.Start(new ProcessStartInfo("lpstat", "-W all -o") { UseShellExecute = false, RedirectStandardOutput = true });
+            int n = p.StandardOutput.ReadToEnd().Split(new[] { '\n' }, StringSplitOptions.RemoveEmptyEntries).Length;
+            p.WaitForExit();
+            return n;
+        }
+
+        private static T Buscar<T>(Control padre, string nombre) where T : Control
+        {
+            return (T)padre.Controls.Find(nombre, true)[0];
+        }
+
+        private static void Pulsar(Control padre, string boton)
+        {
+            Control c = Buscar<Control>(padre, boton);
+            if (c is Galvelor.GARRATRA.Controles.Botones.Boton b) b.PerformClick(); else ((Button)c).PerformClick();
+        }
+
+        private static string TextoMensaje(Form m)
+        {
+            return Buscar<Control>(m, "lblTexto").Text;
+        }
+
+        /// <summary>
+        /// Hace de usuario: atiende en orden las ventanas que se abren, cada paso la de su clase. El paso
+        /// corre con BeginInvoke, así los diálogos que abre se atienden con el paso siguiente.
+        /// </summary>
+        private sealed class Usuario : IDisposable
+        {
+            private readonly Queue<KeyValuePair<string, Action<Form>>> pasos = new Queue<KeyValuePair<string, Action<Form>>>();
+            private readonly HashSet<Form> vistos = new HashSet<Form>();
+            private readonly Timer reloj = new Timer { Interval = 150 };
+            private Exception fallo;
+            private int espera;
+
+            public Usuario() { reloj.Tick += Atender; reloj.Start(); }
+
+            public Usuario Y(string clase, Action<Form> accion)
+            {
+                pasos.Enqueue(new KeyValuePair<string, Action<Form>>(clase, accion));
+                return this;
+            }
+
+            private void Atender(object sender, EventArgs e)
+            {
+                // Un mensaje que ningún paso espera (un error) se anota al cabo de 3 s y se cierran los diálogos.
+                Form f = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Visible && !vistos.Contains(x) && x.GetType().Name == (pasos.Count > 0 ? pasos.Peek().Key : ""));
+                if (f == null && ++espera > 20)
+                {
+                    Form m = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Visible && !vistos.Contains(x) && x.GetType().Name == "Mensaje");
+                    if (m == null) return;
+                    vistos.Add(m);
+                    fallo = fallo ?? new Exception(TextoMensaje(m) + Buscar<Control>(m, "txtDetalles").Text);
+                    foreach (Form d in Application.OpenForms.Cast<Form>().Where(x => x.Modal).Reverse().ToList())
+                        d.BeginInvoke(new Action(d.Close));
+                }
+                if (f == null) return;
+                espera = 0;
+                vistos.Add(f);
+                Action<Form> accion = pasos.Dequeue().Value;
+                f.BeginInvoke(new Action(() => { try { accion(f); } catch (Exception ex) { fallo = fallo ?? ex; f.Close(); } }));
+            }
+
+            public void Dispose()
+            {
+                reloj.Dispose();
+                if (fallo != null) throw new Exception("Paso del usuario", fallo);
+                Assert.Empty(pasos.Select(p => p.Key));
+            }
+        }
+
         private static void CerrarMensaje()
         {
             AlAbrir<Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje>(m => m.Close());
@@ -67,16 +187,7 @@ namespace Bradeto.IURE.Cliente.Tests
         [Fact]
         public void SeleccionAbreEliminaYBuscaActualizacion()
         {
-            string dir = Utiles.DatosAplicacion.GetRutaDirectorioTrabajoDefecto();
-            string form = Path.Combine(dir, "F1");
-            Directory.CreateDirectory(form);
-            Persistencia.InfoFormulario info = new Persistencia.InfoFormulario
-            {
-                CIF = "B12345674", RazonSocial = "Sociedad", Descripcion = "Prueba", TipoCuestionario = "ATR", SubtipoCuestionario = "ATR",
-                Ejercicio = 2026, EjercicioMetadatos = 2026, Version = "1.0",
-                Claves = new Dictionary<string, string> { { "1010", "B12345674" }, { "1020", "Sociedad" }, { "8081001", "28" } }
-            };
-            Persistencia.GenerarXML(info, true, false).Save(Path.Combine(form, "FORMULARIO.XML"));
+            string form = CrearFormulario("Sociedad");
 
             string versiones = Path.Combine(carpeta, "versiones.txt");
             File.WriteAllText(versiones, "IURE=99.0.0.0|1|Nueva");
@@ -117,5 +228,209 @@ namespace Bradeto.IURE.Cliente.Tests
                 servicio.Detener();
             }
         }
+    
+        [Fact]
+        public void NuevoFormularioConAsistenteYComprobacionDelCif()
+        {
+            string nombreCif = "";
+            Globales.FormPrincipal = new FrmPrincipal();
+            using (FrmSeleccion frm = new FrmSeleccion())
+            {
+                frm.Show();
+                using (new Usuario()
+                    .Y("frmWizardCreacionFormulario", w =>
+                    {
+                        Pulsar(w, "btnSiguiente");
+                        Buscar<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons>(w, "txtTipoFormulario").Items.Cast<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem>().First().Checked = true;
+                        Pulsar(w, "btnSiguiente");
+                        Buscar<Control>(w, "txtNombre").Text = "Nuevo";
+                        Buscar<Control>(w, "txtCIF").Text = "B12345670";
+                        Buscar<Control>(w, "txtDescripcion").Text = "Alta";
+                        Pulsar(w, "btnSiguiente");
+                        Buscar<Control>(w, "txtCIF").Text = "B12345674";
+                        Pulsar(w, "btnSiguiente");
+                        Pulsar(w, "btnFinalizar");
+                    })
+                    .Y("Mensaje", m => { nombreCif = TextoMensaje(m); m.Close(); }))
+                    frm.btnNuevo.PerformClick();
+
+                Assert.Equal("El CIF no es válido.", nombreCif);
+                Assert.Equal(DialogResult.OK, frm.DialogResult);
+                Formulario f = Globales.FormularioActual.Formulario;
+                Assert.Equal(new[] { "Nuevo", "B12345674", "Alta" }, new[] { f.Nombre, f.CIF, f.Descripcion });
+                Assert.True(File.Exists(Path.Combine(f.RutaDirectorio, "FORMULARIO.XML")));
+                Assert.Equal(2026, f.EjercicioMetadatos);
+            }
+        }
+
+        [Fact]
+        public void ImportaZipConAvisosYClavesNoCargadas()
+        {
+            Persistencia.InfoFormulario info = new Persistencia.InfoFormulario
+            {
+                CIF = "B12345674", RazonSocial = "Sociedad", Descripcion = "Prueba", TipoCuestionario = "ATR", SubtipoCuestionario = "ATR",
+                Ejercicio = 2026, EjercicioMetadatos = 2026, Version = "1.0",
+                Claves = new Dictionary<string, string> { { "1010", "B12345674" }, { "1020", "Sociedad" }, { "9999999", "x" } }
+            };
+            MemoryStream xml = new MemoryStream();
+            Persistencia.GenerarXML(info, true, false).Save(xml);
+            xml.Position = 0;
+            string zip = Path.Combine(carpeta, "datos.zip");
+            using (FileStream fs = File.Create(zip))
+                Utiles.Comprimir.ComprimirEnMemoria(new Dictionary<string, Stream> { { "FORMULARIO.XML", xml }, { "datos.bin", new MemoryStream(new byte[] { 1 }) } }, 9, fs);
+
+            string aviso = "";
+            string[] claves = null;
+            Globales.FormPrincipal = new FrmPrincipal();
+            using (FrmSeleccion frm = new FrmSeleccion())
+            {
+                frm.Show();
+                using (new Usuario()
+                    .Y("FrmImportarDatos", w =>
+                    {
+                        Buscar<Control>(w, "txtFicheroDestino").Text = zip;
+                        Pulsar(w, "btnSiguiente");
+                        Buscar<Control>(w, "txtNombre").Text = "Importado";
+                        Buscar<Control>(w, "txtDescripcion").Text = "Del ZIP";
+                        Pulsar(w, "btnSiguiente");
+                        Pulsar(w, "btnFinalizar");
+                    })
+                    .Y("Mensaje", m => { aviso = TextoMensaje(m); m.Close(); })
+                    .Y("FrmClavesNoCargadas", c =>
+                    {
+                        claves = Buscar<DataGridView>(c, "DataGridView1").Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[0].Value).ToArray();
+                        Pulsar(c, "btnCerrar");
+                    }))
+                    frm.btnImportar.PerformClick();
+
+                Assert.Contains("'datos.bin' no es un archivo esperado", aviso);
+                Assert.Equal(new[] { "9999999" }, claves);
+                Assert.Equal(DialogResult.OK, frm.DialogResult);
+                Assert.True(frm.EsImportacion);
+                Assert.Equal("Del ZIP", Globales.FormularioActual.Formulario.Descripcion);
+                Assert.Equal("Sociedad", Globales.FormularioActual.Formulario.DameClave("C1020"));
+            }
+        }
+    
+        [Fact]
+        public void PrincipalRellenaValidaGuardaImprimeYAlCerrarPreguntaSiGuardar()
+        {
+            string xml = Path.Combine(CrearFormulario(""), "FORMULARIO.XML");
+            FrmPrincipal frm = AbrirPrincipal();
+
+            // Falta la denominación (obligatoria) y el código postal (recomendada).
+            Assert.Equal(new[] { "Error 206", "Aviso 101" }, Validacion(frm));
+            Escribir(frm, "C1020", "Sociedad Nueva");
+            Assert.Equal(new[] { "Aviso 101" }, Validacion(frm));
+            frm.mnuGuardar.PerformClick();
+            Assert.Contains("Sociedad Nueva", File.ReadAllText(xml));
+
+            // Imprimir: un trabajo más en la cola de CUPS (la impresora nula de la CI).
+            int trabajos = TrabajosImpresion();
+            frm.mnuImprimir.PerformClick();
+            Assert.Equal(trabajos + 1, TrabajosImpresion());
+            // Ayuda: Mono abre el IURE.chm del directorio actual con el visor de MONO_HELP_VIEWER.
+            string visor = Path.Combine(carpeta, "visor.sh");
+            File.WriteAllText(visor, "#!/bin/sh\necho \"$1\" > \"$0.txt\"\n");
+            Process.Start("chmod", "+x \"" + visor + "\"").WaitForExit();
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", visor);
+            frm.mnuAyuda.PerformClick();
+            for (int i = 0; i < 50 && !File.Exists(visor + ".txt"); i++) System.Threading.Thread.Sleep(100);
+            Assert.Equal(Path.Combine(carpeta, "IURE.chm"), File.ReadAllText(visor + ".txt").Trim());
+
+            // Cerrar con cambios: Cancelar deja la ventana abierta; Sí guarda y cierra.
+            Escribir(frm, "C1024", "28001");
+            string pregunta = "";
+            using (new Usuario().Y("Mensaje", m => { pregunta = TextoMensaje(m); m.DialogResult = DialogResult.Cancel; }))
+                frm.mnuCerrar.PerformClick();
+            Assert.Equal("¿Desea guardar los cambios del formulario?", pregunta);
+            Assert.True(frm.Visible);
+            Assert.DoesNotContain("28001", File.ReadAllText(xml));
+            using (new Usuario().Y("Mensaje", m => m.DialogResult = DialogResult.Yes))
+                frm.mnuCerrar.PerformClick();
+            Assert.False(frm.Visible);
+            Assert.Contains("28001", File.ReadAllText(xml));
+        }
+    
+        [Fact]
+        public void DocumentosAdjuntaJpegComoTiffLoVeYLoQuita()
+        {
+            CrearFormulario("Sociedad");
+            FrmPrincipal frm = AbrirPrincipal();
+            string jpg = Path.Combine(carpeta, "foto.jpg"), pdf = Path.Combine(carpeta, "malo.pdf");
+            using (System.Drawing.Bitmap bmp = new System.Drawing.Bitmap(40, 30))
+                bmp.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg);
+            File.WriteAllText(pdf, "no es un PDF");
+
+            string error = "", visto = "", tif = null;
+            string[] cabecera = null;
+            Action<Form, int, string> elegir = (w, tipo, fichero) =>
+            {
+                Buscar<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons>(w, "rbTipoFicheros").Items.Cast<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem>().ElementAt(tipo).Checked = true;
+                Pulsar(w, "btnSiguiente");
+                Buscar<Control>(w, "lblFichero").Text = fichero;
+                Pulsar(w, "btnSiguiente");
+            };
+            using (new Usuario()
+                .Y("frmGestionDocumentos", g =>
+                {
+                    LinkLabel enlace = Buscar<LinkLabel>(g, "lnkLbAgregarDocumento");
+                    typeof(LinkLabel).GetMethod("OnLinkClicked", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                        .Invoke(enlace, new object[] { new LinkLabelLinkClickedEventArgs(enlace.Links[0]) });
+                    Control doc = Buscar<Control>(g, "tabPageOtrosDocumentos").Controls.OfType<FormsVB.Documentos.usrDocumento>().Single();
+                    tif = ((FormsVB.Documentos.usrDocumento)doc).FicheroAsociado;
+                    cabecera = new[] { Encoding.ASCII.GetString(File.ReadAllBytes(tif), 0, 2), Buscar<Control>(doc, "lblTipoImagen").Text };
+                    Pulsar(doc, "btnEditar");
+                    Pulsar(doc, "btnDesasociar");
+                    Pulsar(g, "btnCerrar");
+                })
+                .Y("frmWizardDocumento", w =>
+                {
+                    // Un PDF que no lo es se rechaza; un JPEG se adjunta convertido a TIFF.
+                    elegir(w, 3, pdf);
+                    error = Buscar<Control>(w, "lblError").Text;
+                    Pulsar(w, "btnAnterior");
+                    Pulsar(w, "btnAnterior");
+                    elegir(w, 1, jpg);
+                    Pulsar(w, "btnFinalizar");
+                })
+                .Y("frmVisor", v => { visto = Buscar<ToolStrip>(v, "barra").Items["lblPagina"].Text; v.Close(); })
+                .Y("Mensaje", m => m.DialogResult = DialogResult.Yes))
+                frm.mnuDocumentos.PerformClick();
+
+            Assert.Equal("El fichero 'malo.pdf' no tiene un formato correcto de 'PDF'.", error);
+            Assert.Equal(Path.Combine(Globales.FormularioActual.Formulario.RutaOtrosDocumentosTMP(), "foto.tif"), tif);
+            Assert.Contains(cabecera[0], new[] { "II", "MM" });
+            Assert.Equal(".tif", cabecera[1]);
+            Assert.Equal("Página 1 de 1", visto);
+            Assert.False(File.Exists(tif));
+        }
+    
+        [Fact]
+        public void HuellaDigitalGeneraPaqueteYPdfs()
+        {
+            CrearFormulario("Sociedad");
+            FrmPrincipal frm = AbrirPrincipal();
+            Formulario f = Globales.FormularioActual.Formulario;
+
+            // Paquete .zip.previo, PDFs de huella e instancia y Huella.txt con su SHA-256.
+            string final = "";
+            using (new Usuario().Y("FrmGeneracionEnvio", g =>
+            {
+                Pulsar(g, "btnSiguiente");
+                final = Buscar<Control>(g, "UsrInfoFinalizado1").Controls.Find("lbInfo", true)[0].Text;
+                Pulsar(g, "btnFinalizar");
+            }))
+                frm.mnuGenerarHuella.PerformClick();
+            string presentacion = f.RutaDirectorioPresentacion, zip = Path.Combine(presentacion, f.NombreFicheroZip + ".previo");
+            string huella = File.ReadAllText(f.RutaFicheroHuella);
+            Assert.Equal(Utiles.CalculoSHA256.ObtnerSHA256Base64(zip), huella);
+            Assert.Contains(huella, final);
+            foreach (string pdf in new[] { f.NombreFicheroHuellaCertificadoPDFPrevio, f.NombreFicheroInstanciaHuellaPDFPrevio, f.NombreFicheroHuellaPDF })
+                Assert.StartsWith("%PDF", File.ReadAllText(Path.Combine(presentacion, pdf)));
+            using (FileStream fs = File.OpenRead(zip))
+                Assert.Contains("FORMULARIO.XML", Utiles.Comprimir.DescomprimirEnMemoria(fs).Keys);
+        }
+    
     }
 }

@@ -260,7 +260,9 @@ Public Class FrmGeneracionEnvio
             'Generar instancia digital
             Ruta = CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text
         End If
-        If Not Ruta.EndsWith("\") Then Ruta &= "\"
+        ' La carpeta de presentación no existe hasta la primera huella.
+        Directory.CreateDirectory(Ruta)
+        If Not Ruta.EndsWith(Path.DirectorySeparatorChar) Then Ruta &= Path.DirectorySeparatorChar
 
         ficheroEnvio = Ruta & FormularioActual.NombreFicheroZip
 

@@ -95,8 +95,8 @@ Public Class clsGeneracionEnvio
         Dim fileName As String = Path.GetFileName(pathXML)
         listaFilesAdjuntos.Add(fileName, xmlstream)
 
-        ' Paths below are built by concatenation, so a trailing backslash is required.
-        If Not carpetaDestino.EndsWith("\") Then carpetaDestino &= "\"
+        ' Paths below are built by concatenation, so a trailing separator is required.
+        If Not carpetaDestino.EndsWith(Path.DirectorySeparatorChar) Then carpetaDestino &= Path.DirectorySeparatorChar
 
         Dim zipDestino As String = carpetaDestino & FormularioActual.NombreFicheroZip
         If Not EsEnvioUnPaso Then zipDestino &= ".previo"
@@ -174,7 +174,7 @@ Public Class clsGeneracionEnvio
             'Obtener ruta ZIP solicitud
             Dim zipSolicitud As String = FormularioActual.ObtenerFicheroZIP_Presentacion()
 
-            If carpetaDestino.EndsWith("\") = False Then carpetaDestino &= "\"
+            If carpetaDestino.EndsWith(Path.DirectorySeparatorChar) = False Then carpetaDestino &= Path.DirectorySeparatorChar
             Dim zipDestino As String = carpetaDestino & FormularioActual.NombreFicheroZip
 
             ' Only batch runs check for the file and return NoRealizado; otherwise File.Copy
