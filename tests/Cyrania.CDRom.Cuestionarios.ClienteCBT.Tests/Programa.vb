@@ -11,7 +11,7 @@ Imports Xunit
 Public Class Programa
     Implements IDisposable
 
-    Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "cbt" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "cuest" & Guid.NewGuid().ToString("N"))
     Public ReadOnly Vistos As New List(Of String)
     Private ReadOnly _pasos As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     Private _fallo As Exception
@@ -26,7 +26,9 @@ Public Class Programa
         ' Delante en el PATH, que xdg-open se busca en cada apertura.
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
         Process.Start(New ProcessStartInfo("chmod", "+x " & Path.Combine(bin, "xdg-open")) With {.UseShellExecute = False}).WaitForExit()
-        Dim app = Type.GetType("Cyrania.CDRom.Cuestionarios.ClienteCBT.My.MyApplication, Cyrania.CDRom.Cuestionarios.ClienteCBT")
+        ' El programa (CBT o CBA) es el del ensamblado de pruebas sin ".Tests"; este fichero lo comparten los dos.
+        Dim cliente = GetType(Programa).Assembly.GetName().Name.Replace(".Tests", "")
+        Dim app = Type.GetType(cliente & ".My.MyApplication, " & cliente)
         Dim arranque As New ApplicationServices.StartupEventArgs(New ObjectModel.ReadOnlyCollection(Of String)(New List(Of String)))
         app.GetMethod("IniciarAplicacion", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Activator.CreateInstance(app, True), {arranque})
         Assert.False(arranque.Cancel)
