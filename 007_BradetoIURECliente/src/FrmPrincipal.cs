@@ -103,7 +103,11 @@ namespace Bradeto.IURE.Cliente
                 return;
             }
             Actual.Guardar();
-            using (FrmGeneracionEnvio frm = new FrmGeneracionEnvio(Actual.Formulario, Depuracion, Settings.Default.PruebasEnvio, Settings.Default.urlPresentacion, tipo))
+            // La presentación lleva la huella generada antes (Huella.txt).
+            string huella = "", fechaHuella = "";
+            if (tipo == FrmGeneracionEnvio.enumTipoEnvio.Enviar)
+                Actual.Formulario.ObtenerDatosHuella(ref huella, ref fechaHuella);
+            using (FrmGeneracionEnvio frm = new FrmGeneracionEnvio(Actual.Formulario, Depuracion, Settings.Default.PruebasEnvio, Settings.Default.urlPresentacion, tipo, huella))
                 frm.ShowDialog(this);
         }
 

@@ -244,10 +244,15 @@ Public Class frmInicial
         Inicializa()
     End Sub
 
+    ' Mono raises Shown each time the window is shown again (the Me.Show after Retry): only the first counts.
+    Private _mostrada As Boolean
+
     ''' <summary>
     ''' The whole flow runs in Shown rather than Load, so the dialogs have a visible owner window.
     ''' </summary>
     Private Sub frmInicial_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        If _mostrada Then Exit Sub
+        _mostrada = True
         Try
             ' If the working directory check fails, the form closes before sign-in is shown.
             If Not clsDirectorioTrabajo.ComprobarDirectorioTrabajo() Then

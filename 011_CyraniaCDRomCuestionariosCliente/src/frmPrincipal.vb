@@ -150,7 +150,7 @@ Public Class frmPrincipal
         If IO.File.Exists(rutaFichero) Then
             ' Unlike AbrirDocumentoPDF, a failure here is not caught. It propagates to the caller,
             ' and btnAyuda_Click then closes the menu.
-            Process.Start(rutaFichero)
+            Galvelor.GARRATRA.Controles.clsAbrirDocumento.Abrir(rutaFichero)
         Else
             Mensaje.MostrarExclamacion(String.Format(My.Resources.Missatges.FicheroNoEncontrado, rutaFichero), My.Resources.Missatges.MsgBox_Caption_Aviso, Me)
         End If
@@ -180,8 +180,8 @@ Public Class frmPrincipal
     Private Sub HacerTablaConversionTablaCNAE09a25()
 
         Dim rutaFichero As String = IO.Path.Combine(DirectoriosCuestionarios.Ayuda, "Correspondencia_CNAE09_CNAE25_15012025.xlsx")
-        ' This is an .xlsx file. It goes through the same path because Process.Start opens it with
-        ' its associated application.
+        ' This is an .xlsx file. It goes through the same path because it is opened with its
+        ' associated application.
         AbrirDocumentoPDF(rutaFichero)
 
     End Sub
@@ -211,9 +211,9 @@ Public Class frmPrincipal
 
         If IO.File.Exists(rutaFichero) Then
             Try
-                Process.Start(rutaFichero)
+                Galvelor.GARRATRA.Controles.clsAbrirDocumento.Abrir(rutaFichero)
             Catch ex As Exception
-                ' Any failure of Process.Start is shown with the missing-viewer message, including
+                ' Any failure to open it is shown with the missing-viewer message, including
                 ' for the .xlsx correspondence table.
                 Mensaje.MostrarError(My.Resources.Missatges.VisorPDFInexistente, ex, My.Resources.Missatges.MsgBox_Caption_Aviso, Me)
             End Try

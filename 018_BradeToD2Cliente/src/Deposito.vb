@@ -421,6 +421,8 @@ Public Class Deposito
         ' RazonSocial.
         Me.CIF = Me.Clave("C1010")
         Me.RazonSocial = Me.Clave("C1020")
+        ' La caché de formularios guarda con la cabecera con que se le pidió el formulario la última vez.
+        mFormulsGlob.DameFormulValor(Me.IdInstCuest)
 
     End Sub
 

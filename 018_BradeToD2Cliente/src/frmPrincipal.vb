@@ -1000,29 +1000,29 @@ Public Class frmPrincipal
 
 
     ''' <summary>
-    ''' PymeCML and NormalGARRATRA share the normal guide. Other subtypes open nothing. The relative path
-    ''' is resolved against the current working directory.
+    ''' PymeCML and Normal share the normal guide. Other subtypes open nothing. The guides are in the
+    ''' metadata folder beside the program.
     ''' </summary>
     Private Sub InstruccionesDeCumplimentaciónToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InstruccionesDeCumplimentaciónToolStripMenuItem.Click
 
         If DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.Abreviado Then
-            Process.Start(".\Metadatos" & Constantes.EjercicioAplicacion & "\Cumplimentacion_Abreviado.pdf")
+            clsAbrirDocumento.Abrir(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion) & "\Cumplimentacion_Abreviado.pdf")
         ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.PymeCML Then
-            Process.Start(".\Metadatos" & Constantes.EjercicioAplicacion & "\Cumplimentacion_Normal.pdf")
-        ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.NormalGARRATRA Then
-            Process.Start(".\Metadatos" & Constantes.EjercicioAplicacion & "\Cumplimentacion_Normal.pdf")
-        ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.PymeGARRATRA Then
-            Process.Start(".\Metadatos" & Constantes.EjercicioAplicacion & "\Cumplimentacion_Pymes.pdf")
+            clsAbrirDocumento.Abrir(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion) & "\Cumplimentacion_Normal.pdf")
+        ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.Normal Then
+            clsAbrirDocumento.Abrir(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion) & "\Cumplimentacion_Normal.pdf")
+        ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.Pymes Then
+            clsAbrirDocumento.Abrir(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion) & "\Cumplimentacion_Pymes.pdf")
         ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.Consolidado Then
-            Process.Start(".\Metadatos" & Constantes.EjercicioAplicacion & "\Cumplimentacion_Consolidado.pdf")
+            clsAbrirDocumento.Abrir(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion) & "\Cumplimentacion_Consolidado.pdf")
         ElseIf DepositoActual.SubTipo = Comunes.DataSets.SubtipoCuest.Subtipos.ConsolidadoESEF Then
-            Process.Start(".\Metadatos" & Constantes.EjercicioAplicacion & "\Cumplimentacion_ConsolidadoESEF.pdf")
+            clsAbrirDocumento.Abrir(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion) & "\Cumplimentacion_ConsolidadoESEF.pdf")
         End If
 
     End Sub
 
     Private Sub TemasDeAyudaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TemasDeAyudaToolStripMenuItem.Click
-        Help.ShowHelp(Me, ".\Metadatos" & Constantes.EjercicioAplicacion & "\D2.chm")
+        Help.ShowHelp(Me, IO.Path.Combine(Ficheros.DameRutaMetadatos(Constantes.EjercicioAplicacion), "D2.chm"))
     End Sub
 
     Private Sub AcercarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AcercarToolStripMenuItem.Click

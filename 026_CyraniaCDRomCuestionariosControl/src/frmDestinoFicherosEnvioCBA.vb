@@ -47,20 +47,20 @@ Public Class frmDestinoFicherosEnvioCBA
 	Private Function ValidarDirectorioDestino(directorioDestino As String) As Boolean
 		Dim Titulo As String = My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio
 
-		' Upper-casing only changes this local copy, so the check ignores case while the text
-		' box keeps the path as typed.
-		directorioDestino = directorioDestino.ToUpper
+		' Upper-casing only changes this copy, so the drive check ignores case while the existence
+		' check and the text box keep the path as typed.
+		Dim raiz As String = directorioDestino.ToUpper
 		If String.IsNullOrEmpty(directorioDestino) Then
 			MostrarExclamacion(My.Resources.Missatges.DirectorioNoEspecificado, Titulo, Me)
 			Return False
 		End If
-		If Not directorioDestino.EndsWith("\") Then
-			directorioDestino += "\"
+		If Not raiz.EndsWith("\") Then
+			raiz += "\"
 		End If
 
 		' Comparing the upper-cased path with its trailing backslash rejects both "c:" and
 		' "C:\", since "c:" becomes "C:\" before this check.
-		If directorioDestino = "C:\" Then
+		If raiz = "C:\" Then
 			MostrarExclamacion(My.Resources.Missatges.NoEsPosibleUnidadC, Titulo, Me)
 			Return False
 		End If

@@ -1,6 +1,6 @@
-// Genera Visual_CBB_N.alviLia, la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
+// Genera Visual_CBB_N.alviLia (y su copia Visual_CBB_C), la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
 // muestra (018) y rasteriza (032): páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real), A4 a 150 ppp con
-// fondo SVG y un campo por clave de Claves_CBB_2025 (030). Se ejecuta con el intérprete C# de Mono desde esta carpeta:
+// fondo SVG y un campo por clave de Claves_CBB_2025 (030), también las que abren diálogos en 018. Se ejecuta con el intérprete C# de Mono desde esta carpeta:
 //   B=../../018_BradeToD2Cliente/src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
 //          -r:$B/Galvelor.AlviLia.Cyrania.CuestCyrania.dll -r:System.Drawing generar.cs
 using System.Drawing;
@@ -9,9 +9,9 @@ using Galvelor.AlviLia;
 using Galvelor.AlviLia.MiroRen;
 
 var paginas = new[] {
-    new { nom = "PG1", titulo = "Identificación de la sociedad y balance", claves = new[] { "C1010", "C1020", "C2001", "C9001", "C10000", "C11000" } },
-    new { nom = "PG27", titulo = "Autocartera", claves = new[] { "C8080809" } },
-    new { nom = "PG61", titulo = "Identificación del titular real", claves = new[] { "C8080827", "C8230001", "C8234002" } } };
+    new { nom = "PG1", titulo = "Identificación de la sociedad y balance", claves = new[] { "C1010", "C1020", "C2001", "C9001", "C10000", "C11000", "C2014", "C2009", "C35000", "C300009", "C8080840", "C8080832", "C8220000" } },
+    new { nom = "PG27", titulo = "Autocartera", claves = new[] { "C8080809", "C8009050" } },
+    new { nom = "PG61", titulo = "Identificación del titular real", claves = new[] { "C8080827", "C8230001", "C8234002", "C8080829" } } };
 var fv = new FormulValor(new Galvelor.AlviLia.Cyrania.CuestCyrania.IdFormulCyrania());
 var f = new Formul("CBB_N");
 for (int i = 0; i < paginas.Length; i++)
@@ -36,3 +36,5 @@ for (int i = 0; i < paginas.Length; i++)
     for (int j = 0; j < paginas[i].claves.Length; j++)
         f.NewVisual(i, paginas[i].claves[j], idx).Pos = new Rectangle(400, 120 + 80 * j, 700, 40);
 File.WriteAllText("Visual_CBB_N.alviLia", f.SerializeBinary());
+// El consolidado (C) se ve con las mismas páginas.
+File.WriteAllText("Visual_CBB_C.alviLia", f.SerializeBinary());

@@ -10,11 +10,11 @@ def alvilia(nombre, xml):
 def fila(tabla, campos):
     return '<%s>%s</%s>' % (tabla, ''.join('<%s>%s</%s>' % (k, v, k) for k, v in campos.items()), tabla)
 
-# Claves: código, descripción, tipo (0 texto, 1 entero, 2 CIF/NIF, 3 fecha, 4 decimal), decimales, importe (-1 sí)
+# Claves: código, descripción, tipo (067 hace del 0 una casilla y de los demás un texto), decimales, importe (-1 sí)
 CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 0, 0, 0),
           (11011, 'Año de inicio del ejercicio', 1, 0, 0), (11012, 'Mes de inicio', 1, 0, 0), (11013, 'Día de inicio', 1, 0, 0),
           (11021, 'Año de cierre del ejercicio', 1, 0, 0), (11022, 'Mes de cierre', 1, 0, 0), (11023, 'Día de cierre', 1, 0, 0),
-          (2001, 'CNAE 2009', 0, 0, 0), (2014, 'CNAE 2025', 0, 0, 0), (9001, 'Unidad: euros', 1, 0, 0),
+          (2001, 'CNAE 2009', 0, 0, 0), (2014, 'CNAE 2025', 1, 0, 0), (9001, 'Unidad: euros', 1, 0, 0),
           (10000, 'Total activo', 4, 2, -1), (11000, 'Activo no corriente', 4, 2, -1),
           (8081010, 'Clave de letras', 0, 0, 0), (8081210, 'Código 2D', 0, 0, 0), (8081220, 'Clave de versión', 0, 0, 0),
           (9000000, 'Memoria normalizada', 1, 0, 0), (8080807, 'Informe de gestión', 1, 0, 0), (8080809, 'Autocartera', 1, 0, 0),
@@ -23,14 +23,24 @@ CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 
           (8220010, 'Covid: solicitud de ERTE', 0, 0, 0), (831001, 'Servicios a terceros: número de clientes', 1, 0, 0),
           (1022, 'Cargo del presentante', 0, 0, 0), (1023, 'Acreditación del presentante', 0, 0, 0), (1024, 'Correo del presentante', 0, 0, 0),
           (1025, 'Código postal', 0, 0, 0), (1037, 'Correo electrónico de la sociedad', 0, 0, 0),
-          (8081001, 'Registro mercantil', 0, 0, 0), (8081209, 'Correo electrónico del presentante', 0, 0, 0)]
+          (8081001, 'Registro mercantil', 0, 0, 0), (8081209, 'Correo electrónico del presentante', 0, 0, 0),
+          (2009, 'Descripción de la actividad (CNAE)', 1, 0, 0), (35000, 'Nota: compromisos fuera de balance', 1, 0, 0),
+          (35001, 'Importe global de los compromisos', 4, 2, -1), (35002, 'Naturaleza de los compromisos', 1, 0, 0),
+          (35003, 'Garantías reales', 1, 0, 0), (35004, 'Compromisos en materia de pensiones', 4, 2, -1),
+          (35005, 'Compromisos con empresas ligadas o asociadas', 4, 2, -1), (35006, 'Texto complementario de la nota', 1, 0, 0),
+          (300009, 'Otra información de la memoria', 1, 0, 0), (8080840, 'Situación respecto ISPXP', 1, 0, 0),
+          (8009050, 'Autocartera: sin acciones propias', 1, 0, 0), (8080829, 'Titular real: sin declaración', 1, 0, 0),
+          (8080828, 'Titular real: declaración anterior', 1, 0, 0), (8080832, 'Servicios a terceros', 1, 0, 0),
+          (8220000, 'Covid: declaración', 1, 0, 0)]
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_CLAVE=c, COD_EJERCICIO=2008,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t, DECIMALES=dec, IMPORTE=imp, GUARDAR_CEROS=0, EXPORTABLE_DRE=0, USU_MODIFICACION='D2',
                                     LONG_MAX=4000)) for i, (c, d, t, dec, imp) in enumerate(CLAVES)]
-subtipo = [fila('GTC_T_SUBTIPOS_CUESTIONARIO', dict(COD_TIPO_CUESTIONARIO='CBB', COD_SUBTIPO_CUESTIONARIO='N', NOMBRE_LARGO='Normal',
-                                                    FECHA_MODIFICACION='2025-01-01T00:00:00', USU_MODIFICACION='D2'))]
-enlaces = [fila('GTC_T_CLAVES_SUBTIPOS_CUEST', dict(COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_SUBTIPO_CUESTIONARIO='N',
-                                                    COD_CLAVE=c, FECHA_MODIFICACION='2025-01-01T00:00:00', USU_MODIFICACION='D2')) for c, *_ in CLAVES]
+# Subtipos con metadatos (código de SubtipoCuest.NombreCorto y nombre): todos con las mismas claves.
+SUBTIPOS = [('N', 'Normal'), ('C', 'Consolidado')]
+subtipo = [fila('GTC_T_SUBTIPOS_CUESTIONARIO', dict(COD_TIPO_CUESTIONARIO='CBB', COD_SUBTIPO_CUESTIONARIO=st, NOMBRE_LARGO=nombre,
+                                                    FECHA_MODIFICACION='2025-01-01T00:00:00', USU_MODIFICACION='D2')) for st, nombre in SUBTIPOS]
+enlaces = [fila('GTC_T_CLAVES_SUBTIPOS_CUEST', dict(COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_SUBTIPO_CUESTIONARIO=st,
+                                                    COD_CLAVE=c, FECHA_MODIFICACION='2025-01-01T00:00:00', USU_MODIFICACION='D2')) for st, _ in SUBTIPOS for c, *_ in CLAVES]
 alvilia('Claves_CBB_2025.alviLia', '<DSTClaves xmlns="http://tempuri.org/DSTClaves.xsd">%s</DSTClaves>' % ''.join(claves + subtipo + enlaces))
 
 # Jerarquías de actividades (CNAE-2009 y CNAE-2025), en DiffGram como las lee DSTJerarquiaAAEE.CrearDS
@@ -80,7 +90,10 @@ for n, (cjt, obligatorio, reglas) in enumerate(CONJUNTOS):
         if cond:
             e.update(COD_CONDICION=cond, ASOCIADA_AL_SI=-1)
         filas.append(fila('GTC_T_EXPRESIONCONJUNTOS', e))
-alvilia('Workflow_CBB_N_2025.alviLia', '<DSTWorkflowDepuracion xmlns="http://tempuri.org/XSDWorkflowDepuracion.xsd">%s</DSTWorkflowDepuracion>' % ''.join(filas))
+workflow = '<DSTWorkflowDepuracion xmlns="http://tempuri.org/XSDWorkflowDepuracion.xsd">%s</DSTWorkflowDepuracion>' % ''.join(filas)
+# Uno por subtipo, con las mismas relaciones.
+for st, _ in SUBTIPOS:
+    alvilia('Workflow_CBB_%s_2025.alviLia' % st, workflow.replace('<COD_SUBTIPO_CUESTIONARIO>N<', '<COD_SUBTIPO_CUESTIONARIO>%s<' % st))
 
 # Conversión XBRL ⇄ claves (lectores de 062): tipos de cuestionario, tabla de conversión, listas y plantilla.
 TAX = 'http://ejemplo.test/pgc2007/cbb/2025'
@@ -105,6 +118,8 @@ def contexto(i, ini, fin):
 with open('Plantilla_CBB_N.xml', 'w', encoding='utf-8') as f:
     f.write('<xbrli:xbrl xmlns:xbrli="http://www.xbrl.org/2003/instance" xmlns:link="http://www.xbrl.org/2003/linkbase" '
             'xmlns:xlink="http://www.w3.org/1999/xlink" xmlns:iso4217="http://www.xbrl.org/2003/iso4217" xmlns:p="%s">'
+            # La primera referencia es la taxonomía del ICAC por la que 048 sabe el ejercicio (DameAñoTaxonomia).
+            '<link:schemaRef xlink:type="simple" xlink:href="https://www.icac.gob.es/sites/default/files/pgc2007/v171/pgc07-normal.xsd"/>'
             '<link:schemaRef xlink:type="simple" xlink:href="%s/cbb-n.xsd"/>%s%s'
             '<xbrli:unit id="EUR"><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>'
             '<p:CIF contextRef="ACT"></p:CIF><p:Denominacion contextRef="ACT"></p:Denominacion>'

@@ -323,11 +323,13 @@ Public Class clsInformesPDF
             ' IniDtReglasBasicas.
             Dim documento As New Document(PageSize.A4.Rotate, 10, 10, 10, 10)
             Dim salida As New FileStream(nombreFicheroInforme, FileMode.Create)
-            PdfWriter.GetInstance(documento, salida)
+            Dim escritor As PdfWriter = PdfWriter.GetInstance(documento, salida)
             documento.SetMargins(40, 50, 50, 30)
             documento.Header = CrearHeaderInfDepuracion()
             documento.Footer = CrearFooter()
             documento.Open()
+            ' Sin relaciones incumplidas queda la página de la cabecera (un documento sin páginas no se cierra).
+            escritor.PageEmpty = False
             'PRIMERO METEMOS LAS BÁSICAS EN EL DOCUMENTO
             'Y LUEGO LAS COMPLEMENTARIAS. ESTO ES PORQUE LAS BASICAS SE METEN EN EL DOCUMENTO
             'CUANDO SE LEE EL TIPO DE REGLA (SI CORRESPONDE A REGLA BASICA), CON LO CUAL SON LAS PRIMERAS

@@ -19,10 +19,8 @@ Public Class SubtipoCuest
         IndividualPP = 15
         InstanciaPresentacionSinXBRL = 16
         InstanciaQuedaResueltoElDepositoSinXBRL = 17
-        NormalGARRATRA = 18
         Pyme = 19
         PymeCML = 20
-        PymeGARRATRA = 21
         Convencional = 22
         Extendido = 23
         ConvConsolidado = 24

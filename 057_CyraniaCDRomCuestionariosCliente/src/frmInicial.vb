@@ -128,7 +128,12 @@ Public Class frmInicial
   End Sub
 
 
+  ' Mono lanza Shown cada vez que la ventana vuelve a mostrarse (el Me.Show tras Retry): sólo cuenta la primera.
+  Private _mostrada As Boolean
+
   Private Sub frmInicial_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    If _mostrada Then Exit Sub
+    _mostrada = True
     Try
       ' Closes before sign-in when the working directory check fails.
       If clsDirectorioTrabajo.ComprobarDirectorioTrabajo = False Then

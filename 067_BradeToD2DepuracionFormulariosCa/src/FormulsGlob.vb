@@ -64,7 +64,11 @@ Public Class FormulsGlob
             If IO.File.Exists(fichero) Then xmlDoc.Load(fichero)
             CargaCuestionario(idCuest, xmlDoc)
         End If
-        Return htFormulValors(idCuest)
+        ' La clave guarda la cabecera con la que se guarda (descripción, CIF): la del último que pide.
+        Dim fv As FormulValor = htFormulValors(idCuest)
+        htFormulValors.Remove(idCuest)
+        htFormulValors.Add(idCuest, fv)
+        Return fv
     End Function
 
     ''' <summary>

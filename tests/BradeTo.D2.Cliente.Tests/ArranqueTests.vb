@@ -5,12 +5,12 @@ Imports Xunit
 
 Public Class ArranqueTests
 
-    ' Selección: depósito nuevo con el asistente, tipo Normal (un CIF erróneo rechazado).
-    Public Shared Sub NuevoDeposito(ByVal g As Guion)
+    ' Selección: depósito nuevo con el asistente, tipo Normal u otro por su valor (un CIF erróneo rechazado).
+    Public Shared Sub NuevoDeposito(ByVal g As Guion, Optional ByVal tipo As String = "0")
         g.Paso("frmSeleccion", Sub(f) Guion.Pulsar(f, "btnNuevo"))
         g.Paso("frmWizardCreacionDeposito", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
         g.Paso("frmWizardCreacionDeposito", Sub(f)
-                                                CType(Guion.Miembro(f, "UsrSeleccionTipoDeposito1.txtNormal"), Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem).Checked = True
+                                                Guion.Control(Of Control)(f, "txtTipoFormulario").Text = tipo
                                                 Guion.Pulsar(f, "btnSiguiente")
                                                 Guion.Pulsar(f, "btnSiguiente")
                                                 Guion.Control(Of Control)(f, "txtNombre").Text = "DEP1"

@@ -29,6 +29,10 @@ Public Class DocumentosTests
         End Using
     End Sub
 
+    Private Shared Sub Marcar(ByVal f As Control, ByVal ruta As String)
+        CType(Guion.Miembro(f, ruta), Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem).Checked = True
+    End Sub
+
     ' Gestión de documentos: adjuntar el informe de auditoría con el asistente (un TIF de más de 300 ppp rechazado,
     ' luego un PDF) y quitarlo.
     <Fact>
@@ -72,6 +76,132 @@ Public Class DocumentosTests
             g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
             g.Ejecutar(30)
             Assert.EndsWith("AUDITORIA.pdf", adjunto)
+        End Using
+    End Sub
+
+    ' Gestión de documentos: el informe de gestión escrito en el editor (TXT) y editado después; en otros
+    ' documentos un JPG que no es una imagen rechazado, otro guardado como TIF, visto en el visor y quitado.
+    <Fact>
+    Public Sub TextoEditadoYImagenVistaYQuitada()
+        Using g As New Guion()
+            Dim foto = Path.Combine(g.Carpeta, "foto.jpg")
+            Using b As New Drawing.Bitmap(40, 30)
+                b.Save(foto, Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
+            Dim mala = Path.Combine(g.Carpeta, "mala.jpg")
+            File.WriteAllText(mala, "no es una imagen")
+            Dim gestion = ""
+            ArranqueTests.NuevoDeposito(g)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Gestión de documentos").PerformClick())
+            g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(Documento(f, "GESTION"), "btnAdjuntar"))
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Marcar(f, "UsrSeleccionTipoFichero1.rbTXT")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Marcar(f, "UsrAdjuntarOEditarTexto1.rbEditar")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                         End Sub)
+            g.Paso("frmEditorTexto", Sub(f)
+                                         Guion.Control(Of Control)(f, "txtEditor").Text = "Informe de gestión"
+                                         Guion.Pulsar(f, "btnAceptar")
+                                     End Sub)
+            g.Paso("frmWizardDocumento", Sub(f) Guion.Pulsar(f, "btnFinalizar"))
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               gestion = Documento(f, "GESTION").FicheroAsociado
+                                               Guion.Pulsar(Documento(f, "GESTION"), "btnEditar")
+                                           End Sub)
+            g.Paso("frmEditorTexto", Sub(f)
+                                         Assert.Equal("Informe de gestión", Guion.Control(Of Control)(f, "txtEditor").Text)
+                                         Guion.Control(Of Control)(f, "txtEditor").Text = "Informe de gestión revisado"
+                                         Guion.Pulsar(f, "btnAceptar")
+                                     End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Dim enlace = Guion.Control(Of LinkLabel)(f, "lnkLbAgregarDocumento")
+                                               GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(enlace, {New LinkLabelLinkClickedEventArgs(enlace.Links(0))})
+                                           End Sub)
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Marcar(f, "UsrSeleccionTipoFichero1.rbJPG")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = mala
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Assert.Equal("La imagen 'mala.jpg' no tiene un formato correcto.", CType(Guion.Miembro(f, "UsrError1.lblError"), Control).Text)
+                                             Guion.Pulsar(f, "btnAnterior")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = foto
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Assert.EndsWith("foto.tif", Documento(f, "foto").FicheroAsociado)
+                                               Guion.Pulsar(Documento(f, "foto"), "btnEditar")
+                                           End Sub)
+            g.Paso("frmVisor", Sub(f)
+                                   Assert.Equal("Página 1 de 1", CType(Guion.Miembro(f, "lblPagina"), ToolStripItem).Text)
+                                   f.Close()
+                               End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(Documento(f, "foto"), "btnDesasociar"))
+            g.Mensaje("¿Está seguro de querer quitar el documento asociado?")
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Assert.Empty(Directory.GetFiles(Globales.DepositoActual.PathOtrosDocumentosTMP()))
+                                               Assert.Throws(Of ArgumentException)(Function() Documento(f, "foto"))
+                                               Guion.Pulsar(f, "btnCerrar")
+                                           End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
+            g.Ejecutar(60)
+            Assert.Equal("Informe de gestión revisado", File.ReadAllText(gestion))
+        End Using
+    End Sub
+
+    ' Gestión de documentos de un consolidado: el documento ESEF (un ZIP que no se descomprime rechazado, luego
+    ' uno bueno, con su huella SHA256) y el ISPXP en XHTML, que se abre.
+    <Fact>
+    Public Sub DocumentosEsefYIspxpDeUnConsolidado()
+        Using g As New Guion()
+            Dim malo = Path.Combine(g.Carpeta, "malo.zip")
+            File.WriteAllText(malo, "no es un zip")
+            Dim esef = Path.Combine(g.Carpeta, "esef.zip")
+            Using zip = IO.Compression.ZipFile.Open(esef, IO.Compression.ZipArchiveMode.Create)
+                Using w As New StreamWriter(zip.CreateEntry("cuentas.xhtml").Open())
+                    w.Write("<html/>")
+                End Using
+            End Using
+            Dim xhtml = Path.Combine(g.Carpeta, "ispxp.xhtml")
+            File.WriteAllText(xhtml, "<html xmlns=""http://www.w3.org/1999/xhtml""/>")
+            ArranqueTests.NuevoDeposito(g, "4")
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Gestión de documentos").PerformClick())
+            g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(Documento(f, "ESEF"), "btnAdjuntar"))
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = malo
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Assert.Equal("El fichero 'malo.zip' no se ha podido descomprimir.", CType(Guion.Miembro(f, "UsrError1.lblError"), Control).Text)
+                                             Guion.Pulsar(f, "btnAnterior")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = esef
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Using sha = Security.Cryptography.SHA256.Create()
+                                                   Assert.Equal(Convert.ToBase64String(sha.ComputeHash(File.ReadAllBytes(esef))), Guion.Control(Of Control)(f, "txtHuellaESEF").Text)
+                                               End Using
+                                               Assert.EndsWith("ESEF.zip", Documento(f, "ESEF").FicheroAsociado)
+                                               Guion.Pulsar(Documento(f, "ISPXP"), "btnAdjuntar")
+                                           End Sub)
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Marcar(f, "UsrSeleccionTipoFichero1.rbHTML")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = xhtml
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Guion.Pulsar(Documento(f, "ISPXP"), "btnEditar")
+                                               Guion.Pulsar(f, "btnCerrar")
+                                           End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
+            g.Ejecutar(60)
+            Threading.Thread.Sleep(500)
+            Assert.EndsWith("ISPXP.xhtml", g.Abiertos.Single())
         End Using
     End Sub
 

@@ -3,6 +3,8 @@ using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Security.Cryptography;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Windows.Forms;
 using Bradeto.IURE.Comunes.DataSets;
@@ -140,14 +142,14 @@ namespace Bradeto.IURE.Cliente.Tests
 
             private void Atender(object sender, EventArgs e)
             {
-                // Un mensaje que ningún paso espera (un error) se anota al cabo de 3 s y se cierran los diálogos.
+                // Un mensaje que ningún paso espera (un error; también un MessageBox) se anota al cabo de 3 s y se cierran los diálogos.
                 Form f = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Visible && !vistos.Contains(x) && x.GetType().Name == (pasos.Count > 0 ? pasos.Peek().Key : ""));
                 if (f == null && ++espera > 20)
                 {
-                    Form m = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Visible && !vistos.Contains(x) && x.GetType().Name == "Mensaje");
+                    Form m = Application.OpenForms.Cast<Form>().LastOrDefault(x => x.Visible && !vistos.Contains(x) && (x.GetType().Name == "Mensaje" || x.GetType().Name == "MessageBoxForm"));
                     if (m == null) return;
                     vistos.Add(m);
-                    fallo = fallo ?? new Exception(TextoMensaje(m) + Buscar<Control>(m, "txtDetalles").Text);
+                    fallo = fallo ?? new Exception(m.GetType().Name == "Mensaje" ? TextoMensaje(m) + Buscar<Control>(m, "txtDetalles").Text : m.Text);
                     foreach (Form d in Application.OpenForms.Cast<Form>().Where(x => x.Modal).Reverse().ToList())
                         d.BeginInvoke(new Action(d.Close));
                 }
@@ -430,6 +432,124 @@ namespace Bradeto.IURE.Cliente.Tests
                 Assert.StartsWith("%PDF", File.ReadAllText(Path.Combine(presentacion, pdf)));
             using (FileStream fs = File.OpenRead(zip))
                 Assert.Contains("FORMULARIO.XML", Utiles.Comprimir.DescomprimirEnMemoria(fs).Keys);
+        }
+
+        /// <summary>Botón del asistente de 069 (sus botones no tienen nombre) por su texto.</summary>
+        private static void PulsarTexto(Control padre, string texto)
+        {
+            foreach (Control c in padre.Controls)
+            {
+                if (c is Button b && b.Text == texto) { b.PerformClick(); return; }
+                PulsarTexto(c, texto);
+            }
+        }
+
+        [Fact]
+        public void PresentacionTelematicaEInformacionDelUltimoEnvio()
+        {
+            ServicioPresentacion.Servicio servicio = new ServicioPresentacion.Servicio(8070, new ServicioPresentacion.Abonado("00000000T", "Ana", "Ruiz", ""));
+            servicio.Iniciar();
+            // Certificado autofirmado con su clave en CurrentUser\MY (la clave, en el contenedor que Mono le asocia).
+            Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator generador = new Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator();
+            generador.Init(new Org.BouncyCastle.Crypto.KeyGenerationParameters(new Org.BouncyCastle.Security.SecureRandom(), 2048));
+            Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair claves = generador.GenerateKeyPair();
+            Org.BouncyCastle.X509.X509V3CertificateGenerator cg = new Org.BouncyCastle.X509.X509V3CertificateGenerator();
+            Org.BouncyCastle.Asn1.X509.X509Name dn = new Org.BouncyCastle.Asn1.X509.X509Name("CN=Presentante IURE de Prueba, SERIALNUMBER=00000000T");
+            cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(DateTime.UtcNow.Ticks));
+            cg.SetIssuerDN(dn); cg.SetSubjectDN(dn); cg.SetPublicKey(claves.Public);
+            cg.SetNotBefore(DateTime.UtcNow.AddDays(-1)); cg.SetNotAfter(DateTime.UtcNow.AddDays(30));
+            Org.BouncyCastle.X509.X509Certificate cert = cg.Generate(new Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private));
+            X509Certificate2 certificado = new X509Certificate2(cert.GetEncoded());
+            CspParameters contenedor = new CspParameters { KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(Org.BouncyCastle.Security.DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant() };
+            using (RSACryptoServiceProvider rsa = new RSACryptoServiceProvider(contenedor))
+            {
+                rsa.ImportParameters(Org.BouncyCastle.Security.DotNetUtilities.ToRSAParameters((Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)claves.Private));
+                rsa.PersistKeyInCsp = true;
+            }
+            X509Store almacen = new X509Store("MY", StoreLocation.CurrentUser);
+            almacen.Open(OpenFlags.ReadWrite);
+            almacen.Add(certificado);
+            // Los puestos que presentan trabajan en es-ES (RalvaRia lee así sus fechas).
+            System.Globalization.CultureInfo cultura = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("es-ES");
+            try
+            {
+                CrearFormulario("Sociedad");
+                FrmPrincipal frm = AbrirPrincipal();
+                Formulario f = Globales.FormularioActual.Formulario;
+                using (new Usuario().Y("FrmGeneracionEnvio", g => { Pulsar(g, "btnSiguiente"); Pulsar(g, "btnFinalizar"); }))
+                    frm.mnuGenerarHuella.PerformClick();
+
+                // Telemática completa con el CAF (el certificado de la huella, firmado) y, en la pantalla final, "Presentación Telemática".
+                string caf = Path.Combine(carpeta, "CAF.pdf");
+                File.Copy(Path.Combine(f.RutaDirectorioPresentacion, f.NombreFicheroHuellaCertificadoPDFPrevio), caf);
+                string resultado = "", pregunta = "";
+                using (new Usuario()
+                    .Y("FrmGeneracionEnvio", g =>
+                    {
+                        Pulsar(g, "btnSiguiente");
+                        Pulsar(g, "btnSiguiente");
+                        Buscar<Control>(g, "txtFicheroPDF").Text = caf;
+                        Pulsar(g, "btnSiguiente");
+                        Pulsar(g, "btnSiguiente");
+                        Pulsar(g, "btnSiguiente");
+                        Pulsar(g, "btnAnterior");
+                        Pulsar(g, "btnFinalizar");
+                    })
+                    .Y("Mensaje", m => { pregunta = TextoMensaje(m); m.DialogResult = DialogResult.Yes; })
+                    .Y("FrmEnvioWizard", w =>
+                    {
+                        PulsarTexto(w, "Siguiente >");
+                        PulsarTexto(w, "Siguiente >");
+                        PulsarTexto(w, "Siguiente >");
+                        resultado = Buscar<Control>(w, "FinEnvioAplicacionText").Text;
+                        PulsarTexto(w, "Finalizar");
+                    })
+                    // Con PruebasEnvio, RalvaRia avisa de que usa las direcciones de prueba (el sustituto).
+                    .Y("MessageBoxForm", m => m.DialogResult = DialogResult.OK)
+                    .Y("frmSeleccionCertificados", c =>
+                    {
+                        foreach (string nombre in new[] { "cboCertificadoFicheros", "cboCertificadoMensaje" })
+                        {
+                            ComboBox combo = Buscar<ComboBox>(c, nombre);
+                            combo.SelectedIndex = Enumerable.Range(0, combo.Items.Count).First(i => combo.GetItemText(combo.Items[i]) == "Presentante IURE de Prueba");
+                        }
+                        Pulsar(c, "btnAceptar");
+                    })
+                    .Y("frmConfirmarEnvio", c =>
+                    {
+                        Buscar<Control>(c, "txtPresentanteCorreoElectronico").Text = "abonado@prueba.es";
+                        Buscar<ComboBox>(c, "cboSolicitaRetencion").SelectedValue = "N";
+                        Pulsar(c, "btnAceptar");
+                    }))
+                    frm.mnuPresentar.PerformClick();
+
+                // El CAF sin código de barras de la huella: se le añade una hoja con ella.
+                Assert.EndsWith(File.ReadAllText(f.RutaFicheroHuella).Trim(), pregunta);
+                Assert.Equal("00028", Assert.Single(servicio.Envios)["codigoRegistro"]);
+                Assert.StartsWith("Formulario correctamente enviado.", resultado);
+                // Información del último envío: lo guardado en ENVIO.XML.
+                string mensaje = "", acuse = "";
+                using (new Usuario().Y("FrmInfoEnvio", i =>
+                {
+                    mensaje = Buscar<Control>(i, "txtMensaje").Text;
+                    acuse = Buscar<Control>(i, "txtPathAcuse").Text;
+                    Pulsar(i, "btnFinalizar");
+                }))
+                    frm.mnuInfoEnvio.PerformClick();
+                Assert.Equal(resultado.Replace("\r", ""), mensaje.Replace("\r", ""));
+                Assert.EndsWith("_Acuse_Entrada.Pdf", acuse);
+                Assert.True(File.Exists(acuse));
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = cultura;
+                servicio.Detener();
+                almacen.Remove(certificado);
+                almacen.Close();
+                using (RSACryptoServiceProvider rsa = new RSACryptoServiceProvider(contenedor))
+                    rsa.PersistKeyInCsp = false;
+            }
         }
     
     }

@@ -50,4 +50,37 @@ Public Class CambiosTests
         End Using
     End Sub
 
+    ' Nueva empresa vuelve a la entrada (empresa conocida: sin código ni fecha de cierre); Ctrl+F5 cambia la
+    ' carpeta de trabajo y vuelve a la entrada, ya sin empresas; salir desde ahí termina el programa.
+    <Fact>
+    Public Sub NuevaEmpresaYCarpetaDeTrabajo()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Using p As New Programa
+            Dim otra = IO.Path.Combine(p.Carpeta, "trabajo2")
+            InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnNuevaEmpresa"))
+            p.Paso("frmLogin", Sub(f)
+                                   Programa.Control(Of Control)(f, "cmbCIF").Text = "B12345674"
+                                   Programa.Pulsar(f, "btnAceptar")
+                               End Sub)
+            p.Paso("frmFechasTrimestres", Sub(f) Programa.Pulsar(f, "btnAceptar"))
+            p.Mensaje("miles de euros", DialogResult.OK)
+            Cambio(p, "chkCambioDirectorioTrabajo")
+            p.Paso("frmSeleccionDirectorioTrabajo", Sub(f)
+                                                        Dim combo = Programa.Control(Of TextoComboBox)(f, "txtDirectorioBaseTrabajo")
+                                                        combo.Items.Insert(0, otra)
+                                                        combo.SelectedIndex = 0
+                                                        Programa.Pulsar(f, "btnAceptar")
+                                                    End Sub)
+            p.Mensaje("Modificacion")
+            p.Mensaje("El directorio de trabajo se ha cambiado correctamente", DialogResult.OK)
+            p.Paso("frmLogin", Sub(f)
+                                   Assert.Equal(0, Programa.Control(Of TextoComboBox)(f, "cmbCIF").Items.Count)
+                                   Programa.Pulsar(f, "btnCancelar")
+                               End Sub)
+            p.Mensaje("salir")
+            p.Ejecutar(Sub() Application.Run(New frmInicial), 60)
+            Assert.Equal(otra, Cyrania.CDRom.Comunes.AccesoRecursos.ConfiguradorAppCuestionarios.DameDirectorioTrabajoBaseSeleccionado(enumTipoCuestionario.CBT))
+        End Using
+    End Sub
+
 End Class

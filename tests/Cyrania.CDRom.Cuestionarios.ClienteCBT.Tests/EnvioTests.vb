@@ -1,5 +1,8 @@
 Imports System.Globalization
+Imports System.Configuration
 Imports System.IO
+Imports System.Security.Cryptography
+Imports System.Security.Cryptography.X509Certificates
 Imports System.Threading
 Imports Cyrania.CDRom.Cuestionarios.ClienteCBT
 Imports Cyrania.CDRom.Cuestionarios.Negocio
@@ -49,6 +52,122 @@ Public Class EnvioTests
             p.Mensaje("")
             p.Ejecutar(Sub() Application.Run(New frmInicial))
         End Using
+    End Sub
+
+    ' Certificado autofirmado con su clave en CurrentUser\MY (la clave, en el contenedor que Mono le asocia:
+    ' el SHA-256 de la parte firmada, en hexadecimal).
+    Private Shared Function Certificado(ByVal nombre As String, ByRef contenedor As CspParameters) As X509Certificate2
+        Dim generador As New Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator()
+        generador.Init(New Org.BouncyCastle.Crypto.KeyGenerationParameters(New Org.BouncyCastle.Security.SecureRandom(), 2048))
+        Dim claves = generador.GenerateKeyPair()
+        Dim cg As New Org.BouncyCastle.X509.X509V3CertificateGenerator()
+        Dim dn As New Org.BouncyCastle.Asn1.X509.X509Name("CN=" & nombre)
+        cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
+        cg.SetIssuerDN(dn) : cg.SetSubjectDN(dn) : cg.SetPublicKey(claves.Public)
+        cg.SetNotBefore(Date.UtcNow.AddDays(-1)) : cg.SetNotAfter(Date.UtcNow.AddDays(30))
+        Dim cert = cg.Generate(New Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private))
+        contenedor = New CspParameters() With {.KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(Org.BouncyCastle.Security.DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()}
+        Using rsa As New RSACryptoServiceProvider(contenedor)
+            rsa.ImportParameters(Org.BouncyCastle.Security.DotNetUtilities.ToRSAParameters(CType(claves.Private, Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)))
+            rsa.PersistKeyInCsp = True
+        End Using
+        Return New X509Certificate2(cert.GetEncoded())
+    End Function
+
+    ' Envío BE por la web: sin el ITW, envío manual (abre la página de subida); con el sustituto del ITW en
+    ' marcha, envío con certificado del trimestre siguiente, que el servidor recibe y descifra, y acuse guardado.
+    <Fact>
+    Public Sub EnvioWebManualYConCertificado()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Dim contenedor As CspParameters = Nothing
+        Dim cert = Certificado("Firmante CBT", contenedor)
+        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
+        almacen.Open(OpenFlags.ReadWrite)
+        almacen.Add(cert)
+        Dim servicio As ServicioITW.Servicio = Nothing
+        Try
+            Using p As New Programa
+                Dim destino = Path.Combine(p.Carpeta, "envio")
+                Dim recibidos = Path.Combine(p.Carpeta, "itw")
+                Dim acuse = Path.Combine(p.Carpeta, "acuse.pdf")
+                Directory.CreateDirectory(destino)
+                InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
+                p.Paso("frmDepuracion", Sub(f)
+                                            CuestionarioTests.Escribir(f, "C100", "5")
+                                            Programa.Menu(f, "Guardar").PerformClick()
+                                            f.Close()
+                                        End Sub)
+                p.Mensaje("paso reglas salir", DialogResult.OK)
+                p.Paso("frmDepuracion", Sub(f) f.Close())
+                For Each conITW In {False, True}
+                    Dim web = conITW
+                    p.Paso("frmPrincipal", Sub(f)
+                                               If web Then
+                                                   servicio = New ServicioITW.Servicio(New Uri(ConfigurationManager.AppSettings("UrlITWServicio")).Port, recibidos, {"CUESTIONARIOS_PJ"})
+                                                   servicio.Iniciar()
+                                               End If
+                                               Programa.Pulsar(f, "btnEnvioBE")
+                                           End Sub)
+                    p.Paso("frmDestinoFicherosEnvioCBT", Sub(f)
+                                                             Programa.Control(Of Control)(f, "txtDirectorioDestino").Text = destino
+                                                             Programa.Pulsar(f, "btnSiguiente")
+                                                         End Sub)
+                    If web Then p.Paso("frmTrimestreSinDatos", Sub(f) Programa.Pulsar(f, "btnAceptar"))
+                    p.Paso("frmSeleccionTipoEnvio", Sub(f) Programa.Pulsar(f, "btnSiguiente"))
+                    p.Paso("frmEnvioWebSelCertificado", Sub(f) Programa.Pulsar(f, If(web, "btnFinalizar", "btnSiguiente")))
+                    If web Then
+                        p.Paso("frmSeleccionCertificado", Sub(f)
+                                                              Dim lista = f.Controls.OfType(Of ListBox).Single()
+                                                              lista.SelectedIndex = lista.Items.Cast(Of String).ToList().FindIndex(Function(t) t.StartsWith("Firmante CBT"))
+                                                              CType(f.AcceptButton, Button).PerformClick()
+                                                          End Sub)
+                        p.Paso("frmAcuseRecibo", Sub(f)
+                                                     Dim enlace = Programa.Control(Of LinkLabel)(f, "linkDescargarAcuse")
+                                                     GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(enlace, {New LinkLabelLinkClickedEventArgs(enlace.Links(0))})
+                                                 End Sub)
+                        p.Paso("DialogForm", Sub(f)
+                                                 ' El nombre propuesto es el del acuse: se guarda en la carpeta de la prueba.
+                                                 Dim todos As New List(Of Control)({f})
+                                                 Dim i = 0
+                                                 While i < todos.Count
+                                                     todos.AddRange(todos(i).Controls.Cast(Of Control))
+                                                     i += 1
+                                                 End While
+                                                 todos.OfType(Of ComboBox).Single(Function(c) c.Text.StartsWith("AcuseReciboCBT2026_B12345674_")).Text = acuse
+                                                 CType(f.AcceptButton, Button).PerformClick()
+                                             End Sub)
+                    Else
+                        p.Paso("frmEnvioWeb", Sub(f)
+                                                  Programa.Pulsar(f, "btnAbrirWeb")
+                                                  Assert.True(p.Abierto("/itw_www/envio?procesoE=CUESTIONARIOS_PJ"))
+                                                  Programa.Pulsar(f, "btnFinalizar")
+                                              End Sub)
+                        p.Mensaje("¿Ha enviado los ficheros por la web?")
+                    End If
+                    p.Mensaje("copia de seguridad", DialogResult.No)
+                Next
+                p.Paso("frmPrincipal", Sub(f)
+                                           Assert.Equal(3, clsDatosGlobales.TrimestreMaximoEnvio)
+                                           ' El servidor descifra (con la pareja de PublicKey.bin) el .DAT subido: un zip.
+                                           Dim zip = Directory.GetFiles(Path.Combine(recibidos, "CUESTIONARIOS_PJ", "descifrados")).Single()
+                                           Assert.StartsWith("PK", File.ReadAllText(zip).Substring(0, 2))
+                                           ' El acuse lleva el trimestre y el fichero enviados.
+                                           Dim campos = New iTextSharp.text.pdf.PdfReader(acuse).AcroFields
+                                           Assert.Equal("2026-T2", campos.GetField("cEjercicio"))
+                                           Assert.Equal(Path.GetFileName(Directory.GetFiles(Path.Combine(recibidos, "CUESTIONARIOS_PJ"), "*.DAT").Single()), campos.GetField("cFicheros"))
+                                           Programa.Pulsar(f, "btnSalir")
+                                       End Sub)
+                p.Mensaje("")
+                p.Ejecutar(Sub() Application.Run(New frmInicial))
+            End Using
+        Finally
+            If servicio IsNot Nothing Then servicio.Detener()
+            almacen.Remove(cert)
+            almacen.Close()
+            Using rsa As New RSACryptoServiceProvider(contenedor)
+                rsa.PersistKeyInCsp = False
+            End Using
+        End Try
     End Sub
 
 End Class

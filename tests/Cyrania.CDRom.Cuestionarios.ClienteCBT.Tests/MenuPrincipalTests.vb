@@ -54,4 +54,44 @@ Public Class MenuPrincipalTests
         End Using
     End Sub
 
+    ' Número del último trabajo de impresión de CUPS ("Nul-12 usuario ...").
+    Private Shared Function UltimoTrabajo() As Integer
+        Dim lp = Process.Start(New ProcessStartInfo("lpstat", "-W all -o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim lineas = lp.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        lp.WaitForExit()
+        Return lineas.Select(Function(l) CInt(l.Split(" "c)(0).Split("-"c).Last())).DefaultIfEmpty(0).Max()
+    End Function
+
+    ' Imprimir: el cuestionario y el cuestionario en blanco van a la impresora (la nula de CUPS) tras el
+    ' diálogo de impresión; el informe de verificación sale en PDF.
+    <Fact>
+    Public Sub ImprimirCuestionarioEnBlancoYVerificacion()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Using p As New Programa
+            Dim trabajo = UltimoTrabajo()
+            InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnImprimir"))
+            For Each rb In {"rb1", "rb2", "rb3"}
+                Dim opcion = rb
+                p.Paso("frmImprimir", Sub(f)
+                                          For Each r In {"rb1", "rb2", "rb3", "rb4"}
+                                              CType(f.GetType().GetProperty(r, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem).Checked = (r = opcion)
+                                          Next
+                                          Programa.Pulsar(f, "btnAceptar")
+                                      End Sub)
+                If opcion <> "rb3" Then p.Paso("DialogForm", Sub(f) CType(f.AcceptButton, Button).PerformClick())
+                p.Paso("frmPrincipal", Sub(f)
+                                           If opcion <> "rb3" Then
+                                               Programa.Pulsar(f, "btnImprimir")
+                                           Else
+                                               Assert.Equal(trabajo + 2, UltimoTrabajo())
+                                               Assert.True(p.Abierto("informeRelaciones.PDF"))
+                                               Programa.Pulsar(f, "btnSalir")
+                                           End If
+                                       End Sub)
+            Next
+            p.Mensaje("salir")
+            p.Ejecutar(Sub() Application.Run(New frmInicial))
+        End Using
+    End Sub
+
 End Class

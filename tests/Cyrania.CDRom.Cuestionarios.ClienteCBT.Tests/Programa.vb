@@ -35,6 +35,7 @@ Public Class Programa
         ' Los datos globales viven lo que el proceso: cada prueba es un primer arranque.
         Cyrania.CDRom.Cuestionarios.Negocio.clsDatosGlobales.MostrarClausulasRGPD = True
         Cyrania.CDRom.Cuestionarios.Negocio.clsDatosGlobales.GeneradoEnvio = False
+        Cyrania.CDRom.Cuestionarios.Negocio.clsDatosGlobales.DatosIdentificativosImportados = False
     End Sub
 
     ' Espera (xdg-open corre aparte) a que se haya abierto un documento cuya ruta acaba en "fin".

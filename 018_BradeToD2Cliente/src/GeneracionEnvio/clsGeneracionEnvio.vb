@@ -8,7 +8,7 @@ Imports Galvelor.alviLia.Visor.Negocio
 
 Namespace GeneracionEnvio
 ''' <summary>
-''' Comprobaciones previas al envío, generación del paquete del depósito (ZIP con DEPOSITO.XML y los
+''' Comprobaciones previas al envío, generación del paquete del depósito (ZIP con DEPOSITO.XML, DEPOSITO.XBRL y los
 ''' documentos, huella SHA-256 y PDF de instancia y huella) y presentación telemática a través de
 ''' 070 (RalvaRia), como el de IURE (010) sobre el depósito actual (Globales.DepositoActual).
 ''' </summary>
@@ -166,6 +166,17 @@ Public Class clsGeneracionEnvio
             j += 1
         Next
         listaFilesAdjuntos.Add(PathTrabajo.DepositoXML, New MemoryStream(File.ReadAllBytes(DepositoActual.PathClaves())))
+        ' Los tipos con XBRL llevan también la instancia XBRL de sus claves, que leen las importaciones.
+        If SubtipoCuest.TieneXBRL(DepositoActual.SubTipo) Then
+            Dim xmlD2 As New XmlDocument
+            xmlD2.Load(DepositoActual.PathClaves())
+            Dim ejer As Integer = DepositoActual.EjercicioDeposito
+            Dim instancia As XmlDocument = New GestorXBRL.Traductor().GuardarXBRL(xmlD2, 2007, "CBB", DepositoActual.EjercicioMetadatos, New Date(ejer - 1, 1, 1),
+                                                                                 New Date(ejer - 1, 12, 31), New Date(ejer, 1, 1), New Date(ejer, 12, 31))
+            Dim xbrl As New MemoryStream
+            instancia.Save(xbrl)
+            listaFilesAdjuntos.Add("DEPOSITO.XBRL", New MemoryStream(xbrl.ToArray()))
+        End If
 
         If Not Directory.Exists(carpetaDestino) Then Directory.CreateDirectory(carpetaDestino)
         Dim zipDestino As String = Path.Combine(carpetaDestino, ObtenerNombreZIP())

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Text
 
 Namespace Global.BradeTo.D2.Visor
 
@@ -14,15 +13,15 @@ Public Class frmEditorTexto
     End Sub
 
     ''' <summary>
-    ''' Abre el fichero de texto (Windows-1252, como los genera el D2) y, si se acepta, lo guarda.
+    ''' Abre el fichero de texto (UTF-8, como lo escribe File.CreateText en el asistente de documentos) y,
+    ''' si se acepta, lo guarda igual.
     ''' </summary>
     Public Shared Sub EditarFichero(ByVal fichero As String)
-        Dim codificacion As Encoding = Encoding.GetEncoding(1252)
         Using frm As New frmEditorTexto
             frm.Text = "Editor - " & Path.GetFileName(fichero)
-            frm.txtEditor.Text = File.ReadAllText(fichero, codificacion)
+            frm.txtEditor.Text = File.ReadAllText(fichero)
             If frm.ShowDialog() = DialogResult.OK Then
-                File.WriteAllText(fichero, frm.txtEditor.Text, codificacion)
+                File.WriteAllText(fichero, frm.txtEditor.Text)
             End If
         End Using
     End Sub

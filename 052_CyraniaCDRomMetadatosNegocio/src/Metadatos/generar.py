@@ -146,7 +146,7 @@ for tipo, ejercicio, formulas in (("CBA", CBA, [(100, "C100"), (200, "C200"), (3
 
 # ---- Visualizaciones: las páginas del cuestionario y las claves de cada una (texto JSON) ----------
 PAGINAS = {"CBA": [("Identificación", ["C1"]), ("Balance", ["C100", "C200", "C300", "C400"]),
-                   ("Cuenta de pérdidas y ganancias", ["C500"])],
+                   ("Cuenta de pérdidas y ganancias", ["C500", "C701", "C707", "C601", "C800"])],
            "CBT": [("Identificación", ["C1"]), ("Datos del trimestre", ["C100", "C200", "C300"])]}
 for tipo, subtipo, ejercicio in (("CBA", "N", CBA), ("CBA", "R", CBA), ("CBT", "T", CBT)):
     paginas = [{"pagina": n + 1, "titulo": t, "claves": [c for c in cs if subtipo in
