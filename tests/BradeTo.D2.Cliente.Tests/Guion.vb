@@ -131,7 +131,14 @@ Public Class Guion
         AddHandler t.Tick, Sub()
                                Dim visibles = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
                                Dim arriba = If(visibles.LastOrDefault(Function(x) x.Modal), visibles.LastOrDefault())
-                               If arriba Is Nothing Then Return
+                               If arriba Is Nothing Then
+                                   ' Sin ventana a la vista el programa no puede seguir: se acaba con el fallo.
+                                   If _fallo IsNot Nothing OrElse Date.Now > limite Then
+                                       If _fallo Is Nothing Then _fallo = New TimeoutException("Sin ventanas a la vista; vistos: " & String.Join(" | ", Vistos))
+                                       Application.ExitThread()
+                                   End If
+                                   Return
+                               End If
                                If _fallo IsNot Nothing OrElse Date.Now > limite Then
                                    If _fallo Is Nothing Then _fallo = New TimeoutException("Esperando " & If(_pasos.Count > 0, _pasos.Peek().Key, "?") & "; arriba: " & arriba.GetType().Name & " " & arriba.Text & " " & If(TypeOf arriba Is Mensaje, TextoMensaje(arriba), ""))
                                    If arriba.Modal Then arriba.DialogResult = If(TypeOf arriba Is Mensaje, DialogResult.No, DialogResult.Cancel) Else arriba.BeginInvoke(New MethodInvoker(AddressOf arriba.Close))

@@ -15,24 +15,29 @@ Public Class PresentacionTests
     <Fact>
     Public Sub PresentacionTelematica()
         ' Certificado autofirmado con su clave en CurrentUser\MY (la clave, en el contenedor que Mono le asocia).
-        Dim generador As New RsaKeyPairGenerator()
-        generador.Init(New KeyGenerationParameters(New SecureRandom(), 2048))
-        Dim claves = generador.GenerateKeyPair()
-        Dim cg As New Org.BouncyCastle.X509.X509V3CertificateGenerator()
-        Dim dn As New Org.BouncyCastle.Asn1.X509.X509Name("CN=Firmante de Prueba, SERIALNUMBER=00000000T")
-        cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
-        cg.SetIssuerDN(dn) : cg.SetSubjectDN(dn) : cg.SetPublicKey(claves.Public)
-        cg.SetNotBefore(Date.UtcNow.AddDays(-1)) : cg.SetNotAfter(Date.UtcNow.AddDays(30))
-        Dim cert = cg.Generate(New Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private))
-        Dim certificado As New X509Certificate2(cert.GetEncoded())
-        Dim contenedor = New CspParameters() With {.KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()}
-        Using rsa As New RSACryptoServiceProvider(contenedor)
-            rsa.ImportParameters(DotNetUtilities.ToRSAParameters(CType(claves.Private, Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)))
-            rsa.PersistKeyInCsp = True
-        End Using
         Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
         almacen.Open(OpenFlags.ReadWrite)
-        almacen.Add(certificado)
+        Dim certificado As X509Certificate2 = Nothing, contenedor As CspParameters = Nothing
+        ' Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
+        Do
+            If certificado IsNot Nothing Then almacen.Remove(certificado)
+            Dim generador As New RsaKeyPairGenerator()
+            generador.Init(New KeyGenerationParameters(New SecureRandom(), 2048))
+            Dim claves = generador.GenerateKeyPair()
+            Dim cg As New Org.BouncyCastle.X509.X509V3CertificateGenerator()
+            Dim dn As New Org.BouncyCastle.Asn1.X509.X509Name("CN=Firmante de Prueba, SERIALNUMBER=00000000T")
+            cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
+            cg.SetIssuerDN(dn) : cg.SetSubjectDN(dn) : cg.SetPublicKey(claves.Public)
+            cg.SetNotBefore(Date.UtcNow.AddDays(-1)) : cg.SetNotAfter(Date.UtcNow.AddDays(30))
+            Dim cert = cg.Generate(New Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private))
+            certificado = New X509Certificate2(cert.GetEncoded())
+            contenedor = New CspParameters() With {.KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()}
+            Using rsa As New RSACryptoServiceProvider(contenedor)
+                rsa.ImportParameters(DotNetUtilities.ToRSAParameters(CType(claves.Private, Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)))
+                rsa.PersistKeyInCsp = True
+            End Using
+            almacen.Add(certificado)
+        Loop Until ConClave(certificado)
         Dim servicio As New ServicioPresentacion.Servicio(8070, New ServicioPresentacion.Abonado("00000000T", "Ana", "Ruiz", ""))
         servicio.Iniciar()
         ' Los puestos que presentan trabajan en es-ES (RalvaRia lee así sus fechas).
@@ -93,5 +98,12 @@ Public Class PresentacionTests
             End Using
         End Try
     End Sub
+
+    ' Si quien abre de nuevo el almacén halla la clave del certificado.
+    Private Shared Function ConClave(ByVal c As X509Certificate2) As Boolean
+        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
+        almacen.Open(OpenFlags.ReadOnly)
+        Return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, False)(0).HasPrivateKey
+    End Function
 
 End Class

@@ -80,10 +80,15 @@ Public Class EnvioTests
     Public Sub EnvioWebManualYConCertificado()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
         Dim contenedor As CspParameters = Nothing
-        Dim cert = Certificado("Firmante CBT", contenedor)
+        Dim cert As X509Certificate2 = Nothing
         Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
         almacen.Open(OpenFlags.ReadWrite)
-        almacen.Add(cert)
+        ' Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
+        Do
+            If cert IsNot Nothing Then almacen.Remove(cert)
+            cert = Certificado("Firmante CBT", contenedor)
+            almacen.Add(cert)
+        Loop Until ConClave(cert)
         Dim servicio As ServicioITW.Servicio = Nothing
         Try
             Using p As New Programa
@@ -169,5 +174,12 @@ Public Class EnvioTests
             End Using
         End Try
     End Sub
+
+    ' Si quien abre de nuevo el almacén halla la clave del certificado.
+    Private Shared Function ConClave(ByVal c As X509Certificate2) As Boolean
+        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
+        almacen.Open(OpenFlags.ReadOnly)
+        Return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, False)(0).HasPrivateKey
+    End Function
 
 End Class
