@@ -27,8 +27,8 @@ Public Class RalvaRiaTests
     Private Const Nif As String = "00000000T"
     Private ReadOnly _carpeta As String = Path.Combine(Path.GetTempPath(), "RalvaRia" & Guid.NewGuid().ToString("N"))
     Private ReadOnly _edoc As String
-    Private ReadOnly _certificado As X509Certificate2
-    Private ReadOnly _contenedorClave As String
+    Private _certificado As X509Certificate2
+    Private _contenedorClave As String
 
     Public Sub New()
         ' Los puestos que usan RalvaRia trabajan en es-ES (sus fechas se leen dd/MM/yyyy).
@@ -36,29 +36,33 @@ Public Class RalvaRiaTests
         Directory.CreateDirectory(_carpeta)
         ' Certificado autofirmado con su clave, en el almacén de Mono (la clave va al contenedor que
         ' Mono asocia al certificado: el resumen hexadecimal de su parte firmada).
-        Dim generador As New RsaKeyPairGenerator()
-        generador.Init(New KeyGenerationParameters(New SecureRandom(), 2048))
-        Dim claves As AsymmetricCipherKeyPair = generador.GenerateKeyPair()
-        Dim cg As New X509V3CertificateGenerator()
-        Dim dn As New X509Name("CN=" & NombreFirmante & ", SERIALNUMBER=" & Nif)
-        cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
-        cg.SetIssuerDN(dn)
-        cg.SetSubjectDN(dn)
-        cg.SetNotBefore(Date.UtcNow.AddDays(-1))
-        cg.SetNotAfter(Date.UtcNow.AddDays(30))
-        cg.SetPublicKey(claves.Public)
-        Dim cert As Org.BouncyCastle.X509.X509Certificate = cg.Generate(New Asn1SignatureFactory("SHA256WithRSA", claves.Private))
-        _certificado = New X509Certificate2(cert.GetEncoded())
-        Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
-            almacen.Open(OpenFlags.ReadWrite)
-            almacen.Add(_certificado)
-        End Using
-        _contenedorClave = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()
-        Using rsa As New RSACryptoServiceProvider(New CspParameters() With {.KeyContainerName = _contenedorClave})
-            ' Mono guarda la clave al activar PersistKeyInCsp: después de importarla.
-            rsa.ImportParameters(DotNetUtilities.ToRSAParameters(CType(claves.Private, RsaPrivateCrtKeyParameters)))
-            rsa.PersistKeyInCsp = True
-        End Using
+        ' Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
+        Do
+            If _certificado IsNot Nothing Then Quitar()
+            Dim generador As New RsaKeyPairGenerator()
+            generador.Init(New KeyGenerationParameters(New SecureRandom(), 2048))
+            Dim claves As AsymmetricCipherKeyPair = generador.GenerateKeyPair()
+            Dim cg As New X509V3CertificateGenerator()
+            Dim dn As New X509Name("CN=" & NombreFirmante & ", SERIALNUMBER=" & Nif)
+            cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
+            cg.SetIssuerDN(dn)
+            cg.SetSubjectDN(dn)
+            cg.SetNotBefore(Date.UtcNow.AddDays(-1))
+            cg.SetNotAfter(Date.UtcNow.AddDays(30))
+            cg.SetPublicKey(claves.Public)
+            Dim cert As Org.BouncyCastle.X509.X509Certificate = cg.Generate(New Asn1SignatureFactory("SHA256WithRSA", claves.Private))
+            _certificado = New X509Certificate2(cert.GetEncoded())
+            Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
+                almacen.Open(OpenFlags.ReadWrite)
+                almacen.Add(_certificado)
+            End Using
+            _contenedorClave = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()
+            Using rsa As New RSACryptoServiceProvider(New CspParameters() With {.KeyContainerName = _contenedorClave})
+                ' Mono guarda la clave al activar PersistKeyInCsp: después de importarla.
+                rsa.ImportParameters(DotNetUtilities.ToRSAParameters(CType(claves.Private, RsaPrivateCrtKeyParameters)))
+                rsa.PersistKeyInCsp = True
+            End Using
+        Loop Until ConClave(_certificado)
         ' eDoc de entrada con un documento firmado.
         Dim acta As String = Path.Combine(_carpeta, "acta.pdf")
         File.WriteAllText(acta, "%PDF-1.4 acta de la junta")
@@ -81,6 +85,11 @@ Public Class RalvaRiaTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Quitar()
+        Directory.Delete(_carpeta, True)
+    End Sub
+
+    Private Sub Quitar()
         Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
             almacen.Open(OpenFlags.ReadWrite)
             almacen.Remove(_certificado)
@@ -88,8 +97,15 @@ Public Class RalvaRiaTests
         Using rsa As New RSACryptoServiceProvider(New CspParameters() With {.KeyContainerName = _contenedorClave})
             rsa.PersistKeyInCsp = False
         End Using
-        Directory.Delete(_carpeta, True)
     End Sub
+
+    ' Si quien abre de nuevo el almacén halla la clave del certificado.
+    Private Shared Function ConClave(ByVal c As X509Certificate2) As Boolean
+        Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
+            almacen.Open(OpenFlags.ReadOnly)
+            Return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, False)(0).HasPrivateKey
+        End Using
+    End Function
 
     <Fact>
     Public Sub FirmarEnviar_FirmaEnviaYGuardaNEYAcuseEnPdf()
