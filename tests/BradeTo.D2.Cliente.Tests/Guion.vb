@@ -127,18 +127,21 @@ Public Class Guion
     ' Ejecuta el Sub Main del cliente con el guion; falla si un paso falla, si queda alguno o si se agota el tiempo.
     Public Sub Ejecutar(Optional ByVal segundos As Integer = 180)
         Dim limite = Date.Now.AddSeconds(segundos)
+        Dim sinVentanas = Date.MinValue
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim visibles = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
                                Dim arriba = If(visibles.LastOrDefault(Function(x) x.Modal), visibles.LastOrDefault())
                                If arriba Is Nothing Then
-                                   ' Sin ventana a la vista el programa no puede seguir: se acaba con el fallo.
-                                   If _fallo IsNot Nothing OrElse Date.Now > limite Then
-                                       If _fallo Is Nothing Then _fallo = New TimeoutException("Sin ventanas a la vista; vistos: " & String.Join(" | ", Vistos))
-                                       Application.ExitThread()
+                                   ' Sin ventana a la vista el programa no puede seguir: se acaba, con el fallo si quedan pasos.
+                                   sinVentanas = If(sinVentanas = Date.MinValue, Date.Now, sinVentanas)
+                                   If _fallo IsNot Nothing OrElse Date.Now > limite OrElse (_pasos.Count = 0 AndAlso Date.Now > sinVentanas.AddSeconds(3)) Then
+                                       If _fallo Is Nothing AndAlso _pasos.Count > 0 Then _fallo = New TimeoutException("Sin ventanas a la vista; vistos: " & String.Join(" | ", Vistos))
+                                       Terminar()
                                    End If
                                    Return
                                End If
+                               sinVentanas = Date.MinValue
                                If _fallo IsNot Nothing OrElse Date.Now > limite Then
                                    If _fallo Is Nothing Then _fallo = New TimeoutException("Esperando " & If(_pasos.Count > 0, _pasos.Peek().Key, "?") & "; arriba: " & arriba.GetType().Name & " " & arriba.Text & " " & If(TypeOf arriba Is Mensaje, TextoMensaje(arriba), ""))
                                    If arriba.Modal Then arriba.DialogResult = If(TypeOf arriba Is Mensaje, DialogResult.No, DialogResult.Cancel) Else arriba.BeginInvoke(New MethodInvoker(AddressOf arriba.Close))
@@ -165,6 +168,18 @@ Public Class Guion
         End Try
         If _fallo IsNot Nothing Then Throw New Exception("Fallo en el guion; vistos: " & String.Join(" | ", Vistos), _fallo)
         Assert.True(_pasos.Count = 0, "Pasos sin hacer: " & String.Join(", ", _pasos.Select(Function(p) p.Key)) & "; vistos: " & String.Join(" | ", Vistos))
+    End Sub
+
+    ' Mono a veces no sale del bucle del programa al cerrarse su ventana principal: el aviso de salida va a la ventana
+    ' ya destruida. Se quita del contexto del hilo, y el aviso va a la ventana oculta de Mono.
+    Private Shared Sub Terminar()
+        Dim hilo = GetType(Form).Assembly.GetType("System.Windows.Forms.Application+MWFThread")
+        If hilo IsNot Nothing Then
+            Const B = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+            Dim contexto = CType(hilo.GetProperty("Context", B).GetValue(hilo.GetProperty("Current", B).GetValue(Nothing)), ApplicationContext)
+            If contexto IsNot Nothing Then contexto.MainForm = Nothing
+        End If
+        Application.ExitThread()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
