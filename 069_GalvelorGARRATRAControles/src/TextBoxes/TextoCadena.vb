@@ -302,7 +302,8 @@ Public Class TextoCadena
             If PosicionLabel = TextoBase.Posicion.Top AndAlso MostrarTitulo Then
                 lntAlturaNecesaria += AlturaTitulo
             End If
-            If lntAlturaNecesaria <> Height Then
+            ' La altura la fija el acoplamiento a la izquierda, a la derecha o de relleno: si no, ambos se disputan el control.
+            If lntAlturaNecesaria <> Height AndAlso Dock <> DockStyle.Left AndAlso Dock <> DockStyle.Right AndAlso Dock <> DockStyle.Fill Then
                 Height = lntAlturaNecesaria
             End If
         Else
