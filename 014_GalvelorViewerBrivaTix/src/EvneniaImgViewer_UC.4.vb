@@ -433,8 +433,8 @@ Partial Public Class EvneniaImgViewer_UC
 
 
     ''' <summary>
-    ''' The index is split on "-". Element 1 is the 0-based image position and element 2 the page
-    ''' inside a multi-TIFF.
+    ''' The index is split on "-" and its last three parts kept, since the folder may hold "-".
+    ''' Element 1 is the 0-based image position and element 2 the page inside a multi-TIFF.
     ''' </summary>
     Private Sub ThChanged(ByVal index As String)
 
@@ -443,6 +443,7 @@ Partial Public Class EvneniaImgViewer_UC
 
             If index.EndsWith("-") Then index = index.Substring(1, index.Length - 1)
             Dim splitDes As String() = index.ToUpper().Split("-"c)
+            splitDes = splitDes.Skip(splitDes.Length - 3).ToArray()
 
             'Si el nombre de la imagen es mayor que el numero se imagenes salimos
             'no hacemos nada

@@ -452,8 +452,8 @@ Partial Public Class EvneniaImgViewer_UC
         'Convert  the original image on bitmap
         Dim originalBitmap = New Bitmap(ima)
 
-        'Create the bitmap with the new size
-        Dim resizedBitmap = New Bitmap(pbWidth, pbHeight, ima.PixelFormat)
+        'Create the bitmap with the new size; an indexed format gets no Graphics, so it is drawn in 32 bits
+        Dim resizedBitmap = New Bitmap(pbWidth, pbHeight, If((ima.PixelFormat And PixelFormat.Indexed) <> 0, PixelFormat.Format32bppArgb, ima.PixelFormat))
         Dim g = Graphics.FromImage(resizedBitmap)
 
         ' Redimiension bitmap with the new size

@@ -580,10 +580,11 @@ Partial Public Class EvneniaImgViewer_UC
         If Not Me.mnuImageKeepFit.Checked Then
             ' With Keep Fit off, the start mode from _parametros is applied; with it on, the
             ' current mode is reapplied.
-            AjustarFit(_parametros.StartViewMode)
+            AjustarFit(_parametros.StartViewMode, True)
         Else
-            AjustarFit(glob.SetViewMode)
+            AjustarFit(glob.SetViewMode, True)
         End If
+        takePbImgDimension()
     End Sub
     Private Sub mnuKeepFit()
         If mnuImageKeepFit.Checked Then
@@ -639,6 +640,7 @@ Partial Public Class EvneniaImgViewer_UC
             Else
                 DoZoomDone = True
             End If
+            glob.SetViewMode = ModoFit
 
             pbImage.Width = 0
             pbImage.Height = 0

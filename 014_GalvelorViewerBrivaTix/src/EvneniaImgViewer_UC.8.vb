@@ -684,7 +684,7 @@ Valid:
 
            AjustarImgNavigation()
 
-           If Not glob.BuscarMultiTiff Then 'si no hay multitifd
+           If Not IsMultiTiff(pbImage.Image, EsPrimera) Then 'si no hay multitifd
                AjustarUndoRedo()
                tsbTifPost.Enabled = False
                tsbTifAnt.Enabled = False
@@ -827,8 +827,7 @@ Valid:
                mnuWHistory.Checked = Not mnuWHistory.Checked
                If mnuWHistory.Checked = True Then
                    glob.ShowVersionList = True
-                   _Frmhistory.Show()
-                   _Frmhistory.GetFocus(_mgr.GetIdVersion(ImgIndex))
+                   FloatingHistory()
                Else
                    glob.ShowVersionList = False
                    _Frmhistory.Hide()

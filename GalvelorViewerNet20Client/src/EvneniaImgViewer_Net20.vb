@@ -77,7 +77,7 @@ Public Class EvneniaImgViewer_Net20
     End Sub
 
     Public Sub FlipTo(ByVal FlipMode As EvneniaImgFlipMode) Implements IEvneniaImgViewer.FlipTo
-        Dim bmp As New Bitmap(_img)
+        Dim bmp As Bitmap = CType(_img.Clone(), Bitmap)
         If FlipMode = EvneniaImgFlipMode.FlipHoritzontal Then
             bmp.RotateFlip(RotateFlipType.RotateNoneFlipX)
         Else

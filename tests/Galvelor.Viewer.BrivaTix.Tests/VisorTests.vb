@@ -7,17 +7,40 @@ Imports Xunit
 Public Class VisorTests
     Implements IDisposable
 
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "visor" & Guid.NewGuid().ToString("N"))
+    ''' <summary>Carpeta con guion en el nombre, como "mis-imagenes".</summary>
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "mis-imagenes" & Guid.NewGuid().ToString("N"))
     Private _frm As Form
     Private _visor As EvneniaImgViewer_UC
+    ''' <summary>Textos de los MessageBox que el visor ha mostrado (se cierran solos).</summary>
+    Private ReadOnly _mensajes As New List(Of String)
+    Private WithEvents _reloj As New Timer With {.Interval = 50}
 
     Public Sub New()
         Directory.CreateDirectory(_dir)
-        ' a.png 300x200 roja, b.png 120x80 verde, c.tif de tres páginas 60x40
-        Imagen(300, 200, Color.Red).Save(Path.Combine(_dir, "a.png"), ImageFormat.Png)
-        Imagen(120, 80, Color.Green).Save(Path.Combine(_dir, "b.png"), ImageFormat.Png)
+        ' a.png 300x200 de paleta, roja con la esquina azul; b.jpg 80x120 verde; c.tif de tres páginas 60x40
+        Paleta(300, 200).Save(Path.Combine(_dir, "a.png"), ImageFormat.Png)
+        Imagen(80, 120, Color.Green).Save(Path.Combine(_dir, "b.jpg"), ImageFormat.Jpeg)
         File.WriteAllBytes(Path.Combine(_dir, "c.tif"), Tiff(60, 40, Color.Blue, Color.Yellow, Color.Black))
     End Sub
+
+    ''' <summary>Imagen de 8 bits indexada: roja, con un cuadrado azul de 20x20 arriba a la izquierda.</summary>
+    Private Shared Function Paleta(ByVal w As Integer, ByVal h As Integer) As Bitmap
+        Dim b As New Bitmap(w, h, PixelFormat.Format8bppIndexed)
+        Dim pal As ColorPalette = b.Palette
+        pal.Entries(0) = Color.Red
+        pal.Entries(1) = Color.Blue
+        b.Palette = pal
+        Dim d As BitmapData = b.LockBits(New Rectangle(0, 0, w, h), ImageLockMode.WriteOnly, b.PixelFormat)
+        Dim bytes(d.Stride * h - 1) As Byte
+        For y As Integer = 0 To 19
+            For x As Integer = 0 To 19
+                bytes(y * d.Stride + x) = 1
+            Next
+        Next
+        Runtime.InteropServices.Marshal.Copy(bytes, 0, d.Scan0, bytes.Length)
+        b.UnlockBits(d)
+        Return b
+    End Function
 
     ''' <summary>TIFF RGB sin comprimir, una página lisa por color (libgdiplus no escribe TIFF de varias páginas).</summary>
     Private Shared Function Tiff(ByVal w As Integer, ByVal h As Integer, ByVal ParamArray colores() As Color) As Byte()
@@ -62,9 +85,24 @@ Public Class VisorTests
         Dim glob As New Globals With {.PathPlugins = If(pluginsDir, _dir)}
         GetType(EvneniaImgViewer_UC).GetField("glob", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(_visor, glob)
         _frm.Controls.Add(_visor)
+        _reloj.Start()
         _frm.Show()
         Application.DoEvents()
     End Sub
+
+    Private Sub Reloj_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _reloj.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
+                _mensajes.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = DialogResult.OK
+            End If
+        Next
+    End Sub
+
+    ''' <summary>El color del píxel (x, y) de la imagen que muestra el visor.</summary>
+    Private Function Pixel(ByVal x As Integer, ByVal y As Integer) As Integer
+        Return CType(PbImage.Image, Bitmap).GetPixel(x, y).ToArgb()
+    End Function
 
     Private Function Boton(ByVal nombre As String) As ToolStripItem
         Return CType(_visor.Controls.Find("tsAdViewerUC", True)(0), ToolStrip).Items(nombre)
@@ -120,10 +158,12 @@ Public Class VisorTests
         Assert.Equal(Color.Blue.ToArgb(), CType(PbImage.Image, Bitmap).GetPixel(5, 5).ToArgb())
         Boton("tsbTifPost").PerformClick()
         Assert.Equal("2", paginas.Text)
+        ' la carpeta lleva un guion en el nombre: cambiar de página no da error
+        Assert.Empty(_mensajes)
         Assert.Equal(Color.Yellow.ToArgb(), CType(PbImage.Image, Bitmap).GetPixel(5, 5).ToArgb())
 
-        _visor.LoadImg(New String() {Path.Combine(_dir, "b.png"), Path.Combine(_dir, "a.png")})
-        Assert.Equal(New Size(120, 80), Tamano())
+        _visor.LoadImg(New String() {Path.Combine(_dir, "b.jpg"), Path.Combine(_dir, "a.png")})
+        Assert.Equal(New Size(80, 120), Tamano())
         Assert.Equal(2, _visor.GetImgsVisor.Length)
 
         _visor.LoadImg(New Byte()() {File.ReadAllBytes(Path.Combine(_dir, "a.png"))})
@@ -170,6 +210,77 @@ Public Class VisorTests
         CType(hist.Controls.Find("tsHistory", True)(0), ToolStrip).Items("tsbHistDel").PerformClick()
         Assert.Equal(1, lista.Items.Count)
         Assert.Equal(New Size(300, 200), Tamano())
+    End Sub
+
+    ''' <summary>Elige la imagen en la lista de números de la barra, como el usuario.</summary>
+    Private Sub Mostrar(ByVal archivo As String)
+        CType(Boton("tscboSelImg"), ToolStripComboBox).SelectedIndex = Array.FindIndex(_visor.GetNomImgsVisor, Function(n) n.EndsWith(archivo))
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub Volteo_y_copia_del_png_de_paleta()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Mostrar("a.png")
+        Dim azul As Integer = Color.Blue.ToArgb()
+        Dim w As Integer = PbImage.Image.Width
+        Dim h As Integer = PbImage.Image.Height
+        Assert.Equal(azul, Pixel(2, 2))
+        Boton("tsbHorizontal").PerformClick()
+        Assert.Equal(azul, Pixel(w - 3, 2))
+        Menu("mnuImage", "mnuImageFlip", "mnuImageFlipVt").PerformClick()
+        Assert.Equal(azul, Pixel(w - 3, h - 3))
+
+        ' Copiar no termina el programa (bajo Xvfb el portapapeles de Mono queda vacío)
+        Boton("tsbCopy").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Rehacer_un_giro_deshecho_y_ventana_de_historial()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Mostrar("a.png")
+        Boton("tsbRotate90").PerformClick()
+        Boton("tsbUndo").PerformClick()
+        Assert.Equal(New Size(300, 200), Tamano())
+        Assert.True(Boton("tsbRedo").Enabled)
+        Boton("tsbRedo").PerformClick()
+        Assert.Equal(New Size(200, 300), Tamano())
+
+        ' Ventana > Historial: la original y el giro, con el giro elegido
+        Menu("mnuWindow", "mnuWHistory").PerformClick()
+        Dim hist As Form = Application.OpenForms.OfType(Of frmFloatingHistory)().First()
+        Assert.True(hist.Visible)
+        Dim lista As ListView = CType(hist.Controls.Find("lvHistory", True)(0), ListView)
+        Assert.Equal(2, lista.Items.Count)
+        Assert.True(lista.Items(1).Selected)
+    End Sub
+
+    <Fact>
+    Public Sub Ajuste_de_cada_imagen_nueva_y_del_modo_elegido()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Mostrar("b.jpg")
+        Mostrar("a.png")
+        ' 300x200 apaisada tras la vertical: el cuadro sigue su proporción, no la de la imagen anterior
+        Assert.Equal(1.5, PbImage.Width / PbImage.Height, 1)
+        Mostrar("b.jpg")
+        Dim panelImg As Control = PbImage.Parent
+        Boton("tsbWidth").PerformClick()
+        Assert.InRange(PbImage.Width, panelImg.Width - 20, panelImg.Width + 2)
+        Menu("mnuImage", "mnuImageFit", "mnuImageFitBest").PerformClick()
+        Assert.InRange(PbImage.Height, panelImg.Height - 20, panelImg.Height + 2)
+        Assert.True(PbImage.Width < panelImg.Width * 2 / 3)
+        ' el modo elegido sigue en la imagen siguiente
+        Boton("tsbHeight").PerformClick()
+        Mostrar("a.png")
+        Assert.InRange(PbImage.Height, panelImg.Height - 20, panelImg.Height + 2)
+        Assert.True(PbImage.Width > panelImg.Width)
+        ' tamaño original: cada imagen con el suyo
+        Boton("tsbNormal").PerformClick()
+        Mostrar("b.jpg")
+        Assert.Equal(New Size(80, 120), PbImage.Size)
     End Sub
 
     Private Sub Arrastrar(ByVal desde As Point, ByVal hasta As Point)
@@ -243,7 +354,12 @@ Public Class VisorTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        _reloj.Dispose()
         If _frm IsNot Nothing Then _frm.Dispose()
+        ' la ventana de historial es de cada visor: no queda para la prueba siguiente
+        For Each f As Form In Application.OpenForms.OfType(Of frmFloatingHistory)().ToList()
+            f.Dispose()
+        Next
         Try
             Directory.Delete(_dir, True)
         Catch ex As IOException
