@@ -1,10 +1,11 @@
 // Genera Visual_CBB_N.alviLia (y su copia Visual_CBB_C), la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
 // muestra (018) y rasteriza (032): páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real), A4 a 150 ppp con
-// fondo SVG y un campo por clave de Claves_CBB_2025 (030), también las que abren diálogos en 018. Se ejecuta con el intérprete C# de Mono desde esta carpeta:
+// fondo SVG y un campo por clave de Claves_CBB_2025 (030), de la longitud (LONG_MAX) de su clave, también las que abren diálogos en 018. Se ejecuta con el intérprete C# de Mono desde esta carpeta:
 //   B=../../018_BradeToD2Cliente/src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
-//          -r:$B/Galvelor.AlviLia.Cyrania.CuestCyrania.dll -r:System.Drawing generar.cs
+//          -r:$B/Galvelor.AlviLia.Cyrania.CuestCyrania.dll -r:System.Drawing -r:System.Xml.Linq generar.cs
 using System.Drawing;
 using System.IO;
+using System.Xml.Linq;
 using Galvelor.AlviLia;
 using Galvelor.AlviLia.MiroRen;
 
@@ -31,10 +32,19 @@ for (int i = 0; i < paginas.Length; i++)
         fv.AddVar(v);
     }
 }
+// Longitud de cada clave en Claves_CBB_2025.alviLia (XML comprimido con BZip2 y en Base64)
+var claves = new MemoryStream();
+ICSharpCode.SharpZipLib.BZip2.BZip2.Decompress(new MemoryStream(System.Convert.FromBase64String(File.ReadAllText("Claves_CBB_2025.alviLia"))), claves, true);
+var longitudes = XDocument.Parse(System.Text.Encoding.UTF8.GetString(claves.ToArray())).Root.Elements().Where(e => e.Name.LocalName == "GTC_T_CLAVES").
+    ToDictionary(e => "C" + e.Elements().First(c => c.Name.LocalName == "COD_CLAVE").Value, e => int.Parse(e.Elements().First(c => c.Name.LocalName == "LONG_MAX").Value));
 int idx = f.AddFormulValor(fv);
 for (int i = 0; i < paginas.Length; i++)
     for (int j = 0; j < paginas[i].claves.Length; j++)
-        f.NewVisual(i, paginas[i].claves[j], idx).Pos = new Rectangle(400, 120 + 80 * j, 700, 40);
+    {
+        var visual = f.NewVisual(i, paginas[i].claves[j], idx);
+        visual.Pos = new Rectangle(400, 120 + 80 * j, 700, 40);
+        visual.Longi = longitudes[paginas[i].claves[j]];
+    }
 File.WriteAllText("Visual_CBB_N.alviLia", f.SerializeBinary());
 // El consolidado (C) se ve con las mismas páginas.
 File.WriteAllText("Visual_CBB_C.alviLia", f.SerializeBinary());
