@@ -32,6 +32,23 @@ CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 
           (8009050, 'Autocartera: sin acciones propias', 1, 0, 0), (8080829, 'Titular real: sin declaración', 1, 0, 0),
           (8080828, 'Titular real: declaración anterior', 1, 0, 0), (8080832, 'Servicios a terceros', 1, 0, 0),
           (8220000, 'Covid: declaración', 1, 0, 0)]
+# Claves de texto de las páginas de Titular Real, como las leen 024 (ListasClavesPaginasTR) y 032: cada fila de una
+# tabla es la anterior más 10; la 8230001 ya está arriba.
+def tabla(primera, filas, nombre, columnas):
+    return [(primera + 10 * f + c, '%s %d: %s' % (nombre, f + 1, col), 1, 0, 0) for f in range(filas) for c, col in enumerate(columnas)]
+PERSONA = ['denominación', 'país de expedición', 'tipo de documento', 'documento', 'fecha de nacimiento', 'nacionalidad', 'residencia']
+SOCIEDAD = ['documento del titular real', 'nivel', 'denominación', 'país de expedición', 'tipo de documento', 'documento',
+            'nacionalidad', 'domicilio social', 'datos registrales o LEI']
+PARTICIPACION = ['documento del titular real', 'documento de la participante', 'documento de la participada', '% participación directa']
+CLAVES += [(8210000 + i, 'Declarante: ' + d, 1, 0, 0) for i, d in enumerate(['domicilio', 'Registro Mercantil', 'otro registro', 'LEI'], 1)]
+CLAVES += [(8234001, 'Titular real: tipo de actualización', 1, 0, 0)]
+for primera, nombre in ((8230001, 'Titular real (capital)'), (8230101, 'Titular real (derechos de voto)')):
+    CLAVES += [c for c in tabla(primera, 3, nombre, PERSONA + ['% participación directa', '% participación indirecta']) if c[0] != 8230001]
+CLAVES += tabla(8230201, 40, 'Sociedad (capital)', SOCIEDAD) + tabla(8232001, 40, 'Sociedad (derechos de voto)', SOCIEDAD)
+CLAVES += tabla(8231001, 40, 'Participación (capital)', PARTICIPACION) + tabla(8233001, 40, 'Participación (derechos de voto)', PARTICIPACION)
+# Asimilados: una columna por millar, filas 5 a 14 y 100 a 129
+CLAVES += [(millar + fila, 'Asimilado %d: %s' % (fila, col), 1, 0, 0) for fila in list(range(5, 15)) + list(range(100, 130))
+           for millar, col in zip((8210000, 8214000, 8215000, 8211000, 8212000, 8213000, 8216000), PERSONA)]
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_CLAVE=c, COD_EJERCICIO=2008,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t, DECIMALES=dec, IMPORTE=imp, GUARDAR_CEROS=0, EXPORTABLE_DRE=0, USU_MODIFICACION='D2',
                                     LONG_MAX=4000)) for i, (c, d, t, dec, imp) in enumerate(CLAVES)]
