@@ -15,6 +15,7 @@ var paginas = new[] {
     new { nom = "PG61", titulo = "Identificación del titular real", claves = new[] { "C8080827", "C8230001", "C8234002", "C8080829" } } };
 var fv = new FormulValor(new Galvelor.AlviLia.Cyrania.CuestCyrania.IdFormulCyrania());
 var f = new Formul("CBB_N");
+f.VerLog = 4;  // versión 4.0 de los metadatos, la que pide el agente (versionMinimaTR) para el grafo TR
 for (int i = 0; i < paginas.Length; i++)
 {
     var svg = "<svg xmlns=\"http://www.w3.org/2000/svg\" width=\"210mm\" height=\"297mm\" viewBox=\"0 0 1240 1754\">" +

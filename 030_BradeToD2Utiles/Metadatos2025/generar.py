@@ -14,6 +14,7 @@ def fila(tabla, campos):
 CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 1, 0, 0),
           (11011, 'Año de inicio del ejercicio', 1, 0, 0), (11012, 'Mes de inicio', 1, 0, 0), (11013, 'Día de inicio', 1, 0, 0),
           (11021, 'Año de cierre del ejercicio', 1, 0, 0), (11022, 'Mes de cierre', 1, 0, 0), (11023, 'Día de cierre', 1, 0, 0),
+          (1101, 'Fecha de inicio del ejercicio', 1, 0, 0), (1102, 'Fecha de cierre del ejercicio', 1, 0, 0),
           (2001, 'CNAE 2009', 1, 0, 0), (2014, 'CNAE 2025', 1, 0, 0), (9001, 'Unidad: euros', 1, 0, 0),
           (10000, 'Total activo', 4, 2, -1), (11000, 'Activo no corriente', 4, 2, -1),
           (8081010, 'Clave de letras', 1, 0, 0), (8081210, 'Código 2D', 1, 0, 0), (8081220, 'Clave de versión', 1, 0, 0),
@@ -115,6 +116,9 @@ for st, _ in SUBTIPOS:
 # Conversión XBRL ⇄ claves (lectores de 062): tipos de cuestionario, tabla de conversión, listas y plantilla.
 TAX = 'http://ejemplo.test/pgc2007/cbb/2025'
 CONV = [('p:CIF', 1010), ('p:Denominacion', 1020), ('p:TotalActivo', 10000), ('p:ActivoNoCorriente', 11000), ('p:CuentasEnEuros', 9001)]
+# Fechas de inicio y cierre del ejercicio, por partes: el agente (032) rehace con ellas C1101 y C1102 para la clave de versión.
+FECHAS = [('p:AnoInicio', 11011), ('p:MesInicio', 11012), ('p:DiaInicio', 11013), ('p:AnoCierre', 11021), ('p:MesCierre', 11022), ('p:DiaCierre', 11023)]
+CONV += FECHAS
 with open('TiposCuestionario.xml', 'w', encoding='utf-8') as f:
     f.write('<TiposCuestionario><TipoCuestionario><Taxonomia>%s</Taxonomia><CodigoTipo>CBB_N</CodigoTipo>'
             '<SubtipoCuestionario>N</SubtipoCuestionario><DescripcionTipo>Depósito normal</DescripcionTipo>'
@@ -142,5 +146,6 @@ with open('Plantilla_CBB_N.xml', 'w', encoding='utf-8') as f:
             '<p:CIF contextRef="ACT"></p:CIF><p:Denominacion contextRef="ACT"></p:Denominacion>'
             '<p:TotalActivo contextRef="ACT" unitRef="EUR" decimals="2"></p:TotalActivo>'
             '<p:ActivoNoCorriente contextRef="ACT" unitRef="EUR" decimals="2"></p:ActivoNoCorriente>'
-            '<p:CuentasEnEuros contextRef="ACT"></p:CuentasEnEuros></xbrli:xbrl>'
-            % (TAX, TAX, contexto('ACT', 'ACTUAL', 'ACTUAL'), contexto('ANT', 'ANTERIOR', 'ANTERIOR')))
+            '<p:CuentasEnEuros contextRef="ACT"></p:CuentasEnEuros>%s</xbrli:xbrl>'
+            % (TAX, TAX, contexto('ACT', 'ACTUAL', 'ACTUAL'), contexto('ANT', 'ANTERIOR', 'ANTERIOR'),
+               ''.join('<%s contextRef="ACT"></%s>' % (x, x) for x, _ in FECHAS)))
