@@ -48,6 +48,8 @@ Public Class ImportacionTests
                                        Dim claves As New XmlDocument
                                        claves.Load(Globales.DepositoActual.PathClaves())
                                        Dim ejer = Constantes.EjercicioAplicacion - 1
+                                       ' Del ejercicio anterior también los años de inicio y cierre, que el XBRL lleva.
+                                       For Each anio As XmlNode In claves.SelectNodes("//Clave[Codigo=11011 or Codigo=11021]/Valor") : anio.InnerText = CStr(ejer) : Next
                                        Dim instancia = New GestorXBRL.Traductor().GuardarXBRL(claves, 2007, "CBB", Constantes.EjercicioAplicacion, New Date(ejer - 1, 1, 1),
                                                                                               New Date(ejer - 1, 12, 31), New Date(ejer, 1, 1), New Date(ejer, 12, 31))
                                        instancia.Save(xbrl)
