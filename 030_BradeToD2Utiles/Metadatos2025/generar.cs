@@ -1,4 +1,4 @@
-// Genera Visual_CBB_N.alviLia (y su copia Visual_CBB_C), la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
+// Genera Visual_CBB_N.alviLia (y sus copias para los demás subtipos), la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
 // muestra (018) y rasteriza (032): páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real), A4 a 150 ppp con
 // fondo SVG y un campo por clave de Claves_CBB_2025 (030), de la longitud (LONG_MAX) de su clave, también las que abren diálogos en 018. Se ejecuta con el intérprete C# de Mono desde esta carpeta:
 //   B=../../018_BradeToD2Cliente/src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
@@ -46,6 +46,6 @@ for (int i = 0; i < paginas.Length; i++)
         visual.Pos = new Rectangle(400, 120 + 80 * j, 700, 40);
         visual.Longi = longitudes[paginas[i].claves[j]];
     }
-File.WriteAllText("Visual_CBB_N.alviLia", f.SerializeBinary());
-// El consolidado (C) se ve con las mismas páginas.
-File.WriteAllText("Visual_CBB_C.alviLia", f.SerializeBinary());
+// Todos los subtipos de generar.py se ven con las mismas páginas.
+foreach (var subtipo in new[] { "N", "R", "P", "M", "E", "C", "CESEF" })
+    File.WriteAllText("Visual_CBB_" + subtipo + ".alviLia", f.SerializeBinary());

@@ -54,7 +54,8 @@ claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_C
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t, DECIMALES=dec, IMPORTE=imp, GUARDAR_CEROS=0, EXPORTABLE_DRE=0, USU_MODIFICACION='D2',
                                     LONG_MAX=4000)) for i, (c, d, t, dec, imp) in enumerate(CLAVES)]
 # Subtipos con metadatos (código de SubtipoCuest.NombreCorto y nombre): todos con las mismas claves.
-SUBTIPOS = [('N', 'Normal'), ('C', 'Consolidado')]
+SUBTIPOS = [('N', 'Normal'), ('R', 'Abreviado'), ('P', 'Pymes'), ('M', 'Mixto'), ('E', 'Emprendedor'), ('C', 'Consolidado'),
+            ('CESEF', 'ConsolidadoESEF')]
 subtipo = [fila('GTC_T_SUBTIPOS_CUESTIONARIO', dict(COD_TIPO_CUESTIONARIO='CBB', COD_SUBTIPO_CUESTIONARIO=st, NOMBRE_LARGO=nombre,
                                                     FECHA_MODIFICACION='2025-01-01T00:00:00', USU_MODIFICACION='D2')) for st, nombre in SUBTIPOS]
 enlaces = [fila('GTC_T_CLAVES_SUBTIPOS_CUEST', dict(COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO='CBB', COD_SUBTIPO_CUESTIONARIO=st,
@@ -119,13 +120,18 @@ CONV = [('p:CIF', 1010), ('p:Denominacion', 1020), ('p:TotalActivo', 10000), ('p
 # Fechas de inicio y cierre del ejercicio, por partes: el agente (032) rehace con ellas C1101 y C1102 para la clave de versión.
 FECHAS = [('p:AnoInicio', 11011), ('p:MesInicio', 11012), ('p:DiaInicio', 11013), ('p:AnoCierre', 11021), ('p:MesCierre', 11022), ('p:DiaCierre', 11023)]
 CONV += FECHAS
+# Cada subtipo con XBRL (SubtipoCuest.TieneXBRL: todos menos CESEF) con su plantilla y la taxonomía del ICAC por la que
+# 048 sabe el ejercicio (DameAñoTaxonomia); la conversión es la misma.
+ICAC = {'N': 'pgc2007/v171/pgc07-normal', 'R': 'pgc2007/v171/pgc07-abreviado', 'P': 'pgc2007/v171/pgc07-pymes',
+        'M': 'pgc2007/v171/pgc07-mixto', 'E': 'pgc2007/v171/pgc07-eirl', 'C': 'nofcac2010/v106/nofcac2010-2025-01-01'}
 with open('TiposCuestionario.xml', 'w', encoding='utf-8') as f:
-    f.write('<TiposCuestionario><TipoCuestionario><Taxonomia>%s</Taxonomia><CodigoTipo>CBB_N</CodigoTipo>'
-            '<SubtipoCuestionario>N</SubtipoCuestionario><DescripcionTipo>Depósito normal</DescripcionTipo>'
+    f.write('<TiposCuestionario>%s</TiposCuestionario>' % ''.join(
+            '<TipoCuestionario><Taxonomia>%s/cbb-%s</Taxonomia><CodigoTipo>CBB_%s</CodigoTipo>'
+            '<SubtipoCuestionario>%s</SubtipoCuestionario><DescripcionTipo>Depósito %s</DescripcionTipo>'
             '<FicheroConversion>Conversion_CBB_N.xml</FicheroConversion><FicheroConversionListas>ConversionListas.xml</FicheroConversionListas>'
-            '<PlantillaExportacion>Plantilla_CBB_N.xml</PlantillaExportacion>'
+            '<PlantillaExportacion>Plantilla_CBB_%s.xml</PlantillaExportacion>'
             '<Namespaces><Namespace><Id>p</Id><Localizacion>%s</Localizacion></Namespace></Namespaces>'
-            '</TipoCuestionario></TiposCuestionario>' % (TAX, TAX))
+            '</TipoCuestionario>' % (TAX, st.lower(), st, st, nombre.lower(), st, TAX) for st, nombre in SUBTIPOS if st in ICAC))
 with open('Conversion_CBB_N.xml', 'w', encoding='utf-8') as f:
     f.write('<Conversion>%s</Conversion>' % ''.join(
         '<Clave><CodigoXBRL>%s</CodigoXBRL><CodigoCampo>%d</CodigoCampo><Rol>ACTUAL</Rol>%s</Clave>'
@@ -136,16 +142,17 @@ with open('ConversionListas.xml', 'w', encoding='utf-8') as f:
 def contexto(i, ini, fin):
     return ('<xbrli:context id="%s"><xbrli:entity><xbrli:identifier scheme="http://www.ejemplo.test/cif"></xbrli:identifier></xbrli:entity>'
             '<xbrli:period><xbrli:startDate>@FECHA_INICIO_%s@</xbrli:startDate><xbrli:endDate>@FECHA_CIERRE_%s@</xbrli:endDate></xbrli:period></xbrli:context>' % (i, ini, fin))
-with open('Plantilla_CBB_N.xml', 'w', encoding='utf-8') as f:
-    f.write('<xbrli:xbrl xmlns:xbrli="http://www.xbrl.org/2003/instance" xmlns:link="http://www.xbrl.org/2003/linkbase" '
-            'xmlns:xlink="http://www.w3.org/1999/xlink" xmlns:iso4217="http://www.xbrl.org/2003/iso4217" xmlns:p="%s">'
-            # La primera referencia es la taxonomía del ICAC por la que 048 sabe el ejercicio (DameAñoTaxonomia).
-            '<link:schemaRef xlink:type="simple" xlink:href="https://www.icac.gob.es/sites/default/files/pgc2007/v171/pgc07-normal.xsd"/>'
-            '<link:schemaRef xlink:type="simple" xlink:href="%s/cbb-n.xsd"/>%s%s'
-            '<xbrli:unit id="EUR"><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>'
-            '<p:CIF contextRef="ACT"></p:CIF><p:Denominacion contextRef="ACT"></p:Denominacion>'
-            '<p:TotalActivo contextRef="ACT" unitRef="EUR" decimals="2"></p:TotalActivo>'
-            '<p:ActivoNoCorriente contextRef="ACT" unitRef="EUR" decimals="2"></p:ActivoNoCorriente>'
-            '<p:CuentasEnEuros contextRef="ACT"></p:CuentasEnEuros>%s</xbrli:xbrl>'
-            % (TAX, TAX, contexto('ACT', 'ACTUAL', 'ACTUAL'), contexto('ANT', 'ANTERIOR', 'ANTERIOR'),
-               ''.join('<%s contextRef="ACT"></%s>' % (x, x) for x, _ in FECHAS)))
+for st in ICAC:
+    with open('Plantilla_CBB_%s.xml' % st, 'w', encoding='utf-8') as f:
+        f.write('<xbrli:xbrl xmlns:xbrli="http://www.xbrl.org/2003/instance" xmlns:link="http://www.xbrl.org/2003/linkbase" '
+                'xmlns:xlink="http://www.w3.org/1999/xlink" xmlns:iso4217="http://www.xbrl.org/2003/iso4217" xmlns:p="%s">'
+                # La primera referencia es la taxonomía del ICAC por la que 048 sabe el ejercicio (DameAñoTaxonomia).
+                '<link:schemaRef xlink:type="simple" xlink:href="https://www.icac.gob.es/sites/default/files/%s.xsd"/>'
+                '<link:schemaRef xlink:type="simple" xlink:href="%s/cbb-%s.xsd"/>%s%s'
+                '<xbrli:unit id="EUR"><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>'
+                '<p:CIF contextRef="ACT"></p:CIF><p:Denominacion contextRef="ACT"></p:Denominacion>'
+                '<p:TotalActivo contextRef="ACT" unitRef="EUR" decimals="2"></p:TotalActivo>'
+                '<p:ActivoNoCorriente contextRef="ACT" unitRef="EUR" decimals="2"></p:ActivoNoCorriente>'
+                '<p:CuentasEnEuros contextRef="ACT"></p:CuentasEnEuros>%s</xbrli:xbrl>'
+                % (TAX, ICAC[st], TAX, st.lower(), contexto('ACT', 'ACTUAL', 'ACTUAL'), contexto('ANT', 'ANTERIOR', 'ANTERIOR'),
+                   ''.join('<%s contextRef="ACT"></%s>' % (x, x) for x, _ in FECHAS)))
