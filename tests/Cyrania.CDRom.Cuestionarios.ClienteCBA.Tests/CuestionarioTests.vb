@@ -42,7 +42,7 @@ Public Class CuestionarioTests
             InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
             p.Paso("frmDepuracion", Sub(f)
                                         Assert.Equal(InicioTests.Cif & " : CBA Normal 2025", f.Text)
-                                        For Each m In {"Menu indice ayuda", "Menu normas cumplimentacion", "Tabla conversion CNAE", "Notas explicativas CNAE09", "Notas explicativas CNAE25"}
+                                        For Each m In {"Índice de la ayuda", "Normas de cumplimentación", "Tabla de conversión CNAE-2009 a CNAE-2025", "Notas explicativas CNAE-2009", "Notas explicativas CNAE-2025"}
                                             Programa.Menu(f, m).PerformClick()
                                         Next
                                         For Each documento In {"AyudaAnual.htm", "Normal.pdf", "Correspondencia_CNAE09_CNAE25_15012025.xlsx", "NotasExplicativas_CNAE_09.pdf", "notas_explicativas_CNAE_2025.pdf"}
@@ -62,15 +62,15 @@ Public Class CuestionarioTests
             p.Paso("frmDepuracion", Sub(f) Escribir(f, "C800", "sin arroba"))
             p.Mensaje("formato del correo", DialogResult.OK)
             ' Cálculo automático: se pregunta al activarlo (un "No" lo deja apagado), no al apagarlo.
-            p.Paso("frmDepuracion", Sub(f) Programa.Menu(f, "Calculo automatico partidas").PerformClick())
-            p.Mensaje("activar recalculo", DialogResult.No)
+            p.Paso("frmDepuracion", Sub(f) Programa.Menu(f, "Cálculo automático de partidas").PerformClick())
+            p.Mensaje("activar el cálculo automático", DialogResult.No)
             p.Paso("frmDepuracion", Sub(f)
-                                        Assert.False(Programa.Menu(f, "Calculo automatico partidas").Checked)
-                                        Programa.Menu(f, "Calculo automatico partidas").PerformClick()
+                                        Assert.False(Programa.Menu(f, "Cálculo automático de partidas").Checked)
+                                        Programa.Menu(f, "Cálculo automático de partidas").PerformClick()
                                     End Sub)
-            p.Mensaje("activar recalculo", DialogResult.Yes)
+            p.Mensaje("activar el cálculo automático", DialogResult.Yes)
             p.Paso("frmDepuracion", Sub(f)
-                                        Dim menu = Programa.Menu(f, "Calculo automatico partidas")
+                                        Dim menu = Programa.Menu(f, "Cálculo automático de partidas")
                                         Assert.True(menu.Checked)
                                         Assert.Equal({"1", "1"}, {Valor("C900"), Valor("C901")})
                                         menu.PerformClick()
@@ -83,9 +83,9 @@ Public Class CuestionarioTests
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         Assert.True(clsConfigurador.DatosGrabados(enumTipoCuestionario.CBA, InicioTests.Cif))
                                         Assert.False(Programa.Menu(f, "Guardar").Enabled)
-                                        Programa.Menu(f, "Depuracion").PerformClick()
+                                        Programa.Menu(f, "Depuración").PerformClick()
                                     End Sub)
-            p.Mensaje("Confirmacion depurar")
+            p.Mensaje("¿Desea depurar el cuestionario?")
             p.Paso("frmDepuracion", Sub(f)
                                         Dim rj = Programa.Control(Of Rejilla)(f, "rejillaResultado")
                                         Assert.Equal({"R1"}, rj.FilasVisibles().Select(Function(r) CStr(CType(r, DataRow)("COD_REGLARELACION"))))
@@ -117,7 +117,7 @@ Public Class CuestionarioTests
             Dim nuevos As New List(Of String)
             InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
             p.Paso("frmDepuracion", Sub(f)
-                                        Programa.Menu(f, "Recepcion ficheros cifrados").PerformClick()
+                                        Programa.Menu(f, "Recepción de ficheros cifrados").PerformClick()
                                         For i = 1 To 50
                                             nuevos = Lectores().Except(antes).ToList()
                                             If nuevos.Count > 0 Then Exit For

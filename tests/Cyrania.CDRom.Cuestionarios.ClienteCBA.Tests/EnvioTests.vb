@@ -23,7 +23,7 @@ Public Class EnvioTests
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         f.Close()
                                     End Sub)
-            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Mensaje("antes de salir", DialogResult.OK)
             p.Paso("frmDepuracion", Sub(f) f.Close())
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnEnvioBE"))
             p.Paso("frmDestinoFicherosEnvioCBA", Sub(f)

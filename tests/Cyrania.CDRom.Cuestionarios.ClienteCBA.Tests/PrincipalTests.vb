@@ -68,7 +68,7 @@ Public Class PrincipalTests
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         f.Close()
                                     End Sub)
-            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Mensaje("antes de salir", DialogResult.OK)
             p.Paso("frmDepuracion", Sub(f) f.Close())
             Cambio(p, "chkCambioUnidades")
             p.Mensaje("dividir entre mil")

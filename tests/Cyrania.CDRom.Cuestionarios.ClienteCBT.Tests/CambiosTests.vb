@@ -71,7 +71,7 @@ Public Class CambiosTests
                                                         combo.SelectedIndex = 0
                                                         Programa.Pulsar(f, "btnAceptar")
                                                     End Sub)
-            p.Mensaje("Modificacion")
+            p.Mensaje("Se va a cambiar el directorio de trabajo")
             p.Mensaje("El directorio de trabajo se ha cambiado correctamente", DialogResult.OK)
             p.Paso("frmLogin", Sub(f)
                                    Assert.Equal(0, Programa.Control(Of TextoComboBox)(f, "cmbCIF").Items.Count)

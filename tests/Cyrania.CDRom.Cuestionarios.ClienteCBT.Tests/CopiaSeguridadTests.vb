@@ -7,7 +7,23 @@ Imports Xunit
 
 Public Class CopiaSeguridadTests
 
-    ' Copia de seguridad desde el cuestionario: se genera, se cambia un dato y se restaura la copia.
+    ' El diálogo de ficheros de Mono: el filtro que ofrece, y escribir la ruta en el nombre y aceptar.
+    Private Shared Function Elegir(ByVal f As Form, ByVal ruta As String) As String
+        Dim todos As New List(Of Control)({f})
+        Dim i = 0
+        While i < todos.Count
+            todos.AddRange(todos(i).Controls.Cast(Of Control))
+            i += 1
+        End While
+        Dim combos = todos.Where(Function(c) c.GetType() Is GetType(ComboBox)).Cast(Of ComboBox)()
+        Dim filtro = String.Join("|", combos.Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).Items.Cast(Of Object))
+        combos.Single(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
+        CType(f.AcceptButton, Button).PerformClick()
+        Return filtro
+    End Function
+
+    ' Copia de seguridad desde el cuestionario: se genera (el nombre sin extensión toma la de las copias), se
+    ' cambia un dato y se restaura la copia elegida con el botón de buscar, entre las copias que ofrece el filtro.
     <Fact>
     Public Sub GenerarYRestaurar()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
@@ -17,10 +33,12 @@ Public Class CopiaSeguridadTests
             p.Paso("frmDepuracion", Sub(f)
                                         CuestionarioTests.Escribir(f, "C100", "5")
                                         Programa.Menu(f, "Guardar").PerformClick()
-                                        Programa.Menu(f, "Copias seguridad generar").PerformClick()
+                                        Programa.Menu(f, "Generar copia de seguridad").PerformClick()
                                     End Sub)
+            p.Paso("frmGeneracionCopiaSeguridad", Sub(f) Programa.Pulsar(Programa.Control(Of Control)(f, "txtFicheroDestino"), "btnFichero"))
+            p.Paso("DialogForm", Sub(f) Elegir(f, Path.Combine(p.Carpeta, "copia")))
             p.Paso("frmGeneracionCopiaSeguridad", Sub(f)
-                                                      Programa.Control(Of Control)(f, "txtFicheroDestino").Text = copia
+                                                      Assert.Equal(copia, Programa.Control(Of Control)(f, "txtFicheroDestino").Text)
                                                       Programa.Pulsar(f, "btnAceptar")
                                                   End Sub)
             p.Mensaje("se ha generado correctamente", DialogResult.OK)
@@ -28,10 +46,12 @@ Public Class CopiaSeguridadTests
                                         Assert.True(File.Exists(copia))
                                         CuestionarioTests.Escribir(f, "C100", "7")
                                         Programa.Menu(f, "Guardar").PerformClick()
-                                        Programa.Menu(f, "Copias seguridad recuperar").PerformClick()
+                                        Programa.Menu(f, "Recuperar copia de seguridad").PerformClick()
                                     End Sub)
+            p.Paso("frmRecuperacionCopiaSeguridad", Sub(f) Programa.Pulsar(Programa.Control(Of Control)(f, "txtFicheroOrigen"), "btnFichero"))
+            p.Paso("DialogForm", Sub(f) Assert.Contains("(*.zip)", Elegir(f, copia)))
             p.Paso("frmRecuperacionCopiaSeguridad", Sub(f)
-                                                        Programa.Control(Of Control)(f, "txtFicheroOrigen").Text = copia
+                                                        Assert.Equal(copia, Programa.Control(Of Control)(f, "txtFicheroOrigen").Text)
                                                         Programa.Pulsar(f, "btnAceptar")
                                                     End Sub)
             p.Mensaje("¿Desea sustituirlos?")

@@ -39,7 +39,7 @@ Public Class PrincipalTests
                                                     End Sub)
             p.Mensaje("La aplicación ya está en ejecución", DialogResult.OK)
             p.Paso("frmSeleccionDirectorioTrabajo", Sub(f) Programa.Pulsar(f, "btnCancelar"))
-            p.Mensaje("Salir")
+            p.Mensaje("¿Desea salir?")
             p.Ejecutar(Sub() app.Run({}))
         End Using
     End Sub
