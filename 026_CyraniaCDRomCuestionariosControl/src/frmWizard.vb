@@ -80,6 +80,8 @@ Public Class frmWizard
 
             ' Step protocol: Yes advances, No goes back, OK finishes, Cancel aborts, and Retry on
             ' step 4 returns to step 3. No on step 1 reaches step 0, which ends with result No.
+            ' The steps are centred on the wizard's owner: Mono places this hidden host only after its
+            ' Load, where the steps run, and a zero-sized form gets no usable height there.
             Dim paso As Integer = 1
             While fin = False
 
@@ -89,29 +91,29 @@ Public Class frmWizard
                         fin = True
                     Case 1
                         If clsDatosGlobales.TipoCuestionario = enumTipoCuestionario.anual Then
-                            resultadoVentana = frmDestinoCBA.ShowDialog(Me)
+                            resultadoVentana = frmDestinoCBA.ShowDialog(Me.Owner)
 
                         Else
-                            resultadoVentana = frmDestinoCBT.ShowDialog(Me)
+                            resultadoVentana = frmDestinoCBT.ShowDialog(Me.Owner)
 
 
                         End If
 
                     Case 2
-                        resultadoVentana = frmSeleccionTipoEnvio.ShowDialog(Me)
+                        resultadoVentana = frmSeleccionTipoEnvio.ShowDialog(Me.Owner)
                         ' Read after every showing of step 2, so step 3 follows the latest choice.
                         EnvioCanalWeb = frmSeleccionTipoEnvio.rbCanalWeb.Checked
                     Case 3
                         If EnvioCanalWeb Then
 
-                            resultadoVentana = frmEnviowebCertificado.ShowDialog(Me)
+                            resultadoVentana = frmEnviowebCertificado.ShowDialog(Me.Owner)
 
                         Else
 
-                            resultadoVentana = frmEnvioCorreo.ShowDialog(Me)
+                            resultadoVentana = frmEnvioCorreo.ShowDialog(Me.Owner)
                         End If
                     Case 4
-                        resultadoVentana = frmEnvioWeb.ShowDialog(Me)
+                        resultadoVentana = frmEnvioWeb.ShowDialog(Me.Owner)
                 End Select
 
 

@@ -48,7 +48,7 @@ Public Class clsEnvioITW
 	''' Nothing when the user cancels or selects nothing.
 	''' </summary>
 	Public Shared Function SeleccionarCertificado(CNIssuer As String, OIssuer As String, tittle As String, msg As String, Optional ConClavePrivada As Boolean = True, Optional NoCaducado As Boolean = True) As System.Security.Cryptography.X509Certificates.X509Certificate2
-		Dim store As New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
+		Dim store As New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreName.My, System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
 		store.Open(System.Security.Cryptography.X509Certificates.OpenFlags.ReadOnly)
 		Dim unique As New System.Security.Cryptography.X509Certificates.X509Certificate2Collection
 		For Each cert In store.Certificates

@@ -88,6 +88,7 @@ Public Class clsExportacionXBRL
             _exportadorXBRL.EstablirValorCamp(clave, valor, -1)
         Next
         _exportadorXBRL.EstablirValorCamp("IDENTIFICACION", _idCuest.COD_ID_EMPRESA, -1)
+        _exportadorXBRL.EstablirIdentificadorEmpresa(_idCuest.COD_ID_EMPRESA)
         _exportadorXBRL.FinalitzarGeneracioDocument()
 
     End Sub
@@ -185,6 +186,7 @@ Public Class clsExportacionXBRL
         End If
 
         _exportadorXBRL.EstablirValorCamp("IDENTIFICACION", _idCuest.COD_ID_EMPRESA, -1)
+        _exportadorXBRL.EstablirIdentificadorEmpresa(_idCuest.COD_ID_EMPRESA)
 
         _exportadorXBRL.FinalitzarGeneracioDocument()
     End Sub

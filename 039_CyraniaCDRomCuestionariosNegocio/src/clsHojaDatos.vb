@@ -26,15 +26,21 @@ Public Class clsHojaDatos
 
     Private Shared Function DameHojaValores(ByVal idCuest As IDInstCuest, ByVal listaClavesExcluir As List(Of String)) As HojaDatos.DSTHoja
         Dim form As Formul
-        form = singletonGestorVisualizacion.Instancia.DameFormul(idCuest, False)
         Dim dsHoja = New HojaDatos.DSTHoja
         Dim full As Full
-        For i As Int32 = 0 To form.NumFulls - 1
-            full = form.GetFull(i)
-            LlenaClaves(form, full, dsHoja)
-        Next
+        ' Each quarter is a form of its own in the GestorVisualizacion, so the four are read in
+        ' turn and each one fills its VALOR column.
+        Dim idTrimestre As IDInstCuest = idCuest
+        For trimestre As Integer = 1 To 4
+            idTrimestre.COD_TRIMESTRE = trimestre
+            form = singletonGestorVisualizacion.Instancia.DameFormul(idTrimestre, False)
+            For i As Int32 = 0 To form.NumFulls - 1
+                full = form.GetFull(i)
+                LlenaClaves(form, full, dsHoja)
+            Next
 
-        LlenaClavesPopUps(form, dsHoja)
+            LlenaClavesPopUps(form, dsHoja)
+        Next
 
         For Each clave In listaClavesExcluir
             ' Quotes are doubled so a key with an apostrophe stays a valid Select filter, so
@@ -122,12 +128,15 @@ Public Class clsHojaDatos
             Else
                 descr = String.Empty
             End If
-            column = dsHoja.COLUMNAS.NewCOLUMNASRow
-            column.NOMBRE_CLAVE = codClave
-            column.PAGINA = 1000
-            column.ORDEN = pagina
-            column.DESCRIPCION = descr
-            dsHoja.COLUMNAS.AddCOLUMNASRow(column)
+            column = (From row In dsHoja.COLUMNAS Where row.NOMBRE_CLAVE = codClave AndAlso row.PAGINA = 1000).FirstOrDefault
+            If column Is Nothing Then
+                column = dsHoja.COLUMNAS.NewCOLUMNASRow
+                column.NOMBRE_CLAVE = codClave
+                column.PAGINA = 1000
+                column.ORDEN = pagina
+                column.DESCRIPCION = descr
+                dsHoja.COLUMNAS.AddCOLUMNASRow(column)
+            End If
             ' Every form value holding the key writes into the column for its quarter. A later
             ' one with the same quarter overwrites an earlier one.
             For t As Int32 = 0 To form.NumFormulValors - 1

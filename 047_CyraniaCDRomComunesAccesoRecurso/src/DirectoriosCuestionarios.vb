@@ -36,8 +36,6 @@ Public NotInheritable Class DirectoriosCuestionarios
             sPath = (My.Computer.FileSystem.CurrentDirectory(0)).ToString & ":\Emisor Ejemplo"
         End Try
 
-        ' Where the system has no such folder (as under Mono) the path is empty, and the result is then
-        ' the relative path "Emisor Ejemplo".
         sPath = Path.Combine(sPath, "Emisor Ejemplo")
 
         Return sPath
@@ -199,8 +197,11 @@ Public NotInheritable Class DirectoriosCuestionarios
 
     Private Shared Function GetSpecialFolderPath(ByVal aSpecialFolder As Integer) As String
         ' The CSIDL values used here are those of Environment.SpecialFolder (46 is
-        ' CommonDocuments). An unknown folder gives an empty string, as the shell call did.
-        Return Environment.GetFolderPath(CType(aSpecialFolder, Environment.SpecialFolder))
+        ' CommonDocuments). Where the system has no such folder (as under Mono), the user's documents
+        ' folder is used, so the working folder offered is an absolute path.
+        Dim ruta As String = Environment.GetFolderPath(CType(aSpecialFolder, Environment.SpecialFolder))
+        If ruta = String.Empty Then ruta = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Return ruta
     End Function
 
 End Class

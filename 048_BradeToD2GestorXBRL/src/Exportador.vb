@@ -31,6 +31,7 @@ Public Class Exportador
         For Each clave As KeyValuePair(Of String, String) In claves
             exportacion.EstablirValorCamp(clave.Key, clave.Value)
         Next
+        exportacion.EstablirIdentificadorEmpresa(idCuest.CIF)
 
         Dim documento As XmlDocument = Nothing
         exportacion.FinalitzarGeneracioDocument(documento)

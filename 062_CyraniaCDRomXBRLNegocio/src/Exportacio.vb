@@ -121,6 +121,13 @@ Public Class Exportacio
         End If
     End Sub
 
+    ''' <summary>
+    ''' Estableix l'identificador de l'empresa (el CIF) dels contextos del document
+    ''' </summary>
+    Public Sub EstablirIdentificadorEmpresa(ByVal identificador As String)
+        _plantilla.PosaIdentificadorEmpresa(identificador)
+    End Sub
+
     Public Sub EstablirTextNota(ByVal codiCamp As String, ByVal textNota As String)
         Dim dadesConversio As DadesConversio = _conversor.CodiClau2CodiXBRL(codiCamp)
         If Not dadesConversio Is Nothing Then

@@ -441,6 +441,16 @@ Public Class Plantilla
     End Sub
 
     ''' <summary>
+    ''' Posa l'identificador de l'empresa (el CIF) a l'entitat de tots els contextos, on el llegeix
+    ''' la importació.
+    ''' </summary>
+    Sub PosaIdentificadorEmpresa(ByVal identificador As String)
+        For Each node As XmlNode In _doc.SelectNodes("//xbrli:xbrl/xbrli:context/xbrli:entity/xbrli:identifier", _manager)
+            node.InnerText = identificador
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Only direct children of the document are checked: the root element or a processing
     ''' instruction, matched by name, not facts inside them. Nothing is recorded for pruning.
     ''' </summary>

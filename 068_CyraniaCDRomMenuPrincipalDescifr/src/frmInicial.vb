@@ -38,9 +38,9 @@ Public Class frmInicial
         Try
             While Not salir
                 Select Case ventana
-                    Case 1 : resultado = frmCIFCodigo.ShowDialog()
-                    Case 2 : resultado = frmSeleccionFichero.ShowDialog()
-                    Case 3 : resultado = frmSeleccionDirectorio.ShowDialog()
+                    Case 1 : resultado = frmCIFCodigo.ShowDialog(Me)
+                    Case 2 : resultado = frmSeleccionFichero.ShowDialog(Me)
+                    Case 3 : resultado = frmSeleccionDirectorio.ShowDialog(Me)
                 End Select
 
                 Select Case resultado

@@ -41,6 +41,12 @@ Public Class TraductorTests
         Assert.Equal("true", xbrl.SelectSingleNode("//p:CuentasEnEuros", ns).InnerText)
         Assert.Equal("2025-12-31", xbrl.SelectSingleNode("//xbrli:context[@id='ACT']//xbrli:endDate", ns).InnerText)
 
+        ' El depósito que genera el programa lleva el CIF en sus contextos, donde lo lee la importación.
+        Dim generado = New Traductor().GuardarXBRL(xmlD2, 2007, "CBB", 2025, New Date(2024, 1, 1), New Date(2024, 12, 31), New Date(2025, 1, 1), New Date(2025, 12, 31))
+        Dim nsGenerado As New XmlNamespaceManager(generado.NameTable)
+        nsGenerado.AddNamespace("xbrli", "http://www.xbrl.org/2003/instance")
+        Assert.Equal("B12345674", generado.SelectSingleNode("//xbrli:context[@id='ACT']//xbrli:identifier", nsGenerado).InnerText)
+
         ' De vuelta, el activo es el mismo.
         Assert.True(New Traductor().ObtenerD2(xbrl, 2025, "", 2007, "CBB", xmlD2, errorXBRL, noImportadas), errorXBRL)
         Assert.Equal(activo, ClavesD2Persistencia.ConsultarXML(xmlD2, True).Claves("10000"))

@@ -52,14 +52,16 @@ Public Class ImportacionesTests
                         End Sub)
     End Sub
 
-    ' Cuestionario ▸ XBRL ▸ Exportar escribe el documento XBRL; Importar ▸ XBRL lo trae de vuelta tras
-    ' rechazar el de un cuestionario reducido (la empresa tiene el normal).
+    ' Cuestionario ▸ XBRL ▸ Exportar escribe el documento XBRL, con el CIF de la empresa en sus contextos;
+    ' Importar ▸ XBRL lo trae de vuelta tras rechazar el de un cuestionario reducido (la empresa tiene el
+    ' normal) y el de otra empresa.
     <Fact>
     Public Sub ExportacionEImportacionXBRL()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
         Using p As New Programa
             Dim xbrl = Path.Combine(p.Carpeta, "20251.xbrl")
             Dim reducido = Path.Combine(p.Carpeta, "reducido.xbrl")
+            Dim otraEmpresa = Path.Combine(p.Carpeta, "otra.xbrl")
             InicioTests.Entrar(p, Sub(f)
                                       For Each v In {"C100=70", "C200=30", "C300=100", "C400=100", "C500=300"}
                                           clsCuestionario.CambiaValorClave(clsDatosGlobales.IdCuest, v.Split("="c)(0), v.Split("="c)(1))
@@ -77,14 +79,16 @@ Public Class ImportacionesTests
                                        Assert.Contains("decimals=""-3"">100000</cba:TotalActivo>", texto)
                                        Assert.Contains(">" & InicioTests.Cif & "</cba:Identificacion>", texto)
                                        File.WriteAllText(reducido, texto.Replace("/cba-n/", "/cba-r/"))
+                                       File.WriteAllText(otraEmpresa, texto.Replace(">" & InicioTests.Cif & "</xbrli:identifier>", ">A58818501</xbrli:identifier>"))
                                        clsCuestionario.CambiaValorClave(clsDatosGlobales.IdCuest, "C300", "1")
                                        Programa.Pulsar(f, "btnImportar")
                                    End Sub)
             ElegirImportacion(p, "chkXBRL")
             Fichero(p, "frmImportacionXBRL", reducido)
             p.Mensaje("cuestionario Reducido y el cuestionario de la empresa es Normal", DialogResult.OK)
+            Fichero(p, "frmImportacionXBRL", otraEmpresa)
+            p.Mensaje("El CIF A58818501 del documento XBRL no coincide", DialogResult.OK)
             Fichero(p, "frmImportacionXBRL", xbrl)
-            p.Mensaje("No se ha podido determinar el CIF")
             p.Mensaje("formato XBRL se han importado correctamente", DialogResult.OK)
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))
             p.Mensaje("No ha generado el fichero de envío", DialogResult.No)

@@ -24,7 +24,7 @@ Public Class EnvioTests
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         f.Close()
                                     End Sub)
-            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Mensaje("antes de salir", DialogResult.OK)
             p.Paso("frmDepuracion", Sub(f) f.Close())
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnEnvioBE"))
             p.Paso("frmDestinoFicherosEnvioCBT", Sub(f)
@@ -54,9 +54,10 @@ Public Class EnvioTests
         End Using
     End Sub
 
-    ' Certificado autofirmado con su clave en CurrentUser\MY (la clave, en el contenedor que Mono le asocia:
-    ' el SHA-256 de la parte firmada, en hexadecimal).
-    Private Shared Function Certificado(ByVal nombre As String, ByRef contenedor As CspParameters) As X509Certificate2
+    ' Certificado autofirmado con su clave, instalado como lo hace un usuario: certmgr lo añade al almacén
+    ' personal (My) y guarda su clave. Devuelve el resumen con que certmgr lo nombra, que es también el
+    ' contenedor de su clave.
+    Private Shared Function Instalar(ByVal nombre As String, ByVal carpeta As String) As String
         Dim generador As New Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator()
         generador.Init(New Org.BouncyCastle.Crypto.KeyGenerationParameters(New Org.BouncyCastle.Security.SecureRandom(), 2048))
         Dim claves = generador.GenerateKeyPair()
@@ -66,30 +67,62 @@ Public Class EnvioTests
         cg.SetIssuerDN(dn) : cg.SetSubjectDN(dn) : cg.SetPublicKey(claves.Public)
         cg.SetNotBefore(Date.UtcNow.AddDays(-1)) : cg.SetNotAfter(Date.UtcNow.AddDays(30))
         Dim cert = cg.Generate(New Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private))
-        contenedor = New CspParameters() With {.KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(Org.BouncyCastle.Security.DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()}
-        Using rsa As New RSACryptoServiceProvider(contenedor)
-            rsa.ImportParameters(Org.BouncyCastle.Security.DotNetUtilities.ToRSAParameters(CType(claves.Private, Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)))
-            rsa.PersistKeyInCsp = True
+        Dim cer = Path.Combine(carpeta, "firmante.cer")
+        Dim pfx = Path.Combine(carpeta, "firmante.pfx")
+        File.WriteAllBytes(cer, cert.GetEncoded())
+        Dim almacen = New Org.BouncyCastle.Pkcs.Pkcs12StoreBuilder().SetUseDerEncoding(True).Build()
+        almacen.SetKeyEntry("firmante", New Org.BouncyCastle.Pkcs.AsymmetricKeyEntry(claves.Private), {New Org.BouncyCastle.Pkcs.X509CertificateEntry(cert)})
+        Using fichero = File.Create(pfx)
+            almacen.Save(fichero, "clave".ToCharArray(), New Org.BouncyCastle.Security.SecureRandom())
         End Using
-        Return New X509Certificate2(cert.GetEncoded())
+        Assert.Contains("added to store My", Certmgr("-add -c My """ & cer & """"))
+        Assert.Contains("imported", Certmgr("-importKey -c -p clave My """ & pfx & """"))
+        Return Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(Org.BouncyCastle.Security.DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()
     End Function
+
+    ' Desde la consola del usuario, sin MONO_IOMAP: con él, Mono confunde el almacén My con el MY.
+    Private Shared Function Certmgr(ByVal argumentos As String) As String
+        Dim inicio As New ProcessStartInfo("certmgr", argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        inicio.EnvironmentVariables.Remove("MONO_IOMAP")
+        Dim proceso = Process.Start(inicio)
+        Dim salida = proceso.StandardOutput.ReadToEnd()
+        proceso.WaitForExit()
+        Return salida
+    End Function
+
+    ' Quita del almacén personal el certificado y su clave.
+    Private Shared Sub Desinstalar(ByVal resumen As String)
+        Certmgr("-del -c My " & resumen)
+        Using rsa As New RSACryptoServiceProvider(New CspParameters() With {.KeyContainerName = resumen})
+            rsa.PersistKeyInCsp = False
+        End Using
+    End Sub
+
+    ' Un paso del asistente de envío, que se abre entero en la pantalla y donde se abrió el primero.
+    Private Shared Sub PasoAsistente(ByVal p As Programa, ByVal posiciones As List(Of Drawing.Point), ByVal tipo As String, ByVal accion As Action(Of Form))
+        p.Paso(tipo, Sub(f)
+                         Assert.True(Screen.FromControl(f).WorkingArea.Contains(f.Bounds), tipo & " fuera de la pantalla: " & f.Bounds.ToString())
+                         posiciones.Add(f.Location)
+                         Assert.Equal(posiciones(0), f.Location)
+                         accion(f)
+                     End Sub)
+    End Sub
 
     ' Envío BE por la web: sin el ITW, envío manual (abre la página de subida); con el sustituto del ITW en
     ' marcha, envío con certificado del trimestre siguiente, que el servidor recibe y descifra, y acuse guardado.
     <Fact>
     Public Sub EnvioWebManualYConCertificado()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
-        Dim contenedor As CspParameters = Nothing
-        Dim cert As X509Certificate2 = Nothing
-        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
-        almacen.Open(OpenFlags.ReadWrite)
+        Dim carpetaCert = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "cert" & Guid.NewGuid().ToString("N"))).FullName
+        Dim resumen As String = Nothing
         ' Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
-        Do
-            If cert IsNot Nothing Then almacen.Remove(cert)
-            cert = Certificado("Firmante CBT", contenedor)
-            almacen.Add(cert)
-        Loop Until ConClave(cert)
+        For intento = 1 To 5
+            If resumen IsNot Nothing Then Desinstalar(resumen)
+            resumen = Instalar("Firmante CBT", carpetaCert)
+            If ConClave(resumen) Then Exit For
+        Next
         Dim servicio As ServicioITW.Servicio = Nothing
+        Dim posiciones As New List(Of Drawing.Point)
         Try
             Using p As New Programa
                 Dim destino = Path.Combine(p.Carpeta, "envio")
@@ -102,7 +135,7 @@ Public Class EnvioTests
                                             Programa.Menu(f, "Guardar").PerformClick()
                                             f.Close()
                                         End Sub)
-                p.Mensaje("paso reglas salir", DialogResult.OK)
+                p.Mensaje("antes de salir", DialogResult.OK)
                 p.Paso("frmDepuracion", Sub(f) f.Close())
                 For Each conITW In {False, True}
                     Dim web = conITW
@@ -113,13 +146,13 @@ Public Class EnvioTests
                                                End If
                                                Programa.Pulsar(f, "btnEnvioBE")
                                            End Sub)
-                    p.Paso("frmDestinoFicherosEnvioCBT", Sub(f)
+                    PasoAsistente(p, posiciones, "frmDestinoFicherosEnvioCBT", Sub(f)
                                                              Programa.Control(Of Control)(f, "txtDirectorioDestino").Text = destino
                                                              Programa.Pulsar(f, "btnSiguiente")
                                                          End Sub)
                     If web Then p.Paso("frmTrimestreSinDatos", Sub(f) Programa.Pulsar(f, "btnAceptar"))
-                    p.Paso("frmSeleccionTipoEnvio", Sub(f) Programa.Pulsar(f, "btnSiguiente"))
-                    p.Paso("frmEnvioWebSelCertificado", Sub(f) Programa.Pulsar(f, If(web, "btnFinalizar", "btnSiguiente")))
+                    PasoAsistente(p, posiciones, "frmSeleccionTipoEnvio", Sub(f) Programa.Pulsar(f, "btnSiguiente"))
+                    PasoAsistente(p, posiciones, "frmEnvioWebSelCertificado", Sub(f) Programa.Pulsar(f, If(web, "btnFinalizar", "btnSiguiente")))
                     If web Then
                         p.Paso("frmSeleccionCertificado", Sub(f)
                                                               Dim lista = f.Controls.OfType(Of ListBox).Single()
@@ -142,7 +175,7 @@ Public Class EnvioTests
                                                  CType(f.AcceptButton, Button).PerformClick()
                                              End Sub)
                     Else
-                        p.Paso("frmEnvioWeb", Sub(f)
+                        PasoAsistente(p, posiciones, "frmEnvioWeb", Sub(f)
                                                   Programa.Pulsar(f, "btnAbrirWeb")
                                                   Assert.True(p.Abierto("/itw_www/envio?procesoE=CUESTIONARIOS_PJ"))
                                                   Programa.Pulsar(f, "btnFinalizar")
@@ -167,19 +200,16 @@ Public Class EnvioTests
             End Using
         Finally
             If servicio IsNot Nothing Then servicio.Detener()
-            almacen.Remove(cert)
-            almacen.Close()
-            Using rsa As New RSACryptoServiceProvider(contenedor)
-                rsa.PersistKeyInCsp = False
-            End Using
+            Desinstalar(resumen)
+            Directory.Delete(carpetaCert, True)
         End Try
     End Sub
 
-    ' Si quien abre de nuevo el almacén halla la clave del certificado.
-    Private Shared Function ConClave(ByVal c As X509Certificate2) As Boolean
-        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
+    ' Si quien abre el almacén personal halla el certificado con su clave.
+    Private Shared Function ConClave(ByVal resumen As String) As Boolean
+        Dim almacen As New X509Store(StoreName.My, StoreLocation.CurrentUser)
         almacen.Open(OpenFlags.ReadOnly)
-        Return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, False)(0).HasPrivateKey
+        Return almacen.Certificates.Cast(Of X509Certificate2).Any(Function(c) c.HasPrivateKey AndAlso Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(Org.BouncyCastle.Security.DigestUtilities.CalculateDigest("SHA256", Org.BouncyCastle.Security.DotNetUtilities.FromX509Certificate(c).GetTbsCertificate())).ToUpperInvariant() = resumen)
     End Function
 
 End Class

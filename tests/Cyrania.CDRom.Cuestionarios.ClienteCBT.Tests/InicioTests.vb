@@ -10,12 +10,15 @@ Imports Xunit
 Public Class InicioTests
 
     ' Primer arranque: directorio de trabajo, cláusulas RGPD, CIF erróneo rechazado, empresa nueva con su
-    ' código, fecha de cierre, fechas de los trimestres (un salto erróneo rechazado) y pantalla principal.
-    Public Shared Sub Entrar(ByVal p As Programa, Optional ByVal alFinal As Action(Of Form) = Nothing)
+    ' código, fecha de cierre, fechas de los trimestres (un salto erróneo rechazado, uno corto preguntado) y
+    ' pantalla principal.
+    Public Shared Sub Entrar(ByVal p As Programa, Optional ByVal alFinal As Action(Of Form) = Nothing, Optional ByVal carpetaPropuesta As Boolean = False)
         p.Paso("frmSeleccionDirectorioTrabajo", Sub(f)
-                                                    Dim combo = Programa.Control(Of TextoComboBox)(f, "txtDirectorioBaseTrabajo")
-                                                    combo.Items.Insert(0, Path.Combine(p.Carpeta, "trabajo"))
-                                                    combo.SelectedIndex = 0
+                                                    If Not carpetaPropuesta Then
+                                                        Dim combo = Programa.Control(Of TextoComboBox)(f, "txtDirectorioBaseTrabajo")
+                                                        combo.Items.Insert(0, Path.Combine(p.Carpeta, "trabajo"))
+                                                        combo.SelectedIndex = 0
+                                                    End If
                                                     Programa.Pulsar(f, "btnAceptar")
                                                 End Sub)
         p.Paso("frmClausulasRGPG", Sub(f) Programa.Pulsar(f, "btnAceptar"))
@@ -49,6 +52,12 @@ Public Class InicioTests
                                           Programa.Pulsar(f, "btnActualizar")
                                       End Sub)
         p.Mensaje("trimestre 2")
+        ' Un trimestre de 76 días se pregunta: "No" deja cambiar la fecha.
+        p.Paso("frmFechasTrimestres", Sub(f)
+                                          Programa.Control(Of Control)(f, "txtFechaCierre2").Text = "15/06/2026"
+                                          Programa.Pulsar(f, "btnActualizar")
+                                      End Sub)
+        p.Mensaje("tiene 76 días respecto al trimestre anterior", DialogResult.No)
         p.Paso("frmFechasTrimestres", Sub(f)
                                           Programa.Control(Of Control)(f, "txtFechaCierre2").Text = "30/06/2026"
                                           Programa.Pulsar(f, "btnActualizar")
@@ -73,6 +82,29 @@ Public Class InicioTests
             Assert.Equal({#3/31/2026#, #6/30/2026#, #9/30/2026#, #12/31/2026#}, {f1, f2, f3, f4})
             Assert.True(Directory.Exists(Path.Combine(p.Carpeta, "trabajo")))
         End Using
+    End Sub
+
+    ' La carpeta de trabajo que se propone en el primer arranque sirve tal cual: con ella se entra y se abre
+    ' el cuestionario. Está en los documentos del usuario: lo que hubiera allí se aparta durante la prueba.
+    <Fact>
+    Public Sub CarpetaDeTrabajoPropuesta()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Dim propuesta = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Emisor Ejemplo")
+        Dim apartada = propuesta & "." & Guid.NewGuid().ToString("N")
+        If Directory.Exists(propuesta) Then Directory.Move(propuesta, apartada)
+        Try
+            Using p As New Programa
+                Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"), True)
+                p.Paso("frmDepuracion", Sub(f) f.Close())
+                p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))
+                p.Mensaje("salir")
+                p.Ejecutar(Sub() Application.Run(New frmInicial))
+            End Using
+            Assert.True(Directory.Exists(Path.Combine(propuesta, "CBT_2026", "B12345674")))
+        Finally
+            If Directory.Exists(propuesta) Then Directory.Delete(propuesta, True)
+            If Directory.Exists(apartada) Then Directory.Move(apartada, propuesta)
+        End Try
     End Sub
 
 End Class

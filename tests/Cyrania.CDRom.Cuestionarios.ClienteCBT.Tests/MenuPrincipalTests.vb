@@ -2,11 +2,13 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Threading
 Imports Cyrania.CDRom.Cuestionarios.ClienteCBT
+Imports Cyrania.CDRom.Cuestionarios.Negocio
 Imports Xunit
 
 Public Class MenuPrincipalTests
 
-    ' Fechas, Sugerencias (guardar y su PDF), Imprimir (correspondencia PGC) y Hoja de cálculo (CSV).
+    ' Fechas, Sugerencias (guardar y su PDF), Imprimir (correspondencia PGC) y Hoja de cálculo (CSV, con lo
+    ' guardado en el primer trimestre y, tras pasar al segundo, en este).
     <Fact>
     Public Sub FechasSugerenciasImprimirYHojaDeCalculo()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
@@ -38,6 +40,22 @@ Public Class MenuPrincipalTests
                                       Programa.Pulsar(f, "btnAceptar")
                                       Assert.True(p.Abierto("CBTPGC2008.pdf"))
                                   End Sub)
+            For Each trimestre In {1, 2}
+                Dim valor = If(trimestre = 1, "5", "-5")
+                p.Paso("frmPrincipal", Sub(f)
+                                           ' Como deja HacerEnvioBE tras enviar el primer trimestre.
+                                           clsDatosGlobales.TrimestreMaximoEnvio = trimestre
+                                           clsDatosGlobales.Trimestre = trimestre
+                                           Programa.Pulsar(f, "btnCuestionario")
+                                       End Sub)
+                p.Paso("frmDepuracion", Sub(f)
+                                            CuestionarioTests.Escribir(f, "C100", valor)
+                                            Programa.Menu(f, "Guardar").PerformClick()
+                                            f.Close()
+                                        End Sub)
+                p.Mensaje("antes de salir", DialogResult.OK)
+                p.Paso("frmDepuracion", Sub(f) f.Close())
+            Next
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnHojaCalculo"))
             p.Mensaje("hoja de cálculo (CSV)")
             p.Paso("frmHojaCalculo", Sub(f)
@@ -46,10 +64,10 @@ Public Class MenuPrincipalTests
                                      End Sub)
             p.Mensaje("generado correctamente", DialogResult.OK)
             p.Paso("frmPrincipal", Sub(f)
-                                       Assert.True(File.Exists(csv))
+                                       Assert.EndsWith(";5.00;-5.00;;", File.ReadAllLines(csv).Single(Function(l) l.StartsWith("C100;")))
                                        Programa.Pulsar(f, "btnSalir")
                                    End Sub)
-            p.Mensaje("")
+            p.Mensaje("No ha generado el fichero de envío", DialogResult.No)
             p.Ejecutar(Sub() Application.Run(New frmInicial))
         End Using
     End Sub

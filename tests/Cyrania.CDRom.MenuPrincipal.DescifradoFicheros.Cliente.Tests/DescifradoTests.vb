@@ -10,6 +10,7 @@ Public Class DescifradoTests
     Private ReadOnly _carpeta As String = Path.Combine(Path.GetTempPath(), "desc" & Guid.NewGuid().ToString("N"))
     Private ReadOnly _pasos As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     Private ReadOnly _vistos As New List(Of String)
+    Private ReadOnly _posiciones As New List(Of Drawing.Point)
 
     ' Fichero de intercambio (040) con los productos dados, cifrado con CIF y código.
     Private Function Fichero(ByVal nombre As String, ByVal codigo As String, ParamArray productos() As datosProducto) As String
@@ -41,7 +42,7 @@ Public Class DescifradoTests
 
     ' Asistente: CIF y código (los erróneos se rechazan; cancelar pregunta), fichero y carpeta de destino.
     ' Un pregrabado se rechaza, un código que no es el del cifrado no descifra, y un estudio cifrado
-    ' queda en EstudioIndividual<n>.pdf.
+    ' queda en EstudioIndividual<n>.pdf. Cada paso, cada vez que se abre, lo hace donde el primero.
     <Fact>
     Public Sub DescifraLosEstudiosYRechazaPregrabadosYCodigosErroneos()
         Directory.CreateDirectory(_carpeta)
@@ -102,6 +103,7 @@ Public Class DescifradoTests
             Assert.Equal({"EstudioIndividual1.pdf", "EstudioIndividual2.pdf"}, Directory.GetFiles(destino).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
             Assert.Equal("%PDF-1.4 estudio uno", File.ReadAllText(Path.Combine(destino, "EstudioIndividual1.pdf")))
             Assert.Equal("%PDF-1.4 estudio dos", File.ReadAllText(Path.Combine(destino, "EstudioIndividual2.pdf")))
+            Assert.Single(_posiciones.Distinct())
         Finally
             Directory.Delete(_carpeta, True)
         End Try
@@ -122,6 +124,7 @@ Public Class DescifradoTests
                                End If
                                If _pasos.Count = 0 OrElse arriba.Name <> _pasos.Peek().Key Then Return
                                _vistos.Add(arriba.Name)
+                               If arriba.Name <> "frmMensajeCYRANIA" Then _posiciones.Add(arriba.Location)
                                Dim accion = _pasos.Dequeue().Value
                                arriba.BeginInvoke(New MethodInvoker(Sub()
                                                                         Try
