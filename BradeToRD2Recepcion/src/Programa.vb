@@ -19,8 +19,14 @@ Module Programa
         Dim salida As String = If(args.Length > 1, Path.GetFullPath(args(1)), Path.ChangeExtension(zip, Nothing))
 
         ' Los dos agentes atienden las mismas llamadas, cada uno con su interfaz iAgente.
-        Dim agente As Object
-        If MemoryZip.DesComprimeFichero("formulario.XML", File.ReadAllBytes(zip)) IsNot Nothing Then
+        Dim agente As Object, formulario As Byte()
+        Try
+            formulario = MemoryZip.DesComprimeFichero("formulario.XML", File.ReadAllBytes(zip))
+        Catch ex As ICSharpCode.SharpZipLib.Zip.ZipException
+            Console.WriteLine("Error de validación: " & zip & ": " & ex.Message)
+            Return 1
+        End Try
+        If formulario IsNot Nothing Then
             agente = New BradeTo.RD2.ProcesoIURE.Agente()
         Else
             agente = New Agente()
