@@ -197,7 +197,7 @@ Friend Class cCertificado
     End Function
 
     ''' <summary>
-    ''' Lists certificates from the personal ("MY") store whose dates cover the current time. With
+    ''' Lists certificates from the personal store (StoreName.My) whose dates cover the current time. With
     ''' validOnly False, FindByTimeValid checks dates only, not the chain or revocation.
     ''' OpenExistingOnly makes a missing store fail instead of creating it, and any error returns
     ''' the list collected so far, possibly empty.
@@ -217,7 +217,7 @@ Friend Class cCertificado
 
         Try
 
-            X509Store = New System.Security.Cryptography.X509Certificates.X509Store("MY", System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
+            X509Store = New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreName.My, System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
             X509Store.Open(Security.Cryptography.X509Certificates.OpenFlags.OpenExistingOnly)
 
             ' Fecha de hoy.

@@ -54,10 +54,10 @@ Namespace com.corpme
             _contenido = File.ReadAllBytes(Path)
         End Sub
 
-        ''' <summary>Busca en CurrentUser\MY el certificado vigente del emisor y número de serie dados, con su clave privada.</summary>
+        ''' <summary>Busca en el almacén personal (CurrentUser\My) el certificado vigente del emisor y número de serie dados, con su clave privada.</summary>
         Public Function SetSigner1(ByVal Issuer As String, ByVal SerialNumber As String, ByVal Algoritmo As String) As Integer
             _algoritmo = Algoritmo
-            Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
+            Dim almacen As New X509Store(StoreName.My, StoreLocation.CurrentUser)
             almacen.Open(OpenFlags.ReadOnly)
             Try
                 For Each cert As X509Certificate2 In almacen.Certificates.Find(X509FindType.FindByTimeValid, Date.Now, False)

@@ -1,45 +1,18 @@
 Imports System.IO
-Imports System.Security.Cryptography
-Imports System.Security.Cryptography.X509Certificates
 Imports BradeTo.D2.Cliente
-Imports Org.BouncyCastle.Crypto
-Imports Org.BouncyCastle.Crypto.Generators
-Imports Org.BouncyCastle.Security
 Imports Xunit
 
 Public Class PresentacionTests
 
     ' Presentación telemática: tras generar la huella, el asistente de presentación copia el paquete a la carpeta
-    ' Envio y lo presenta por RalvaRia (certificado de prueba del almacén de Mono) al sustituto del servicio; el
+    ' Envio y lo presenta por RalvaRia (certificado de prueba instalado con certmgr) al sustituto del servicio; el
     ' resultado queda en ENVIO.XML e "Información último envío" lo muestra y abre el acuse.
     <Fact>
     Public Sub PresentacionTelematica()
-        ' Certificado autofirmado con su clave en CurrentUser\MY (la clave, en el contenedor que Mono le asocia).
-        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
-        almacen.Open(OpenFlags.ReadWrite)
-        Dim certificado As X509Certificate2 = Nothing, contenedor As CspParameters = Nothing
-        ' Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
-        Do
-            If certificado IsNot Nothing Then almacen.Remove(certificado)
-            Dim generador As New RsaKeyPairGenerator()
-            generador.Init(New KeyGenerationParameters(New SecureRandom(), 2048))
-            Dim claves = generador.GenerateKeyPair()
-            Dim cg As New Org.BouncyCastle.X509.X509V3CertificateGenerator()
-            Dim dn As New Org.BouncyCastle.Asn1.X509.X509Name("CN=Firmante de Prueba, SERIALNUMBER=00000000T")
-            cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
-            cg.SetIssuerDN(dn) : cg.SetSubjectDN(dn) : cg.SetPublicKey(claves.Public)
-            cg.SetNotBefore(Date.UtcNow.AddDays(-1)) : cg.SetNotAfter(Date.UtcNow.AddDays(30))
-            Dim cert = cg.Generate(New Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private))
-            certificado = New X509Certificate2(cert.GetEncoded())
-            contenedor = New CspParameters() With {.KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()}
-            Using rsa As New RSACryptoServiceProvider(contenedor)
-                rsa.ImportParameters(DotNetUtilities.ToRSAParameters(CType(claves.Private, Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)))
-                rsa.PersistKeyInCsp = True
-            End Using
-            almacen.Add(certificado)
-        Loop Until ConClave(certificado)
         Dim servicio As New ServicioPresentacion.Servicio(8070, New ServicioPresentacion.Abonado("00000000T", "Ana", "Ruiz", ""))
         servicio.Iniciar()
+        ' Certificado autofirmado instalado con certmgr, como lo instala un usuario.
+        Dim certificado As New CertificadoInstalado("CN=Firmante de Prueba, SERIALNUMBER=00000000T")
         ' Los puestos que presentan trabajan en es-ES (RalvaRia lee así sus fechas).
         Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
@@ -91,19 +64,8 @@ Public Class PresentacionTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = cultura
             servicio.Detener()
-            almacen.Remove(certificado)
-            almacen.Close()
-            Using rsa As New RSACryptoServiceProvider(contenedor)
-                rsa.PersistKeyInCsp = False
-            End Using
+            certificado.Dispose()
         End Try
     End Sub
-
-    ' Si quien abre de nuevo el almacén halla la clave del certificado.
-    Private Shared Function ConClave(ByVal c As X509Certificate2) As Boolean
-        Dim almacen As New X509Store("MY", StoreLocation.CurrentUser)
-        almacen.Open(OpenFlags.ReadOnly)
-        Return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, False)(0).HasPrivateKey
-    End Function
 
 End Class

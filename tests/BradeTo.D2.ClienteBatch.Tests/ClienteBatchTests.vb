@@ -70,13 +70,16 @@ Public Class ClienteBatchTests
     End Function
 
     ''' <summary>Un ZIP como el que cargan los usuarios: DEPOSITO.XML con la cabecera y las claves.</summary>
-    Private Function Zip(ByVal nombre As String, ByVal denominacion As String) As String
+    Private Function Zip(ByVal nombre As String, ByVal denominacion As String, Optional ByVal otras As Dictionary(Of String, String) = Nothing) As String
         Dim info As New ClavesD2Persistencia.InfoClavesD2 With {.CIF = "B12345674", .RazonSocial = denominacion, .Descripcion = nombre,
             .TipoCuestionario = SubtipoCuest.NombreCorto(SubtipoCuest.Subtipos.Normal), .IdiomaCuestionario = "Castellano",
             .EjercicioDepos = Constantes.EjercicioAplicacion, .Claves = New Dictionary(Of String, String) From {
                 {"1010", "B12345674"}, {"1020", denominacion}, {"2001", "6201"}, {"9001", "1"},
                 {"11011", CStr(Constantes.EjercicioAplicacion)}, {"11012", "1"}, {"11013", "1"},
                 {"11021", CStr(Constantes.EjercicioAplicacion)}, {"11022", "12"}, {"11023", "31"}}}
+        If otras IsNot Nothing Then
+            For Each clave In otras : info.Claves(clave.Key) = clave.Value : Next
+        End If
         Dim ruta = Path.Combine(_carpeta, nombre & ".zip")
         Using xml As New MemoryStream, destino = File.Create(ruta)
             ClavesD2Persistencia.GenerarXML(info, True, False).Save(xml)
@@ -192,6 +195,33 @@ Public Class ClienteBatchTests
         Assert.Equal(2, Ejecuta("/SUBSANACIONTELEMATICA", zipDeposito, salida, err, "/EJERENTRADA:1999", "/NUMENTRADA:12"))
         Assert.Contains("Número de entrada: 12", File.ReadAllLines(_errores))
         Assert.StartsWith("231 | El ejercicio de entrada debe estar entre", Errores().Single())
+    End Sub
+
+    ' Presentación telemática con un certificado instalado con certmgr: la ventana de RalvaRia lo ofrece y, elegido con
+    ' el teclado para los ficheros y para el envío, la presentación pasa a la confirmación del envío.
+    <Fact>
+    Public Sub LaPresentacionTelematicaOfreceElCertificadoInstalado()
+        Dim servicio As New ServicioPresentacion.Servicio(8070, New ServicioPresentacion.Abonado("00000000T", "Ana", "Ruiz", ""))
+        Dim presentante As New Dictionary(Of String, String) From {{"8081001", "28001"}, {"1025", "28001"}, {"8081010", "ABC"},
+            {"1022", "Administrador"}, {"1023", "Administrador único"}, {"1024", "ana@prueba.es"}}
+        Using certificado As New CertificadoInstalado("CN=Firmante de Prueba, SERIALNUMBER=00000000T")
+            Try
+                servicio.Iniciar()
+                Using p = Arranca({"/PRESENTACIONTELEMATICA", "/ZIP:" & Zip("DEP4", "Empresa de prueba", presentante), "/DIRSALIDA:" & _carpeta, "/ERRORES:" & _errores})
+                    Try
+                        Dim seleccion = TecladoX11.Esperar("Selecci", 120)
+                        Assert.NotEqual(IntPtr.Zero, seleccion)
+                        Threading.Thread.Sleep(1000)
+                        TecladoX11.Pulsar(seleccion, TecladoX11.Abajo, TecladoX11.Tabulador, TecladoX11.Abajo, TecladoX11.Tabulador, TecladoX11.Espacio)
+                        Assert.NotEqual(IntPtr.Zero, TecladoX11.Esperar("Confirmaci", 60))
+                    Finally
+                        If Not p.HasExited Then p.Kill()
+                    End Try
+                End Using
+            Finally
+                servicio.Detener()
+            End Try
+        End Using
     End Sub
 
 End Class

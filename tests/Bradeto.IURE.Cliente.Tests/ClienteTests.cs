@@ -444,46 +444,13 @@ namespace Bradeto.IURE.Cliente.Tests
             }
         }
 
-        // Si quien abre de nuevo el almacén halla la clave del certificado.
-        static bool ConClave(X509Certificate2 c)
-        {
-            X509Store almacen = new X509Store("MY", StoreLocation.CurrentUser);
-            almacen.Open(OpenFlags.ReadOnly);
-            return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, false)[0].HasPrivateKey;
-        }
-
         [Fact]
         public void PresentacionTelematicaEInformacionDelUltimoEnvio()
         {
             ServicioPresentacion.Servicio servicio = new ServicioPresentacion.Servicio(8070, new ServicioPresentacion.Abonado("00000000T", "Ana", "Ruiz", ""));
             servicio.Iniciar();
-            // Certificado autofirmado con su clave en CurrentUser\MY (la clave, en el contenedor que Mono le asocia).
-            X509Store almacen = new X509Store("MY", StoreLocation.CurrentUser);
-            almacen.Open(OpenFlags.ReadWrite);
-            X509Certificate2 certificado = null;
-            CspParameters contenedor = null;
-            // Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
-            do
-            {
-                if (certificado != null) almacen.Remove(certificado);
-                Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator generador = new Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator();
-                generador.Init(new Org.BouncyCastle.Crypto.KeyGenerationParameters(new Org.BouncyCastle.Security.SecureRandom(), 2048));
-                Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair claves = generador.GenerateKeyPair();
-                Org.BouncyCastle.X509.X509V3CertificateGenerator cg = new Org.BouncyCastle.X509.X509V3CertificateGenerator();
-                Org.BouncyCastle.Asn1.X509.X509Name dn = new Org.BouncyCastle.Asn1.X509.X509Name("CN=Presentante IURE de Prueba, SERIALNUMBER=00000000T");
-                cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(DateTime.UtcNow.Ticks));
-                cg.SetIssuerDN(dn); cg.SetSubjectDN(dn); cg.SetPublicKey(claves.Public);
-                cg.SetNotBefore(DateTime.UtcNow.AddDays(-1)); cg.SetNotAfter(DateTime.UtcNow.AddDays(30));
-                Org.BouncyCastle.X509.X509Certificate cert = cg.Generate(new Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WithRSA", claves.Private));
-                certificado = new X509Certificate2(cert.GetEncoded());
-                contenedor = new CspParameters { KeyContainerName = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(Org.BouncyCastle.Security.DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant() };
-                using (RSACryptoServiceProvider rsa = new RSACryptoServiceProvider(contenedor))
-                {
-                    rsa.ImportParameters(Org.BouncyCastle.Security.DotNetUtilities.ToRSAParameters((Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters)claves.Private));
-                    rsa.PersistKeyInCsp = true;
-                }
-                almacen.Add(certificado);
-            } while (!ConClave(certificado));
+            // Certificado autofirmado instalado con certmgr, como lo instala un usuario.
+            CertificadoInstalado certificado = new CertificadoInstalado("CN=Presentante IURE de Prueba, SERIALNUMBER=00000000T");
             // Los puestos que presentan trabajan en es-ES (RalvaRia lee así sus fechas).
             System.Globalization.CultureInfo cultura = System.Threading.Thread.CurrentThread.CurrentCulture;
             System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("es-ES");
@@ -560,10 +527,7 @@ namespace Bradeto.IURE.Cliente.Tests
             {
                 System.Threading.Thread.CurrentThread.CurrentCulture = cultura;
                 servicio.Detener();
-                almacen.Remove(certificado);
-                almacen.Close();
-                using (RSACryptoServiceProvider rsa = new RSACryptoServiceProvider(contenedor))
-                    rsa.PersistKeyInCsp = false;
+                certificado.Dispose();
             }
         }
     

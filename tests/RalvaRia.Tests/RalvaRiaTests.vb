@@ -2,23 +2,14 @@ Imports System.Globalization
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Reflection
-Imports System.Security.Cryptography
-Imports System.Security.Cryptography.X509Certificates
 Imports System.Threading
-Imports Org.BouncyCastle.Asn1.X509
-Imports Org.BouncyCastle.Crypto
-Imports Org.BouncyCastle.Crypto.Generators
-Imports Org.BouncyCastle.Crypto.Operators
-Imports Org.BouncyCastle.Crypto.Parameters
-Imports Org.BouncyCastle.Security
-Imports Org.BouncyCastle.X509
 Imports RalvaRia
 Imports ServicioPresentacion
 Imports Xunit
 Imports CodigoRespuesta = RalvaRia.FirmaEnvio.eCodigoRespuesta
 
 ' Firma y envío de una presentación al sustituto del servicio (stubs/ServicioPresentacion), con un
-' certificado de prueba en el almacén CurrentUser\MY de Mono y un "usuario" que rellena y acepta las
+' certificado de prueba instalado con certmgr en el almacén personal de Mono y un "usuario" que rellena y acepta las
 ' pantallas de RalvaRia bajo Xvfb.
 Public Class RalvaRiaTests
     Implements IDisposable
@@ -27,42 +18,14 @@ Public Class RalvaRiaTests
     Private Const Nif As String = "00000000T"
     Private ReadOnly _carpeta As String = Path.Combine(Path.GetTempPath(), "RalvaRia" & Guid.NewGuid().ToString("N"))
     Private ReadOnly _edoc As String
-    Private _certificado As X509Certificate2
-    Private _contenedorClave As String
+    Private ReadOnly _certificado As CertificadoInstalado
 
     Public Sub New()
         ' Los puestos que usan RalvaRia trabajan en es-ES (sus fechas se leen dd/MM/yyyy).
         CultureInfo.DefaultThreadCurrentCulture = New CultureInfo("es-ES")
         Directory.CreateDirectory(_carpeta)
-        ' Certificado autofirmado con su clave, en el almacén de Mono (la clave va al contenedor que
-        ' Mono asocia al certificado: el resumen hexadecimal de su parte firmada).
-        ' Con MONO_IOMAP=all, Mono no halla a veces la clave de un certificado del almacén: se hace otro.
-        Do
-            If _certificado IsNot Nothing Then Quitar()
-            Dim generador As New RsaKeyPairGenerator()
-            generador.Init(New KeyGenerationParameters(New SecureRandom(), 2048))
-            Dim claves As AsymmetricCipherKeyPair = generador.GenerateKeyPair()
-            Dim cg As New X509V3CertificateGenerator()
-            Dim dn As New X509Name("CN=" & NombreFirmante & ", SERIALNUMBER=" & Nif)
-            cg.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(Date.UtcNow.Ticks))
-            cg.SetIssuerDN(dn)
-            cg.SetSubjectDN(dn)
-            cg.SetNotBefore(Date.UtcNow.AddDays(-1))
-            cg.SetNotAfter(Date.UtcNow.AddDays(30))
-            cg.SetPublicKey(claves.Public)
-            Dim cert As Org.BouncyCastle.X509.X509Certificate = cg.Generate(New Asn1SignatureFactory("SHA256WithRSA", claves.Private))
-            _certificado = New X509Certificate2(cert.GetEncoded())
-            Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
-                almacen.Open(OpenFlags.ReadWrite)
-                almacen.Add(_certificado)
-            End Using
-            _contenedorClave = Org.BouncyCastle.Utilities.Encoders.Hex.ToHexString(DigestUtilities.CalculateDigest("SHA256", cert.GetTbsCertificate())).ToUpperInvariant()
-            Using rsa As New RSACryptoServiceProvider(New CspParameters() With {.KeyContainerName = _contenedorClave})
-                ' Mono guarda la clave al activar PersistKeyInCsp: después de importarla.
-                rsa.ImportParameters(DotNetUtilities.ToRSAParameters(CType(claves.Private, RsaPrivateCrtKeyParameters)))
-                rsa.PersistKeyInCsp = True
-            End Using
-        Loop Until ConClave(_certificado)
+        ' Certificado autofirmado instalado con certmgr, como lo instala un usuario.
+        _certificado = New CertificadoInstalado("CN=" & NombreFirmante & ", SERIALNUMBER=" & Nif)
         ' eDoc de entrada con un documento firmado.
         Dim acta As String = Path.Combine(_carpeta, "acta.pdf")
         File.WriteAllText(acta, "%PDF-1.4 acta de la junta")
@@ -85,27 +48,9 @@ Public Class RalvaRiaTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Quitar()
+        _certificado.Dispose()
         Directory.Delete(_carpeta, True)
     End Sub
-
-    Private Sub Quitar()
-        Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
-            almacen.Open(OpenFlags.ReadWrite)
-            almacen.Remove(_certificado)
-        End Using
-        Using rsa As New RSACryptoServiceProvider(New CspParameters() With {.KeyContainerName = _contenedorClave})
-            rsa.PersistKeyInCsp = False
-        End Using
-    End Sub
-
-    ' Si quien abre de nuevo el almacén halla la clave del certificado.
-    Private Shared Function ConClave(ByVal c As X509Certificate2) As Boolean
-        Using almacen As New X509Store("MY", StoreLocation.CurrentUser)
-            almacen.Open(OpenFlags.ReadOnly)
-            Return almacen.Certificates.Find(X509FindType.FindByThumbprint, c.Thumbprint, False)(0).HasPrivateKey
-        End Using
-    End Function
 
     <Fact>
     Public Sub FirmarEnviar_FirmaEnviaYGuardaNEYAcuseEnPdf()
