@@ -34,7 +34,7 @@ Public Class DocumentosTests
     End Sub
 
     ' Gestión de documentos: adjuntar el informe de auditoría con el asistente (un TIF de más de 300 ppp rechazado,
-    ' luego un PDF) y quitarlo.
+    ' luego un PDF), quitarlo, adjuntarlo otra vez y cerrar: el depósito anota que lo lleva.
     <Fact>
     Public Sub AdjuntarYQuitarDocumento()
         Using g As New Guion()
@@ -70,9 +70,20 @@ Public Class DocumentosTests
             g.Paso("frmGestionDocumentos", Sub(f)
                                                Assert.Equal("", Documento(f, "AUDITORIA").FicheroAsociado)
                                                Assert.False(File.Exists(adjunto))
-                                               Guion.Pulsar(f, "btnCerrar")
+                                               Guion.Pulsar(Documento(f, "AUDITORIA"), "btnAdjuntar")
                                            End Sub)
-            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Marcar(f, "UsrSeleccionTipoFichero1.rbPDF")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = pdf
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(f, "btnCerrar"))
+            g.Paso("frmPrincipal", Sub(f)
+                                       Assert.Equal("1", Globales.DepositoActual("C8080817"))
+                                       Guion.Menu(f, "Salir").PerformClick()
+                                   End Sub)
             g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
             g.Ejecutar(30)
             Assert.EndsWith("AUDITORIA.pdf", adjunto)
