@@ -175,7 +175,9 @@ namespace Galvelor.AlviLia.MiroRen
 		public string StringVisu { get { return StringVisuDecimals(-1); } }
 
 		/// <summary>
-		/// Text de visualització; els números porten com a mínim els decimals indicats.
+		/// Text de visualització; els números porten com a mínim els decimals indicats. Sense decimals
+		/// indicats (StringVisu, el text que mostra l'editor del camp) el número surt tal com s'escriu:
+		/// amb els seus decimals i sense separador de milers.
 		/// </summary>
 		public string StringVisuDecimals(int decimals)
 		{
@@ -186,14 +188,14 @@ namespace Galvelor.AlviLia.MiroRen
 			decimal v = vCampExpr.Valor;
 			int dec = 0;
 			if (VisuTipus != EVisuTipus.e_VT_NUM)
-				dec = vCampExpr.Decimals > 0 ? vCampExpr.Decimals : (decimal.GetBits(v)[3] >> 16) & 0xFF;
+				dec = vCampExpr.Decimals > 0 && decimals >= 0 ? vCampExpr.Decimals : (decimal.GetBits(v)[3] >> 16) & 0xFF;
 			if (EliminarDecimalsNoSignificatius)
 			{
 				string s = v.ToString(CultureInfo.InvariantCulture);
 				int p = s.IndexOf('.');
 				dec = Math.Min(dec, p < 0 ? 0 : s.TrimEnd('0').Length - p - 1);
 			}
-			return v.ToString("N" + Math.Max(dec, decimals).ToString(), Formatejadors.nfivisu);
+			return v.ToString((decimals < 0 ? "F" : "N") + Math.Max(dec, decimals).ToString(), Formatejadors.nfivisu);
 		}
 
 		/// <summary>

@@ -12,8 +12,9 @@ Namespace Global.Cyrania.CDRom.Depuracion.Formularios.GestorVisualizacion
     ''' <summary>
     ''' Da la definición de formulario (Formul) con que se muestra un cuestionario, enlazada con el
     ''' FormulValor que guarda la caché de formularios. La visualización del tipo, subtipo y ejercicio
-    ''' (texto JSON {tipo, subtipo, ejercicio, paginas:[{pagina, titulo, claves}]}) da las páginas y las
-    ''' claves de cada una; cada clave se coloca en una fila con su descripción a la izquierda.
+    ''' (texto JSON {tipo, subtipo, ejercicio, paginas:[{pagina, titulo, claves}], longitudes:{clave: longitud}})
+    ''' da las páginas, las claves de cada una y la longitud máxima de cada clave, que sale de sus metadatos;
+    ''' cada clave se coloca en una fila con su descripción a la izquierda.
     ''' Guarda un Formul por cuestionario hasta que se descargan los de su empresa.
     ''' </summary>
     Public Class GestorVisualizacion
@@ -92,6 +93,7 @@ Namespace Global.Cyrania.CDRom.Depuracion.Formularios.GestorVisualizacion
                         Dim y As Integer = 2 * MARGEN + fila * ALTO_FILA
                         Dim visual As Visual = formul.NewVisual(numFull, clave.ToString, idxFv)
                         visual.Pos = New Rectangle(X_CAMPO, y, ANCHO_CAMPO, ALTO_CAMPO)
+                        visual.Longi = visualizacion("longitudes").Value(Of Integer)(clave.ToString)
                         svg.AppendFormat("<text x=""{0}"" y=""{1}"" font-size=""26"">{2}</text>", MARGEN, y + 27, Security.SecurityElement.Escape(camp.Descripcion))
                         fila += 1
                     End If

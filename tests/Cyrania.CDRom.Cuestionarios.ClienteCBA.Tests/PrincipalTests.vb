@@ -82,7 +82,7 @@ Public Class PrincipalTests
                                    End Sub)
             p.Paso("frmDepuracion", Sub(f)
                                         Assert.Equal(InicioTests.Cif & " : CBA Reducido 2025", f.Text)
-                                        Assert.Equal("5.00", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
+                                        Assert.Equal("5", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
                                         f.Close()
                                     End Sub)
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))

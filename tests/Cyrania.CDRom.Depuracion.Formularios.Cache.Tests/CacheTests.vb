@@ -51,7 +51,7 @@ Public Class CacheTests
         Assert.Equal(4, formul.GetFull(1).NumVisuals)
         Dim cifra = formul.GetFull(2).GetVisual(0)
         Assert.Equal("C500", cifra.NomCamp)
-        Assert.Equal("1.500", cifra.StringVisu)
+        Assert.Equal("1500", cifra.StringVisu)
         Assert.NotNull(formul.GetFull(2).GetFons())
 
         ' Lo que se escribe en el formulario llega a los valores de la caché.

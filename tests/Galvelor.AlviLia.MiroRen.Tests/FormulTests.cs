@@ -103,7 +103,7 @@ namespace Galvelor.AlviLia.MiroRen.Tests
 			Assert.Equal("1,5", c1.StringVisu);
 			Assert.Equal(Camp.EFormatError.NoErrorModificat, c1.set_VisuStr("1.234,5"));
 			Assert.Equal("1234.5", fv.GetCamp("C1").ValStr);
-			Assert.Equal("1.234,5", c1.StringVisu);
+			Assert.Equal("1234,5", c1.StringVisu);
 			Assert.Equal(1, canvis);
 			Assert.Equal(Camp.EFormatError.e_VCF_NOERRNOMODIFICAT, c1.SetStringVisu("1.234,5"));
 			Assert.Equal(Camp.EFormatError.ErrorDecimal, c1.set_VisuStr("abc"));

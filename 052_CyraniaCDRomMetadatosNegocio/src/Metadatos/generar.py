@@ -82,7 +82,7 @@ def fila_clave(tipo, clave, desc, tipo_clave, importe, ejercicio):
             "COD_EJERCICIO": ejercicio - 1, "DESCRIPCION": desc, "AYUDA": "Ayuda de la clave %d" % clave,
             "COD_CONFIDENCIALIDAD": 2, "EXTERNA": 0, "TEMPORAL": 0, "COD_TIPO_CLAVE": tipo_clave,
             "DECIMALES": 2 if tipo_clave == 4 else None, "IMPORTE": importe, "ACUMULABLE": importe,
-            "LONG_MAX": 200 if tipo_clave == 0 else None, "EXPORTABLE_DRE": 0}
+            "LONG_MAX": 200 if tipo_clave == 0 else 15, "EXPORTABLE_DRE": 0}
 
 
 for tipo, ejercicio in (("CBA", CBA), ("CBT", CBT)):
@@ -144,7 +144,7 @@ for tipo, ejercicio, formulas in (("CBA", CBA, [(100, "C100"), (200, "C200"), (3
                                                "COD_EJERCICIO_RELACIONAR": ejercicio - 1}]),
                  ("GTC_T_IMPORTACIONES", [{**k, "COD_CLAVE": c, "EXPRESION": e} for c, e in formulas])]))
 
-# ---- Visualizaciones: las páginas del cuestionario y las claves de cada una (texto JSON) ----------
+# ---- Visualizaciones: las páginas del cuestionario, las claves de cada una y su longitud (texto JSON) --
 PAGINAS = {"CBA": [("Identificación", ["C1"]), ("Balance", ["C100", "C200", "C300", "C400"]),
                    ("Cuenta de pérdidas y ganancias", ["C500", "C701", "C707", "C601", "C800"])],
            "CBT": [("Identificación", ["C1"]), ("Datos del trimestre", ["C100", "C200", "C300"])]}
@@ -152,7 +152,8 @@ for tipo, subtipo, ejercicio in (("CBA", "N", CBA), ("CBA", "R", CBA), ("CBT", "
     paginas = [{"pagina": n + 1, "titulo": t, "claves": [c for c in cs if subtipo in
                                                           next(s for cl, _, _, _, s in CLAVES[tipo] if "C%d" % cl == c)]}
                for n, (t, cs) in enumerate(PAGINAS[tipo])]
-    visual = {"tipo": tipo, "subtipo": subtipo, "ejercicio": ejercicio, "paginas": [p for p in paginas if p["claves"]]}
+    visual = {"tipo": tipo, "subtipo": subtipo, "ejercicio": ejercicio, "paginas": [p for p in paginas if p["claves"]],
+              "longitudes": {"C%d" % c: fila_clave(tipo, c, d, t, i, ejercicio)["LONG_MAX"] for c, d, t, i, _ in CLAVES[tipo]}}
     nombre = ("Visual_%s_%s_%d.alviLia" % (tipo, subtipo, ejercicio) if tipo == "CBA"
               else "Visual_%s_%d.alviLia" % (tipo, ejercicio))
     escribir("Cuestionarios", nombre, json.dumps(visual, ensure_ascii=False, indent=1))

@@ -1,0 +1,30 @@
+Imports System.Globalization
+Imports System.Threading
+Imports Cyrania.CDRom.Cuestionarios.ClienteCBA
+Imports Cyrania.CDRom.Cuestionarios.Negocio
+Imports Xunit
+
+Public Class ImporteTecleadoTests
+
+    ' Un importe tecleado en la casilla de C100 (activo no corriente) se acepta y se guarda.
+    <Fact>
+    Public Sub ImporteTecleadoSeGuarda()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Using p As New Programa
+            InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
+            Teclado.Teclear(p, "frmDepuracion", "C100", Keys.D1, Keys.D0, Keys.D0, Keys.D0, Keys.Tab)
+            p.Paso("frmDepuracion", Sub(f)
+                                        Assert.Equal("1000", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
+                                        Programa.Menu(f, "Guardar").PerformClick()
+                                        Assert.True(clsConfigurador.DatosGrabados(Cyrania.CDRom.Comunes.Utils.Enumeraciones.enumTipoCuestionario.CBA, InicioTests.Cif))
+                                        f.Close()
+                                    End Sub)
+            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Paso("frmDepuracion", Sub(f) f.Close())
+            p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))
+            p.Mensaje("No ha generado el fichero de envío", DialogResult.No)
+            p.Ejecutar(Sub() Application.Run(New frmInicial))
+        End Using
+    End Sub
+
+End Class
