@@ -271,24 +271,19 @@ Public Class TaulaFonts
             Dim htFonts As Dictionary(Of String, String) = New Dictionary(Of String, String)()
             Dim installedFontCollection As InstalledFontCollection = New InstalledFontCollection()
             ' Get the array of FontFamily objects.
-            Dim nomFontDefecte As String = String.Empty
             Dim fontFamilies As FontFamily() = installedFontCollection.Families
             ' The loop below creates a dictionary indexed by font name with the fonts that have
             ' the regular, bold, italic and underline styles.
             For Each fontFamily As FontFamily In fontFamilies
                 ' Only families offering all four styles qualify, because every style is built
-                ' for each chosen family. The first qualifying family becomes the fallback
-                ' name.
+                ' for each chosen family.
                 If (Not htFonts.ContainsKey(fontFamily.Name) AndAlso fontFamily.IsStyleAvailable(FontStyle.Regular) AndAlso fontFamily.IsStyleAvailable(FontStyle.Bold) AndAlso fontFamily.IsStyleAvailable(FontStyle.Italic) AndAlso fontFamily.IsStyleAvailable(FontStyle.Underline)) Then
                     htFonts.Add(fontFamily.Name, fontFamily.Name)
-                    If nomFontDefecte = String.Empty Then
-                        nomFontDefecte = fontFamily.Name
-                    End If
                 End If
             Next
-            'Si el font no esta dins del dictionary agafem com a font per defecte la 1era font que representa tots els estils
+            'Si el font no esta dins del dictionary agafem com a font per defecte la família de text sense serifa del sistema
             If (Not htFonts.ContainsKey(tipos(0))) Then
-                tipos(0) = nomFontDefecte
+                tipos(0) = FontFamily.GenericSansSerif.Name
             End If
             ' The fallback is tipos(0), which may itself already have been replaced by the
             ' default family.

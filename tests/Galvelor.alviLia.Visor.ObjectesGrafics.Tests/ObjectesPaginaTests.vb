@@ -34,4 +34,28 @@ Public Class ObjectesPaginaTests
         Assert.False(c2.HitTest(New Point(150, 150)))
     End Sub
 
+    ' Un camp en Arial, on no hi ha Arial, es pinta amb una lletra de text: cada "l" del valor és un sol traç vertical
+    ' (sense serifes ni cap símbol), més estret que una quarta part de la seva alçada.
+    <Fact>
+    Public Sub ElValorEsPintaAmbLletraDeText()
+        Dim f = FormulariProva.NouFormul()
+        f.GetFormulValor(0).GetCamp("C2").ValStr = "l l l"
+        Dim app As New Aplicacion()
+        Dim memoria As New alviLiaMemoria(app)
+        app.Create(Nothing, New NewEventArgs(f))
+        Dim objectes As New ObjectesPagina(app)
+        objectes.GenerarObjectesGrafics(app.ActivePagina, True, False)
+        Using bmp As New Bitmap(1240, 1754), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            objectes.LlistaObjectes.PintaObjectes(g)
+            Dim camp As New Rectangle(100, 200, 400, 40)
+            Dim columnes = Enumerable.Range(camp.Left, camp.Width).Where(Function(x) TeTinta(bmp, New Rectangle(x, camp.Top, 1, camp.Height))).ToList()
+            Dim files = Enumerable.Range(camp.Top, camp.Height).Where(Function(y) TeTinta(bmp, New Rectangle(camp.Left, y, camp.Width, 1))).ToList()
+            ' Trams de columnes seguides amb tinta: un per lletra
+            Dim trams = columnes.Where(Function(x) Not columnes.Contains(x - 1)).Select(Function(x) Enumerable.Range(x, camp.Right - x).TakeWhile(Function(c) columnes.Contains(c)).Count()).ToList()
+            Assert.Equal(3, trams.Count)
+            Assert.All(trams, Sub(amplada) Assert.InRange(amplada, 1, files.Count / 4))
+        End Using
+    End Sub
+
 End Class
