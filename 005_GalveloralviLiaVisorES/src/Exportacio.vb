@@ -92,10 +92,33 @@ Public Class Exportacio
                     Using bn As Bitmap = Tramat(bmp)
                         bn.Save(ms, ImageFormat.Tiff)
                     End Using
+                    ms = AmbResolucio(ms, dpi)
                 Case Else
                     bmp.Save(ms, ImageFormat.Tiff)
+                    ms = AmbResolucio(ms, dpi)
             End Select
         End Using
+        Return ms
+    End Function
+
+    ''' <summary>
+    ''' El codificador TIFF de libgdiplus no desa la resolució del bitmap: s'afegeix a cada pàgina la
+    ''' resolució a què s'ha pintat (punts per polzada), perquè qui la llegeix la posi a la seva mida.
+    ''' </summary>
+    Private Shared Function AmbResolucio(ByVal tiff As MemoryStream, ByVal dpi As Integer) As MemoryStream
+        tiff.Position = 0
+        Dim document As Galvelor.GARRATRA.Tiff.TIFFDocument = New Galvelor.GARRATRA.Tiff.TIFFReader(tiff).Read(False)
+        For Each pag As Galvelor.GARRATRA.Tiff.TIFFPage In document
+            For Each codi As Integer In {282, 283, 296}
+                pag.PageTIFFInfo.RemoveTag(codi)
+            Next
+            pag.PageTIFFInfo.AddTag(New Galvelor.GARRATRA.Tiff.TIFFTag(282, CDbl(dpi), Galvelor.GARRATRA.Tiff.TIFFTag.DataType.Rational, 1, "XResolution", "X Resolution"))
+            pag.PageTIFFInfo.AddTag(New Galvelor.GARRATRA.Tiff.TIFFTag(283, CDbl(dpi), Galvelor.GARRATRA.Tiff.TIFFTag.DataType.Rational, 1, "YResolution", "Y Resolution"))
+            pag.PageTIFFInfo.AddTag(New Galvelor.GARRATRA.Tiff.TIFFTag(296, 2, Galvelor.GARRATRA.Tiff.TIFFTag.DataType.Short, 1, "ResolutionUnit", "Resolution Unit"))
+        Next
+        Dim ms As New MemoryStream
+        Dim escriptor As New Galvelor.GARRATRA.Tiff.TIFFWriter(document)
+        escriptor.SalvaTIFF(ms)
         Return ms
     End Function
 

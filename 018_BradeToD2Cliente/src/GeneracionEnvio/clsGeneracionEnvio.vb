@@ -264,7 +264,11 @@ Public Class clsGeneracionEnvio
                 txt.Text = "Huella digital: " & huella
                 txt.textEscribir = True
                 txt.TextVisible = True
-                pdf.InsertarImatgeIText(ms, New List(Of Galvelor.SytaRio.Estructuras.TextoPosicion) From {txt})
+                ' InsertarImatgeIText escribe el texto antes que la imagen, que lo tapa: la huella se escribe
+                ' después de la imagen, encima de ella
+                pdf.InsertarImatge(ms)
+                pdf.InsertarText(New MemoryStream(img.contenido), New List(Of Galvelor.SytaRio.Estructuras.TextoPosicion) From {txt},
+                                 Galvelor.SytaRio.Estructuras.TipoTamanoPagina.eTamanoPagina.TamanoImg, "", "")
                 primera = False
             Else
                 pdf.InsertarImatge(ms)
