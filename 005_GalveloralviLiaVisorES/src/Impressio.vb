@@ -1,6 +1,5 @@
 Imports System.Drawing.Printing
 Imports Galvelor.alviLia.Visor.Negocio
-Imports Galvelor.alviLia.Visor.ObjectesGrafics
 
 ''' <summary>
 ''' Imprimeix les pàgines del formulari actiu quan el visor llança OnPrint: vista prèvia, diàleg
@@ -111,23 +110,13 @@ Public Class Impressio
 
         ' El graphic de la impressora treballa en centèsimes de polzada
         g.PageUnit = GraphicsUnit.Display
-        If _peticio.resolucio > 0 Then
-            ' Amb resolució, la pàgina s'imprimeix com a imatge rasteritzada a aquests punts per polzada
-            Using bmp As Bitmap = Exportacio.RasteritzaPagina(_aplicacio, pagina, _peticio.resolucio, _peticio.imprimirContingutCamps, _peticio.imprimirMarcaAigua, Aplicacion.eModoPintarControles.Imprimir)
-                g.DrawImage(bmp, 0, 0, CSng(bmp.Width * 100 / _peticio.resolucio), CSng(bmp.Height * 100 / _peticio.resolucio))
-            End Using
-        Else
-            Dim modeAnterior As Aplicacion.eModoPintarControles = _aplicacio.ModoPintarControles
-            _aplicacio.ModoPintarControles = Aplicacion.eModoPintarControles.Imprimir
-            Try
-                g.ScaleTransform(CSng(100 / pagina.Resolucio), CSng(100 / pagina.Resolucio))
-                Dim objectes As New ObjectesPagina(_aplicacio)
-                objectes.GenerarObjectesGrafics(pagina, _peticio.imprimirContingutCamps, _peticio.imprimirMarcaAigua)
-                objectes.LlistaObjectes.PintaObjectes(g)
-            Finally
-                _aplicacio.ModoPintarControles = modeAnterior
-            End Try
-        End If
+        ' La pàgina s'imprimeix com a imatge rasteritzada, a la resolució demanada o, sense, a la de la pàgina:
+        ' libgdiplus no situa bé sobre la impressora el text que es pinta dins d'un rectangle (el valor dels
+        ' camps queda fora del seu camp i no es veu)
+        Dim resolucio As Integer = If(_peticio.resolucio > 0, _peticio.resolucio, pagina.Resolucio)
+        Using bmp As Bitmap = Exportacio.RasteritzaPagina(_aplicacio, pagina, resolucio, _peticio.imprimirContingutCamps, _peticio.imprimirMarcaAigua, Aplicacion.eModoPintarControles.Imprimir)
+            g.DrawImage(bmp, 0, 0, CSng(bmp.Width * 100 / resolucio), CSng(bmp.Height * 100 / resolucio))
+        End Using
 
         _indexPagina += 1
         e.HasMorePages = _indexPagina < _pagines.Count
