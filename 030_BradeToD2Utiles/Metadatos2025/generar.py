@@ -33,6 +33,11 @@ CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 
           (8009050, 'Autocartera: sin acciones propias', 1, 0, 0), (8080829, 'Titular real: sin declaración', 1, 0, 0),
           (8080828, 'Titular real: declaración anterior', 1, 0, 0), (8080832, 'Servicios a terceros', 1, 0, 0),
           (8220000, 'Covid: declaración', 1, 0, 0)]
+# Claves que lee el cálculo del informe de auditoría obligatorio (018 Deposito.CalculaClavesDependientesDocumentos)
+CLAVES += [(100009, 'Total activo (ejercicio anterior)', 4, 2, -1), (40100, 'Importe neto de la cifra de negocios', 4, 2, -1),
+           (401009, 'Importe neto de la cifra de negocios (ejercicio anterior)', 4, 2, -1), (4001, 'Personal fijo', 4, 2, 0),
+           (4002, 'Personal no fijo', 4, 2, 0), (40019, 'Personal fijo (ejercicio anterior)', 4, 2, 0),
+           (40029, 'Personal no fijo (ejercicio anterior)', 4, 2, 0)]
 # Claves de texto de las páginas de Titular Real, como las leen 024 (ListasClavesPaginasTR) y 032: cada fila de una
 # tabla es la anterior más 10; la 8230001 ya está arriba.
 def tabla(primera, filas, nombre, columnas):
