@@ -11,12 +11,16 @@ for dir in tests/*.Tests; do
   dll="$dir/bin/Debug/net48/$nombre.dll"
   [ -f "$dll" ] || { echo "falta $dll"; rc=1; continue; }
   ensamblados=$((ensamblados + 1))
+  # Cada ensamblado con una carpeta personal nueva: los almacenes de certificados de Mono y lo que recuerdan sus
+  # diálogos de ficheros (~/.mono/mwf_config) no pasan de unas pruebas a otras.
+  casa=$(mktemp -d)
   # Mono se cuelga a veces al descargar el dominio de las pruebas ya terminadas (sin resumen): se repite una vez.
   for intento in 1 2; do
-    salida=$(timeout 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -nologo 2>&1); r=$?
+    salida=$(HOME="$casa" timeout 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -nologo 2>&1); r=$?
     [ $r -eq 124 ] && echo "$salida" | grep -q "Finished: *$nombre\$" && ! echo "$salida" | grep -q "TEST EXECUTION SUMMARY" || break
     echo "$nombre: colgado al terminar; se repite"
   done
+  rm -rf "$casa"
   echo "$salida"
   resumen=$(echo "$salida" | grep -oE "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
   [ -n "$resumen" ] || { rc=1; continue; }

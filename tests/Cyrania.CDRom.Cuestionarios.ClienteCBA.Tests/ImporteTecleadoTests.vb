@@ -19,7 +19,7 @@ Public Class ImporteTecleadoTests
                                         Assert.True(clsConfigurador.DatosGrabados(Cyrania.CDRom.Comunes.Utils.Enumeraciones.enumTipoCuestionario.CBA, InicioTests.Cif))
                                         f.Close()
                                     End Sub)
-            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Mensaje("se ha modificado después de la última depuración", DialogResult.OK)
             p.Paso("frmDepuracion", Sub(f) f.Close())
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))
             p.Mensaje("No ha generado el fichero de envío", DialogResult.No)

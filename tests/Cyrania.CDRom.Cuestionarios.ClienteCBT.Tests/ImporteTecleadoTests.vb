@@ -46,7 +46,7 @@ Public Class ImporteTecleadoTests
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         f.Close()
                                     End Sub)
-            p.Mensaje("paso reglas salir", DialogResult.OK)
+            p.Mensaje("se ha modificado después de la última depuración", DialogResult.OK)
             p.Paso("frmDepuracion", Sub(f) f.Close())
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnImprimir"))
             p.Paso("frmImprimir", Sub(f) Programa.Pulsar(f, "btnAceptar"))

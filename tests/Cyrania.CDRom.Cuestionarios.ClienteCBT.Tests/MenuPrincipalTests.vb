@@ -64,7 +64,7 @@ Public Class MenuPrincipalTests
                                      End Sub)
             p.Mensaje("generado correctamente", DialogResult.OK)
             p.Paso("frmPrincipal", Sub(f)
-                                       Assert.EndsWith(";5.00;-5.00;;", File.ReadAllLines(csv).Single(Function(l) l.StartsWith("C100;")))
+                                       Assert.EndsWith(";5;-5;;", File.ReadAllLines(csv).Single(Function(l) l.StartsWith("C100;")))
                                        Programa.Pulsar(f, "btnSalir")
                                    End Sub)
             p.Mensaje("No ha generado el fichero de envío", DialogResult.No)
