@@ -231,35 +231,116 @@ namespace Bradeto.IURE.Cliente.Tests
             }
         }
     
+        private static readonly Type tipoMsg = typeof(Control).Assembly.GetType("System.Windows.Forms.Msg");
+        private static readonly System.Reflection.MethodInfo postear = typeof(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+            .GetMethod("PostMessage", System.Reflection.BindingFlags.Static | System.Reflection.BindingFlags.NonPublic, null, new[] { typeof(IntPtr), tipoMsg, typeof(IntPtr), typeof(IntPtr) }, null);
+
+        /// <summary>
+        /// Clic de usuario: el puntero va al punto (el centro, si no se da) y el control que hay debajo recibe los
+        /// mensajes del botón izquierdo por la cola, como los del servidor X.
+        /// </summary>
+        private static void Clic(Control c, System.Drawing.Point? punto = null)
+        {
+            System.Drawing.Point p = punto ?? new System.Drawing.Point(c.Width / 2, c.Height / 2);
+            for (Control hijo; (hijo = c.GetChildAtPoint(p)) != null; c = hijo)
+                p = hijo.PointToClient(c.PointToScreen(p));
+            Cursor.Position = c.PointToScreen(p);
+            foreach (int msg in new[] { 0x200, 0x201, 0x202 })
+                postear.Invoke(null, new object[] { c.Handle, Enum.ToObject(tipoMsg, msg), (IntPtr)(msg == 0x201 ? 1 : 0), (IntPtr)((p.Y << 16) | p.X) });
+            Application.DoEvents();
+        }
+
+        /// <summary>
+        /// Teclea en el control de la ventana que tiene el foco con los mensajes de cada tecla (abajo y arriba; el
+        /// carácter lo saca el bucle de mensajes, sin mayúsculas), como los del servidor X; '\b' borra.
+        /// Las mayúsculas y los signos llegan como el carácter que da el teclado.
+        /// </summary>
+        private static void Teclear(Control ventana, string texto)
+        {
+            Control c = ventana;
+            while (!c.Focused) c = c.Controls.Cast<Control>().Single(h => h.ContainsFocus);
+            foreach (char letra in texto)
+            {
+                foreach (int msg in char.IsDigit(letra) || char.IsLower(letra) || letra == '\b' ? new[] { 0x100, 0x101 } : new[] { 0x102 })
+                    postear.Invoke(null, new object[] { c.Handle, Enum.ToObject(tipoMsg, msg), (IntPtr)(msg == 0x102 ? letra : char.ToUpperInvariant(letra)), IntPtr.Zero });
+                Application.DoEvents();
+            }
+        }
+
+        /// <summary>
+        /// Vigila que cada ventana que se abre llegue a pintarse; Mono sólo pinta con la cola vacía, cuando todo está
+        /// dispuesto. La que en 10 s no se pinta se vacía y se cierra, para que la prueba acabe, y la prueba falla.
+        /// </summary>
+        private sealed class Vigia : IDisposable
+        {
+            private readonly Timer reloj = new Timer { Interval = 100 };
+            private readonly Dictionary<Form, DateTime> abiertas = new Dictionary<Form, DateTime>();
+            private readonly HashSet<Form> pintadas = new HashSet<Form>();
+            private string colgada;
+
+            public Vigia()
+            {
+                reloj.Tick += (s, e) =>
+                {
+                    foreach (Form f in Application.OpenForms.Cast<Form>().Where(x => x.Visible).ToList())
+                        if (!abiertas.ContainsKey(f))
+                        {
+                            abiertas[f] = DateTime.Now;
+                            f.Paint += (o, a) => pintadas.Add(f);
+                            f.Invalidate();
+                        }
+                        else if (!pintadas.Contains(f) && DateTime.Now - abiertas[f] > TimeSpan.FromSeconds(10))
+                        {
+                            colgada = colgada ?? f.Text;
+                            foreach (Control c in f.Controls.Cast<Control>().ToList())
+                                c.Dispose();
+                            f.Close();
+                        }
+                };
+                reloj.Start();
+            }
+
+            public void Dispose()
+            {
+                reloj.Dispose();
+                Assert.True(colgada == null, "La ventana «" + colgada + "» no termina de disponerse y no se pinta.");
+            }
+        }
+
         [Fact]
         public void NuevoFormularioConAsistenteYComprobacionDelCif()
         {
             string nombreCif = "";
             Globales.FormPrincipal = new FrmPrincipal();
+            using (new Vigia())
             using (FrmSeleccion frm = new FrmSeleccion())
             {
                 frm.Show();
+                // El usuario escribe en cada casilla tras pulsar en ella.
+                Action<Form, string, string> escribir = (w, casilla, texto) => { Clic(Buscar<Control>(w, casilla)); Teclear(w, texto); };
                 using (new Usuario()
                     .Y("frmWizardCreacionFormulario", w =>
                     {
-                        Pulsar(w, "btnSiguiente");
-                        Buscar<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons>(w, "txtTipoFormulario").Items.Cast<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem>().First().Checked = true;
-                        Pulsar(w, "btnSiguiente");
-                        Buscar<Control>(w, "txtNombre").Text = "Nuevo";
-                        Buscar<Control>(w, "txtCIF").Text = "B12345670";
-                        Buscar<Control>(w, "txtDescripcion").Text = "Alta";
-                        Pulsar(w, "btnSiguiente");
-                        Buscar<Control>(w, "txtCIF").Text = "B12345674";
-                        Pulsar(w, "btnSiguiente");
-                        Pulsar(w, "btnFinalizar");
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        escribir(w, "txtNombre", "nuevo");
+                        escribir(w, "txtCIF", "b12345670");
+                        escribir(w, "txtDescripcion", "alta");
+                        // El CIF mal escrito se rechaza con un aviso; corregido, se pasa a la confirmación.
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        Control cif = Buscar<Control>(Buscar<Control>(w, "txtCIF"), "ctlTexto");
+                        Clic(cif, new System.Drawing.Point(cif.Width - 3, cif.Height / 2));
+                        Teclear(w, "\b4");
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        Clic(Buscar<Control>(w, "btnFinalizar"));
                     })
-                    .Y("Mensaje", m => { nombreCif = TextoMensaje(m); m.Close(); }))
-                    frm.btnNuevo.PerformClick();
+                    .Y("Mensaje", m => { nombreCif = TextoMensaje(m); Clic(Buscar<Control>(m, "cmdAceptar")); }))
+                    Clic(frm.btnNuevo);
 
                 Assert.Equal("El CIF no es válido.", nombreCif);
                 Assert.Equal(DialogResult.OK, frm.DialogResult);
                 Formulario f = Globales.FormularioActual.Formulario;
-                Assert.Equal(new[] { "Nuevo", "B12345674", "Alta" }, new[] { f.Nombre, f.CIF, f.Descripcion });
+                Assert.Equal(new[] { "nuevo", "B12345674", "alta" }, new[] { f.Nombre, f.CIF, f.Descripcion });
                 Assert.True(File.Exists(Path.Combine(f.RutaDirectorio, "FORMULARIO.XML")));
                 Assert.Equal(2026, f.EjercicioMetadatos);
             }
