@@ -9,6 +9,7 @@ using System.Text;
 using System.Windows.Forms;
 using Bradeto.IURE.Comunes.DataSets;
 using Bradeto.IURE.Entidades;
+using Bradeto.IURE.FormsVB.Documentos;
 using Xunit;
 
 namespace Bradeto.IURE.Cliente.Tests
@@ -156,6 +157,8 @@ namespace Bradeto.IURE.Cliente.Tests
                 if (f == null) return;
                 espera = 0;
                 vistos.Add(f);
+                // Una ventana que se cierra y vuelve a abrirse (el diálogo de ficheros de Mono) es un paso nuevo.
+                f.VisibleChanged += (o, a) => { if (!f.Visible) vistos.Remove(f); };
                 Action<Form> accion = pasos.Dequeue().Value;
                 f.BeginInvoke(new Action(() => { try { accion(f); } catch (Exception ex) { fallo = fallo ?? ex; f.Close(); } }));
             }
@@ -436,57 +439,105 @@ namespace Bradeto.IURE.Cliente.Tests
         }
     
         [Fact]
-        public void DocumentosAdjuntaJpegComoTiffLoVeYLoQuita()
+        public void DocumentosAdjuntaDosDesdeElEnlaceLosVeYQuitaUno()
         {
             CrearFormulario("Sociedad");
             FrmPrincipal frm = AbrirPrincipal();
-            string jpg = Path.Combine(carpeta, "foto.jpg"), pdf = Path.Combine(carpeta, "malo.pdf");
+            string jpg = Path.Combine(carpeta, "foto.jpg"), pdf = Path.Combine(carpeta, "malo.pdf"), txt = Path.Combine(carpeta, "nota.txt");
+            MemoryStream imagen = new MemoryStream();
             using (System.Drawing.Bitmap bmp = new System.Drawing.Bitmap(40, 30))
-                bmp.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg);
+                bmp.Save(imagen, System.Drawing.Imaging.ImageFormat.Jpeg);
+            // La cabecera JFIF con la densidad de una foto, 96 ppp (libgdiplus no la escribe).
+            byte[] jfif = imagen.ToArray();
+            jfif[13] = 1; jfif[15] = 96; jfif[17] = 96;
+            File.WriteAllBytes(jpg, jfif);
             File.WriteAllText(pdf, "no es un PDF");
+            File.WriteAllText(txt, "Acta");
 
-            string error = "", visto = "", tif = null;
-            string[] cabecera = null;
-            Action<Form, int, string> elegir = (w, tipo, fichero) =>
+            // El diálogo de ficheros de Mono abre el Escritorio si no halla la última carpeta (~/.mono/mwf_config).
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", carpeta);
+            string error = "", visto = "";
+            string[] adjuntos = null, cabecera = null;
+            // El tipo se marca y el fichero se busca: su ruta se escribe en el diálogo de Mono, que se acepta.
+            Action<Form, string> elegir = (w, tipo) =>
             {
-                Buscar<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons>(w, "rbTipoFicheros").Items.Cast<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem>().ElementAt(tipo).Checked = true;
-                Pulsar(w, "btnSiguiente");
-                Buscar<Control>(w, "lblFichero").Text = fichero;
-                Pulsar(w, "btnSiguiente");
+                Clic(Descendientes(w).OfType<RadioButton>().Single(r => r.Text == tipo));
+                Clic(Buscar<Control>(w, "btnSiguiente"));
+                Clic(Buscar<Control>(w, "btnBuscarFichero"));
+                Clic(Buscar<Control>(w, "btnSiguiente"));
+            };
+            Action<Form, string> abrir = (d, fichero) =>
+            {
+                Clic(Descendientes(d).OfType<ComboBox>().Single(c => c.GetType() == typeof(ComboBox) && c.DropDownStyle == ComboBoxStyle.DropDown));
+                Teclear(d, fichero);
+                Clic((Control)d.AcceptButton);
             };
             using (new Usuario()
                 .Y("frmGestionDocumentos", g =>
                 {
+                    TabControl pestañas = Buscar<TabControl>(g, "TabControl1");
+                    System.Drawing.Rectangle pestaña = pestañas.GetTabRect(1);
+                    Clic(pestañas, new System.Drawing.Point(pestaña.X + pestaña.Width / 2, pestaña.Y + pestaña.Height / 2));
                     LinkLabel enlace = Buscar<LinkLabel>(g, "lnkLbAgregarDocumento");
-                    typeof(LinkLabel).GetMethod("OnLinkClicked", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
-                        .Invoke(enlace, new object[] { new LinkLabelLinkClickedEventArgs(enlace.Links[0]) });
-                    Control doc = Buscar<Control>(g, "tabPageOtrosDocumentos").Controls.OfType<FormsVB.Documentos.usrDocumento>().Single();
-                    tif = ((FormsVB.Documentos.usrDocumento)doc).FicheroAsociado;
-                    cabecera = new[] { Encoding.ASCII.GetString(File.ReadAllBytes(tif), 0, 2), Buscar<Control>(doc, "lblTipoImagen").Text };
-                    Pulsar(doc, "btnEditar");
-                    Pulsar(doc, "btnDesasociar");
-                    Pulsar(g, "btnCerrar");
+                    Clic(enlace, PuntoDibujado(enlace, enlace.LinkColor));
+                    Clic(enlace, PuntoDibujado(enlace, enlace.LinkColor));
+                    usrDocumento[] docs = Buscar<Control>(g, "tabPageOtrosDocumentos").Controls.OfType<usrDocumento>().ToArray();
+                    adjuntos = docs.Select(d => d.FicheroAsociado).ToArray();
+                    usrDocumento foto = docs.Single(d => d.FicheroAsociado.EndsWith(".tif"));
+                    cabecera = new[] { Encoding.ASCII.GetString(File.ReadAllBytes(foto.FicheroAsociado), 0, 2), Buscar<Control>(foto, "lblTipoImagen").Text };
+                    Clic(Buscar<Control>(foto, "btnEditar"));
+                    Clic(Buscar<Control>(foto, "btnDesasociar"));
+                    Clic(Buscar<Control>(g, "btnCerrar"));
                 })
                 .Y("frmWizardDocumento", w =>
                 {
                     // Un PDF que no lo es se rechaza; un JPEG se adjunta convertido a TIFF.
-                    elegir(w, 3, pdf);
+                    elegir(w, "Documento (.pdf)");
                     error = Buscar<Control>(w, "lblError").Text;
-                    Pulsar(w, "btnAnterior");
-                    Pulsar(w, "btnAnterior");
-                    elegir(w, 1, jpg);
-                    Pulsar(w, "btnFinalizar");
+                    Clic(Buscar<Control>(w, "btnAnterior"));
+                    Clic(Buscar<Control>(w, "btnAnterior"));
+                    elegir(w, "Imagen (.jpg)");
+                    Clic(Buscar<Control>(w, "btnFinalizar"));
                 })
+                .Y("DialogForm", d => abrir(d, pdf))
+                .Y("DialogForm", d => abrir(d, jpg))
+                .Y("frmWizardDocumento", w =>
+                {
+                    elegir(w, "Texto (.txt)");
+                    Clic(Buscar<Control>(w, "btnFinalizar"));
+                })
+                .Y("DialogForm", d => abrir(d, txt))
                 .Y("frmVisor", v => { visto = Buscar<ToolStrip>(v, "barra").Items["lblPagina"].Text; v.Close(); })
-                .Y("Mensaje", m => m.DialogResult = DialogResult.Yes))
+                .Y("Mensaje", m => Clic(Buscar<Control>(m, "cmdSi"))))
                 frm.mnuDocumentos.PerformClick();
 
+            string otros = Globales.FormularioActual.Formulario.RutaOtrosDocumentosTMP();
             Assert.Equal("El fichero 'malo.pdf' no tiene un formato correcto de 'PDF'.", error);
-            Assert.Equal(Path.Combine(Globales.FormularioActual.Formulario.RutaOtrosDocumentosTMP(), "foto.tif"), tif);
+            Assert.Equal(new[] { "foto.tif", "nota.txt" }.Select(n => Path.Combine(otros, n)), adjuntos.OrderBy(n => n));
             Assert.Contains(cabecera[0], new[] { "II", "MM" });
             Assert.Equal(".tif", cabecera[1]);
             Assert.Equal("Página 1 de 1", visto);
-            Assert.False(File.Exists(tif));
+            Assert.Equal(new[] { Path.Combine(otros, "nota.txt") }, Directory.GetFiles(otros));
+        }
+
+        private static IEnumerable<Control> Descendientes(Control c)
+        {
+            return c.Controls.Cast<Control>().SelectMany(h => new[] { h }.Concat(Descendientes(h)));
+        }
+
+        /// <summary>Centro de lo que se ve en pantalla del color dado dentro del control (lo que el usuario señala).</summary>
+        private static System.Drawing.Point PuntoDibujado(Control c, System.Drawing.Color color)
+        {
+            c.Refresh();
+            using (System.Drawing.Bitmap pantalla = new System.Drawing.Bitmap(c.Width, c.Height))
+            {
+                using (System.Drawing.Graphics g = System.Drawing.Graphics.FromImage(pantalla))
+                    g.CopyFromScreen(c.PointToScreen(System.Drawing.Point.Empty), System.Drawing.Point.Empty, c.Size);
+                System.Drawing.Point[] puntos = (from x in Enumerable.Range(0, c.Width) from y in Enumerable.Range(0, c.Height)
+                                                 where pantalla.GetPixel(x, y).ToArgb() == color.ToArgb() select new System.Drawing.Point(x, y)).ToArray();
+                Assert.NotEmpty(puntos);
+                return new System.Drawing.Point((puntos.Min(p => p.X) + puntos.Max(p => p.X)) / 2, (puntos.Min(p => p.Y) + puntos.Max(p => p.Y)) / 2);
+            }
         }
     
         [Fact]

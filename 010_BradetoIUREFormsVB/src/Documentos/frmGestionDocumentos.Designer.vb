@@ -113,7 +113,6 @@ Partial Class frmGestionDocumentos
         Me.lnkLbAgregarDocumento.Location = New System.Drawing.Point(5, 5)
         Me.lnkLbAgregarDocumento.Margin = New System.Windows.Forms.Padding(5, 0, 5, 0)
         Me.lnkLbAgregarDocumento.Name = "lnkLbAgregarDocumento"
-        Me.lnkLbAgregarDocumento.Padding = New System.Windows.Forms.Padding(8, 35, 0, 0)
         Me.lnkLbAgregarDocumento.Size = New System.Drawing.Size(655, 74)
         Me.lnkLbAgregarDocumento.TabIndex = 0
         Me.lnkLbAgregarDocumento.TabStop = True
