@@ -171,11 +171,6 @@ namespace Bradeto.IURE.Cliente.Tests
             }
         }
 
-        private static void CerrarMensaje()
-        {
-            AlAbrir<Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje>(m => m.Close());
-        }
-
         [Fact]
         public void PrivacidadSoloSeAceptaMarcandoLaOpcion()
         {
@@ -195,7 +190,7 @@ namespace Bradeto.IURE.Cliente.Tests
             string form = CrearFormulario("Sociedad");
 
             string versiones = Path.Combine(carpeta, "versiones.txt");
-            File.WriteAllText(versiones, "IURE=99.0.0.0|1|Nueva");
+            File.WriteAllText(versiones, "IURE=1.0.0.0");
             ControlVersiones.Servicio servicio = new ControlVersiones.Servicio(new Uri(Properties.Settings.Default.urlVersionesHtml).Port, versiones);
             servicio.Iniciar();
             try
@@ -206,10 +201,16 @@ namespace Bradeto.IURE.Cliente.Tests
                     frm.Show();
                     Assert.Equal(new[] { "F1" }, frm.dgvFormularios.Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[0].Value));
 
-                    // Buscar actualización: la del sustituto es más nueva.
-                    CerrarMensaje();
-                    frm.btnVerificar.PerformClick();
-                    Assert.Equal("99.0.0.0", Globales.DatosAplicacion.UltimaVersionWeb);
+                    // Buscar actualización: la versión del programa está al día; una más nueva se ofrece.
+                    string[] avisos = new string[2];
+                    using (new Usuario().Y("Mensaje", m => { avisos[0] = TextoMensaje(m); m.Close(); }))
+                        frm.btnVerificar.PerformClick();
+                    File.WriteAllText(versiones, "IURE=1.0.0.1|1|Nueva");
+                    using (new Usuario().Y("Mensaje", m => { avisos[1] = TextoMensaje(m); m.Close(); }))
+                        frm.btnVerificar.PerformClick();
+                    Assert.Equal("Dispone de la última versión del IURE (1.0.0.0).", avisos[0]);
+                    Assert.EndsWith("Versión 1.0.0.1 (obligatoria). Nueva", avisos[1]);
+                    Assert.Equal("1.0.0.1", Globales.DatosAplicacion.UltimaVersionWeb);
 
                     frm.dgvFormularios.CurrentCell = frm.dgvFormularios.Rows[0].Cells[0];
                     frm.btnAbrir.PerformClick();
