@@ -488,8 +488,9 @@ namespace Bradeto.IURE.Entidades
                 // after the renaming.
                 CargarDocumentosZip(ficheros);
                 RenombrarDocumentosCargadosZip();
-                // The document count is taken from the "Otros Documentos TMP" folder, not from the
-                // folder the zip was unpacked into.
+                // The document count and the later saves read the "Otros Documentos TMP" folder,
+                // so the loaded documents go there too.
+                CopiaDocsDefinitivoATmp();
                 CalculaClavesDependientesDocumentos();
 
                 GuardarSoloClaves();

@@ -30,7 +30,8 @@ namespace Bradeto.IURE.ClienteBatch.Tests
             errores = Path.Combine(carpeta, "errores.txt");
             Directory.CreateDirectory(carpeta);
             string versiones = Path.Combine(carpeta, "versiones.txt");
-            File.WriteAllText(versiones, "IURE=" + FileVersionInfo.GetVersionInfo(Exe).ProductVersion);
+            // La versión publicada es la del programa: ningún aviso de versión.
+            File.WriteAllText(versiones, "IURE=1.0.0.0");
             string url = XDocument.Load(Exe + ".config").Descendants("setting").First(s => (string)s.Attribute("name") == "urlVersionesHtml").Value;
             servicio = new ControlVersiones.Servicio(new Uri(url).Port, versiones);
             servicio.Iniciar();
@@ -71,8 +72,8 @@ namespace Bradeto.IURE.ClienteBatch.Tests
             return File.ReadAllLines(errores).Where(l => l.Length > 6 && l.Substring(3, 3) == " | ").ToArray();
         }
 
-        /// <summary>Un ZIP como el que cargan los usuarios: FORMULARIO.XML con la cabecera y las claves.</summary>
-        private string Zip(Dictionary<string, string> claves)
+        /// <summary>Un ZIP como el que cargan los usuarios: FORMULARIO.XML con la cabecera y las claves, y los documentos dados.</summary>
+        private string Zip(Dictionary<string, string> claves, params string[] documentos)
         {
             Persistencia.InfoFormulario info = new Persistencia.InfoFormulario
             {
@@ -85,7 +86,9 @@ namespace Bradeto.IURE.ClienteBatch.Tests
             {
                 Persistencia.GenerarXML(info, true, false).Save(xml);
                 xml.Position = 0;
-                Comprimir.ComprimirEnMemoria(new Dictionary<string, Stream> { { "FORMULARIO.XML", xml } }, 9, destino);
+                Dictionary<string, Stream> entradas = documentos.ToDictionary(d => d, d => (Stream)new MemoryStream(new byte[] { 65 }));
+                entradas.Add("FORMULARIO.XML", xml);
+                Comprimir.ComprimirEnMemoria(entradas, 9, destino);
             }
             return ruta;
         }
@@ -99,9 +102,17 @@ namespace Bradeto.IURE.ClienteBatch.Tests
         public void CargaValidaPregeneraTerminaYBorraUnFormulario()
         {
             string dir = "/DIRTRABAJO:" + trabajo, err = "/ERRORES:" + errores;
-            Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:F1", "/DATOSENTRADA:" + Zip(ClavesCorrectas()), err, dir));
+            // Con un documento, OTROS01.txt, que toma el nombre de su clave.
+            Dictionary<string, string> claves = ClavesCorrectas();
+            claves.Add("8081011", "Acta");
+            Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:F1", "/DATOSENTRADA:" + Zip(claves, "OTROS01.txt"), err, dir));
             Assert.Empty(Errores());
             Assert.Contains("Operación: CARGAR", File.ReadAllText(errores));
+            Assert.Equal(new[] { Path.Combine(trabajo, "F1", "Otros Documentos", "Acta.txt") }, Directory.GetFiles(Path.Combine(trabajo, "F1", "Otros Documentos")));
+            System.Xml.XmlDocument cargado = new System.Xml.XmlDocument();
+            cargado.Load(Path.Combine(trabajo, "F1", "FORMULARIO.XML"));
+            Dictionary<string, string> guardadas = Persistencia.ConsultarXML(cargado, true).Claves;
+            Assert.Equal(new[] { "1", "Acta" }, new[] { guardadas["8080814"], guardadas["8081011"] });
 
             Assert.Equal(0, Ejecuta("/VALIDAR", "/NOMBRE:F1", err, dir));
             Assert.Empty(Errores());
