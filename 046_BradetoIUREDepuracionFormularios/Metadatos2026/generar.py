@@ -22,14 +22,19 @@ CLAVES = [(1010, 'CIF de la sociedad', 1), (1020, 'Denominación social', 1), (1
           (1023, 'Municipio', 1), (1024, 'Código postal', 1), (1025, 'Código de provincia', 0),
           (8000001, 'Fecha del fichero de la presentación', 1),
           (8080812, 'Hay otros documentos', 0), (8080814, 'Número de otros documentos', 0),
-          (8080827, 'Titular real declarado', 0), (8080828, 'Titulares reales sin cambios', 0), (8080829, 'Sin cambios respecto a la última declaración', 0),
+          (8080827, 'Titular real declarado', 0), (8080828, 'Titular real: primera declaración', 0), (8080829, 'Obligada a declarar el titular real', 0),
           (8081001, 'Código del Registro Mercantil', 1), (8081010, 'Clave de letras', 1),
           (8081205, 'Código postal de la instancia', 1), (8081210, 'Código 2D', 1), (8081211, 'Fecha de la declaración', 1),
           (8090997, 'Resumen SHA-256 de los documentos', 1), (8090998, 'Resumen SHA-256 del formulario', 1), (8090999, 'Resumen SHA-256 del envío', 1),
-          (8210001, 'Titular real: NIF', 1), (8210002, 'Titular real: nombre y apellidos', 1), (8210003, 'Titular real: nacionalidad', 1),
-          (8210004, 'Titular real: porcentaje de participación', 2), (8234001, 'Titular real: cargo', 1), (8234002, 'Fecha del cambio en los titulares reales', 1)]
+          (8210001, 'Declarante: domicilio', 1), (8210002, 'Declarante: Registro Mercantil', 1), (8210003, 'Declarante: otro registro', 1),
+          (8210004, 'Declarante: LEI', 1), (8234001, 'Titular real: tipo de actualización', 1), (8234002, 'Fecha del cambio en los titulares reales', 1)]
 CLAVES += [(8081000 + n, 'Nombre del otro documento %d' % (n - 10), 1) for n in range(11, 100)]
 CLAVES += [(p + f * 10 + 5, 'Tabla III del titular real: documento de la sociedad %d' % (f + 1), 1) for p in (8230201, 8232001) for f in range(40)]
+# Titulares reales por capital y por derechos de voto, como los leen 024 y el agente 043: tres filas, cada una la anterior más 10
+PERSONA = ['denominación', 'país de expedición', 'tipo de documento', 'documento', 'fecha de nacimiento', 'nacionalidad', 'residencia',
+           '% participación directa', '% participación indirecta']
+CLAVES += [(p + f * 10 + c, '%s %d: %s' % (n, f + 1, col), 2 if col[0] == '%' else 1) for p, n in ((8230001, 'Titular real (capital)'),
+           (8230101, 'Titular real (derechos de voto)')) for f in range(3) for c, col in enumerate(PERSONA)]
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO=TIPO, COD_CLAVE=c, COD_EJERCICIO=EJER,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t,
                                     DECIMALES=2 if t == 2 else 0, IMPORTE=0, GUARDAR_CEROS=-1, EXPORTABLE_DRE=0, USU_MODIFICACION='IURE',
@@ -48,7 +53,7 @@ CONJUNTOS = [('OBLIGATORIAS', -1, [('O1', 'ValidaCIF(C1010) = 1', 'El CIF de la 
                                    ('O2', 'EstaVacio(C1020) = 0', 'Falta la denominación social', 1, None),
                                    ('O3', 'EstaVacio(C8081001) = 0', 'Falta el Registro Mercantil', 1, None)]),
              ('RECOMENDADAS', 0, [('R1', 'EstaVacio(C1024) = 0', 'Falta el código postal del domicilio social', 2, None),
-                                  ('R2', 'EstaVacio(C8210002) = 0', 'Con titular real declarado, falta su nombre', 3, 'TITULAR')])]
+                                  ('R2', 'EstaVacio(C8230001) = 0', 'Con titular real declarado, falta su nombre', 3, 'TITULAR')])]
 filas, id_regrel = [fila('GTC_T_WORKFLOWS', dict(K, COD_WORKFLOW='DEPURACION', TIPO=1, **MOD)),
                     fila('GTC_T_CONDICIONES', dict(K, COD_VERSION=1, COD_CONDICION='TITULAR', EXPRESION_CONDICION='C8080827 = 1',
                                                    DESC_CONDICION='Titular real declarado en @EJERACT', **MOD))], 0
@@ -71,8 +76,9 @@ alvilia('Workflow_%s_%s_%d.alviLia' % (TIPO, SUBTIPO, EJER),
 
 # Visualización del formulario: páginas y claves de cada una.
 # Las páginas se llaman PG<número>; la del titular real es la PG61, como en los depósitos D2.
-PAGINAS = [(1, 'Datos de la sociedad', [1010, 1020, 1022, 1023, 1024, 1025, 8081001]),
-           (61, 'Titular real', [8080827, 8080829, 8080828, 8210001, 8210002, 8210003, 8210004, 8234001, 8234002]),
+PAGINAS = [(1, 'Datos de la sociedad', [1010, 1020, 1022, 1023, 1024, 1025, 8081001, 8210001, 8210002, 8210003, 8210004]),
+           (61, 'Titular real', [8080827, 8080829, 8080828, 8234001, 8234002] + [8230001 + c for c in range(30) if c % 10 < 9]),
+           (63, 'Titular real: derechos de voto', [8230101 + c for c in range(30) if c % 10 < 9]),
            (62, 'Presentación', [8081010, 8081211, 8081205])]
 alvilia('Visual_%s_%s.alviLia' % (TIPO, SUBTIPO), json.dumps(
     {'tipo': TIPO, 'subtipo': SUBTIPO, 'ejercicio': EJER,

@@ -51,7 +51,7 @@ Public Class AgenteTests
         Assert.Equal("1", estructura)
         Assert.Equal("", letras)
         Assert.Equal("ATRE|O3|Falta el Registro Mercantil|" & vbCrLf, obligatorias)
-        Assert.Equal("ATRE|R2|Con titular real declarado, falta su nombre|" & vbCrLf, recomendadas)
+        Assert.Equal("", recomendadas)
         Assert.Contains("<Codigo>8230001</Codigo>", xml)
 
         Dim erroresDocs As String = Nothing, errorRasterizacion As String = Nothing
@@ -59,7 +59,7 @@ Public Class AgenteTests
         Assert.Equal("", errorRasterizacion)
         Assert.Equal("", erroresDocs)
         ' Las páginas del formulario se llaman PG<número> (visualización IURE de 046); no hay .flei.zip ni .version.
-        Assert.Equal({"GrafoTR.pdf", "PG10001.tif", "PG610002.tif", "PG620003.tif", "TITULARREAL0001.tif"},
+        Assert.Equal({"GrafoTR.pdf", "PG10001.tif", "PG610002.tif", "PG620004.tif", "PG630003.tif", "TITULARREAL0001.tif"},
                      Directory.GetFiles(salida).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray)
         Using bmp As New Bitmap(Path.Combine(salida, "PG610002.tif"))
             Assert.Equal(2480, bmp.Width)      ' A4 a 300 ppp

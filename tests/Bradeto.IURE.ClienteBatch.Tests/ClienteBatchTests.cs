@@ -102,9 +102,18 @@ namespace Bradeto.IURE.ClienteBatch.Tests
         public void CargaValidaPregeneraTerminaYBorraUnFormulario()
         {
             string dir = "/DIRTRABAJO:" + trabajo, err = "/ERRORES:" + errores;
-            // Con un documento, OTROS01.txt, que toma el nombre de su clave.
+            // Con un documento, OTROS01.txt, que toma el nombre de su clave, y dos titulares reales por capital.
             Dictionary<string, string> claves = ClavesCorrectas();
             claves.Add("8081011", "Acta");
+            claves["8080827"] = "1";
+            claves.Add("8080829", "1");
+            foreach (var titular in new[] { new[] { "8230001", "GARCIA LOPEZ, JUAN", "12345678Z", "30" }, new[] { "8230011", "RUIZ PEREZ, ANA", "87654321X", "40" } })
+            {
+                int primera = int.Parse(titular[0]);
+                claves.Add(titular[0], titular[1]);
+                claves.Add((primera + 3).ToString(), titular[2]);
+                claves.Add((primera + 7).ToString(), titular[3]);
+            }
             Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:F1", "/DATOSENTRADA:" + Zip(claves, "OTROS01.txt"), err, dir));
             Assert.Empty(Errores());
             Assert.Contains("Operación: CARGAR", File.ReadAllText(errores));
@@ -112,7 +121,7 @@ namespace Bradeto.IURE.ClienteBatch.Tests
             System.Xml.XmlDocument cargado = new System.Xml.XmlDocument();
             cargado.Load(Path.Combine(trabajo, "F1", "FORMULARIO.XML"));
             Dictionary<string, string> guardadas = Persistencia.ConsultarXML(cargado, true).Claves;
-            Assert.Equal(new[] { "1", "Acta" }, new[] { guardadas["8080814"], guardadas["8081011"] });
+            Assert.Equal(new[] { "1", "Acta", "GARCIA LOPEZ, JUAN", "RUIZ PEREZ, ANA" }, new[] { guardadas["8080814"], guardadas["8081011"], guardadas["8230001"], guardadas["8230011"] });
 
             Assert.Equal(0, Ejecuta("/VALIDAR", "/NOMBRE:F1", err, dir));
             Assert.Empty(Errores());
@@ -128,6 +137,16 @@ namespace Bradeto.IURE.ClienteBatch.Tests
             Assert.Equal(0, Ejecuta("/TERMINARENVIO", "/NOMBRE:F1", err, dir, "/DIRSALIDA:" + envio, "/PDFCERTIFICADO:" + certificado));
             Assert.Equal(new[] { "00028B123456742026ATR.HuellaCertificado.pdf", "00028B123456742026ATR.zip" }, Directory.GetFiles(envio).Select(Path.GetFileName).OrderBy(n => n, StringComparer.Ordinal));
             Assert.Empty(Directory.GetFiles(presentacion));
+
+            // El agente IURE recibe el depósito enviado: su grafo TR tiene los dos titulares.
+            string imagenes = Directory.CreateDirectory(Path.Combine(carpeta, "imagenes")).FullName, erroresDocs = "", errorAgente = "";
+            new BradeTo.RD2.ProcesoIURE.Agente().RasterizarDeposito(Path.Combine(envio, "00028B123456742026ATR.zip"), "", imagenes, ref erroresDocs, ref errorAgente);
+            Assert.True(errorAgente == "", errorAgente);
+            iTextSharp.text.pdf.PdfReader grafo = new iTextSharp.text.pdf.PdfReader(Path.Combine(imagenes, "GrafoTR.pdf"));
+            string informe = string.Concat(Enumerable.Range(1, grafo.NumberOfPages).Select(n => System.Text.Encoding.GetEncoding(1252).GetString(grafo.GetPageContent(n))));
+            // Sin país, tipo de documento ni fecha de nacimiento, el informe lista lo que falta de cada titular.
+            Assert.Contains("Persona física 12345678Z", informe);
+            Assert.Contains("Persona física 87654321X", informe);
 
             Assert.Equal(0, Ejecuta("/BORRAR", "/NOMBRE:F1", dir));
             Assert.False(Directory.Exists(Path.Combine(trabajo, "F1")));

@@ -53,7 +53,7 @@ namespace Bradeto.IURE.Entidades.Tests
             Assert.Equal("Sociedad", f.DameClave("C1020"));
             Assert.Null(f.DameClave("C99"));
             Assert.Equal("2025", f.DameFormulValor.GetCamp("D_EJERANT").ValStr);
-            Assert.Equal(3, f.GestorVisualizacion.DameFormul(f.IdInstCuest, true).NumFulls);
+            Assert.Equal(4, f.GestorVisualizacion.DameFormul(f.IdInstCuest, true).NumFulls);
 
             f.CalculaClaveCodigoPostalInstancia();
             Assert.Equal("08001", f.DameClave("C8081205"));
