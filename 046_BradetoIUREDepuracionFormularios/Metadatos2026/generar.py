@@ -35,10 +35,13 @@ PERSONA = ['denominación', 'país de expedición', 'tipo de documento', 'docume
            '% participación directa', '% participación indirecta']
 CLAVES += [(p + f * 10 + c, '%s %d: %s' % (n, f + 1, col), 2 if col[0] == '%' else 1) for p, n in ((8230001, 'Titular real (capital)'),
            (8230101, 'Titular real (derechos de voto)')) for f in range(3) for c, col in enumerate(PERSONA)]
+# Longitud máxima: los números, 15 dígitos; el texto, 4000 caracteres
+def longitud(tipo):
+    return 15 if tipo in (0, 2) else 4000
 claves = [fila('GTC_T_CLAVES', dict(ID=i + 1, COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO=TIPO, COD_CLAVE=c, COD_EJERCICIO=EJER,
                                     DESCRIPCION=d, COD_CONFIDENCIALIDAD=2, EXTERNA=0, TEMPORAL=0, COD_TIPO_CLAVE=t,
                                     DECIMALES=2 if t == 2 else 0, IMPORTE=0, GUARDAR_CEROS=-1, EXPORTABLE_DRE=0, USU_MODIFICACION='IURE',
-                                    LONG_MAX=4000)) for i, (c, d, t) in enumerate(CLAVES)]
+                                    LONG_MAX=longitud(t))) for i, (c, d, t) in enumerate(CLAVES)]
 subtipo = [fila('GTC_T_SUBTIPOS_CUESTIONARIO', dict(COD_TIPO_CUESTIONARIO=TIPO, COD_SUBTIPO_CUESTIONARIO=SUBTIPO,
                                                     NOMBRE_LARGO='Declaración de identificación del titular real', **MOD))]
 enlaces = [fila('GTC_T_CLAVES_SUBTIPOS_CUEST', dict(COD_PLAN_CONTABLE=2007, COD_TIPO_CUESTIONARIO=TIPO, COD_SUBTIPO_CUESTIONARIO=SUBTIPO,
@@ -74,7 +77,7 @@ for n, (cjt, obligatorio, reglas) in enumerate(CONJUNTOS):
 alvilia('Workflow_%s_%s_%d.alviLia' % (TIPO, SUBTIPO, EJER),
         '<DSTWorkflowDepuracion xmlns="http://tempuri.org/XSDWorkflowDepuracion.xsd">%s</DSTWorkflowDepuracion>' % ''.join(filas))
 
-# Visualización del formulario: páginas y claves de cada una.
+# Visualización del formulario: páginas, claves de cada una y su longitud máxima.
 # Las páginas se llaman PG<número>; la del titular real es la PG61, como en los depósitos D2.
 PAGINAS = [(1, 'Datos de la sociedad', [1010, 1020, 1022, 1023, 1024, 1025, 8081001, 8210001, 8210002, 8210003, 8210004]),
            (61, 'Titular real', [8080827, 8080829, 8080828, 8234001, 8234002] + [8230001 + c for c in range(30) if c % 10 < 9]),
@@ -82,5 +85,6 @@ PAGINAS = [(1, 'Datos de la sociedad', [1010, 1020, 1022, 1023, 1024, 1025, 8081
            (62, 'Presentación', [8081010, 8081211, 8081205])]
 alvilia('Visual_%s_%s.alviLia' % (TIPO, SUBTIPO), json.dumps(
     {'tipo': TIPO, 'subtipo': SUBTIPO, 'ejercicio': EJER,
-     'paginas': [{'pagina': n, 'titulo': t, 'claves': ['C%d' % c for c in cs]} for n, t, cs in PAGINAS]},
+     'paginas': [{'pagina': n, 'titulo': t, 'claves': ['C%d' % c for c in cs]} for n, t, cs in PAGINAS],
+     'longitudes': {'C%d' % c: longitud(t) for c, d, t in CLAVES}},
     ensure_ascii=False))

@@ -12,8 +12,9 @@ Namespace Global.Bradeto.IURE.Depuracion.Formularios.GestorVisualizacion
     ''' <summary>
     ''' Da la definición de formulario (Formul) de un cuestionario IURE enlazada con el FormulValor de
     ''' la caché. La visualización Metadatos&lt;ejercicio&gt;\Visual_&lt;tipo&gt;_&lt;subtipo&gt;.alviLia (texto JSON
-    ''' {tipo, subtipo, ejercicio, paginas:[{pagina, titulo, claves}]} comprimido con BZip2) da las páginas
-    ''' y sus claves; cada clave va en una fila con su descripción a la izquierda.
+    ''' {tipo, subtipo, ejercicio, paginas:[{pagina, titulo, claves}], longitudes:{clave: longitud}} comprimido
+    ''' con BZip2) da las páginas, sus claves y la longitud máxima de cada clave, que sale de sus metadatos;
+    ''' cada clave va en una fila con su descripción a la izquierda.
     ''' </summary>
     Public Class GestorVisualizacion
         Private Const ANCHO_PAGINA As Integer = 1240
@@ -71,6 +72,7 @@ Namespace Global.Bradeto.IURE.Depuracion.Formularios.GestorVisualizacion
                         Dim y As Integer = 2 * MARGEN + fila * ALTO_FILA
                         Dim visual As Visual = formul.NewVisual(numFull, clave.ToString, idxFv)
                         visual.Pos = New Rectangle(X_CAMPO, y, ANCHO_CAMPO, ALTO_CAMPO)
+                        visual.Longi = visualizacion("longitudes").Value(Of Integer)(clave.ToString)
                         svg.AppendFormat("<text x=""{0}"" y=""{1}"" font-size=""26"">{2}</text>", MARGEN, y + 27, Security.SecurityElement.Escape(camp.Descripcion))
                         fila += 1
                     End If

@@ -440,6 +440,22 @@ namespace Bradeto.IURE.Cliente.Tests
         }
     
         [Fact]
+        public void ImporteTecleadoEnLaVentanaPrincipalSeGuarda()
+        {
+            string xml = Path.Combine(CrearFormulario("Sociedad"), "FORMULARIO.XML");
+            FrmPrincipal frm = AbrirPrincipal();
+            // El porcentaje del primer titular real, una clave numérica, tecleado en su casilla.
+            Galvelor.AlviLia.NetTramitNet.NetTramitNet visor = frm.Depuracion.NetTramitNet;
+            visor.SituarCampo(visor.Formulario.GetIdFV(0), "C8230008");
+            Clic(visor.Controls.Find("txtEdicio", true).First(c => c.Visible));
+            Teclear(frm, "30");
+            frm.mnuGuardar.PerformClick();
+            System.Xml.XmlDocument guardado = new System.Xml.XmlDocument();
+            guardado.Load(xml);
+            Assert.Equal("30", Persistencia.ConsultarXML(guardado, true).Claves["8230008"]);
+        }
+
+        [Fact]
         public void DocumentosAdjuntaDosDesdeElEnlaceLosVeYQuitaUno()
         {
             CrearFormulario("Sociedad");
