@@ -9,6 +9,7 @@ using System.Text;
 using System.Windows.Forms;
 using Bradeto.IURE.Comunes.DataSets;
 using Bradeto.IURE.Entidades;
+using Bradeto.IURE.FormsVB.Documentos;
 using Xunit;
 
 namespace Bradeto.IURE.Cliente.Tests
@@ -156,6 +157,8 @@ namespace Bradeto.IURE.Cliente.Tests
                 if (f == null) return;
                 espera = 0;
                 vistos.Add(f);
+                // Una ventana que se cierra y vuelve a abrirse (el diálogo de ficheros de Mono) es un paso nuevo.
+                f.VisibleChanged += (o, a) => { if (!f.Visible) vistos.Remove(f); };
                 Action<Form> accion = pasos.Dequeue().Value;
                 f.BeginInvoke(new Action(() => { try { accion(f); } catch (Exception ex) { fallo = fallo ?? ex; f.Close(); } }));
             }
@@ -166,11 +169,6 @@ namespace Bradeto.IURE.Cliente.Tests
                 if (fallo != null) throw new Exception("Paso del usuario", fallo);
                 Assert.Empty(pasos.Select(p => p.Key));
             }
-        }
-
-        private static void CerrarMensaje()
-        {
-            AlAbrir<Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje>(m => m.Close());
         }
 
         [Fact]
@@ -192,7 +190,7 @@ namespace Bradeto.IURE.Cliente.Tests
             string form = CrearFormulario("Sociedad");
 
             string versiones = Path.Combine(carpeta, "versiones.txt");
-            File.WriteAllText(versiones, "IURE=99.0.0.0|1|Nueva");
+            File.WriteAllText(versiones, "IURE=1.0.0.0");
             ControlVersiones.Servicio servicio = new ControlVersiones.Servicio(new Uri(Properties.Settings.Default.urlVersionesHtml).Port, versiones);
             servicio.Iniciar();
             try
@@ -203,10 +201,16 @@ namespace Bradeto.IURE.Cliente.Tests
                     frm.Show();
                     Assert.Equal(new[] { "F1" }, frm.dgvFormularios.Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells[0].Value));
 
-                    // Buscar actualización: la del sustituto es más nueva.
-                    CerrarMensaje();
-                    frm.btnVerificar.PerformClick();
-                    Assert.Equal("99.0.0.0", Globales.DatosAplicacion.UltimaVersionWeb);
+                    // Buscar actualización: la versión del programa está al día; una más nueva se ofrece.
+                    string[] avisos = new string[2];
+                    using (new Usuario().Y("Mensaje", m => { avisos[0] = TextoMensaje(m); m.Close(); }))
+                        frm.btnVerificar.PerformClick();
+                    File.WriteAllText(versiones, "IURE=1.0.0.1|1|Nueva");
+                    using (new Usuario().Y("Mensaje", m => { avisos[1] = TextoMensaje(m); m.Close(); }))
+                        frm.btnVerificar.PerformClick();
+                    Assert.Equal("Dispone de la última versión del IURE (1.0.0.0).", avisos[0]);
+                    Assert.EndsWith("Versión 1.0.0.1 (obligatoria). Nueva", avisos[1]);
+                    Assert.Equal("1.0.0.1", Globales.DatosAplicacion.UltimaVersionWeb);
 
                     frm.dgvFormularios.CurrentCell = frm.dgvFormularios.Rows[0].Cells[0];
                     frm.btnAbrir.PerformClick();
@@ -231,35 +235,116 @@ namespace Bradeto.IURE.Cliente.Tests
             }
         }
     
+        private static readonly Type tipoMsg = typeof(Control).Assembly.GetType("System.Windows.Forms.Msg");
+        private static readonly System.Reflection.MethodInfo postear = typeof(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+            .GetMethod("PostMessage", System.Reflection.BindingFlags.Static | System.Reflection.BindingFlags.NonPublic, null, new[] { typeof(IntPtr), tipoMsg, typeof(IntPtr), typeof(IntPtr) }, null);
+
+        /// <summary>
+        /// Clic de usuario: el puntero va al punto (el centro, si no se da) y el control que hay debajo recibe los
+        /// mensajes del botón izquierdo por la cola, como los del servidor X.
+        /// </summary>
+        private static void Clic(Control c, System.Drawing.Point? punto = null)
+        {
+            System.Drawing.Point p = punto ?? new System.Drawing.Point(c.Width / 2, c.Height / 2);
+            for (Control hijo; (hijo = c.GetChildAtPoint(p)) != null; c = hijo)
+                p = hijo.PointToClient(c.PointToScreen(p));
+            Cursor.Position = c.PointToScreen(p);
+            foreach (int msg in new[] { 0x200, 0x201, 0x202 })
+                postear.Invoke(null, new object[] { c.Handle, Enum.ToObject(tipoMsg, msg), (IntPtr)(msg == 0x201 ? 1 : 0), (IntPtr)((p.Y << 16) | p.X) });
+            Application.DoEvents();
+        }
+
+        /// <summary>
+        /// Teclea en el control de la ventana que tiene el foco con los mensajes de cada tecla (abajo y arriba; el
+        /// carácter lo saca el bucle de mensajes, sin mayúsculas), como los del servidor X; '\b' borra.
+        /// Las mayúsculas y los signos llegan como el carácter que da el teclado.
+        /// </summary>
+        private static void Teclear(Control ventana, string texto)
+        {
+            Control c = ventana;
+            while (!c.Focused) c = c.Controls.Cast<Control>().Single(h => h.ContainsFocus);
+            foreach (char letra in texto)
+            {
+                foreach (int msg in char.IsDigit(letra) || char.IsLower(letra) || letra == '\b' ? new[] { 0x100, 0x101 } : new[] { 0x102 })
+                    postear.Invoke(null, new object[] { c.Handle, Enum.ToObject(tipoMsg, msg), (IntPtr)(msg == 0x102 ? letra : char.ToUpperInvariant(letra)), IntPtr.Zero });
+                Application.DoEvents();
+            }
+        }
+
+        /// <summary>
+        /// Vigila que cada ventana que se abre llegue a pintarse; Mono sólo pinta con la cola vacía, cuando todo está
+        /// dispuesto. La que en 10 s no se pinta se vacía y se cierra, para que la prueba acabe, y la prueba falla.
+        /// </summary>
+        private sealed class Vigia : IDisposable
+        {
+            private readonly Timer reloj = new Timer { Interval = 100 };
+            private readonly Dictionary<Form, DateTime> abiertas = new Dictionary<Form, DateTime>();
+            private readonly HashSet<Form> pintadas = new HashSet<Form>();
+            private string colgada;
+
+            public Vigia()
+            {
+                reloj.Tick += (s, e) =>
+                {
+                    foreach (Form f in Application.OpenForms.Cast<Form>().Where(x => x.Visible).ToList())
+                        if (!abiertas.ContainsKey(f))
+                        {
+                            abiertas[f] = DateTime.Now;
+                            f.Paint += (o, a) => pintadas.Add(f);
+                            f.Invalidate();
+                        }
+                        else if (!pintadas.Contains(f) && DateTime.Now - abiertas[f] > TimeSpan.FromSeconds(10))
+                        {
+                            colgada = colgada ?? f.Text;
+                            foreach (Control c in f.Controls.Cast<Control>().ToList())
+                                c.Dispose();
+                            f.Close();
+                        }
+                };
+                reloj.Start();
+            }
+
+            public void Dispose()
+            {
+                reloj.Dispose();
+                Assert.True(colgada == null, "La ventana «" + colgada + "» no termina de disponerse y no se pinta.");
+            }
+        }
+
         [Fact]
         public void NuevoFormularioConAsistenteYComprobacionDelCif()
         {
             string nombreCif = "";
             Globales.FormPrincipal = new FrmPrincipal();
+            using (new Vigia())
             using (FrmSeleccion frm = new FrmSeleccion())
             {
                 frm.Show();
+                // El usuario escribe en cada casilla tras pulsar en ella.
+                Action<Form, string, string> escribir = (w, casilla, texto) => { Clic(Buscar<Control>(w, casilla)); Teclear(w, texto); };
                 using (new Usuario()
                     .Y("frmWizardCreacionFormulario", w =>
                     {
-                        Pulsar(w, "btnSiguiente");
-                        Buscar<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons>(w, "txtTipoFormulario").Items.Cast<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem>().First().Checked = true;
-                        Pulsar(w, "btnSiguiente");
-                        Buscar<Control>(w, "txtNombre").Text = "Nuevo";
-                        Buscar<Control>(w, "txtCIF").Text = "B12345670";
-                        Buscar<Control>(w, "txtDescripcion").Text = "Alta";
-                        Pulsar(w, "btnSiguiente");
-                        Buscar<Control>(w, "txtCIF").Text = "B12345674";
-                        Pulsar(w, "btnSiguiente");
-                        Pulsar(w, "btnFinalizar");
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        escribir(w, "txtNombre", "nuevo");
+                        escribir(w, "txtCIF", "b12345670");
+                        escribir(w, "txtDescripcion", "alta");
+                        // El CIF mal escrito se rechaza con un aviso; corregido, se pasa a la confirmación.
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        Control cif = Buscar<Control>(Buscar<Control>(w, "txtCIF"), "ctlTexto");
+                        Clic(cif, new System.Drawing.Point(cif.Width - 3, cif.Height / 2));
+                        Teclear(w, "\b4");
+                        Clic(Buscar<Control>(w, "btnSiguiente"));
+                        Clic(Buscar<Control>(w, "btnFinalizar"));
                     })
-                    .Y("Mensaje", m => { nombreCif = TextoMensaje(m); m.Close(); }))
-                    frm.btnNuevo.PerformClick();
+                    .Y("Mensaje", m => { nombreCif = TextoMensaje(m); Clic(Buscar<Control>(m, "cmdAceptar")); }))
+                    Clic(frm.btnNuevo);
 
                 Assert.Equal("El CIF no es válido.", nombreCif);
                 Assert.Equal(DialogResult.OK, frm.DialogResult);
                 Formulario f = Globales.FormularioActual.Formulario;
-                Assert.Equal(new[] { "Nuevo", "B12345674", "Alta" }, new[] { f.Nombre, f.CIF, f.Descripcion });
+                Assert.Equal(new[] { "nuevo", "B12345674", "alta" }, new[] { f.Nombre, f.CIF, f.Descripcion });
                 Assert.True(File.Exists(Path.Combine(f.RutaDirectorio, "FORMULARIO.XML")));
                 Assert.Equal(2026, f.EjercicioMetadatos);
             }
@@ -355,57 +440,121 @@ namespace Bradeto.IURE.Cliente.Tests
         }
     
         [Fact]
-        public void DocumentosAdjuntaJpegComoTiffLoVeYLoQuita()
+        public void ImporteTecleadoEnLaVentanaPrincipalSeGuarda()
+        {
+            string xml = Path.Combine(CrearFormulario("Sociedad"), "FORMULARIO.XML");
+            FrmPrincipal frm = AbrirPrincipal();
+            // El porcentaje del primer titular real, una clave numérica, tecleado en su casilla.
+            Galvelor.AlviLia.NetTramitNet.NetTramitNet visor = frm.Depuracion.NetTramitNet;
+            visor.SituarCampo(visor.Formulario.GetIdFV(0), "C8230008");
+            Clic(visor.Controls.Find("txtEdicio", true).First(c => c.Visible));
+            Teclear(frm, "30");
+            frm.mnuGuardar.PerformClick();
+            System.Xml.XmlDocument guardado = new System.Xml.XmlDocument();
+            guardado.Load(xml);
+            Assert.Equal("30", Persistencia.ConsultarXML(guardado, true).Claves["8230008"]);
+        }
+
+        [Fact]
+        public void DocumentosAdjuntaDosDesdeElEnlaceLosVeYQuitaUno()
         {
             CrearFormulario("Sociedad");
             FrmPrincipal frm = AbrirPrincipal();
-            string jpg = Path.Combine(carpeta, "foto.jpg"), pdf = Path.Combine(carpeta, "malo.pdf");
+            string jpg = Path.Combine(carpeta, "foto.jpg"), pdf = Path.Combine(carpeta, "malo.pdf"), txt = Path.Combine(carpeta, "nota.txt");
+            MemoryStream imagen = new MemoryStream();
             using (System.Drawing.Bitmap bmp = new System.Drawing.Bitmap(40, 30))
-                bmp.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg);
+                bmp.Save(imagen, System.Drawing.Imaging.ImageFormat.Jpeg);
+            // La cabecera JFIF con la densidad de una foto, 96 ppp (libgdiplus no la escribe).
+            byte[] jfif = imagen.ToArray();
+            jfif[13] = 1; jfif[15] = 96; jfif[17] = 96;
+            File.WriteAllBytes(jpg, jfif);
             File.WriteAllText(pdf, "no es un PDF");
+            File.WriteAllText(txt, "Acta");
 
-            string error = "", visto = "", tif = null;
-            string[] cabecera = null;
-            Action<Form, int, string> elegir = (w, tipo, fichero) =>
+            // El diálogo de ficheros de Mono abre el Escritorio si no halla la última carpeta (~/.mono/mwf_config).
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", carpeta);
+            string error = "", visto = "";
+            string[] adjuntos = null, cabecera = null;
+            // El tipo se marca y el fichero se busca: su ruta se escribe en el diálogo de Mono, que se acepta.
+            Action<Form, string> elegir = (w, tipo) =>
             {
-                Buscar<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtons>(w, "rbTipoFicheros").Items.Cast<Galvelor.GARRATRA.Controles.TextBoxes.TextoRadioButtonItem>().ElementAt(tipo).Checked = true;
-                Pulsar(w, "btnSiguiente");
-                Buscar<Control>(w, "lblFichero").Text = fichero;
-                Pulsar(w, "btnSiguiente");
+                Clic(Descendientes(w).OfType<RadioButton>().Single(r => r.Text == tipo));
+                Clic(Buscar<Control>(w, "btnSiguiente"));
+                Clic(Buscar<Control>(w, "btnBuscarFichero"));
+                Clic(Buscar<Control>(w, "btnSiguiente"));
+            };
+            Action<Form, string> abrir = (d, fichero) =>
+            {
+                Clic(Descendientes(d).OfType<ComboBox>().Single(c => c.GetType() == typeof(ComboBox) && c.DropDownStyle == ComboBoxStyle.DropDown));
+                Teclear(d, fichero);
+                Clic((Control)d.AcceptButton);
             };
             using (new Usuario()
                 .Y("frmGestionDocumentos", g =>
                 {
+                    TabControl pestañas = Buscar<TabControl>(g, "TabControl1");
+                    System.Drawing.Rectangle pestaña = pestañas.GetTabRect(1);
+                    Clic(pestañas, new System.Drawing.Point(pestaña.X + pestaña.Width / 2, pestaña.Y + pestaña.Height / 2));
                     LinkLabel enlace = Buscar<LinkLabel>(g, "lnkLbAgregarDocumento");
-                    typeof(LinkLabel).GetMethod("OnLinkClicked", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
-                        .Invoke(enlace, new object[] { new LinkLabelLinkClickedEventArgs(enlace.Links[0]) });
-                    Control doc = Buscar<Control>(g, "tabPageOtrosDocumentos").Controls.OfType<FormsVB.Documentos.usrDocumento>().Single();
-                    tif = ((FormsVB.Documentos.usrDocumento)doc).FicheroAsociado;
-                    cabecera = new[] { Encoding.ASCII.GetString(File.ReadAllBytes(tif), 0, 2), Buscar<Control>(doc, "lblTipoImagen").Text };
-                    Pulsar(doc, "btnEditar");
-                    Pulsar(doc, "btnDesasociar");
-                    Pulsar(g, "btnCerrar");
+                    Clic(enlace, PuntoDibujado(enlace, enlace.LinkColor));
+                    Clic(enlace, PuntoDibujado(enlace, enlace.LinkColor));
+                    usrDocumento[] docs = Buscar<Control>(g, "tabPageOtrosDocumentos").Controls.OfType<usrDocumento>().ToArray();
+                    adjuntos = docs.Select(d => d.FicheroAsociado).ToArray();
+                    usrDocumento foto = docs.Single(d => d.FicheroAsociado.EndsWith(".tif"));
+                    cabecera = new[] { Encoding.ASCII.GetString(File.ReadAllBytes(foto.FicheroAsociado), 0, 2), Buscar<Control>(foto, "lblTipoImagen").Text };
+                    Clic(Buscar<Control>(foto, "btnEditar"));
+                    Clic(Buscar<Control>(foto, "btnDesasociar"));
+                    Clic(Buscar<Control>(g, "btnCerrar"));
                 })
                 .Y("frmWizardDocumento", w =>
                 {
                     // Un PDF que no lo es se rechaza; un JPEG se adjunta convertido a TIFF.
-                    elegir(w, 3, pdf);
+                    elegir(w, "Documento (.pdf)");
                     error = Buscar<Control>(w, "lblError").Text;
-                    Pulsar(w, "btnAnterior");
-                    Pulsar(w, "btnAnterior");
-                    elegir(w, 1, jpg);
-                    Pulsar(w, "btnFinalizar");
+                    Clic(Buscar<Control>(w, "btnAnterior"));
+                    Clic(Buscar<Control>(w, "btnAnterior"));
+                    elegir(w, "Imagen (.jpg)");
+                    Clic(Buscar<Control>(w, "btnFinalizar"));
                 })
+                .Y("DialogForm", d => abrir(d, pdf))
+                .Y("DialogForm", d => abrir(d, jpg))
+                .Y("frmWizardDocumento", w =>
+                {
+                    elegir(w, "Texto (.txt)");
+                    Clic(Buscar<Control>(w, "btnFinalizar"));
+                })
+                .Y("DialogForm", d => abrir(d, txt))
                 .Y("frmVisor", v => { visto = Buscar<ToolStrip>(v, "barra").Items["lblPagina"].Text; v.Close(); })
-                .Y("Mensaje", m => m.DialogResult = DialogResult.Yes))
+                .Y("Mensaje", m => Clic(Buscar<Control>(m, "cmdSi"))))
                 frm.mnuDocumentos.PerformClick();
 
+            string otros = Globales.FormularioActual.Formulario.RutaOtrosDocumentosTMP();
             Assert.Equal("El fichero 'malo.pdf' no tiene un formato correcto de 'PDF'.", error);
-            Assert.Equal(Path.Combine(Globales.FormularioActual.Formulario.RutaOtrosDocumentosTMP(), "foto.tif"), tif);
+            Assert.Equal(new[] { "foto.tif", "nota.txt" }.Select(n => Path.Combine(otros, n)), adjuntos.OrderBy(n => n));
             Assert.Contains(cabecera[0], new[] { "II", "MM" });
             Assert.Equal(".tif", cabecera[1]);
             Assert.Equal("Página 1 de 1", visto);
-            Assert.False(File.Exists(tif));
+            Assert.Equal(new[] { Path.Combine(otros, "nota.txt") }, Directory.GetFiles(otros));
+        }
+
+        private static IEnumerable<Control> Descendientes(Control c)
+        {
+            return c.Controls.Cast<Control>().SelectMany(h => new[] { h }.Concat(Descendientes(h)));
+        }
+
+        /// <summary>Centro de lo que se ve en pantalla del color dado dentro del control (lo que el usuario señala).</summary>
+        private static System.Drawing.Point PuntoDibujado(Control c, System.Drawing.Color color)
+        {
+            c.Refresh();
+            using (System.Drawing.Bitmap pantalla = new System.Drawing.Bitmap(c.Width, c.Height))
+            {
+                using (System.Drawing.Graphics g = System.Drawing.Graphics.FromImage(pantalla))
+                    g.CopyFromScreen(c.PointToScreen(System.Drawing.Point.Empty), System.Drawing.Point.Empty, c.Size);
+                System.Drawing.Point[] puntos = (from x in Enumerable.Range(0, c.Width) from y in Enumerable.Range(0, c.Height)
+                                                 where pantalla.GetPixel(x, y).ToArgb() == color.ToArgb() select new System.Drawing.Point(x, y)).ToArray();
+                Assert.NotEmpty(puntos);
+                return new System.Drawing.Point((puntos.Min(p => p.X) + puntos.Max(p => p.X)) / 2, (puntos.Min(p => p.Y) + puntos.Max(p => p.Y)) / 2);
+            }
         }
     
         [Fact]
