@@ -54,6 +54,9 @@ Public Class clsHojaDatos
         ' Called only after every value has been copied into dsHoja, so keep it after the
         ' reads above.
         clsCuestionario.DescargaCuestionariosEmpresa(idCuest.COD_ID_EMPRESA)
+        ' The other quarters were read as read-only copies: they are unloaded too, since unloading the
+        ' editable ones leaves them without their initial situation.
+        Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion.singletonGestorDepuracion.Instancia.DameFormulsGlob.DescargarCuestionariosConsulta(idCuest.COD_ID_EMPRESA)
         Return dsHoja
     End Function
 
