@@ -245,6 +245,12 @@ namespace Galvelor.AlviLia.MiroRen
 				default:
 					if (!EsNumeric)
 						break;
+					// Un signe sol és un número que encara s'escriu (l'editor valida el text a cada tecla): el valor no canvia.
+					if (text == "-" || text == "+")
+					{
+						valorReformatat = vCampExpr != null ? vCampExpr.ValStr : string.Empty;
+						break;
+					}
 					decimal d;
 					if (!decimal.TryParse(text, NumberStyles.Number, Formatejadors.nfivisu, out d)
 						|| (VisuTipus == EVisuTipus.e_VT_NUM && d != decimal.Truncate(d)))

@@ -6,15 +6,17 @@ Imports Xunit
 
 Public Class ImporteTecleadoTests
 
-    ' Un importe tecleado en la casilla de C100 (activo no corriente) se acepta y se guarda.
+    ' Un importe tecleado en la casilla de C100 (activo no corriente) se acepta, otro negativo tecleado encima con el
+    ' signo primero lo sustituye, y se guarda.
     <Fact>
     Public Sub ImporteTecleadoSeGuarda()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
         Using p As New Programa
             InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
             Teclado.Teclear(p, "frmDepuracion", "C100", Keys.D1, Keys.D0, Keys.D0, Keys.D0, Keys.Tab)
+            Teclado.Teclear(p, "frmDepuracion", "C100", Keys.OemMinus, Keys.D1, Keys.D5, Keys.D0, Keys.D0, Keys.Tab)
             p.Paso("frmDepuracion", Sub(f)
-                                        Assert.Equal("1000", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
+                                        Assert.Equal("-1500", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         Assert.True(clsConfigurador.DatosGrabados(Cyrania.CDRom.Comunes.Utils.Enumeraciones.enumTipoCuestionario.CBA, InicioTests.Cif))
                                         f.Close()
