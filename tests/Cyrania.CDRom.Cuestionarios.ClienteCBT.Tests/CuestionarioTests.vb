@@ -68,7 +68,7 @@ Public Class CuestionarioTests
         End Using
     End Sub
 
-    ' Ficheros adjuntos (añadir, abrir, eliminar), ayudas, preguntas frecuentes, consultas y "acerca de".
+    ' Ficheros adjuntos (añadir, abrir, eliminar), ayudas, preguntas frecuentes, consultas y "acerca de" con la versión.
     <Fact>
     Public Sub AdjuntosAyudasYAcercaDe()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
@@ -112,7 +112,10 @@ Public Class CuestionarioTests
             p.Paso("frmDepuracion", Sub(f) Programa.Menu(f, "Consultas e incidencias").PerformClick())
             p.Paso("frmContactoCB", Sub(f) Programa.Pulsar(f, "btnAceptar"))
             p.Paso("frmDepuracion", Sub(f) Programa.Menu(f, "Acerca de").PerformClick())
-            p.Paso("frmAcercaDe", Sub(f) Programa.Pulsar(f, "btnAceptar"))
+            p.Paso("frmAcercaDe", Sub(f)
+                                      Assert.Matches("CBT - Versión \d+\.\d+\.\d+\.\d+", Programa.Control(Of Control)(f, "Etiqueta2").Text)
+                                      Programa.Pulsar(f, "btnAceptar")
+                                  End Sub)
             p.Paso("frmDepuracion", Sub(f) f.Close())
             p.Mensaje("antes de salir", DialogResult.OK)
             p.Paso("frmDepuracion", Sub(f) f.Close())
