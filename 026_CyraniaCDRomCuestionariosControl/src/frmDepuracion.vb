@@ -1164,7 +1164,7 @@ Partial Public Class frmDepuracion
                 clsCuestionario.TrimestreModificado(Me._idCuest, True)
 
                 Me.Refresh()
-                Me.depuracion.CambioTrimestre(numTrimestre)
+                Me.depuracion.CambioTrimestre(Me._idCuest)
 
                 ' After a send, the newly activated quarter starts with no pending save and no
                 ' pending debug.

@@ -145,9 +145,14 @@ Public Class usrDepuracion
 
   End Sub
 
-  Public Sub CambioTrimestre(ByVal numTrimestre As Integer)
+  Public Sub CambioTrimestre(ByVal idInstCuest As Cyrania.CDRom.Depuracion.Interfaz.IDInstCuest)
 
-    Me.resultadoTestConjuntos.CambioTrimestre(numTrimestre)
+    ' Each quarter has its own form: the viewer opens the chosen one, as InicializarDepuracion does,
+    ' and the change listener that Load registered moves to it.
+    Me.netTramitVisor.Formulario.RemoveFireFormul(Me.fireChangeFormul)
+    Me.netTramitVisor.Open(singletonGestorVisualizacion.Instancia.DameFormul(idInstCuest, Me.netTramitVisor.Modificable))
+    Me.netTramitVisor.Formulario.AddFireFormul(Me.fireChangeFormul)
+    Me.resultadoTestConjuntos.CambioTrimestre(idInstCuest.COD_TRIMESTRE)
 
   End Sub
 

@@ -68,6 +68,33 @@ Public Class CuestionarioTests
         End Using
     End Sub
 
+    ' Con el primer trimestre enviado, Datos trimestrales ▸ Primer trimestre muestra el formulario de ese trimestre, y lo
+    ' tecleado después se guarda en él.
+    <Fact>
+    Public Sub CambioDeTrimestreMuestraSuFormulario()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Using p As New Programa
+            InicioTests.Entrar(p, Sub(f)
+                                      clsDatosGlobales.TrimestreMaximoEnvio = 2
+                                      clsDatosGlobales.Trimestre = 2
+                                      Programa.Pulsar(f, "btnCuestionario")
+                                  End Sub)
+            p.Paso("frmDepuracion", Sub(f) Programa.Menu(f, "Primer trimestre").PerformClick())
+            p.Mensaje("El trimestre 1 ya se ha enviado")
+            Teclado.Teclear(p, "frmDepuracion", "C100", Keys.D9, Keys.D9, Keys.D9, Keys.Tab)
+            p.Paso("frmDepuracion", Sub(f)
+                                        Programa.Menu(f, "Guardar").PerformClick()
+                                        f.Close()
+                                    End Sub)
+            p.Mensaje("se ha modificado después de la última depuración", DialogResult.OK)
+            p.Paso("frmDepuracion", Sub(f) f.Close())
+            p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))
+            p.Mensaje("No ha generado el fichero de envío", DialogResult.No)
+            p.Ejecutar(Sub() Application.Run(New frmInicial))
+            Assert.Contains(">999<", File.ReadAllText(Path.Combine(p.Carpeta, "trabajo", "CBT_2026", "B12345674", "20263_1.ET.xml")))
+        End Using
+    End Sub
+
     ' Ficheros adjuntos (añadir, abrir, eliminar), ayudas, preguntas frecuentes, consultas y "acerca de".
     <Fact>
     Public Sub AdjuntosAyudasYAcercaDe()
