@@ -34,7 +34,8 @@ Public Class DocumentosTests
     End Sub
 
     ' Gestión de documentos: adjuntar el informe de auditoría con el asistente (un TIF de más de 300 ppp rechazado,
-    ' luego un PDF), quitarlo, adjuntarlo otra vez y cerrar: el depósito anota que lo lleva.
+    ' luego un PDF), quitarlo, adjuntarlo otra vez y cerrar: el depósito anota que lo lleva, y la ventana, abierta de
+    ' nuevo, lo muestra aunque su extensión esté en minúsculas.
     <Fact>
     Public Sub AdjuntarYQuitarDocumento()
         Using g As New Guion()
@@ -82,8 +83,13 @@ Public Class DocumentosTests
             g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(f, "btnCerrar"))
             g.Paso("frmPrincipal", Sub(f)
                                        Assert.Equal("1", Globales.DepositoActual("C8080817"))
-                                       Guion.Menu(f, "Salir").PerformClick()
+                                       Guion.Menu(f, "Gestión de documentos").PerformClick()
                                    End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Assert.Equal(adjunto, Documento(f, "AUDITORIA").FicheroAsociado)
+                                               Guion.Pulsar(f, "btnCerrar")
+                                           End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
             g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
             g.Ejecutar(30)
             Assert.EndsWith("AUDITORIA.pdf", adjunto)

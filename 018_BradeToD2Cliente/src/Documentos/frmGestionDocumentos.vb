@@ -123,11 +123,12 @@ Public Class frmGestionDocumentos
 
         'Comprobamos si ya existe
         For Each ext As String In extensiones.Split(";")
-            ' The path is built by plain concatenation, so DirectorioDocumento must already end
-            ' with a path separator.
-            Dim nombreFichero As String = documento.DirectorioDocumento & documento.NombreDocumento & "." & ext
-            If System.IO.File.Exists(nombreFichero) Then
-                documento.FicheroAsociado = nombreFichero
+            ' The attachment wizard keeps the extension of the source file ("AUDITORIA.pdf"), so the
+            ' name is matched ignoring case. The path is built by plain concatenation, so
+            ' DirectorioDocumento must already end with a path separator.
+            Dim existente As String = System.IO.Directory.GetFiles(documento.DirectorioDocumento).FirstOrDefault(Function(f) System.IO.Path.GetFileName(f).ToUpper = documento.NombreDocumento & "." & ext)
+            If existente IsNot Nothing Then
+                documento.FicheroAsociado = documento.DirectorioDocumento & System.IO.Path.GetFileName(existente)
                 Exit For
             End If
         Next
