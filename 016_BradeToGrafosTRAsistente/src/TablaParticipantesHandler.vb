@@ -28,7 +28,9 @@ Public Class TablaParticipantesHandler
 
     Public Sub New(form As IAsistenteContext, grid As DataGridView, info As InfoParticipacionesTR, colorEditable As Color)
         MyBase.New(form, grid, info, colorEditable)
-        _binding = New BindingSource()
+        ' The source knows its item type before the grid is bound to it, so the columns find their
+        ' properties (Mono's grid looks them up only when it is bound).
+        _binding = New BindingSource() With {.DataSource = GetType(Sociedad)}
     End Sub
 
     Public Overrides Sub Setup()

@@ -132,6 +132,9 @@ Public Class AsistenteTests
                           End Sub)
                 Pulsar(frm, "btnAltaEmp")
             End Using
+            ' La rejilla de participantes muestra a cada uno
+            Assert.Equal({"GARCIA LOPEZ, JUAN", "HOLDING SL", "DECLARANTE SA"},
+                         Control(Of DataGridView)(frm, "tablaParticipantes").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Denominacion").Value)))
 
             ' Porcentajes directos: el 30% del capital y el 40% del voto de la declarante, el 70% de HOLDING,
             ' que tiene el 35% de la declarante
