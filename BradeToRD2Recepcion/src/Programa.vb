@@ -52,7 +52,7 @@ Module Programa
         For Each fichero As String In Directory.GetFiles(salida).OrderBy(Function(f) f)
             Console.WriteLine("  " & Path.GetFileName(fichero))
         Next
-        Return 0
+        Return If(descripcionError <> "", 1, 0)
     End Function
 
 End Module

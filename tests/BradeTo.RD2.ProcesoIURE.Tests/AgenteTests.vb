@@ -86,4 +86,26 @@ Public Class AgenteTests
         Assert.Empty(Directory.GetFiles(salida))
     End Sub
 
+    ' La recepción de ejemplo, arrancada como la arranca README, con un ZIP cortado tras su formulario.XML: el agente
+    ' da un error de rasterización y la recepción sale con 1.
+    <Fact>
+    Public Sub LaRecepcionSaleConErrorSiElZipEstaCortadoTrasElFormulario()
+        Dim carpeta As String = CarpetaTemporal()
+        Dim zip As String = Formulario(carpeta, True)
+        Dim datos As Byte() = File.ReadAllBytes(zip)
+        Dim segunda As Integer = Enumerable.Range(4, datos.Length - 8).First(Function(i) datos(i) = &H50 AndAlso datos(i + 1) = &H4B AndAlso datos(i + 2) = 3 AndAlso datos(i + 3) = 4)
+        File.WriteAllBytes(zip, datos.Take(segunda + 10).ToArray)
+        Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..",
+            "BradeToRD2Recepcion", "src", "bin", "Debug", "net48", "BradeTo.RD2.Recepcion.exe"))
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ """ & zip & """ """ & Path.Combine(carpeta, "salida") & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            Dim salida As String = p.StandardOutput.ReadToEnd()
+            Assert.True(p.WaitForExit(60000))
+            Assert.Contains("Error de rasterización: ", salida)
+            Assert.Equal(1, p.ExitCode)
+        End Using
+    End Sub
+
 End Class
