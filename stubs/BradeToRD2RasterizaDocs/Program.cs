@@ -2,10 +2,10 @@
 // start beside their assembly. It takes one argument "zip|aprobacion|destino|ppp|subtipo|huella|dithering|ocrColor|
 // enMemoria|pdfESEF", writes every page of the documents attached to the deposit ZIP (TIFF, JPEG, PNG, BMP, GIF and
 // PDF, rendered with PDFium; every entry but deposito.* and the IURE formulario.*) as <DOCUMENTO><página de 4
-// cifras>.tif in the destination folder at the given resolution, and answers on standard output
-// "1|huella|color|error|error…". It reads no fingerprint from the documents (the
-// huella field stays empty), applies no dithering and checks nothing against the approval folder; with ocrColor
-// it reports the colour of the first page (1 black and white, 2 colour, 3 grey), otherwise 0.
+// cifras>.tif in the destination folder, each tagged with the resolution it was drawn at (PDF pages at the given
+// one, images at their own), and answers on standard output "1|huella|color|error|error…". It reads no fingerprint
+// from the documents (the huella field stays empty), applies no dithering and checks nothing against the approval
+// folder; with ocrColor it reports the colour of the first page (1 black and white, 2 colour, 3 grey), otherwise 0.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -14,6 +14,7 @@ using System.IO;
 using System.Linq;
 using Docnet.Core;
 using Docnet.Core.Models;
+using Galvelor.GARRATRA.Tiff;
 using Galvelor.GARRATRA.Zip;
 
 namespace BradeTo.RD2.RasterizaDocs
@@ -48,15 +49,14 @@ namespace BradeTo.RD2.RasterizaDocs
                     List<Bitmap> paginas;
                     string ext = Path.GetExtension(doc.Key).ToUpperInvariant();
                     if (ext == ".PDF") paginas = PaginasPdf(doc.Value, ppp);
-                    else if (Imagenes.Contains(ext)) paginas = PaginasImagen(doc.Value);
+                    else if (Imagenes.Contains(ext)) paginas = PaginasImagen(doc.Value, ppp);
                     else { errores.Add("Documento " + doc.Key + " con formato no rasterizable"); continue; }
                     if (paginas.Count == 0) errores.Add("Documento " + doc.Key + " sin páginas");
                     string nombre = Path.GetFileNameWithoutExtension(doc.Key).ToUpperInvariant();
                     for (int i = 0; i < paginas.Count; i++)
                     {
                         if (ocrColor && color == 0) color = Color(paginas[i]);
-                        paginas[i].SetResolution(ppp, ppp);
-                        paginas[i].Save(Path.Combine(destino, nombre + (i + 1).ToString().PadLeft(4, '0') + ".tif"), ImageFormat.Tiff);
+                        GuardarTiff(paginas[i], Path.Combine(destino, nombre + (i + 1).ToString().PadLeft(4, '0') + ".tif"));
                         paginas[i].Dispose();
                     }
                 }
@@ -70,7 +70,25 @@ namespace BradeTo.RD2.RasterizaDocs
             }
         }
 
-        static List<Bitmap> PaginasImagen(byte[] contenido)
+        // libgdiplus writes no resolution into a TIFF: each page gets the one it was drawn at.
+        static void GuardarTiff(Bitmap pagina, string fichero)
+        {
+            var ms = new MemoryStream();
+            pagina.Save(ms, ImageFormat.Tiff);
+            ms.Position = 0;
+            TIFFDocument tiff = new TIFFReader(ms).Read(false);
+            foreach (TIFFPage pag in tiff)
+            {
+                foreach (int codigo in new[] { 282, 283, 296 }) pag.PageTIFFInfo.RemoveTag(codigo);
+                pag.PageTIFFInfo.AddTag(new TIFFTag(282, (double)pagina.HorizontalResolution, TIFFTag.DataType.Rational, 1, "XResolution", "X Resolution"));
+                pag.PageTIFFInfo.AddTag(new TIFFTag(283, (double)pagina.VerticalResolution, TIFFTag.DataType.Rational, 1, "YResolution", "Y Resolution"));
+                pag.PageTIFFInfo.AddTag(new TIFFTag(296, 2, TIFFTag.DataType.Short, 1, "ResolutionUnit", "Resolution Unit"));
+            }
+            using (var f = File.Create(fichero)) new TIFFWriter(tiff).SalvaTIFF(f);
+        }
+
+        // An image keeps its pixels and its resolution; one that states none takes the given one.
+        static List<Bitmap> PaginasImagen(byte[] contenido, int ppp)
         {
             var paginas = new List<Bitmap>();
             using (var img = Image.FromStream(new MemoryStream(contenido)))
@@ -79,7 +97,10 @@ namespace BradeTo.RD2.RasterizaDocs
                 for (int i = 0; i < n; i++)
                 {
                     img.SelectActiveFrame(FrameDimension.Page, i);
-                    paginas.Add(new Bitmap(img));
+                    var pagina = new Bitmap(img);
+                    if (img.HorizontalResolution > 0) pagina.SetResolution(img.HorizontalResolution, img.VerticalResolution);
+                    else pagina.SetResolution(ppp, ppp);
+                    paginas.Add(pagina);
                 }
             }
             return paginas;
@@ -106,6 +127,7 @@ namespace BradeTo.RD2.RasterizaDocs
                         for (int y = 0; y < alto; y++)
                             System.Runtime.InteropServices.Marshal.Copy(bgra, y * ancho * 4, datos.Scan0 + y * datos.Stride, ancho * 4);
                         bmp.UnlockBits(datos);
+                        bmp.SetResolution(ppp, ppp);
                         paginas.Add(bmp);
                     }
             return paginas;

@@ -8,8 +8,8 @@ Imports Xunit
 Public Class AgenteTests
 
     ''' <summary>
-    ''' ZIP de un formulario IURE ATR de 2026 (formulario.XML sin Registro Mercantil y con un titular real) con un
-    ''' documento adjunto de una página, o sin formulario.XML.
+    ''' ZIP de un formulario IURE ATR de 2026 (formulario.XML sin Registro Mercantil y con un titular real) con dos
+    ''' documentos adjuntos de una página (una foto JPEG de 150 ppp y un PDF), o sin formulario.XML.
     ''' </summary>
     Private Shared Function Formulario(ByVal carpeta As String, ByVal conXML As Boolean) As String
         Dim info As New Persistencia.InfoFormulario With {.CIF = "B12345674", .RazonSocial = "Empresa SA", .TipoCuestionario = "ATR",
@@ -25,9 +25,15 @@ Public Class AgenteTests
         End If
         Using bmp As New Bitmap(200, 100), ms As New MemoryStream
             Graphics.FromImage(bmp).Clear(Color.Red)
-            bmp.Save(ms, Imaging.ImageFormat.Tiff)
-            ficheros.Add("TITULARREAL.tif", ms.ToArray)
+            bmp.Save(ms, Imaging.ImageFormat.Jpeg)
+            ' La densidad del JFIF: 150 ppp (libgdiplus no la escribe)
+            Dim jpg As Byte() = ms.ToArray
+            jpg(13) = 1 : jpg(15) = 150 : jpg(17) = 150
+            ficheros.Add("TITULARREAL.jpg", jpg)
         End Using
+        ficheros.Add("ANEXO.pdf", System.Text.Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "1 0 obj<</Type/Catalog/Pages 2 0 R>>endobj" & vbLf &
+            "2 0 obj<</Type/Pages/Kids[3 0 R]/Count 1>>endobj" & vbLf & "3 0 obj<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 200]>>endobj" & vbLf &
+            "trailer<</Root 1 0 R>>" & vbLf & "%%EOF"))
         Dim zip As String = Path.Combine(carpeta, "form.zip")
         File.WriteAllBytes(zip, MemoryZip.Comprime(ficheros, 9))
         Return zip
@@ -59,10 +65,14 @@ Public Class AgenteTests
         Assert.Equal("", errorRasterizacion)
         Assert.Equal("", erroresDocs)
         ' Las páginas del formulario se llaman PG<número> (visualización IURE de 046); no hay .flei.zip ni .version.
-        Assert.Equal({"GrafoTR.pdf", "PG10001.tif", "PG610002.tif", "PG620004.tif", "PG630003.tif", "TITULARREAL0001.tif"},
+        Assert.Equal({"ANEXO0001.tif", "GrafoTR.pdf", "PG10001.tif", "PG610002.tif", "PG620004.tif", "PG630003.tif", "TITULARREAL0001.tif"},
                      Directory.GetFiles(salida).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray)
         Using bmp As New Bitmap(Path.Combine(salida, "PG610002.tif"))
             Assert.Equal(2480, bmp.Width)      ' A4 a 300 ppp
+        End Using
+        ' Cada página de los documentos lleva la resolución a la que se pintó: el PDF a 300 ppp, la foto con sus 150
+        Using pdf As New Bitmap(Path.Combine(salida, "ANEXO0001.tif")), foto As New Bitmap(Path.Combine(salida, "TITULARREAL0001.tif"))
+            Assert.Equal({300.0F, 150.0F}, {pdf.HorizontalResolution, foto.HorizontalResolution})
         End Using
         Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(salida, "GrafoTR.pdf")), 0, 4))
     End Sub
