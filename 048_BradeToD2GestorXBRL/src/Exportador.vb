@@ -28,8 +28,9 @@ Public Class Exportador
                                                   fechaInicioActual.ToString("yyyy-MM-dd"), fechaCierreActual.ToString("yyyy-MM-dd"))
         ' Los importes del depósito van en euros, como los pide ObtenerD2: sin multiplicar.
         exportacion.Potencia10MultiplicacioImports = 0
+        ' Los importes se guardan como se teclean, con coma decimal; la exportación los lee con punto.
         For Each clave As KeyValuePair(Of String, String) In claves
-            exportacion.EstablirValorCamp(clave.Key, clave.Value)
+            exportacion.EstablirValorCamp(clave.Key, If(IsNumeric(clave.Value), clave.Value.Replace(",", "."), clave.Value))
         Next
         exportacion.EstablirIdentificadorEmpresa(idCuest.CIF)
 

@@ -5,11 +5,15 @@ Imports Xunit
 
 Public Class EnvioTests
 
-    ' Depósito del asistente con denominación social y correos (cumple las obligatorias); generar huella digital
-    ' guardando al pedirlo.
-    Public Shared Sub GenerarHuella(ByVal g As Guion)
+    ' Depósito del asistente con denominación social y correos (cumple las obligatorias) y, si se da, el activo (total y
+    ' no corriente, sin avisos) tecleado; generar huella digital guardando al pedirlo. Lo tecleado recalcula las claves
+    ' del depósito, y con ellas la del modelo de autocartera (C8080809), que ya no se pregunta.
+    Public Shared Sub GenerarHuella(ByVal g As Guion, Optional ByVal activo As String = Nothing)
         ArranqueTests.NuevoDeposito(g)
         g.Paso("frmPrincipal", Sub(f)
+                                   For Each clave In If(activo Is Nothing, {}, {"C10000", "C11000"})
+                                       TecladoTests.Teclear(clave, activo & vbTab)
+                                   Next
                                    Globales.DepositoActual("C1020") = "EMPRESA DE PRUEBA SA"
                                    Globales.DepositoActual("C1037") = "empresa@ejemplo.es"
                                    Globales.DepositoActual("C8081209") = "presentante@ejemplo.es"
@@ -18,17 +22,18 @@ Public Class EnvioTests
                                    Globales.DepositoActual.MarcarComoModificado()
                                    Guion.Menu(f, "Generar huella digital...").PerformClick()
                                End Sub)
-        g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
+        If activo Is Nothing Then g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
         g.Mensaje("Antes de continuar debe guardar los cambios")
         g.Paso("FrmGeneracionEnvio", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
     End Sub
 
     ' Generar huella digital: el asistente escribe en Presentacion el paquete zip, la huella y el PDF de la instancia
-    ' con la huella, que abre; la presentación queda habilitada.
+    ' con la huella, que abre; la presentación queda habilitada. El total activo tecleado con decimales (con coma) va
+    ' a la instancia XBRL del paquete.
     <Fact>
     Public Sub GenerarHuellaDigital()
         Using g As New Guion()
-            GenerarHuella(g)
+            GenerarHuella(g, "1500,50")
             g.Paso("FrmGeneracionEnvio", Sub(f)
                                              Assert.Contains("Se ha generado la huella digital", Guion.Control(Of Control)(f, "lbInfo").Text)
                                              Guion.Pulsar(f, "btnSiguiente")
@@ -47,6 +52,7 @@ Public Class EnvioTests
             Assert.True(File.Exists(Path.Combine(presentacion, "DEPOSITO.XML.previo")))
             Using paquete = IO.Compression.ZipFile.OpenRead(zip)
                 Assert.Contains(paquete.Entries, Function(e) e.Name.ToUpper() = "DEPOSITO.XML")
+                Assert.Contains(">1500.50</p:TotalActivo>", New StreamReader(paquete.GetEntry("DEPOSITO.XBRL").Open()).ReadToEnd())
             End Using
             Threading.Thread.Sleep(500)
             Assert.EndsWith(".InstanciaHuella.pdf", g.Abiertos.Single())

@@ -6,16 +6,16 @@ Imports Xunit
 
 Public Class TecladoTests
 
-    ' Teclea en la casilla de la clave, como el usuario: clic en la casilla y, por cada tecla (letra, cifra, espacio o
-    ' tabulador), los mensajes de teclado que la cola de la ventana da al control (preproceso y ventana), como el bucle
+    ' Teclea en la casilla de la clave, como el usuario: clic en la casilla y, por cada tecla (letra, cifra, espacio, coma
+    ' o tabulador), los mensajes de teclado que la cola de la ventana da al control (preproceso y ventana), como el bucle
     ' de mensajes; Tab sale de la casilla.
-    Private Shared Sub Teclear(ByVal clave As String, ByVal teclas As String)
+    Friend Shared Sub Teclear(ByVal clave As String, ByVal teclas As String)
         Dim dep = CType(Guion.Miembro(Globales.FormularioPrincipal, "Depuracion"), BradeTo.D2.Depuracion.Controles.usrDepuracion)
         dep.NetTramitNet.SituarCampo(dep.NetTramitNet.Formulario.GetIdFV(0), clave)
         Application.DoEvents()
         Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each c In teclas
-            Dim tecla = If(Char.IsDigit(c), Keys.D0 + (AscW(c) - AscW("0"c)), If(Char.IsLetter(c), Keys.A + (AscW(Char.ToUpper(c)) - AscW("A"c)), If(c = " "c, Keys.Space, Keys.Tab)))
+            Dim tecla = If(Char.IsDigit(c), Keys.D0 + (AscW(c) - AscW("0"c)), If(Char.IsLetter(c), Keys.A + (AscW(Char.ToUpper(c)) - AscW("A"c)), If(c = " "c, Keys.Space, If(c = ","c, Keys.OemComma, Keys.Tab))))
             ' WM_KEYDOWN, WM_CHAR (no el del tabulador) y WM_KEYUP, a la casilla en edición
             For Each mensaje In If(c = vbTab, {&H100, &H101}, {&H100, &H102, &H101})
                 Dim caja = dep.Controls.Find("txtEdicio", True).FirstOrDefault(Function(x) x.Visible)

@@ -133,7 +133,9 @@ Public Class ClienteBatchTests
         Dim dir = "/DIRTRABAJO:" & _carpeta, err = "/ERRORES:" & _errores
         Dim deposito = Path.Combine(_carpeta, "DEP1")
 
-        Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:DEP1", dir, "/DATOSENTRADA:" & Zip("DEP1", "Empresa de prueba"), err))
+        ' Con importes con decimales, escritos como los teclea el usuario.
+        Dim importes As New Dictionary(Of String, String) From {{"10000", "1500,50"}, {"11000", "700,25"}}
+        Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:DEP1", dir, "/DATOSENTRADA:" & Zip("DEP1", "Empresa de prueba", importes), err))
         Assert.Empty(Errores())
         Assert.True(File.Exists(Path.Combine(deposito, "DEPOSITO.XML")))
         Assert.Equal(2, Ejecuta("/CARGAR", "/NOMBRE:DEP1", dir, "/DATOSENTRADA:" & Zip("DEP1", "Empresa de prueba"), err))
