@@ -124,7 +124,10 @@ TAX = 'http://ejemplo.test/pgc2007/cbb/2025'
 CONV = [('p:CIF', 1010), ('p:Denominacion', 1020), ('p:TotalActivo', 10000), ('p:ActivoNoCorriente', 11000), ('p:CuentasEnEuros', 9001)]
 # Fechas de inicio y cierre del ejercicio, por partes: el agente (032) rehace con ellas C1101 y C1102 para la clave de versión.
 FECHAS = [('p:AnoInicio', 11011), ('p:MesInicio', 11012), ('p:DiaInicio', 11013), ('p:AnoCierre', 11021), ('p:MesCierre', 11022), ('p:DiaCierre', 11023)]
-CONV += FECHAS
+# Claves de texto de las páginas (generar.cs) que el agente toma del XBRL: al fusionarlo con DEPOSITO.XML (055
+# FusionarDepositos) sólo añade del XML las claves 8xxxxxx, las de TR, SR, ID y la nota de emprendedor.
+TEXTOS = [('p:CNAE', 2001), ('p:DescripcionActividad', 2009), ('p:OtraInformacionMemoria', 300009)]
+CONV += FECHAS + TEXTOS
 # Cada subtipo con XBRL (SubtipoCuest.TieneXBRL: todos menos CESEF) con su plantilla y la taxonomía del ICAC por la que
 # 048 sabe el ejercicio (DameAñoTaxonomia); la conversión es la misma.
 ICAC = {'N': 'pgc2007/v171/pgc07-normal', 'R': 'pgc2007/v171/pgc07-abreviado', 'P': 'pgc2007/v171/pgc07-pymes',
@@ -160,4 +163,4 @@ for st in ICAC:
                 '<p:ActivoNoCorriente contextRef="ACT" unitRef="EUR" decimals="2"></p:ActivoNoCorriente>'
                 '<p:CuentasEnEuros contextRef="ACT"></p:CuentasEnEuros>%s</xbrli:xbrl>'
                 % (TAX, ICAC[st], TAX, st.lower(), contexto('ACT', 'ACTUAL', 'ACTUAL'), contexto('ANT', 'ANTERIOR', 'ANTERIOR'),
-                   ''.join('<%s contextRef="ACT"></%s>' % (x, x) for x, _ in FECHAS)))
+                   ''.join('<%s contextRef="ACT"></%s>' % (x, x) for x, _ in FECHAS + TEXTOS)))
