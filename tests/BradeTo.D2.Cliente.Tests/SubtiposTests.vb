@@ -1,3 +1,4 @@
+Imports System.IO
 Imports BradeTo.D2.Cliente
 Imports BradeTo.D2.Comunes.DataSets
 Imports Xunit
@@ -18,6 +19,22 @@ Public Class SubtiposTests
                                    End Sub)
             g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
             g.Ejecutar(60)
+        End Using
+    End Sub
+
+    ' Instrucciones de cumplimentación de un depósito nuevo de cada subtipo que tiene guía propia: se abre su guía.
+    <Theory, InlineData("1", "Abreviado"), InlineData("2", "Pymes"), InlineData("4", "Consolidado"), InlineData("5", "ConsolidadoESEF")>
+    Public Sub InstruccionesDelSubtipo(ByVal tipo As String, ByVal guia As String)
+        Using g As New Guion()
+            ArranqueTests.NuevoDeposito(g, tipo)
+            g.Paso("frmPrincipal", Sub(f)
+                                       Guion.Menu(f, "Instrucciones de cumplimentación").PerformClick()
+                                       Guion.Menu(f, "Salir").PerformClick()
+                                   End Sub)
+            g.Ejecutar(60)
+            Threading.Thread.Sleep(1000)
+            Assert.Equal("Cumplimentacion_" & guia & ".pdf", Path.GetFileName(g.Abiertos.Single()))
+            Assert.True(File.Exists(g.Abiertos.Single()))
         End Using
     End Sub
 
