@@ -200,9 +200,12 @@ Partial Public Class EvneniaImgViewer_UC
         pbImage.Width = CInt(glob.PbWidth)
         pbImage.Height = CInt(glob.PbHeight)
     End Sub
+    ''' <summary>Tamaño de la imagen a la que pertenece el cuadro guardado en glob.PbWidth/PbHeight.</summary>
+    Private mTamanoImgPb As Size
     Private Sub takePbImgDimension()
         glob.PbWidth = pbImage.Width
         glob.PbHeight = pbImage.Height
+        If pbImage.Image IsNot Nothing Then mTamanoImgPb = pbImage.Image.Size
         _parametros.PbHeight = CInt(glob.PbHeight)
         _parametros.PbWidth = CInt(glob.PbWidth)
         ReDrawOficceCrop()
@@ -631,9 +634,9 @@ Partial Public Class EvneniaImgViewer_UC
     Private Sub AjustarFit(ByVal ModoFit As IEvneniaViewer.EvneniaImgFitMode, Optional ByVal bForzar As Boolean = False)
         Dim fit As New ArrayList
         ExisteImatgeCargada()
-        ' The refit runs only when the stored size or the mode differs, on ResetMemoryFit, or when
-        ' forced. Otherwise only the crop frame is redrawn.
-        If Not glob.PbWidth = pbImage.Width OrElse Not glob.PbHeight = pbImage.Height OrElse Not glob.SetViewMode = ModoFit OrElse _parametros.ResetMemoryFit OrElse bForzar Then
+        ' The refit runs only when the stored size, the size of the image it belongs to or the mode
+        ' differs, on ResetMemoryFit, or when forced. Otherwise only the crop frame is redrawn.
+        If Not glob.PbWidth = pbImage.Width OrElse Not glob.PbHeight = pbImage.Height OrElse Not mTamanoImgPb = pbImage.Image.Size OrElse Not glob.SetViewMode = ModoFit OrElse _parametros.ResetMemoryFit OrElse bForzar Then
 
             If Not glob.SetViewMode = ModoFit Then
                 DoZoomDone = False

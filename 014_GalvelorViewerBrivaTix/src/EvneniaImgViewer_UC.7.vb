@@ -470,6 +470,8 @@ Partial Public Class EvneniaImgViewer_UC
     Public Sub Print(ByVal ImprimirPreview As Boolean)
 
         _NumImpresion = 0
+        ' Cada impresión empieza por la primera pasada: la de la vista previa guarda sus páginas para imprimirlas desde ella.
+        ImpresionEvaluada = False
         CancelPrinting = False
         Dim ContTif As Integer
         Dim Cont As Integer
@@ -763,15 +765,14 @@ Partial Public Class EvneniaImgViewer_UC
         e.HasMorePages = True
         _NumImpresion = _NumImpresion + 1
 
-        ' On the first pass, reaching the last bitmap ends the document and rewinds the counter.
-        ' This lets a later pass, such as printing from the preview, start again at page 0.
+        ' Reaching the last bitmap ends the document. On the first pass it also rewinds the
+        ' counter, so a later pass, such as printing from the preview, starts again at page 0.
         If _NumImpresion >= _LastImpresion Then
             If ImpresionEvaluada = False Then
                 ImpresionEvaluada = True
                 _NumImpresion = 0
-                e.HasMorePages = False
             End If
-
+            e.HasMorePages = False
         End If
 
         If e.Cancel = True Then

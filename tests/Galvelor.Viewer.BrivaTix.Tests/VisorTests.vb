@@ -95,6 +95,9 @@ Public Class VisorTests
             If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
                 _mensajes.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = DialogResult.OK
+            ElseIf f.Visible AndAlso f.GetType().Name = "DialogForm" Then
+                ' el diálogo de impresión se acepta como está
+                CType(f.AcceptButton, Button).PerformClick()
             End If
         Next
     End Sub
@@ -317,6 +320,43 @@ Public Class VisorTests
         ' sin selección (menos de 10 píxeles) no se recorta
         Arrastrar(New Point(5, 5), New Point(8, 8))
         Assert.False(Menu("mnuEdit", "mnuEditCrop").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub Giro_deshacer_recorte_e_historial_en_la_proporcion_de_su_imagen()
+        Abrir(historial:=True)
+        _visor.LoadImg(New String() {Path.Combine(_dir, "a.png")})
+        ' la imagen se pinta estirada en el cuadro: tras cada paso, el cuadro tiene la proporción de la imagen nueva
+        Dim proporcion As Action = Sub() Assert.InRange(PbImage.Width * PbImage.Image.Height / (PbImage.Height * PbImage.Image.Width), 0.97, 1.03)
+        Boton("tsbRotate90").PerformClick()
+        proporcion()
+        Boton("tsbUndo").PerformClick()
+        proporcion()
+        Boton("tsbRedo").PerformClick()
+        proporcion()
+        Arrastrar(New Point(10, 10), New Point(110, 60))
+        Menu("mnuEdit", "mnuEditCrop").PerformClick()
+        Assert.Equal(New Size(100, 50), Tamano())
+        proporcion()
+        Dim hist As Form = Application.OpenForms.OfType(Of frmFloatingHistory)().First()
+        CType(hist.Controls.Find("tsHistory", True)(0), ToolStrip).Items("tsbHistFirst").PerformClick()
+        Assert.Equal(New Size(300, 200), Tamano())
+        proporcion()
+    End Sub
+
+    <Fact>
+    Public Sub Dos_impresiones_seguidas_con_una_pagina_por_imagen()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Dim paginas As Integer
+        Dim documento = CType(GetType(EvneniaImgViewer_UC).GetProperty("m_PrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Printing.PrintDocument)
+        AddHandler documento.PrintPage, Sub() paginas += 1
+        ' a.png, b.jpg y las tres páginas de c.tif, cada vez
+        For vez As Integer = 1 To 2
+            paginas = 0
+            Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
+            Assert.Equal(5, paginas)
+        Next
     End Sub
 
     <Theory>
