@@ -90,4 +90,55 @@ Public Class RejillaTests
             Assert.Contains("Madrid", String.Join("|", NodosArbol(rj)))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Teclea en el control con el foco de la ventana: por cada letra, los mensajes de tecla abajo y arriba en la
+    ''' cola, como los del servidor X; el bucle de mensajes saca el carácter (en minúscula).
+    ''' </summary>
+    Private Shared Sub Teclear(ventana As Control, texto As String)
+        Dim c As Control = ventana
+        While Not c.Focused
+            c = c.Controls.Cast(Of Control).Single(Function(h) h.ContainsFocus)
+        End While
+        Dim tipo = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        Dim encolar = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), tipo, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        For Each letra In texto.ToUpperInvariant()
+            For Each mensaje In {&H100, &H101}
+                encolar.Invoke(Nothing, {c.Handle, [Enum].ToObject(tipo, mensaje), New IntPtr(AscW(letra)), IntPtr.Zero})
+            Next
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ' El ejemplo de 069 del README, copiado tal cual (FormularioControles): la rejilla tiene sitio para sus filas y el
+    ' PERT se ve; Insertar abre el detalle, que no se acepta con el nombre vacío, y la fila tecleada se elimina.
+    <Fact>
+    Public Sub ElEjemploDelReadmeMuestraFilasInsertaYElimina()
+        Using frm As New FormularioControles
+            frm.Show()
+            Application.DoEvents()
+            Dim gantt = frm.Controls.OfType(Of Scheduler.RejillaGanttPertDetalle)().Single()
+            Dim rg = frm.Controls.OfType(Of RejillaDetalle.RejillaGrupo)().Single(Function(c) c IsNot gantt)
+            Dim grid = CType(rg.Controls.Find("dtGrid", True)(0), DataGridView)
+            Assert.InRange(grid.Height, grid.ColumnHeadersHeight + 3 * grid.RowTemplate.Height, 1000)
+            Assert.InRange(gantt.Controls.Find("EvneniaPert1", True)(0).Height, 100, 1000)
+
+            Dim rechazado As Boolean
+            Using Dialogo(Sub(f)
+                              CType(f.Controls.Find("btnAceptar", True)(0), Boton).PerformClick()
+                              rechazado = f.Visible
+                              Teclear(f, "ana")
+                          End Sub, "btnAceptar")
+                CType(rg.Controls.Find("btnInsertar", True)(0), Boton).PerformClick()
+            End Using
+            Assert.True(rechazado)
+            Assert.Equal("ana", CType(rg.DataSource, DataSet).Tables("Personas").Rows(0)("Nombre"))
+            Assert.Equal(1, grid.DisplayedRowCount(False))
+
+            Using MensajeTests.Pulsar("cmdSi")
+                CType(rg.Controls.Find("btnEliminar", True)(0), Boton).PerformClick()
+            End Using
+            Assert.Equal(0, grid.Rows.Count)
+        End Using
+    End Sub
 End Class
