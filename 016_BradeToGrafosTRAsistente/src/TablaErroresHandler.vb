@@ -41,7 +41,7 @@ Public Class TablaErroresHandler
                    colorErrorCapital As Color,
                    colorErrorVoto As Color)
         MyBase.New(form, grid, info, colorEditable)
-        _binding = New BindingSource()
+        _binding = New BindingSource() With {.DataSource = GetType(ErrorItemPublic)}
         _colorErrorCapital = colorErrorCapital
         _colorErrorVoto = colorErrorVoto
     End Sub

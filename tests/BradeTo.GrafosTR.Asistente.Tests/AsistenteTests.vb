@@ -206,6 +206,9 @@ Public Class AsistenteTests
             End Using
             Assert.Equal({"Errores Validación"}, mensajes)
             Assert.Null(frm.ClavesTitularesReales)
+            ' y la rejilla de errores lo dice
+            Assert.StartsWith("Error Indirecta sin TR.",
+                              CStr(Control(Of DataGridView)(frm, "tablaErrores").Rows.Cast(Of DataGridViewRow).Single().Cells("ColError").Value))
 
             ' La persona se quita sin preguntar y el asistente devuelve las claves sin titulares
             SeleccionarParticipante(frm, "12345678Z")
