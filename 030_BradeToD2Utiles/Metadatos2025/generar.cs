@@ -1,5 +1,6 @@
 // Genera Visual_CBB_N.alviLia (y sus copias para los demás subtipos), la visualización del cuestionario CBB subtipo N (Normal) de 2025 que el agente
-// muestra (018) y rasteriza (032): páginas PG1 (identificación y balance), PG27 (autocartera) y PG61 (titular real, con las filas de los
+// muestra (018) y rasteriza (032): páginas PG1 (identificación y balance), PG27 (autocartera: sólo C8009050, porque 018 toma
+// cualquier otro campo de esa página por datos de autocartera) y PG61 (titular real, con las filas de los
 // titulares por capital y por derechos de voto de Claves_CBB_2025, como las lee 024), A4 a 150 ppp con
 // fondo SVG y un campo por clave de Claves_CBB_2025 (030), de la longitud (LONG_MAX) de su clave, también las que abren diálogos en 018. Se ejecuta con el intérprete C# de Mono desde esta carpeta:
 //   B=../../018_BradeToD2Cliente/src/bin/Debug/net48; csharp -r:$B/ICSharpCode.SharpZipLib.dll -r:$B/Galvelor.AlviLia.MiroRen.dll -r:$B/Galvelor.AlviLia.NetTramitBase.dll -r:$B/Galvelor.AlviLia.dll \
@@ -11,8 +12,8 @@ using Galvelor.AlviLia;
 using Galvelor.AlviLia.MiroRen;
 
 var paginas = new[] {
-    new { nom = "PG1", titulo = "Identificación de la sociedad y balance", filas = 20, claves = new[] { "C1010", "C1020", "C2001", "C9001", "C10000", "C11000", "C2014", "C2009", "C35000", "C300009", "C8080840", "C8080832", "C8220000" } },
-    new { nom = "PG27", titulo = "Autocartera", filas = 20, claves = new[] { "C8080809", "C8009050" } },
+    new { nom = "PG1", titulo = "Identificación de la sociedad y balance", filas = 20, claves = new[] { "C1010", "C1020", "C2001", "C9001", "C10000", "C11000", "C2014", "C2009", "C35000", "C300009", "C8080840", "C8080832", "C8220000", "C8080809" } },
+    new { nom = "PG27", titulo = "Autocartera", filas = 20, claves = new[] { "C8009050" } },
     new { nom = "PG61", titulo = "Identificación del titular real", filas = 30, claves = new[] { "C8080827", "C8234002", "C8080829" }.Concat(
         from tabla in new[] { 8230001, 8230101 } from fila in Enumerable.Range(0, 3) from columna in Enumerable.Range(0, 9)
         select "C" + (tabla + 10 * fila + columna)).ToArray() } };

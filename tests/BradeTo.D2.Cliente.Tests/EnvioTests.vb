@@ -6,8 +6,7 @@ Imports Xunit
 Public Class EnvioTests
 
     ' Depósito del asistente con denominación social y correos (cumple las obligatorias) y, si se da, el activo (total y
-    ' no corriente, sin avisos) tecleado; generar huella digital guardando al pedirlo. Lo tecleado recalcula las claves
-    ' del depósito, y con ellas la del modelo de autocartera (C8080809), que ya no se pregunta.
+    ' no corriente, sin avisos) tecleado; generar huella digital guardando al pedirlo.
     Public Shared Sub GenerarHuella(ByVal g As Guion, Optional ByVal activo As String = Nothing)
         ArranqueTests.NuevoDeposito(g)
         g.Paso("frmPrincipal", Sub(f)
@@ -22,7 +21,7 @@ Public Class EnvioTests
                                    Globales.DepositoActual.MarcarComoModificado()
                                    Guion.Menu(f, "Generar huella digital...").PerformClick()
                                End Sub)
-        If activo Is Nothing Then g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
+        g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
         g.Mensaje("Antes de continuar debe guardar los cambios")
         g.Paso("FrmGeneracionEnvio", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
     End Sub
