@@ -472,6 +472,8 @@ Partial Public Class EvneniaImgViewer_UC
         _NumImpresion = 0
         ' Cada impresión empieza por la primera pasada: la de la vista previa guarda sus páginas para imprimirlas desde ella.
         ImpresionEvaluada = False
+        ' Mono deja en el documento el controlador de la vista previa anterior: otra vista previa saldría vacía y la impresión no llegaría a la impresora.
+        m_PrintDocument.PrintController = New StandardPrintController
         CancelPrinting = False
         Dim ContTif As Integer
         Dim Cont As Integer

@@ -14,6 +14,8 @@ Public Class VisorTests
     ''' <summary>Textos de los MessageBox que el visor ha mostrado (se cierran solos).</summary>
     Private ReadOnly _mensajes As New List(Of String)
     Private WithEvents _reloj As New Timer With {.Interval = 50}
+    ''' <summary>Páginas de la última vista previa que se ha mostrado.</summary>
+    Private _paginasVista As Integer
 
     Public Sub New()
         Directory.CreateDirectory(_dir)
@@ -98,6 +100,10 @@ Public Class VisorTests
             ElseIf f.Visible AndAlso f.GetType().Name = "DialogForm" Then
                 ' el diálogo de impresión se acepta como está
                 CType(f.AcceptButton, Button).PerformClick()
+            ElseIf f.Visible AndAlso TypeOf f Is PrintPreviewDialog Then
+                ' la vista previa se cierra en cuanto ha hecho sus páginas, y se cuentan
+                Dim paginas = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(CType(f, PrintPreviewDialog).PrintPreviewControl)
+                If paginas IsNot Nothing Then _paginasVista = CType(paginas, Array).Length : f.Close()
             End If
         Next
     End Sub
@@ -357,6 +363,18 @@ Public Class VisorTests
             Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
             Assert.Equal(5, paginas)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Dos_vistas_previas_con_una_pagina_por_imagen()
+        Abrir()
+        _visor.LoadImg(_dir)
+        ' a.png, b.jpg y las tres páginas de c.tif; la segunda vez, desde el botón de la barra
+        Menu("mnuFile", "mnuFilePrint", "mnuPrintPreview").PerformClick()
+        Assert.Equal(5, _paginasVista)
+        _paginasVista = 0
+        Boton("tsbPrintPreview").PerformClick()
+        Assert.Equal(5, _paginasVista)
     End Sub
 
     <Theory>
