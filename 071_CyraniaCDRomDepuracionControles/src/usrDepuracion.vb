@@ -120,6 +120,9 @@ Public Class usrDepuracion
     ' Overrides the designer default of showing field tooltips.
     Me.netTramitVisor.MostrarTooltipsCampos = False
     Me.netTramitVisor.Formulario = formul
+    ' A reload after DesSuscribir (a backup restored in the window) gives the new form the listener
+    ' that Load registered; on the first load it is still Nothing and Load registers it.
+    If Me.fireChangeFormul IsNot Nothing Then formul.AddFireFormul(Me.fireChangeFormul)
 
     Me.netTramitVisor.Modificable = modificable
 
@@ -330,7 +333,7 @@ Public Class usrDepuracion
 
   Private Sub usrDepuracion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-    ' The form change listener is only registered here, so Formulario must already be set (by
+    ' The form change listener is created and registered here, so Formulario must already be set (by
     ' InicializarDepuracion) before the control loads. Otherwise no change notifications are
     ' forwarded.
     If Me.netTramitVisor.Formulario IsNot Nothing Then

@@ -23,7 +23,8 @@ Public Class CopiaSeguridadTests
     End Function
 
     ' Copia de seguridad desde el cuestionario: se genera (el nombre sin extensión toma la de las copias), se
-    ' cambia un dato y se restaura la copia elegida con el botón de buscar, entre las copias que ofrece el filtro.
+    ' cambia un dato y se restaura la copia elegida con el botón de buscar, entre las copias que ofrece el filtro; lo
+    ' tecleado después en el cuestionario restaurado activa Guardar y se guarda.
     <Fact>
     Public Sub GenerarYRestaurar()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
@@ -56,13 +57,18 @@ Public Class CopiaSeguridadTests
                                                     End Sub)
             p.Mensaje("¿Desea sustituirlos?")
             p.Mensaje("se ha restaurado correctamente", DialogResult.OK)
+            p.Paso("frmDepuracion", Sub(f) Assert.Equal(5D, Decimal.Parse(clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"), CultureInfo.InvariantCulture)))
+            Teclado.Teclear(p, "frmDepuracion", "C100", Keys.D9, Keys.Tab)
             p.Paso("frmDepuracion", Sub(f)
-                                        Assert.Equal(5D, Decimal.Parse(clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"), CultureInfo.InvariantCulture))
+                                        Programa.Menu(f, "Guardar").PerformClick()
                                         f.Close()
                                     End Sub)
+            p.Mensaje("se ha modificado después de la última depuración", DialogResult.OK)
+            p.Paso("frmDepuracion", Sub(f) f.Close())
             p.Paso("frmPrincipal", Sub(f) Programa.Pulsar(f, "btnSalir"))
             p.Mensaje("No ha generado el fichero de envío", DialogResult.No)
             p.Ejecutar(Sub() Application.Run(New frmInicial), 60)
+            Assert.Contains(">9<", File.ReadAllText(Path.Combine(p.Carpeta, "trabajo", "CBT_2026", "B12345674", "20263_1.ET.xml")))
         End Using
     End Sub
 
