@@ -7,7 +7,7 @@ Imports Xunit
 Public Class ImporteTecleadoTests
 
     ' Un importe tecleado en la casilla de C100 (activo no corriente) se acepta, otro negativo tecleado encima con el
-    ' signo primero lo sustituye, y se guarda.
+    ' signo primero lo sustituye, también uno con decimales que empieza por "-0" (un parcial que vale 0), y se guarda.
     <Fact>
     Public Sub ImporteTecleadoSeGuarda()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
@@ -15,8 +15,10 @@ Public Class ImporteTecleadoTests
             InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
             Teclado.Teclear(p, "frmDepuracion", "C100", Keys.D1, Keys.D0, Keys.D0, Keys.D0, Keys.Tab)
             Teclado.Teclear(p, "frmDepuracion", "C100", Keys.OemMinus, Keys.D1, Keys.D5, Keys.D0, Keys.D0, Keys.Tab)
+            p.Paso("frmDepuracion", Sub(f) Assert.Equal("-1500", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100")))
+            Teclado.Teclear(p, "frmDepuracion", "C100", Keys.OemMinus, Keys.D0, Keys.Oemcomma, Keys.D5, Keys.Tab)
             p.Paso("frmDepuracion", Sub(f)
-                                        Assert.Equal("-1500", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
+                                        Assert.Equal("-0.5", clsCuestionario.DameValorClave(clsDatosGlobales.IdCuest, "C100"))
                                         Programa.Menu(f, "Guardar").PerformClick()
                                         Assert.True(clsConfigurador.DatosGrabados(Cyrania.CDRom.Comunes.Utils.Enumeraciones.enumTipoCuestionario.CBA, InicioTests.Cif))
                                         f.Close()
