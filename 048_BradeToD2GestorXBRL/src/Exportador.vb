@@ -28,9 +28,12 @@ Public Class Exportador
                                                   fechaInicioActual.ToString("yyyy-MM-dd"), fechaCierreActual.ToString("yyyy-MM-dd"))
         ' Los importes del depósito van en euros, como los pide ObtenerD2: sin multiplicar.
         exportacion.Potencia10MultiplicacioImports = 0
-        ' Los importes se guardan como se teclean, con coma decimal; la exportación los lee con punto.
+        ' Los importes se guardan como se teclean, con coma decimal y quizá punto de miles ("1.500,50"); la exportación
+        ' los lee con punto decimal y sin separador de miles (1500.50). Lo que no lleva coma decimal (códigos, importes
+        ' ya con punto) va como está.
         For Each clave As KeyValuePair(Of String, String) In claves
-            exportacion.EstablirValorCamp(clave.Key, If(IsNumeric(clave.Value), clave.Value.Replace(",", "."), clave.Value))
+            exportacion.EstablirValorCamp(clave.Key, If(IsNumeric(clave.Value) AndAlso clave.Value.Contains(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator),
+                                                        CDec(clave.Value).ToString(Globalization.CultureInfo.InvariantCulture), clave.Value))
         Next
         exportacion.EstablirIdentificadorEmpresa(idCuest.CIF)
 

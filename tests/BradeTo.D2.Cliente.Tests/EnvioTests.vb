@@ -7,11 +7,11 @@ Public Class EnvioTests
 
     ' Depósito del asistente con denominación social y correos (cumple las obligatorias) y, si se da, el activo (total y
     ' no corriente, sin avisos) tecleado; generar huella digital guardando al pedirlo.
-    Public Shared Sub GenerarHuella(ByVal g As Guion, Optional ByVal activo As String = Nothing)
+    Public Shared Sub GenerarHuella(ByVal g As Guion, ByVal ParamArray activo() As String)
         ArranqueTests.NuevoDeposito(g)
         g.Paso("frmPrincipal", Sub(f)
-                                   For Each clave In If(activo Is Nothing, {}, {"C10000", "C11000"})
-                                       TecladoTests.Teclear(clave, activo & vbTab)
+                                   For i = 0 To activo.Length - 1
+                                       TecladoTests.Teclear({"C10000", "C11000"}(i), activo(i) & vbTab)
                                    Next
                                    Globales.DepositoActual("C1020") = "EMPRESA DE PRUEBA SA"
                                    Globales.DepositoActual("C1037") = "empresa@ejemplo.es"
@@ -27,12 +27,12 @@ Public Class EnvioTests
     End Sub
 
     ' Generar huella digital: el asistente escribe en Presentacion el paquete zip, la huella y el PDF de la instancia
-    ' con la huella, que abre; la presentación queda habilitada. El total activo tecleado con decimales (con coma) va
-    ' a la instancia XBRL del paquete.
+    ' con la huella, que abre; la presentación queda habilitada. El activo tecleado con decimales (con coma, el total
+    ' también con punto de miles) va con su valor a la instancia XBRL del paquete.
     <Fact>
     Public Sub GenerarHuellaDigital()
         Using g As New Guion()
-            GenerarHuella(g, "1500,50")
+            GenerarHuella(g, "1.500,50", "900,25")
             g.Paso("FrmGeneracionEnvio", Sub(f)
                                              Assert.Contains("Se ha generado la huella digital", Guion.Control(Of Control)(f, "lbInfo").Text)
                                              Guion.Pulsar(f, "btnSiguiente")
@@ -51,7 +51,9 @@ Public Class EnvioTests
             Assert.True(File.Exists(Path.Combine(presentacion, "DEPOSITO.XML.previo")))
             Using paquete = IO.Compression.ZipFile.OpenRead(zip)
                 Assert.Contains(paquete.Entries, Function(e) e.Name.ToUpper() = "DEPOSITO.XML")
-                Assert.Contains(">1500.50</p:TotalActivo>", New StreamReader(paquete.GetEntry("DEPOSITO.XBRL").Open()).ReadToEnd())
+                Dim instancia = New StreamReader(paquete.GetEntry("DEPOSITO.XBRL").Open()).ReadToEnd()
+                Assert.Contains(">1500.50</p:TotalActivo>", instancia)
+                Assert.Contains(">900.25</p:ActivoNoCorriente>", instancia)
             End Using
             Threading.Thread.Sleep(500)
             Assert.EndsWith(".InstanciaHuella.pdf", g.Abiertos.Single())

@@ -6,8 +6,8 @@ Imports Xunit
 
 Public Class TecladoTests
 
-    ' Teclea en la casilla de la clave, como el usuario: clic en la casilla y, por cada tecla (letra, cifra, espacio, coma
-    ' o tabulador), los mensajes de teclado que la cola de la ventana da al control (preproceso y ventana), como el bucle
+    ' Teclea en la casilla de la clave, como el usuario: clic en la casilla y, por cada tecla (letra, cifra, espacio, coma,
+    ' punto o tabulador), los mensajes de teclado que la cola de la ventana da al control (preproceso y ventana), como el bucle
     ' de mensajes; Tab sale de la casilla.
     Friend Shared Sub Teclear(ByVal clave As String, ByVal teclas As String)
         Dim dep = CType(Guion.Miembro(Globales.FormularioPrincipal, "Depuracion"), BradeTo.D2.Depuracion.Controles.usrDepuracion)
@@ -15,7 +15,7 @@ Public Class TecladoTests
         Application.DoEvents()
         Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each c In teclas
-            Dim tecla = If(Char.IsDigit(c), Keys.D0 + (AscW(c) - AscW("0"c)), If(Char.IsLetter(c), Keys.A + (AscW(Char.ToUpper(c)) - AscW("A"c)), If(c = " "c, Keys.Space, If(c = ","c, Keys.OemComma, Keys.Tab))))
+            Dim tecla = If(Char.IsDigit(c), Keys.D0 + (AscW(c) - AscW("0"c)), If(Char.IsLetter(c), Keys.A + (AscW(Char.ToUpper(c)) - AscW("A"c)), If(c = " "c, Keys.Space, If(c = ","c, Keys.OemComma, If(c = "."c, Keys.OemPeriod, Keys.Tab)))))
             ' WM_KEYDOWN, WM_CHAR (no el del tabulador) y WM_KEYUP, a la casilla en edición
             For Each mensaje In If(c = vbTab, {&H100, &H101}, {&H100, &H102, &H101})
                 Dim caja = dep.Controls.Find("txtEdicio", True).FirstOrDefault(Function(x) x.Visible)

@@ -133,8 +133,10 @@ Public Class ClienteBatchTests
         Dim dir = "/DIRTRABAJO:" & _carpeta, err = "/ERRORES:" & _errores
         Dim deposito = Path.Combine(_carpeta, "DEP1")
 
-        ' Con importes con decimales, escritos como los teclea el usuario.
-        Dim importes As New Dictionary(Of String, String) From {{"10000", "1500,50"}, {"11000", "700,25"}}
+        ' Con importes con decimales, escritos como los teclea el usuario (el total también con punto de miles), y los
+        ' correos de la empresa y del presentante.
+        Dim importes As New Dictionary(Of String, String) From {{"10000", "1.500,50"}, {"11000", "900,25"},
+            {"1037", "empresa@ejemplo.es"}, {"8081209", "presentante@ejemplo.es"}}
         Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:DEP1", dir, "/DATOSENTRADA:" & Zip("DEP1", "Empresa de prueba", importes), err))
         Assert.Empty(Errores())
         Assert.True(File.Exists(Path.Combine(deposito, "DEPOSITO.XML")))
@@ -151,9 +153,15 @@ Public Class ClienteBatchTests
         Assert.Equal(0, Ejecuta("/GENERARGRAFOTR", "/NOMBRE:DEP1", dir, err))
         Assert.True(File.Exists(Path.Combine(deposito, "GrafoTR.pdf")))
 
-        ' Los avisos (correos sin rellenar...) dan 1; un error daría 2.
-        Assert.InRange(Ejecuta("/PREGENERAR", "/NOMBRE:DEP1", dir, err), 0, 1)
+        ' Con los correos rellenos, sin avisos (darían 1) ni errores (2).
+        Assert.Equal(0, Ejecuta("/PREGENERAR", "/NOMBRE:DEP1", dir, err))
         Assert.True(File.Exists(Path.Combine(deposito, "Presentacion", "DEPOSITO.XML.previo")))
+        ' Los importes van con su valor a la instancia XBRL del paquete.
+        Using paquete = File.OpenRead(Directory.GetFiles(Path.Combine(deposito, "Presentacion"), "*.zip").Single())
+            Dim instancia = Text.Encoding.UTF8.GetString(Comprimir.DescomprimirEnMemoria(paquete)("DEPOSITO.XBRL"))
+            Assert.Contains(">1500.50</p:TotalActivo>", instancia)
+            Assert.Contains(">900.25</p:ActivoNoCorriente>", instancia)
+        End Using
         Dim salida = Path.Combine(_carpeta, "salida")
         Assert.InRange(Ejecuta("/TERMINARENVIO", "/NOMBRE:DEP1", dir, "/DIRSALIDA:" & salida, err), 0, 1)
         Assert.True(File.Exists(Path.Combine(deposito, "Presentacion", "Presentado.txt")))
