@@ -29,10 +29,11 @@ Public Class Exportador
         ' Los importes del depósito van en euros, como los pide ObtenerD2: sin multiplicar.
         exportacion.Potencia10MultiplicacioImports = 0
         ' Los importes se guardan como se teclean, con coma decimal y quizá punto de miles ("1.500,50"); la exportación
-        ' los lee con punto decimal y sin separador de miles (1500.50). Lo que no lleva coma decimal (códigos, importes
-        ' ya con punto) va como está.
+        ' los lee con punto decimal y sin separador de miles (1500.50). Lo que ya se lee así (códigos, importes con
+        ' punto) o no es un número va como está.
+        Dim valor As Decimal
         For Each clave As KeyValuePair(Of String, String) In claves
-            exportacion.EstablirValorCamp(clave.Key, If(IsNumeric(clave.Value) AndAlso clave.Value.Contains(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator),
+            exportacion.EstablirValorCamp(clave.Key, If(Not Decimal.TryParse(clave.Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, valor) AndAlso IsNumeric(clave.Value),
                                                         CDec(clave.Value).ToString(Globalization.CultureInfo.InvariantCulture), clave.Value))
         Next
         exportacion.EstablirIdentificadorEmpresa(idCuest.CIF)
