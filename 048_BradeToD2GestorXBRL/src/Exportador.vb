@@ -28,12 +28,12 @@ Public Class Exportador
                                                   fechaInicioActual.ToString("yyyy-MM-dd"), fechaCierreActual.ToString("yyyy-MM-dd"))
         ' Los importes del depósito van en euros, como los pide ObtenerD2: sin multiplicar.
         exportacion.Potencia10MultiplicacioImports = 0
-        ' Los importes se guardan como se teclean, con coma decimal y quizá punto de miles ("1.500,50"); la exportación
-        ' los lee con punto decimal y sin separador de miles (1500.50). Lo que ya se lee así (códigos, importes con
-        ' punto) o no es un número va como está.
-        Dim valor As Decimal
+        ' Los importes se guardan como se teclean, con coma decimal y quizá punto de miles ("1.500,50", "1.500"); la
+        ' exportación los lee con punto decimal y sin separador de miles (1500.50, 1500). Solo lo que ya está así, como
+        ' lo guarda el Importador (dígitos, quizá con signo y un punto con hasta dos decimales: códigos, "2500.75"), o
+        ' no es un número va como está; cualquier otro número se lee en la cultura del programa.
         For Each clave As KeyValuePair(Of String, String) In claves
-            exportacion.EstablirValorCamp(clave.Key, If(Not Decimal.TryParse(clave.Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, valor) AndAlso IsNumeric(clave.Value),
+            exportacion.EstablirValorCamp(clave.Key, If(Not Text.RegularExpressions.Regex.IsMatch(clave.Value, "^-?[0-9]+(\.[0-9]{1,2})?$") AndAlso IsNumeric(clave.Value),
                                                         CDec(clave.Value).ToString(Globalization.CultureInfo.InvariantCulture), clave.Value))
         Next
         exportacion.EstablirIdentificadorEmpresa(idCuest.CIF)

@@ -27,12 +27,12 @@ Public Class EnvioTests
     End Sub
 
     ' Generar huella digital: el asistente escribe en Presentacion el paquete zip, la huella y el PDF de la instancia
-    ' con la huella, que abre; la presentación queda habilitada. El activo tecleado con decimales (con coma, el total
-    ' también con punto de miles) va con su valor a la instancia XBRL del paquete.
+    ' con la huella, que abre; la presentación queda habilitada. El activo tecleado con punto de miles (el total, mil
+    ' quinientos; el no corriente, millón y medio) va con su valor a la instancia XBRL del paquete.
     <Fact>
     Public Sub GenerarHuellaDigital()
         Using g As New Guion()
-            GenerarHuella(g, "1.500,50", "900,25")
+            GenerarHuella(g, "1.500", "1.500.000")
             g.Paso("FrmGeneracionEnvio", Sub(f)
                                              Assert.Contains("Se ha generado la huella digital", Guion.Control(Of Control)(f, "lbInfo").Text)
                                              Guion.Pulsar(f, "btnSiguiente")
@@ -52,8 +52,8 @@ Public Class EnvioTests
             Using paquete = IO.Compression.ZipFile.OpenRead(zip)
                 Assert.Contains(paquete.Entries, Function(e) e.Name.ToUpper() = "DEPOSITO.XML")
                 Dim instancia = New StreamReader(paquete.GetEntry("DEPOSITO.XBRL").Open()).ReadToEnd()
-                Assert.Contains(">1500.50</p:TotalActivo>", instancia)
-                Assert.Contains(">900.25</p:ActivoNoCorriente>", instancia)
+                Assert.Contains(">1500</p:TotalActivo>", instancia)
+                Assert.Contains(">1500000</p:ActivoNoCorriente>", instancia)
             End Using
             Threading.Thread.Sleep(500)
             Assert.EndsWith(".InstanciaHuella.pdf", g.Abiertos.Single())

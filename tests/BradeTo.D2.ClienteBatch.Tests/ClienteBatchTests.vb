@@ -133,9 +133,9 @@ Public Class ClienteBatchTests
         Dim dir = "/DIRTRABAJO:" & _carpeta, err = "/ERRORES:" & _errores
         Dim deposito = Path.Combine(_carpeta, "DEP1")
 
-        ' Con importes con decimales, escritos como los teclea el usuario (el total también con punto de miles), y los
-        ' correos de la empresa y del presentante.
-        Dim importes As New Dictionary(Of String, String) From {{"10000", "1.500,50"}, {"11000", "900,25"},
+        ' Con importes escritos como los teclea el usuario, con punto de miles (el total, mil quinientos; el no
+        ' corriente también con decimales), y los correos de la empresa y del presentante.
+        Dim importes As New Dictionary(Of String, String) From {{"10000", "1.500"}, {"11000", "1.500,50"},
             {"1037", "empresa@ejemplo.es"}, {"8081209", "presentante@ejemplo.es"}}
         Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:DEP1", dir, "/DATOSENTRADA:" & Zip("DEP1", "Empresa de prueba", importes), err))
         Assert.Empty(Errores())
@@ -159,8 +159,8 @@ Public Class ClienteBatchTests
         ' Los importes van con su valor a la instancia XBRL del paquete.
         Using paquete = File.OpenRead(Directory.GetFiles(Path.Combine(deposito, "Presentacion"), "*.zip").Single())
             Dim instancia = Text.Encoding.UTF8.GetString(Comprimir.DescomprimirEnMemoria(paquete)("DEPOSITO.XBRL"))
-            Assert.Contains(">1500.50</p:TotalActivo>", instancia)
-            Assert.Contains(">900.25</p:ActivoNoCorriente>", instancia)
+            Assert.Contains(">1500</p:TotalActivo>", instancia)
+            Assert.Contains(">1500.50</p:ActivoNoCorriente>", instancia)
         End Using
         Dim salida = Path.Combine(_carpeta, "salida")
         Assert.InRange(Ejecuta("/TERMINARENVIO", "/NOMBRE:DEP1", dir, "/DIRSALIDA:" & salida, err), 0, 1)
