@@ -12,9 +12,9 @@ def fila(tabla, campos):
 
 # Claves: código, descripción, tipo (067 hace del 0 una casilla y de los demás un texto), decimales, importe (-1 sí)
 CLAVES = [(1010, 'CIF de la sociedad', 2, 0, 0), (1020, 'Denominación social', 1, 0, 0),
-          (11011, 'Año de inicio del ejercicio', 1, 0, 0), (11012, 'Mes de inicio', 1, 0, 0), (11013, 'Día de inicio', 1, 0, 0),
-          (11021, 'Año de cierre del ejercicio', 1, 0, 0), (11022, 'Mes de cierre', 1, 0, 0), (11023, 'Día de cierre', 1, 0, 0),
-          (1101, 'Fecha de inicio del ejercicio', 1, 0, 0), (1102, 'Fecha de cierre del ejercicio', 1, 0, 0),
+          (11011, 'Año de cierre del ejercicio', 1, 0, 0), (11012, 'Mes de cierre', 1, 0, 0), (11013, 'Día de cierre', 1, 0, 0),
+          (11021, 'Año de inicio del ejercicio', 1, 0, 0), (11022, 'Mes de inicio', 1, 0, 0), (11023, 'Día de inicio', 1, 0, 0),
+          (1101, 'Fecha de cierre del ejercicio', 1, 0, 0), (1102, 'Fecha de inicio del ejercicio', 1, 0, 0),
           (2001, 'CNAE 2009', 1, 0, 0), (2014, 'CNAE 2025', 1, 0, 0), (9001, 'Unidad: euros', 1, 0, 0),
           (10000, 'Total activo', 4, 2, -1), (11000, 'Activo no corriente', 4, 2, -1),
           (8081010, 'Clave de letras', 1, 0, 0), (8081210, 'Código 2D', 1, 0, 0), (8081220, 'Clave de versión', 1, 0, 0),
@@ -123,7 +123,7 @@ for st, _ in SUBTIPOS:
 TAX = 'http://ejemplo.test/pgc2007/cbb/2025'
 CONV = [('p:CIF', 1010), ('p:Denominacion', 1020), ('p:TotalActivo', 10000), ('p:ActivoNoCorriente', 11000), ('p:CuentasEnEuros', 9001)]
 # Fechas de inicio y cierre del ejercicio, por partes: el agente (032) rehace con ellas C1101 y C1102 para la clave de versión.
-FECHAS = [('p:AnoInicio', 11011), ('p:MesInicio', 11012), ('p:DiaInicio', 11013), ('p:AnoCierre', 11021), ('p:MesCierre', 11022), ('p:DiaCierre', 11023)]
+FECHAS = [('p:AnoInicio', 11021), ('p:MesInicio', 11022), ('p:DiaInicio', 11023), ('p:AnoCierre', 11011), ('p:MesCierre', 11012), ('p:DiaCierre', 11013)]
 # Claves de texto de las páginas (generar.cs) que el agente toma del XBRL: al fusionarlo con DEPOSITO.XML (055
 # FusionarDepositos) sólo añade del XML las claves 8xxxxxx, las de TR, SR, ID y la nota de emprendedor.
 TEXTOS = [('p:CNAE', 2001), ('p:DescripcionActividad', 2009), ('p:OtraInformacionMemoria', 300009)]

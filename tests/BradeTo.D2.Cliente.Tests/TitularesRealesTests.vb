@@ -32,6 +32,8 @@ Public Class TitularesRealesTests
 
     ' Dos titulares reales con el asistente TR: Aceptar escribe sus claves en el depósito; la huella digital hace el
     ' ZIP del depósito con los dos, y su clave de versión es la de los metadatos 4.0 para el lector del agente (030).
+    ' Una fecha del cambio de datos TR anterior al cierre del ejercicio da su aviso, y la instancia XBRL del ZIP
+    ' dice el ejercicio que el depósito nuevo trae: del 1 de enero al 31 de diciembre.
     <Fact>
     Public Sub DosTitularesRealesEnElDepositoConSuVersion()
         Using g As New Guion()
@@ -51,8 +53,11 @@ Public Class TitularesRealesTests
             g.Paso("frmPrincipal", Sub(f)
                                        Assert.Equal({"GARCIA LOPEZ, JUAN", "PEREZ RUIZ, ANA"}, {Globales.DepositoActual("C8230001"), Globales.DepositoActual("C8230011")})
                                        Assert.Equal("87654321X", Globales.DepositoActual("C8230014"))
+                                       ' 1 de junio (6 de enero sin la cultura es-ES): antes del cierre en los dos casos.
+                                       Globales.DepositoActual("C8234002") = "01.06." & Constantes.EjercicioAplicacion
                                        Guion.Menu(f, "Generar huella digital...").PerformClick()
                                    End Sub)
+            g.Mensaje("debe ser la de la aprobación de las cuentas", DialogResult.No)
             g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
             g.Mensaje("Antes de continuar debe guardar los cambios")
             g.Paso("FrmGeneracionEnvio", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
@@ -69,6 +74,9 @@ Public Class TitularesRealesTests
             Dim claves = ClavesD2Persistencia.ConsultarXML(deposito, True).Claves
             Assert.Equal({"GARCIA LOPEZ, JUAN", "PEREZ RUIZ, ANA"}, {claves("8230001"), claves("8230011")})
             Assert.Equal("4.0", UtilesClaveVersion.CalculaClaveVersionMetadatos(xml))
+            Dim xbrl = System.Xml.Linq.XDocument.Load(New MemoryStream(Galvelor.GARRATRA.Zip.MemoryZip.DesComprimeFichero("DEPOSITO.XBRL", File.ReadAllBytes(zip))))
+            Dim fecha = Function(p As String) String.Join("-", {"Ano", "Mes", "Dia"}.Select(Function(x) xbrl.Root.Elements().Single(Function(e) e.Name.LocalName = x & p).Value))
+            Assert.Equal({Constantes.EjercicioAplicacion & "-1-1", Constantes.EjercicioAplicacion & "-12-31"}, {fecha("Inicio"), fecha("Cierre")})
         End Using
     End Sub
 

@@ -114,14 +114,14 @@ Public Class clsGeneracionEnvio
     End Function
 
     ''' <summary>
-    ''' La fecha del cambio de datos TR es anterior al cierre del ejercicio (C11021/22/23).
+    ''' La fecha del cambio de datos TR es anterior al cierre del ejercicio (C11011/12/13).
     ''' </summary>
     Public Function FechaCambioDatosTRInferiorFechaCierre() As Boolean
         Dim fecha As Date
         If Not Date.TryParse(DepositoActual.Clave("C8234002"), fecha) Then Return False
         Dim anyo, mes, dia As Integer
-        If Not (Integer.TryParse(DepositoActual.Clave("C11021"), anyo) AndAlso Integer.TryParse(DepositoActual.Clave("C11022"), mes) AndAlso
-                Integer.TryParse(DepositoActual.Clave("C11023"), dia)) Then Return False
+        If Not (Integer.TryParse(DepositoActual.Clave("C11011"), anyo) AndAlso Integer.TryParse(DepositoActual.Clave("C11012"), mes) AndAlso
+                Integer.TryParse(DepositoActual.Clave("C11013"), dia)) Then Return False
         Return fecha.Date < New Date(anyo, mes, dia)
     End Function
 
