@@ -75,8 +75,8 @@ Public Class ClienteBatchTests
             .TipoCuestionario = SubtipoCuest.NombreCorto(SubtipoCuest.Subtipos.Normal), .IdiomaCuestionario = "Castellano",
             .EjercicioDepos = Constantes.EjercicioAplicacion, .Claves = New Dictionary(Of String, String) From {
                 {"1010", "B12345674"}, {"1020", denominacion}, {"2001", "6201"}, {"9001", "1"},
-                {"11011", CStr(Constantes.EjercicioAplicacion)}, {"11012", "1"}, {"11013", "1"},
-                {"11021", CStr(Constantes.EjercicioAplicacion)}, {"11022", "12"}, {"11023", "31"}}}
+                {"11011", CStr(Constantes.EjercicioAplicacion)}, {"11012", "12"}, {"11013", "31"},
+                {"11021", CStr(Constantes.EjercicioAplicacion)}, {"11022", "1"}, {"11023", "1"}}}
         If otras IsNot Nothing Then
             For Each clave In otras : info.Claves(clave.Key) = clave.Value : Next
         End If
