@@ -14,11 +14,13 @@ for dir in tests/*.Tests; do
   # Cada ensamblado con una carpeta personal nueva: los almacenes de certificados de Mono y lo que recuerdan sus
   # diálogos de ficheros (~/.mono/mwf_config) no pasan de unas pruebas a otras.
   casa=$(mktemp -d)
-  # Mono se cuelga a veces al descargar el dominio de las pruebas ya terminadas (sin resumen): se repite una vez.
+  # Mono se cuelga a veces al descargar el dominio de las pruebas ya terminadas (sin resumen), o cae en código nativo y
+  # su informe del fallo no termina ni atiende a TERM (por eso KILL): se repite una vez.
   for intento in 1 2; do
-    salida=$(HOME="$casa" timeout 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -nologo 2>&1); r=$?
-    [ $r -eq 124 ] && echo "$salida" | grep -q "Finished: *$nombre\$" && ! echo "$salida" | grep -q "TEST EXECUTION SUMMARY" || break
-    echo "$nombre: colgado al terminar; se repite"
+    salida=$(HOME="$casa" timeout -s KILL 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -nologo 2>&1); r=$?
+    echo "$salida" | grep -q "Native Crash Reporting" ||
+      { [ $r -eq 137 ] && echo "$salida" | grep -q "Finished: *$nombre\$" && ! echo "$salida" | grep -q "TEST EXECUTION SUMMARY"; } || break
+    echo "$nombre: colgado o caído; se repite"
   done
   rm -rf "$casa"
   echo "$salida"
