@@ -159,6 +159,10 @@ Partial Public MustInherit Class ControlBase
                 End If
 
             Case Keys.End, Keys.Home
+            Case Keys.Tab, Keys.Return, Keys.Escape
+            ' Any other key is typed into the field: the text is validated when the field is left.
+            Case Else
+                Return
         End Select
 
         ' The flag is saved because it may be switched off at 203. Every exit after that point
@@ -166,7 +170,7 @@ Partial Public MustInherit Class ControlBase
         ' no restore.
         validat = m_aplicacio.ValidarCampoActivo
         ' PageDown and PageUp change page without validating the current value. Every other
-        ' key validates first.
+        ' key listed above validates first.
         If resMoviment <> eResultatMovimentCamps.IntentCanviPagina AndAlso resMoviment <> eResultatMovimentCamps.IntentCanviPaginaRetroces Then
             Dim cancel As Boolean = False
             cancel = False

@@ -54,9 +54,14 @@ Public Class TitularesRealesTests
                                        Assert.Equal({"GARCIA LOPEZ, JUAN", "PEREZ RUIZ, ANA"}, {Globales.DepositoActual("C8230001"), Globales.DepositoActual("C8230011")})
                                        Assert.Equal("87654321X", Globales.DepositoActual("C8230014"))
                                        ' 1 de junio (6 de enero sin la cultura es-ES): antes del cierre en los dos casos.
-                                       Globales.DepositoActual("C8234002") = "01.06." & Constantes.EjercicioAplicacion
+                                       TecladoTests.Teclear("C8234002", "01.06." & Constantes.EjercicioAplicacion & vbTab)
                                        Guion.Menu(f, "Generar huella digital...").PerformClick()
                                    End Sub)
+            ' Al salir de la fecha del cambio TR se ofrece el asistente una sola vez.
+            g.Paso("MessageBoxForm", Sub(f)
+                                         Assert.Contains("asistente para rellenar los datos de los titulares reales", CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                         f.DialogResult = DialogResult.No
+                                     End Sub)
             g.Mensaje("debe ser la de la aprobación de las cuentas", DialogResult.No)
             g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
             g.Mensaje("Antes de continuar debe guardar los cambios")
