@@ -246,7 +246,7 @@ namespace Galvelor.AlviLia.MiroRen
 					if (!EsNumeric)
 						break;
 					// Un signe sol, o seguit només de zeros i del separador decimal ("-0", "-0,"), és un número que encara
-					// s'escriu (l'editor valida el text a cada tecla): el valor no canvia.
+					// s'escriu: el valor no canvia.
 					if ((text[0] == '-' || text[0] == '+') && text.Substring(1).Replace(Formatejadors.nfivisu.NumberDecimalSeparator, "").Trim('0').Length == 0)
 					{
 						valorReformatat = vCampExpr != null ? vCampExpr.ValStr : string.Empty;

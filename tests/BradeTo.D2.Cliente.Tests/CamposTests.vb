@@ -24,7 +24,7 @@ Public Class CamposTests
     End Sub
 
     ' Contesta un MessageBox (o MsgBox) cuyo texto contiene "texto".
-    Private Shared Sub Caja(ByVal g As Guion, ByVal texto As String, ByVal respuesta As DialogResult)
+    Friend Shared Sub Caja(ByVal g As Guion, ByVal texto As String, ByVal respuesta As DialogResult)
         g.Paso("MessageBoxForm", Sub(f)
                                      Assert.Contains(texto, CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                                      f.DialogResult = respuesta

@@ -58,10 +58,7 @@ Public Class TitularesRealesTests
                                        Guion.Menu(f, "Generar huella digital...").PerformClick()
                                    End Sub)
             ' Al salir de la fecha del cambio TR se ofrece el asistente una sola vez.
-            g.Paso("MessageBoxForm", Sub(f)
-                                         Assert.Contains("asistente para rellenar los datos de los titulares reales", CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                         f.DialogResult = DialogResult.No
-                                     End Sub)
+            CamposTests.Caja(g, "asistente para rellenar los datos de los titulares reales", DialogResult.No)
             g.Mensaje("debe ser la de la aprobación de las cuentas", DialogResult.No)
             g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
             g.Mensaje("Antes de continuar debe guardar los cambios")
