@@ -60,4 +60,44 @@ Public Class EnvioTests
         End Using
     End Sub
 
+    ' Tras generar la huella, y tras ver el grafo TR, los campos se siguen editando: lo tecleado se guarda, y generar
+    ' otra vez pregunta si volver a generar y lleva al paquete nuevo los valores nuevos.
+    <Fact>
+    Public Sub SeEditaTrasGenerarHuellaYVerGrafoTR()
+        Using g As New Guion()
+            GenerarHuella(g)
+            g.Paso("FrmGeneracionEnvio", Sub(f)
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmPrincipal", Sub(f)
+                                       TecladoTests.Teclear("C10000", "2000" & vbTab)
+                                       Assert.Equal("2000", Globales.DepositoActual("C10000"))
+                                       Guion.Menu(f, "Ver Grafo TR").PerformClick()
+                                   End Sub)
+            g.Mensaje("Antes de continuar debe guardar los cambios")
+            g.Paso("frmPrincipal", Sub(f)
+                                       TecladoTests.Teclear("C11000", "700" & vbTab)
+                                       Assert.Equal("700", Globales.DepositoActual("C11000"))
+                                       Guion.Menu(f, "Generar huella digital...").PerformClick()
+                                   End Sub)
+            g.Mensaje("volver a generar")
+            g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
+            g.Mensaje("Antes de continuar debe guardar los cambios")
+            g.Paso("FrmGeneracionEnvio", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
+            g.Paso("FrmGeneracionEnvio", Sub(f)
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Ejecutar(90)
+            Dim zip = Directory.GetFiles(Path.Combine(PathTrabajo.pathDirTrabajoBatch, "DEP1", "Presentacion"), "*.zip").Single()
+            Using paquete = IO.Compression.ZipFile.OpenRead(zip)
+                Dim instancia = New StreamReader(paquete.GetEntry("DEPOSITO.XBRL").Open()).ReadToEnd()
+                Assert.Contains(">2000</p:TotalActivo>", instancia)
+                Assert.Contains(">700</p:ActivoNoCorriente>", instancia)
+            End Using
+        End Using
+    End Sub
+
 End Class
