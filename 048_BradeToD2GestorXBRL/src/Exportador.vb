@@ -28,12 +28,17 @@ Public Class Exportador
                                                   fechaInicioActual.ToString("yyyy-MM-dd"), fechaCierreActual.ToString("yyyy-MM-dd"))
         ' Los importes del depósito van en euros, como los pide ObtenerD2: sin multiplicar.
         exportacion.Potencia10MultiplicacioImports = 0
-        ' Los importes se guardan como se teclean, con coma decimal y quizá punto de miles ("1.500,50", "1.500"); la
-        ' exportación los lee con punto decimal y sin separador de miles (1500.50, 1500). Solo lo que ya está así, como
-        ' lo guarda el Importador (dígitos, quizá con signo y un punto con hasta dos decimales: códigos, "2500.75"), o
-        ' no es un número va como está; cualquier otro número se lee en la cultura del programa.
+        ' Los importes (las claves que sus metadatos marcan como importe) se guardan como se teclean, con coma decimal y
+        ' quizá punto de miles ("1.500,50", "1.500"); la exportación los lee con punto decimal y sin separador de miles
+        ' (1500.50, 1500). Un importe que ya está así, como lo guarda el Importador (dígitos, quizá con signo y un punto con
+        ' hasta dos decimales: "2500.75"), o que no es un número va como está; cualquier otro se lee en la cultura del
+        ' programa. Las demás claves (textos, códigos, fechas) van como están.
+        Dim filas As DataSetsCDRom.Metadatos.DSTClaves = Depuracion.Formularios.Cache.Claves.DameClaves(idCuest)
+        Dim idClave As Decimal
         For Each clave As KeyValuePair(Of String, String) In claves
-            exportacion.EstablirValorCamp(clave.Key, If(Not Text.RegularExpressions.Regex.IsMatch(clave.Value, "^-?[0-9]+(\.[0-9]{1,2})?$") AndAlso IsNumeric(clave.Value),
+            Dim esImporte As Boolean = Decimal.TryParse(clave.Key, idClave) AndAlso Importador.EsImporte(
+                filas.GTC_T_CLAVES.FindByCOD_PLAN_CONTABLECOD_TIPO_CUESTIONARIOCOD_CLAVE(idCuest.COD_PLAN_CONTABLE, idCuest.COD_TIPO_CUESTIONARIO, idClave))
+            exportacion.EstablirValorCamp(clave.Key, If(esImporte AndAlso Not Text.RegularExpressions.Regex.IsMatch(clave.Value, "^-?[0-9]+(\.[0-9]{1,2})?$") AndAlso IsNumeric(clave.Value),
                                                         CDec(clave.Value).ToString(Globalization.CultureInfo.InvariantCulture), clave.Value))
         Next
         exportacion.EstablirIdentificadorEmpresa(idCuest.CIF)

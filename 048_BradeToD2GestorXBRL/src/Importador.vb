@@ -361,7 +361,7 @@ Public Class Importador
         Return Galvelor.AlviLia.Arrodonir.RoundSimArit(valor, numDecimales)
     End Function
 
-    Private Function EsImporte(ByVal filaClave As DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow) As Boolean
+    Friend Shared Function EsImporte(ByVal filaClave As DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow) As Boolean
         If filaClave Is Nothing Then Return False
 
         If filaClave.IsIMPORTENull = False AndAlso filaClave.IMPORTE = 1 * -1 Then

@@ -6,10 +6,15 @@ Imports Xunit
 Public Class EnvioTests
 
     ' Depósito del asistente con denominación social y correos (cumple las obligatorias) y, si se da, el activo (total y
-    ' no corriente, sin avisos) tecleado; generar huella digital guardando al pedirlo.
+    ' no corriente, sin avisos) tecleado tras dos textos que parecen números: la actividad (al entrar sale el selector de
+    ' CNAE, que se cierra sin elegir) y la otra información de la memoria; generar huella digital guardando al pedirlo.
     Public Shared Sub GenerarHuella(ByVal g As Guion, ByVal ParamArray activo() As String)
         ArranqueTests.NuevoDeposito(g)
         g.Paso("frmPrincipal", Sub(f)
+                                   If activo.Length > 0 Then
+                                       TecladoTests.Teclear("C2009", "3.141")
+                                       TecladoTests.Teclear("C300009", "12.05.2025")
+                                   End If
                                    For i = 0 To activo.Length - 1
                                        TecladoTests.Teclear({"C10000", "C11000"}(i), activo(i) & vbTab)
                                    Next
@@ -21,6 +26,7 @@ Public Class EnvioTests
                                    Globales.DepositoActual.MarcarComoModificado()
                                    Guion.Menu(f, "Generar huella digital...").PerformClick()
                                End Sub)
+        If activo.Length > 0 Then g.Paso("frmSeleccionCnae25", Sub(f) f.DialogResult = DialogResult.Cancel)
         g.Mensaje("modelo informativo sobre acciones", DialogResult.No)
         g.Mensaje("Antes de continuar debe guardar los cambios")
         g.Paso("FrmGeneracionEnvio", Sub(f) Guion.Pulsar(f, "btnSiguiente"))
@@ -28,7 +34,8 @@ Public Class EnvioTests
 
     ' Generar huella digital: el asistente escribe en Presentacion el paquete zip, la huella y el PDF de la instancia
     ' con la huella, que abre; la presentación queda habilitada. El activo tecleado con punto de miles (el total, mil
-    ' quinientos; el no corriente, millón y medio) va con su valor a la instancia XBRL del paquete.
+    ' quinientos; el no corriente, millón y medio) va con su valor a la instancia XBRL del paquete; los textos, como se
+    ' teclearon.
     <Fact>
     Public Sub GenerarHuellaDigital()
         Using g As New Guion()
@@ -54,6 +61,8 @@ Public Class EnvioTests
                 Dim instancia = New StreamReader(paquete.GetEntry("DEPOSITO.XBRL").Open()).ReadToEnd()
                 Assert.Contains(">1500</p:TotalActivo>", instancia)
                 Assert.Contains(">1500000</p:ActivoNoCorriente>", instancia)
+                Assert.Contains(">3.141</p:DescripcionActividad>", instancia)
+                Assert.Contains(">12.05.2025</p:OtraInformacionMemoria>", instancia)
             End Using
             Threading.Thread.Sleep(500)
             Assert.EndsWith(".InstanciaHuella.pdf", g.Abiertos.Single())

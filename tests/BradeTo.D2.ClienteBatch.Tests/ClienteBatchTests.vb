@@ -134,8 +134,9 @@ Public Class ClienteBatchTests
         Dim deposito = Path.Combine(_carpeta, "DEP1")
 
         ' Con importes escritos como los teclea el usuario, con punto de miles (el total, mil quinientos; el no
-        ' corriente también con decimales), y los correos de la empresa y del presentante.
-        Dim importes As New Dictionary(Of String, String) From {{"10000", "1.500"}, {"11000", "1.500,50"},
+        ' corriente también con decimales), textos que parecen números (la actividad, la otra información de la memoria) y
+        ' los correos de la empresa y del presentante.
+        Dim importes As New Dictionary(Of String, String) From {{"10000", "1.500"}, {"11000", "1.500,50"}, {"2009", "3.141"}, {"300009", "12.05.2025"},
             {"1037", "empresa@ejemplo.es"}, {"8081209", "presentante@ejemplo.es"}}
         Assert.Equal(0, Ejecuta("/CARGAR", "/NOMBRE:DEP1", dir, "/DATOSENTRADA:" & Zip("DEP1", "Empresa de prueba", importes), err))
         Assert.Empty(Errores())
@@ -156,11 +157,13 @@ Public Class ClienteBatchTests
         ' Con los correos rellenos, sin avisos (darían 1) ni errores (2).
         Assert.Equal(0, Ejecuta("/PREGENERAR", "/NOMBRE:DEP1", dir, err))
         Assert.True(File.Exists(Path.Combine(deposito, "Presentacion", "DEPOSITO.XML.previo")))
-        ' Los importes van con su valor a la instancia XBRL del paquete.
+        ' Los importes van con su valor a la instancia XBRL del paquete; los textos, como se escribieron.
         Using paquete = File.OpenRead(Directory.GetFiles(Path.Combine(deposito, "Presentacion"), "*.zip").Single())
             Dim instancia = Text.Encoding.UTF8.GetString(Comprimir.DescomprimirEnMemoria(paquete)("DEPOSITO.XBRL"))
             Assert.Contains(">1500</p:TotalActivo>", instancia)
             Assert.Contains(">1500.50</p:ActivoNoCorriente>", instancia)
+            Assert.Contains(">3.141</p:DescripcionActividad>", instancia)
+            Assert.Contains(">12.05.2025</p:OtraInformacionMemoria>", instancia)
         End Using
         Dim salida = Path.Combine(_carpeta, "salida")
         Assert.InRange(Ejecuta("/TERMINARENVIO", "/NOMBRE:DEP1", dir, "/DIRSALIDA:" & salida, err), 0, 1)
