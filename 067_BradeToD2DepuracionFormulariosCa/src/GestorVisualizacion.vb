@@ -27,6 +27,7 @@ Namespace Global.BradeTo.D2.Depuracion.Formularios.GestorVisualizacion
             End If
             Dim definicion As Formul = htFormuls(fichero)
             Dim fv As Galvelor.AlviLia.FormulValor = vFormulsGlob.DameFormulValor(idCuest)
+            ' Pedidos de sólo lectura (el PDF de la huella, el grafo TR) no bloquean los valores que el visor ya edita.
             If modificable OrElse definicion.GetFormulValor(0) IsNot fv Then fv.Modificable = modificable
             definicion.SetFormulValor(fv)
             Return definicion
