@@ -224,7 +224,12 @@ public class ArbreNavegacio : ISerializable
 		}
 		if (posicio > -1)
 		{
+			NodArbreNavegacio pare = GetNode((nodes[posicio] as NodArbreNavegacio).codiNodepare);
 			nodes.RemoveAt(posicio);
+			if (pare != null && pare.numFills > 0)
+			{
+				pare.numFills--;
+			}
 		}
 	}
 
