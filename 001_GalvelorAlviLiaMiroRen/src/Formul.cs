@@ -901,7 +901,7 @@ namespace Galvelor.AlviLia.MiroRen
 				for (int i = 0; i < ultVisual; i++)
 				{
 					Visual vis = GetVisual(i);
-					if (vis != null)
+					if (vis != null && vis.NHashCamps == numHash)
 					{
 						List<int> listPags;
 						if (!diccPag.ContainsKey(vis.NomCamp))
