@@ -455,8 +455,8 @@ namespace Galvelor.AlviLia.MiroRen
                 info.Write(fons.Count);
                 for (i = 0; i < fons.Count; i++)
                 {
-                    info.Write(this.GetFons(i).Length);
-                    info.Write(this.GetFons(i).ToArray());
+                    info.Write(this.GetFons(i) == null ? 0L : this.GetFons(i).Length);
+                    info.Write(this.GetFons(i) == null ? new byte[0] : this.GetFons(i).ToArray());
                 }
                 info.Write(imp1);
                 info.Write(imp2);
@@ -635,6 +635,7 @@ namespace Galvelor.AlviLia.MiroRen
             { // num modalitats a retallar
                 fons.RemoveRange(num, numAct - num);
                 marcs.RemoveRange(num, numAct - num);
+                if (indAct >= num) indAct = num - 1;
             }
             else
                 // num modalitats a posar
