@@ -30,8 +30,7 @@ namespace Galvelor.AlviLia.Expresions
 
         public CEvalExpr(System.Runtime.Serialization.SerializationInfo info, System.Runtime.Serialization.StreamingContext context)
         {
-            m_itemStack = new ItemInfoStack();
-            pushDummyValue();
+            m_itemStack = (ItemInfoStack)info.GetValue("ItemStack", typeof(ItemInfoStack));
             m_expression = info.GetString("expr");
         }
 
