@@ -59,7 +59,7 @@ namespace Galvelor.AlviLia.Expresions
             IValorCampExpr val = new ValorCampExpr(pArg[0]);
 
             val.VisuTipus = EVisuTipus.FORMAT_NUMERIC;
-            if (Math.Abs(pArg[0].Valor) >= 710.476m)
+            if (Math.Abs(Math.Sinh((double)pArg[0].Valor)) >= (double)decimal.MaxValue)
             {
                 val.Exception = IValorCampExpr.EEvalException.MathError;
                 if(pArg[0].Valor > decimal.Zero)
