@@ -231,7 +231,7 @@ namespace Galvelor.AlviLia.Expresions
 				tokens.Clear();
 				w = opMap.symbolAt(i);
 				for(j = 0; j < tksList.Count; ++j) {
-					if(tksList.get_Token(j).token == w) {
+					if(tksList.get_Token(j).token == w && tksList.get_Token(j).tipus != Token.EtipusToken.tt_CONSTANT_STRING) {
 						tksList.get_Token(j).tipus = tipusOperador;
 						tokens.Add(tksList.get_Token(j));
 					} else if(!EsAlfabetic(w) && tksList.get_Token(j).tipus == Token.EtipusToken.tt_NODEF) {
@@ -332,7 +332,7 @@ namespace Galvelor.AlviLia.Expresions
 				return;
 			int trobat = tk.token.IndexOf(busco, apartir);
 			if(trobat > -1) {
-				if(trobat > 0) {
+				if(trobat > apartir) {
 					Token t = new Token(tk.token.Substring(apartir, trobat - apartir), tk.pos + apartir, tk.tipus);
 					tokensList.Add(t);
 				}
