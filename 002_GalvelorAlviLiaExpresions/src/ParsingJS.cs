@@ -88,7 +88,7 @@ namespace Galvelor.AlviLia.Expresions
 
             }else{
         		sb.Append("'");
-				sb.Append(val.ValStr);
+				sb.Append(val.ValStr.Replace("\\", "\\\\").Replace("'", "\\'"));
 				sb.Append("'");
             }
 			sb.Append(")");
@@ -265,7 +265,7 @@ namespace Galvelor.AlviLia.Expresions
 
         private void ObtenirClausSigneQuadre(ItemInfoStack infoStack, SItemInfo sItem, StringBuilder sb)
         {
-            if (sItem.pFillsNode == null)
+            if (sItem.pFillsNode == null || sItem.pFillsNode.Length < 2 || sItem.pFillsNode[1] < 0)
                 return;
             List<DepsQuadre> llistaDeps = new List<DepsQuadre>();
             RecorrerArbreQuadre(infoStack, sItem.pFillsNode[1], true, llistaDeps);
@@ -303,6 +303,8 @@ namespace Galvelor.AlviLia.Expresions
                 {
 					for (int i=0; i < sItem.nbArgs; ++i)
 					{
+						if(sItem.pFillsNode[i] < 0)
+							continue;
 						if(sItem.pEval.TipQuadre(i) == IMathExprItemEvaluator.ETipusQuadre.quadra_express)
 						{
 							RecorrerArbreQuadre(infoStack, sItem.pFillsNode[i], !esSuma, llistaDeps);
