@@ -107,7 +107,10 @@ namespace Galvelor.alviLia.Imgs
                     {
                         m_svg.Width = new SvgUnit(SvgUnitType.Pixel, m_tamany.Width);
                         m_svg.Height = new SvgUnit(SvgUnitType.Pixel, m_tamany.Height);
+                        var estat = g.Save();
+                        g.TranslateTransform(X, Y);
                         m_svg.Draw(g);
+                        g.Restore(estat);
                     }
                     break;
             }
