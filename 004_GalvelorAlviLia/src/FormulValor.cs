@@ -156,6 +156,7 @@ namespace Galvelor.AlviLia
             }
             descomp.Position = 0L;
             BinaryFormatter formatter = new BinaryFormatter();
+            formatter.Binder = new DefinicioFormulariBinder();
             try
             {
                 return (FormulValor)formatter.Deserialize(descomp);
@@ -215,6 +216,7 @@ namespace Galvelor.AlviLia
             }
             descomp.Position = 0L;
             BinaryFormatter formatter = new BinaryFormatter();
+            formatter.Binder = new DefinicioFormulariBinder();
             try
             {
                 return (FormulValor)formatter.Deserialize(descomp);

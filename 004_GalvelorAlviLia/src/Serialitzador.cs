@@ -1,10 +1,39 @@
 using Galvelor.GARRATRA.Zip;
 using System;
 using System.IO;
+using System.Runtime.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 
 namespace Galvelor.AlviLia
 {
+    /// <summary>
+    /// Tipus que admet la des-serialització d'una definició de formulari: els del programa, les col·leccions,
+    /// els tipus bàsics, MemoryStream i els de System.Drawing. Qualsevol altre tipus es refusa.
+    /// </summary>
+    public sealed class DefinicioFormulariBinder : SerializationBinder
+    {
+        private static readonly string[] tipusBasics = new string[] {
+            "System.String", "System.Boolean", "System.Byte", "System.SByte", "System.Char",
+            "System.Decimal", "System.Double", "System.Single", "System.Int16", "System.Int32",
+            "System.Int64", "System.UInt16", "System.UInt32", "System.UInt64",
+            "System.DateTime", "System.TimeSpan", "System.Guid", "System.IO.MemoryStream" };
+
+        public override Type BindToType(string assemblyName, string typeName)
+        {
+            string nom = typeName.EndsWith("[]", StringComparison.Ordinal) ? typeName.Substring(0, typeName.Length - 2) : typeName;
+            if (assemblyName.StartsWith("Galvelor.", StringComparison.Ordinal)
+                || assemblyName.StartsWith("System.Drawing,", StringComparison.Ordinal)
+                || (assemblyName.StartsWith("mscorlib", StringComparison.Ordinal)
+                    && (nom.StartsWith("System.Collections.", StringComparison.Ordinal)
+                        || nom.StartsWith("System.Nullable`1", StringComparison.Ordinal)
+                        || Array.IndexOf(tipusBasics, nom) >= 0)))
+            {
+                return null;
+            }
+            throw new SerializationException("Tipo no permitido en la definición de formulario: " + typeName);
+        }
+    }
+
     /// <summary>
     /// Util classe to serialize IDefFormat
     /// </summary>
