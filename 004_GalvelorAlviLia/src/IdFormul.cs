@@ -295,30 +295,32 @@ namespace Galvelor.AlviLia
         public static bool Equals(IdFormul idForm1, IdFormul idForm2)
         {
             if (idForm1 == null || idForm2 == null) return false;
-            if (idForm1.identificador.Count > 0 &&
-                idForm1.identificador.Contains("D_EJERANT")) idForm1.identificador.Remove("D_EJERANT");
-            if (idForm2.identificador.Count > 0 &&
-                idForm2.identificador.Contains("D_EJERANT")) idForm2.identificador.Remove("D_EJERANT");
-            System.Collections.IDictionaryEnumerator enumerador = idForm1.identificador.GetEnumerator();
+            IDictionary ident1 = new Hashtable(idForm1.identificador);
+            IDictionary ident2 = new Hashtable(idForm2.identificador);
+            if (ident1.Count > 0 &&
+                ident1.Contains("D_EJERANT")) ident1.Remove("D_EJERANT");
+            if (ident2.Count > 0 &&
+                ident2.Contains("D_EJERANT")) ident2.Remove("D_EJERANT");
+            System.Collections.IDictionaryEnumerator enumerador = ident1.GetEnumerator();
             string s1, s2;
             while (enumerador.MoveNext())
             {
                 s1 = enumerador.Value as string;
                 if (s1.Length > 0)
                 {
-                    if (idForm2.identificador.Contains(enumerador.Key) == false) return false;
-                    s2 = idForm2.identificador[enumerador.Key] as string;
+                    if (ident2.Contains(enumerador.Key) == false) return false;
+                    s2 = ident2[enumerador.Key] as string;
                     if (s2.Length > 0 && !string.Equals(s1, s2)) return false;
                 }
             }
-            enumerador = idForm2.identificador.GetEnumerator();
+            enumerador = ident2.GetEnumerator();
             while (enumerador.MoveNext())
             {
                 s1 = enumerador.Value as string;
                 if (s1.Length > 0)
                 {
-                    if (idForm1.identificador.Contains(enumerador.Key) == false) return false;
-                    s2 = idForm1.identificador[enumerador.Key] as string;
+                    if (ident1.Contains(enumerador.Key) == false) return false;
+                    s2 = ident1[enumerador.Key] as string;
                     if (s2.Length > 0 && !string.Equals(s1, s2)) return false;
                 }
             }
