@@ -20,7 +20,9 @@ namespace Bradeto.IURE.AgentePersistenciaIURE {
 			// Both folders are created up front so Save never fails on a missing directory.
 			DirectorioConfigLocal = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "IURE","Configuracion");
 			if (!Directory.Exists(DirectorioConfigLocal))	Directory.CreateDirectory(DirectorioConfigLocal);
-			DirectorioConfigComun = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "IURE","ConfiguracionDef");
+			// En Linux la carpeta común de datos (/usr/share) no admite escritura: se usa la del usuario.
+			Environment.SpecialFolder carpetaComun = Environment.OSVersion.Platform == PlatformID.Unix ? Environment.SpecialFolder.LocalApplicationData : Environment.SpecialFolder.CommonApplicationData;
+			DirectorioConfigComun = Path.Combine(Environment.GetFolderPath(carpetaComun), "IURE","ConfiguracionDef");
 			if (!Directory.Exists(DirectorioConfigComun)) Directory.CreateDirectory(DirectorioConfigComun);
 		}
 
