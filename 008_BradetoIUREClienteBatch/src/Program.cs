@@ -112,9 +112,10 @@ namespace Bradeto.IURE.ClienteBatch
             }
             catch (Exception ex)
             {
-                 // Exceptions that reach this point show a dialog and then return normally,
-                 // without going through FinProceso.
+                 // Exceptions that reach this point show a dialog and then end the process
+                 // with code 2 through FinProceso.
                  MessageBox.Show(ex.ToString());
+                 Program.FinProceso(2);
             }
         }
 
