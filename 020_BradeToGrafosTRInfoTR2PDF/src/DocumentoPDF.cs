@@ -450,6 +450,9 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
                 //Siempre nueva pï¿½gina cuando se escribe la imagen del TR
                 DocPdf.NewPage();
                 DirectContent.AddImage(img, false);
+                DocPdf.SetPageSize(PageSize.A4);
+                DocPdf.NewPage();
+                PosicionY = DocPdf.PageSize.Top - MARGEN_ARRIBA;
                 imgM.Dispose();
             }
             GC.Collect();
