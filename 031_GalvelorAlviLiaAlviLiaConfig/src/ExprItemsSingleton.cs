@@ -9,6 +9,7 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 		#region Variables privadas
 		private static ExprItemsSingleton instancia = new ExprItemsSingleton();
 		private static double hRefresc = 8;
+		private static readonly object bloqueig = new object();
 		#endregion
 		#region Constructors: Singleton
 		private ExprItemsSingleton()
@@ -60,20 +61,29 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 
 		public static operatorMap DaMapaOperadores(string sSeccio)
 		{
-			LeeConfiguracion(sSeccio);
-			return hashConfig[sSeccio].opMap;
+			lock (bloqueig)
+			{
+				LeeConfiguracion(sSeccio);
+				return hashConfig[sSeccio].opMap;
+			}
 		}
 
 		public static functionMap DaMapaFunciones(string sSeccio)
 		{
-			LeeConfiguracion(sSeccio);
-			return hashConfig[sSeccio].fuMap;
+			lock (bloqueig)
+			{
+				LeeConfiguracion(sSeccio);
+				return hashConfig[sSeccio].fuMap;
+			}
 		}
 
 		public static List<string> DaPrefijos(string sSeccio)
 		{
-			LeeConfiguracion(sSeccio);
-			return hashConfig[sSeccio].prefixos;
+			lock (bloqueig)
+			{
+				LeeConfiguracion(sSeccio);
+				return hashConfig[sSeccio].prefixos;
+			}
 		}
 		public static double HoresRefresc
 		{
