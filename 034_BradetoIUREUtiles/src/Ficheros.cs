@@ -13,6 +13,7 @@ namespace Bradeto.IURE.Utiles
                 System.Security.Principal.NTAccount account = (System.Security.Principal.NTAccount)everyoneSid.Translate(typeof(System.Security.Principal.NTAccount));
                 System.Security.AccessControl.DirectorySecurity ds = System.IO.Directory.GetAccessControl(carpeta);
                 ds.AddAccessRule(new System.Security.AccessControl.FileSystemAccessRule(account.ToString(), System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow));
+                System.IO.Directory.SetAccessControl(carpeta, ds);
             }
             catch (System.Exception)
             { }
