@@ -503,7 +503,7 @@ namespace Galvelor.AlviLia.Cyrania.CuestCyrania
 		}
         public void SetFechaActualNull()
         {
-            SetStringId(DAT_FECHAACTUAL, "");
+            SetStringDada(DAT_FECHAACTUAL, "");
         }
 
 		public DateTime FechaModificacion
@@ -533,7 +533,7 @@ namespace Galvelor.AlviLia.Cyrania.CuestCyrania
 		}
         public void SetFechaModificacionNull()
         {
-            SetStringId(DAT_FECHAMODIFICACION, "");
+            SetStringDada(DAT_FECHAMODIFICACION, "");
         }
 		public DateTime FechaRecepcion
 		{
@@ -562,7 +562,7 @@ namespace Galvelor.AlviLia.Cyrania.CuestCyrania
 		}
         public void SetFechaRecepcionNull()
         {
-            SetStringId(DAT_FECHARECEPCION, "");
+            SetStringDada(DAT_FECHARECEPCION, "");
         }
 		public string CNAE
 		{
