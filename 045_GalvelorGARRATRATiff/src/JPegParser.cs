@@ -207,10 +207,11 @@ namespace Galvelor.GARRATRA.Tiff {
           Cs[j] = LlegeixByte(arr, ref posIni);
           Td[j] = Llegeix14bits(arr, ref posIni);
           Ta[j] = Llegeix58bits(arr, ref posIni);
-          Ss[j] = LlegeixByte(arr, ref posIni);
-          Se[j] = LlegeixByte(arr, ref posIni);
-          Ah[j] = Llegeix14bits(arr, ref posIni);
-          Al[j] = Llegeix58bits(arr, ref posIni);
+          int posScan = posIni + 2 * (imageComponents - j - 1);
+          Ss[j] = LlegeixByte(arr, ref posScan);
+          Se[j] = LlegeixByte(arr, ref posScan);
+          Ah[j] = Llegeix14bits(arr, ref posScan);
+          Al[j] = Llegeix58bits(arr, ref posScan);
           sb.Append("\tCs: ");
           sb.Append(Cs[j]);
           sb.Append("\tTd: ");
