@@ -369,15 +369,14 @@ namespace Galvelor.GARRATRA.Tiff
         {
             if (strm.CanWrite && strm.CanSeek)
             {
-                long posstrmini;
-                posstrmini = strm.Position;
-                memstrm = strm;
+                memstrm = new MemoryStream(AproximateSize());
                 WriteHeader();
-                memstrm.Seek(8 + posstrmini, System.IO.SeekOrigin.Begin);
+                memstrm.Seek(8, System.IO.SeekOrigin.Begin);
                 WriteImageData();
                 ArreglaJpegTiff();
                 EscriuTagData();
                 EscriuTags();
+                ((MemoryStream)memstrm).WriteTo(strm);
                 return true;
             }
             else return false;
