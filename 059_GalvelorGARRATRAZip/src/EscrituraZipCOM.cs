@@ -26,7 +26,7 @@ namespace Galvelor.GARRATRA.Zip {
 			try {
 				//-- Comprobar si existe zip, si no crearlo
 				if( File.Exists(zip) ) {
-					zipFile = new ZipFile(System.IO.File.OpenRead(zip));
+					zipFile = new ZipFile(zip);
 					if( sobreescribir == false ) {
 						if( zipFile.FindEntry(Path.GetFileName(fichero), true) > -1 ) {
 							//-- Fichero en uso
@@ -71,7 +71,7 @@ namespace Galvelor.GARRATRA.Zip {
 			try {
 				//-- Comprobar si existe zip, si no crearlo
 				if( File.Exists(zip) ) {
-					zipFile = new ZipFile(System.IO.File.OpenRead(zip));
+					zipFile = new ZipFile(zip);
 					if( sobreescribir == false ) {
 						if( zipFile.FindEntry(Path.GetFileName(nombreinterno), true) > -1 ) {
 							//-- Fichero en uso
