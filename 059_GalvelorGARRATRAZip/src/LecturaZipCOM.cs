@@ -137,7 +137,7 @@ namespace Galvelor.GARRATRA.Zip {
           byte[] data = new byte[2048];
 
           while( true ) {
-            if( theEntry.Size > 0 ) {
+            if( theEntry.Size != 0 ) {
               bytes = zipStrea.Read(data, 0, data.Length);
             }
             if( bytes <= 0 ) {
@@ -210,7 +210,7 @@ namespace Galvelor.GARRATRA.Zip {
             byte[] data = new byte[2048];
 
             while( true ) {
-              if( theEntry.Size > 0 ) {
+              if( theEntry.Size != 0 ) {
                 size = zipStrea.Read(data, 0, data.Length);
               }
               if( size <= 0 ) {
@@ -270,7 +270,7 @@ namespace Galvelor.GARRATRA.Zip {
             byte[] data = new byte[2048];
 
             while( true ) {
-              if( theEntry.Size > 0 ) {
+              if( theEntry.Size != 0 ) {
                 size = zipStrea.Read(data, 0, data.Length);
               }
               if( size <= 0 ) {
