@@ -164,7 +164,7 @@ namespace Galvelor.GARRATRA.Zip {
 						byte[] data = new byte[2048];
 
 						while( true ) {
-							if( theEntry.Size > 0 ) {
+							if( theEntry.Size != 0 ) {
 								size = zipInStream.Read(data, 0, data.Length);
 							}
 							if( size <= 0 ) {
