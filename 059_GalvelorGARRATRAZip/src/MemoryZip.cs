@@ -182,7 +182,8 @@ namespace Galvelor.GARRATRA.Zip
                 XmlWriterSettings xsw = new XmlWriterSettings();
                 using (XmlWriter writer = XmlWriter.Create(mswriter, xsw))
                 {
-                    writer.WriteStartDocument();
+                    if (!(xmldoc.FirstChild is XmlDeclaration))
+                        writer.WriteStartDocument();
                     xmldoc.Save(writer);
                     writer.Flush();
 
