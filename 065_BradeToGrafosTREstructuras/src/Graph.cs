@@ -268,7 +268,6 @@ public class Graph<TNode, TEdge>
 
                 if (!visited.Contains(child) && HasCycleDFS(child, visited, recStack, allowedEdgePredicate, out cycledEdge))
                 {
-                    cycledEdge = e;
                     return true;
                 }
                 else if (recStack.Contains(child))
