@@ -9,6 +9,7 @@ namespace BradeTo.GrafosTR.Estructuras
         Dictionary<string, Sociedad> _sociedades;
         List<string> _errores;
         List<byte[]> _paginasTR;
+        HashSet<string> _destinosEnCurso = new HashSet<string>();
 
         public string NombreSociedadPrincipal { get; set; }
         public string NifSociedadPrincipal { get; set; }
@@ -100,6 +101,12 @@ namespace BradeTo.GrafosTR.Estructuras
             // Comprueba si hay camino
             hayCamino = caminos.Any();
 
+            // Si ya se está calculando este destino, no vuelve a entrar en él
+            if (_destinosEnCurso.Add(nodoDestino) == false)
+            {
+                return 0;
+            }
+
             // Guarda los que ya se han procesado
             List<Participacion> procesados = new List<Participacion>();
 
@@ -132,6 +139,7 @@ namespace BradeTo.GrafosTR.Estructuras
                 }
             }
 
+            _destinosEnCurso.Remove(nodoDestino);
             return total;
         }
         #endregion
