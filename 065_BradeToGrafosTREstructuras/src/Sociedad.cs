@@ -261,7 +261,7 @@ namespace BradeTo.GrafosTR.Estructuras
                         if (!NIF.Comprobar_NIF(Documento) ) ErroresValidacion.Add(error);
                         break;
                     case "2":
-                        if (!NIF.Comprobar_CIF(Documento)) ErroresValidacion.Add(error);
+                        if (!NIF.Comprobar_NIF(Documento)) ErroresValidacion.Add(error);
                         break;
                     case "3":
                         if (!NIF.Comprobar_NIE(Documento)) ErroresValidacion.Add(error);
