@@ -52,7 +52,6 @@ namespace BradeTo.GrafosTR.Estructuras
                     {
                         if (HasCycleDFS(edge.To, visited, recStack, allowedEdges, out cycledEdge))
                         {
-                            cycledEdge = edge;
                             return true;
                         }
                     }
