@@ -188,8 +188,13 @@ namespace BradeTo.GrafosTR.Estructuras
             }
         }
 
+        // Destinos cuyo cálculo está en curso: dos sociedades que se participan no vuelven a entrar una en otra
+        private readonly HashSet<Sociedad> destinosEnCurso = new HashSet<Sociedad>();
+
         private double CalculaDerechoDeVotoIndirecto(Sociedad origen, Sociedad destino, List<Participacion> flechasPermitidas)
         {
+            if (!destinosEnCurso.Add(destino))
+                return 0;
             var procesados = new List<Participacion>();
             double total = 0;
             foreach (var camino in GetAllPathsNew(origen, destino, p => flechasPermitidas.Contains(p)))
@@ -207,6 +212,7 @@ namespace BradeTo.GrafosTR.Estructuras
                     procesados.Add(ultima);
                 }
             }
+            destinosEnCurso.Remove(destino);
             return total;
         }
 
