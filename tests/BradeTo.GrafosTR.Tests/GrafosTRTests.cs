@@ -59,6 +59,36 @@ namespace BradeTo.GrafosTR.Tests
         }
 
         [Fact]
+        public void UnNIFDePersonaFisicaEsValido()
+        {
+            var claves = ClavesDeposito();
+            claves["8230003"] = "2";           // tipo de documento NIF, con un NIF válido
+            var info = new InfoParticipacionesTR();
+            Assert.True(info.LlenarInfo(claves, 2023));
+            info.ProcesaGrafo();
+            Assert.Empty(info.DameIncidencias(Tipo.Error));
+        }
+
+        [Fact]
+        public void DosSociedadesQueSeParticipanNoDetienenElCalculo()
+        {
+            // HOLDING SL tiene el 60% de OTRA SL, y OTRA SL el 20% de HOLDING SL
+            var claves = ClavesDeposito();
+            claves["8230211"] = "12345678Z"; claves["8230212"] = "2"; claves["8230213"] = "OTRA SL"; claves["8230214"] = "ES";
+            claves["8230215"] = "2"; claves["8230216"] = "B87654323"; claves["8230217"] = "ES";
+            claves["8231021"] = "12345678Z"; claves["8231022"] = "B12345674"; claves["8231023"] = "B87654323"; claves["8231024"] = "60";
+            claves["8231031"] = "12345678Z"; claves["8231032"] = "B87654323"; claves["8231033"] = "B12345674"; claves["8231034"] = "20";
+            var info = new InfoParticipacionesTR();
+            Assert.True(info.LlenarInfo(claves, 2023));
+            info.ProcesaGrafo();
+            var tr = info.ParticipadaPrincipal.Participantes.Single(p => p.SociedadParticipante.EsPersonaFisica);
+            Assert.Equal(35, tr.DerechoDeVotoPorcentajeParticipacionIndirectaCalculado.Value, 6);
+            // El ciclo se atribuye a una de las dos sociedades que lo forman, no al titular real que llega a él
+            string recursivo = info.DameErrores(Tipo.ErrorValidacion).Single(i => i.Codigo == "ErrorRecursivo").Descripcion;
+            Assert.True(recursivo.Contains("OTRA SL") || recursivo.Contains("HOLDING SL"), recursivo);
+        }
+
+        [Fact]
         public void LosDatosErroneosDejanIncidencias()
         {
             var claves = ClavesDeposito();
