@@ -373,6 +373,7 @@ namespace Galvelor.AlviLia.MiroRen
             {
                 ms2.Position = 0;
                 BinaryFormatter binaryFormatter = new BinaryFormatter();
+                binaryFormatter.Binder = new DefinicioFormulariBinder();
                 try
                 {
                     curr = (Formul)binaryFormatter.Deserialize(ms2);
@@ -450,6 +451,7 @@ namespace Galvelor.AlviLia.MiroRen
             {
                 ms2.Position = 0;
                 BinaryFormatter binaryFormatter = new BinaryFormatter();
+                binaryFormatter.Binder = new DefinicioFormulariBinder();
                 try
                 {
                     curr = (Formul)binaryFormatter.Deserialize(ms2);

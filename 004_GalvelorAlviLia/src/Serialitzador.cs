@@ -64,6 +64,7 @@ namespace Galvelor.AlviLia
             }
             stm.Position = 0;
             BinaryFormatter serializer = new BinaryFormatter();
+            serializer.Binder = new DefinicioFormulariBinder();
             try
             {
                 ob = serializer.Deserialize(stm);
@@ -108,6 +109,7 @@ namespace Galvelor.AlviLia
             }
             stm.Position = 0;
             BinaryFormatter serializer = new BinaryFormatter();
+            serializer.Binder = new DefinicioFormulariBinder();
             try
             {
                 ob = serializer.Deserialize(stm);
