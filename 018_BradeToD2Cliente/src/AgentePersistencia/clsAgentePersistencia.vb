@@ -9,7 +9,8 @@ Namespace Global.BradeTo.D2.AgentePersistencia
 
 ''' <summary>
 ''' Guarda la disposición de los formularios (rejillas, tamaños...) del usuario en
-''' %LOCALAPPDATA%\D2\Configuracion y la de por defecto en %LOCALAPPDATA%\D2\ConfiguracionDef,
+''' %LOCALAPPDATA%\D2\Configuracion y la de por defecto, común a los usuarios, en %PROGRAMDATA%\D2\ConfiguracionDef
+''' (en Linux, en la carpeta del usuario),
 ''' un fichero XML por código, como el agente de IURE (006).
 ''' </summary>
 Public NotInheritable Class clsAgentePersistencia
@@ -21,7 +22,9 @@ Public NotInheritable Class clsAgentePersistencia
     Public Sub New()
         DirectorioConfigLocal = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "D2", "Configuracion")
         If Not Directory.Exists(DirectorioConfigLocal) Then Directory.CreateDirectory(DirectorioConfigLocal)
-        DirectorioConfigComun = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "D2", "ConfiguracionDef")
+        ' En Linux la carpeta común de datos (/usr/share) no admite escritura: se usa la del usuario.
+        Dim carpetaComun As Environment.SpecialFolder = If(Environment.OSVersion.Platform = PlatformID.Unix, Environment.SpecialFolder.LocalApplicationData, Environment.SpecialFolder.CommonApplicationData)
+        DirectorioConfigComun = Path.Combine(Environment.GetFolderPath(carpetaComun), "D2", "ConfiguracionDef")
         If Not Directory.Exists(DirectorioConfigComun) Then Directory.CreateDirectory(DirectorioConfigComun)
     End Sub
 
