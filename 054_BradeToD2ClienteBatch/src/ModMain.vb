@@ -216,6 +216,7 @@ Public Module ModMain
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            FinProceso(2)
         End Try
 
     End Sub
