@@ -37,9 +37,6 @@ namespace Galvelor.AlviLia.Expresions
 
         public CParseExpr(SerializationInfo info, StreamingContext context) : base(info, context)
         {
-            ItemInfoStack stack = info.GetValue("ItemStack", typeof(ItemInfoStack)) as ItemInfoStack;
-            if (stack != null)
-                m_itemStack = stack;
         }
 
         public CParseExpr(BinaryReader info) : base()
