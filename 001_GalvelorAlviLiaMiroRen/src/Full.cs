@@ -221,7 +221,7 @@ namespace Galvelor.AlviLia.MiroRen
         private int AddFons(Rectangle marc, Stream strm)
         {
             marcs.Add(marc);
-            fons.Add((Stream)CopyStream(strm));
+            fons.Add(CopyStream(strm));
             return fons.Count - 1;
         }
         private void RemoveFons(int idx)
@@ -252,7 +252,7 @@ namespace Galvelor.AlviLia.MiroRen
         public int SetFons(Rectangle marc, Stream stream)
         {
             marcs[indAct] = marc;
-            fons[indAct] = (Stream)CopyStream(stream);
+            fons[indAct] = CopyStream(stream);
             return indAct;
         }
         private Rectangle GetMarc(int idx)
