@@ -189,11 +189,11 @@ namespace BradeTo.GrafosTR.Estructuras
         }
 
         // Destinos cuyo cálculo está en curso: dos sociedades que se participan no vuelven a entrar una en otra
-        private readonly HashSet<Sociedad> destinosEnCurso = new HashSet<Sociedad>();
+        private readonly HashSet<Sociedad> _destinosEnCurso = new HashSet<Sociedad>();
 
         private double CalculaDerechoDeVotoIndirecto(Sociedad origen, Sociedad destino, List<Participacion> flechasPermitidas)
         {
-            if (!destinosEnCurso.Add(destino))
+            if (!_destinosEnCurso.Add(destino))
                 return 0;
             var procesados = new List<Participacion>();
             double total = 0;
@@ -212,7 +212,7 @@ namespace BradeTo.GrafosTR.Estructuras
                     procesados.Add(ultima);
                 }
             }
-            destinosEnCurso.Remove(destino);
+            _destinosEnCurso.Remove(destino);
             return total;
         }
 
