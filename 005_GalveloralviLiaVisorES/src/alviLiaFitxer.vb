@@ -27,12 +27,12 @@ Public Class alviLiaFitxer
 
         file = New FileInfo(e.FileName)
         ' Files with any other extension are left untouched, so other handlers can open them.
-        If file.Extension = SUPPORTED_EXTENSION Then
+        If String.Equals(file.Extension, SUPPORTED_EXTENSION, StringComparison.OrdinalIgnoreCase) Then
             ' Llegeix la informació del fitxer i la desserialitza
             Try
-                Dim FileStr As System.IO.FileStream = file.OpenRead()
-                formul = Galvelor.AlviLia.MiroRen.Formul.DeSerialize(FileStr)
-                FileStr.Close()
+                Using FileStr As System.IO.FileStream = file.OpenRead()
+                    formul = Galvelor.AlviLia.MiroRen.Formul.DeSerialize(FileStr)
+                End Using
             Catch ex As Exception
                 ' Any read or deserialize failure surfaces as this single exception, and nothing
                 ' is registered.
