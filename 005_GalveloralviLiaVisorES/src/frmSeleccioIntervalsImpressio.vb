@@ -130,7 +130,7 @@ Public Class frmSeleccioIntervalsImpressio
         Dim intervals As String() = sIntervals.Split(","c)
         For Each interval As String In intervals
             ' "1-2-3" gives three parts and is rejected. An empty part, as in "1,,2" or a trailing
-            ' comma, fails IsNumeric.
+            ' comma, fails to parse as an Integer.
             Dim parts As String() = interval.Split("-"c)
 
             ' Validem que el format sigui correcte
@@ -138,14 +138,14 @@ Public Class frmSeleccioIntervalsImpressio
 
             ' Obtenim la pàgina inicial i la final del rang
             If parts.Length = 1 Then
-                If Not IsNumeric(parts(0)) Then
+                If Not Integer.TryParse(parts(0), numPagI) Then
                     Return False
                 End If
 
                 numPagI = Convert.ToInt32(parts(0))
                 numPagF = numPagI
             ElseIf parts.Length = 2 Then
-                If Not IsNumeric(parts(0)) OrElse Not IsNumeric(parts(1)) Then
+                If Not Integer.TryParse(parts(0), numPagI) OrElse Not Integer.TryParse(parts(1), numPagF) Then
                     Return False
                 End If
 
