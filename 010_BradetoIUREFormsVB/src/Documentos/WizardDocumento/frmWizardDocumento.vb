@@ -112,6 +112,7 @@ Namespace Documentos.WizardDocumento
                             UsrAdjuntarOEditarTexto1.TextoEditado = frm.txtEditor.Text
                             UsrConfirmacion1.Mostrar(Me)
                         End If
+                        frm.Dispose()
                     Else
                         UsrSeleccionFichero1.Mostrar(Me)
                     End If
@@ -200,13 +201,13 @@ Namespace Documentos.WizardDocumento
         End Sub
 
         ''' <summary>
-        ''' The branch depends only on Editar. DialogResult OK tells the caller that FicheroAsociado
+        ''' The branch depends on the selected type, DocumentoTipado and Editar. DialogResult OK tells the caller that FicheroAsociado
         ''' has been filled.
         ''' </summary>
         Protected Overrides Sub Finalizar()
             MyBase.Finalizar()
             'Aqui me metere si o si en confirmacion
-            If UsrAdjuntarOEditarTexto1.Editar Then
+            If UsrSeleccionTipoFichero1.TipoSeleccionadoEsTXT AndAlso DocumentoTipado AndAlso UsrAdjuntarOEditarTexto1.Editar Then
                 CrearFicheroTexto()
             Else
                 AdjuntarFichero()
@@ -302,7 +303,7 @@ Namespace Documentos.WizardDocumento
 
             'Convertimos
             Dim fso As FileStream = New FileStream(pathOrigen, FileMode.Open)
-            Dim datos() As Byte = New Byte(CInt(fso.Length)) {}
+            Dim datos() As Byte = New Byte(CInt(fso.Length) - 1) {}
             fso.Read(datos, 0, CInt(fso.Length))
             fso.Close()
 
