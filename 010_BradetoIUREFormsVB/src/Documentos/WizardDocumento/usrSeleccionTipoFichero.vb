@@ -107,6 +107,7 @@ Public Class usrSeleccionTipoFichero
     ''' </summary>
     Private Sub RadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles rbJPG.CheckedChanged, rbPDF.CheckedChanged, rbTIF.CheckedChanged, rbTXT.CheckedChanged
 
+        Dim imagenAnterior As System.Drawing.Image = lblIcono.Image
         If rbTXT.Checked Then
             lblIcono.Image = My.Resources.TXTIcon.ToBitmap()
         ElseIf rbJPG.Checked Then
@@ -115,6 +116,9 @@ Public Class usrSeleccionTipoFichero
             lblIcono.Image = My.Resources.TIFIcon.ToBitmap()
         ElseIf rbPDF.Checked Then
             lblIcono.Image = My.Resources.PDFIcon.ToBitmap()
+        End If
+        If imagenAnterior IsNot Nothing AndAlso imagenAnterior IsNot lblIcono.Image Then
+            imagenAnterior.Dispose()
         End If
         'Reiniciamos el fichero seleccionado para evitar imagenes que no corresponden a la extensión
         Me.Formulario.UsrSeleccionFichero1.lblFichero.Text = ""
