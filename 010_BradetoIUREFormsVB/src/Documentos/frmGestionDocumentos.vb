@@ -84,8 +84,7 @@ Public Class frmGestionDocumentos
 
 
     Private Sub lnkLbAgregarDocumento_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLbAgregarDocumento.LinkClicked
-        Dim frm As Bradeto.IURE.FormsVB.Documentos.WizardDocumento.frmWizardDocumento
-        frm = New Bradeto.IURE.FormsVB.Documentos.WizardDocumento.frmWizardDocumento
+        Using frm As New Bradeto.IURE.FormsVB.Documentos.WizardDocumento.frmWizardDocumento
         frm.DocumentoTipado = False
         frm.NombreDestino = ""
         frm.DirectorioDestino = _formulario.RutaOtrosDocumentosTMP
@@ -104,6 +103,7 @@ Public Class frmGestionDocumentos
             Next
             AgregarDocumentoNoTipado(frm.FicheroAsociado)
         End If
+        End Using
 
 
     End Sub
