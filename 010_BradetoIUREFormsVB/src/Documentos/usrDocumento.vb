@@ -181,6 +181,7 @@ Public Property ExtensionesPermitidas() As String
                         Me.FicheroAsociado = .FicheroAsociado
                     End If
                 End With
+                frmDocumento.Dispose()
 
             End If
         End If
@@ -219,6 +220,7 @@ Public Property ExtensionesPermitidas() As String
                     BradeTo.D2.Visor.frmVisor.VisualizarImagen(Me.FicheroAsociado)
                 Catch ex As Exception
                     Dim TIFFStream As New FileStream(Me.FicheroAsociado, FileMode.Open, FileAccess.Read)
+                    Try
                     Dim TIFFReader As New Galvelor.GARRATRA.Tiff.TIFFReader(TIFFStream)
                     Dim theDocument As Galvelor.GARRATRA.Tiff.TIFFDocument = TIFFReader.Read(False)
                     Dim ListaImagenes As New List(Of Byte())
@@ -236,7 +238,9 @@ Public Property ExtensionesPermitidas() As String
                         ListaImagenesExtraidas = Nothing
                     End If
                     TIFFReader.Close()
-                    TIFFStream.Close()
+                    Finally
+                        TIFFStream.Close()
+                    End Try
                 End Try
             Case ".PDF"
                 ' PDFs open in the application Windows associates with the file.
