@@ -348,9 +348,13 @@ Public Class FrmEnvioWizard
 
                 ejer = 0
                 numentrada = "0"
-                ' TryParse sets ejer to 0 when the text does not parse. The entry number is kept
+                ' A year that does not parse keeps the wizard on this page. The entry number is kept
                 ' as text, unparsed.
-                Integer.TryParse(PagConsultaEntradaEjercicioText.Text, ejer)
+                If Not Integer.TryParse(PagConsultaEntradaEjercicioText.Text, ejer) Then
+                    GestorMensajes.Mensaje.MostrarExclamacion("El ejercicio de entrada debe ser numérico.", Me)
+                    e.Cancel = True
+                    Return
+                End If
                 numentrada = PagConsultaEntradaNumEntradaText.Text
 
                 'Ir a la página de referencia
@@ -628,7 +632,11 @@ Public Class FrmEnvioWizard
         If reg Is Nothing Then
             Return Nothing
         End If
-        objValue = reg.GetValue("Version") ' Obtenemos la versión
+        Try
+            objValue = reg.GetValue("Version") ' Obtenemos la versión
+        Finally
+            reg.Close()
+        End Try
         If objValue Is Nothing Then Return Nothing
         Return New Version(CStr(objValue))
     End Function
