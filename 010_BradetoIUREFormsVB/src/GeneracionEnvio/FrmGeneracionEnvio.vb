@@ -451,6 +451,8 @@ Public Class FrmGeneracionEnvio
         Catch ex As Exception
             Me.Enabled = True
             Return False
+        Finally
+            frmEnvio.Dispose()
         End Try
     End Function
 
@@ -473,6 +475,8 @@ Public Class FrmGeneracionEnvio
         Catch ex As Exception
             Me.Enabled = True
             Return False
+        Finally
+            frmEnvio.Dispose()
         End Try
     End Function
 
