@@ -69,15 +69,16 @@ Public Class UsrCarpetaDestino
     End Function
 
     Private Sub txtFicheroDestino_BotonClick(sender As Object, e As EventArgs) Handles txtFicheroDestino.BotonClick
-        Dim DialogoFicheroDestino As New FolderBrowserDialog()
+        Using DialogoFicheroDestino As New FolderBrowserDialog()
         DialogoFicheroDestino.SelectedPath = Me.FormularioActual.RutaDirectorioEnvio
-        DialogoFicheroDestino.ShowDialog()
+        Dim Resultado As System.Windows.Forms.DialogResult = DialogoFicheroDestino.ShowDialog()
 
-        ' SelectedPath was preset, so after Cancel it still holds RutaDirectorioEnvio. A folder
+        ' The text is only replaced when the dialog is accepted. A folder
         ' picked here is not created or given permissions.
-        If DialogoFicheroDestino.SelectedPath <> "" Then
+        If Resultado = System.Windows.Forms.DialogResult.OK AndAlso DialogoFicheroDestino.SelectedPath <> "" Then
             txtFicheroDestino.Text = DialogoFicheroDestino.SelectedPath
         End If
+        End Using
 
     End Sub
 
