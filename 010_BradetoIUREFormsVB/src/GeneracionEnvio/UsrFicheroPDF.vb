@@ -94,7 +94,7 @@ Public Class UsrFicheroPDF
     End Function
 
     Private Sub txtFicheroPDF_BotonClick(sender As Object, e As EventArgs) Handles txtFicheroPDF.BotonClick
-        Dim DialogoFicheroPDF As New OpenFileDialog()
+        Using DialogoFicheroPDF As New OpenFileDialog()
         ' The dialog starts in RutaDirectorio, not in the destination folder.
         DialogoFicheroPDF.InitialDirectory = Me.FormularioActual.RutaDirectorio
         DialogoFicheroPDF.Filter = "Ficheros PDF (*.pdf)|*.pdf"
@@ -104,6 +104,7 @@ Public Class UsrFicheroPDF
         If DialogoFicheroPDF.FileName <> "" Then
             Me.txtFicheroPDF.Text = DialogoFicheroPDF.FileName
         End If
+        End Using
     End Sub
 End Class
 End Namespace
