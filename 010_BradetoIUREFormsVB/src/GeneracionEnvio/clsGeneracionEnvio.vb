@@ -24,10 +24,9 @@ Public Class clsGeneracionEnvio
 #Region "Declaraciones"
 
     ''' <summary>
-    ''' Shared, so every instance uses the form from the latest constructor call; creating a second
-    ''' instance switches the first one to the new form too.
+    ''' The form given to this instance's constructor; each instance keeps its own.
     ''' </summary>
-    Private Shared FormularioActual As Formulario
+    Private FormularioActual As Formulario
     Private _controlDepuracion As usrDepuracion
     Public CodError As Integer = 0
     Public MsgError As String = ""
@@ -101,10 +100,15 @@ Public Class clsGeneracionEnvio
         Dim zipDestino As String = carpetaDestino & FormularioActual.NombreFicheroZip
         If Not EsEnvioUnPaso Then zipDestino &= ".previo"
         Dim zipstream As Stream = New FileStream(zipDestino, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-        Comprimir.ComprimirEnMemoria(listaFilesAdjuntos, 9, zipstream)
-
-        ' Closed before hashing so the hash and the date below cover the finished file.
-        zipstream.Close()
+        Try
+            Comprimir.ComprimirEnMemoria(listaFilesAdjuntos, 9, zipstream)
+        Finally
+            ' Closed before hashing so the hash and the date below cover the finished file.
+            zipstream.Close()
+            For Each s As Stream In listaFilesAdjuntos.Values
+                s.Close()
+            Next
+        End Try
 
         Dim hash64 As String = CalculoSHA256.ObtnerSHA256Base64(zipDestino)
 
