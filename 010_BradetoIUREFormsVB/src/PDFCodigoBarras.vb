@@ -50,8 +50,9 @@ Public Class PDFCodigoBarras
 	''' </summary>
 	Public Shared Function PdfFirmado(pdf As String) As Boolean
 		Dim esFirmado = False
+		Dim reader As PdfReader = Nothing
 		Try
-			Dim reader As New PdfReader(pdf)
+			reader = New PdfReader(pdf)
 			Dim campos As AcroFields = reader.AcroFields
 			For Each nombreFirmas In campos.GetSignatureNames()
 				Dim nombreFirma As String
@@ -59,6 +60,10 @@ Public Class PDFCodigoBarras
 				esFirmado = True
 			Next
 		Catch ex As Exception
+		Finally
+			If reader IsNot Nothing Then
+				reader.Close()
+			End If
 		End Try
 		Return esFirmado
 	End Function
@@ -72,6 +77,7 @@ Public Class PDFCodigoBarras
 		End Try
 
 		If pdfr IsNot Nothing Then
+			Try
 			' Pages are numbered from 1. A page whose images fail to extract is skipped, and the
 			' search stops at the first fingerprint.
 			For pagina As Integer = 1 To pdfr.NumberOfPages
@@ -85,6 +91,9 @@ Public Class PDFCodigoBarras
 				Catch ex As Exception
 				End Try
 			Next
+			Finally
+				pdfr.Close()
+			End Try
 		End If
 		Return False
 	End Function
