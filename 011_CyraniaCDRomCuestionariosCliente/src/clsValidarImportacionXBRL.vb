@@ -177,7 +177,7 @@ Public Class clsValidarImportacionXBRL
                     importarXBRL.ImportarClavesCuestionarioAnterior()
                 End If
             Else
-                Dim frmTipoImportacionD2 As New frmTipoImportacionD2
+                Using frmTipoImportacionD2 As New frmTipoImportacionD2
                 Dim tipoImportacion As clsImportacionXBRL.enumEjercicioImportacion
                 ' Closing the dialog without OK cancels the whole import.
                 If frmTipoImportacionD2.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -188,6 +188,7 @@ Public Class clsValidarImportacionXBRL
                 End If
 
                 importarXBRL.ImportarClavesCuestionario(tipoImportacion)
+                End Using
             End If
         End If
 
