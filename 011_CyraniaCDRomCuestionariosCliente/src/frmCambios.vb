@@ -105,13 +105,14 @@ Public Class frmCambios
     ''' True only when the CIF dialog ends with OK.
     ''' </summary>
     Private Function CambiarCif() As Boolean
-        Dim frm As New frmCambioCIF(_idcuest)
+        Using frm As New frmCambioCIF(_idcuest)
 
-        If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Return (True)
-        Else
-            Return (False)
-        End If
+            If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                Return (True)
+            Else
+                Return (False)
+            End If
+        End Using
 
     End Function
 
@@ -127,11 +128,15 @@ Public Class frmCambios
 
         frm = New frmCambioCodigo(Negocio.clsDatosGlobales.IdCuest.COD_ID_EMPRESA, cfg)
 
-        If (frm.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-            Return (True)
-        Else
-            Return (False)
-        End If
+        Try
+            If (frm.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+                Return (True)
+            Else
+                Return (False)
+            End If
+        Finally
+            frm.Dispose()
+        End Try
     End Function
 
     ''' <summary>
