@@ -107,12 +107,13 @@ Public Class frmImportaciones
     ''' <remarks></remarks>
     Private Function ImportarAnterior() As Boolean
 
-        Dim f As New frmImportacionAnterior(_idcuest, False)
+        Using f As New frmImportacionAnterior(_idcuest, False)
         If f.ShowDialog() = DialogResult.OK Then
             Return True
         Else
             Return False
         End If
+        End Using
 
     End Function
 
@@ -122,12 +123,13 @@ Public Class frmImportaciones
     ''' <remarks></remarks>
     Private Function ImportarDisquete() As Boolean
 
-        Dim f As New frmImportacionDisquete(_idcuest, False, False)
+        Using f As New frmImportacionDisquete(_idcuest, False, False)
         If f.ShowDialog() = DialogResult.OK Then
             Return True
         Else
             Return False
         End If
+        End Using
 
     End Function
 
@@ -137,12 +139,13 @@ Public Class frmImportaciones
     ''' <remarks></remarks>
     Private Function ImportarXBRL() As Boolean
 
-        Dim f As New frmImportacionXBRL(_idcuest, False)
+        Using f As New frmImportacionXBRL(_idcuest, False)
         If f.ShowDialog() = DialogResult.OK Then
             Return True
         Else
             Return False
         End If
+        End Using
 
     End Function
 
@@ -152,12 +155,13 @@ Public Class frmImportaciones
     ''' <remarks></remarks>
     Private Function ImportarD2() As Boolean
 
-        Dim f As New frmImportacionD2(_idcuest, False)
+        Using f As New frmImportacionD2(_idcuest, False)
         If f.ShowDialog() = DialogResult.OK Then
             Return True
         Else
             Return False
         End If
+        End Using
 
     End Function
 
@@ -167,12 +171,13 @@ Public Class frmImportaciones
     ''' <remarks></remarks>
     Private Function ImportarCopiaSeguridad() As Boolean
 
-        Dim f As New Cuestionarios.Controles.frmRecuperacionCopiaSeguridad(_idcuest)
+        Using f As New Cuestionarios.Controles.frmRecuperacionCopiaSeguridad(_idcuest)
         If f.ShowDialog() = DialogResult.OK Then
             Return True
         Else
             Return False
         End If
+        End Using
 
     End Function
 
