@@ -272,7 +272,9 @@ Public Class frmInicial
                     Me.Hide()
 
                     Dim frmPrincipal As New frmPrincipal
-                    If frmPrincipal.ShowDialog(Me) = DialogResult.Retry Then
+                    Dim resultadoPrincipal As DialogResult = frmPrincipal.ShowDialog(Me)
+                    frmPrincipal.Dispose()
+                    If resultadoPrincipal = DialogResult.Retry Then
                         Me.Show()
                         ResituaVentana()
                     Else
