@@ -185,8 +185,9 @@ Public Class frmTamano
 
     Private Sub lblProteccionDatos_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblProteccionDatos.LinkClicked
         ' Passes the current title, which includes the company's CIF, to the clause dialog.
-        Dim laCLausula As New frmClausulasRGPG(Me.Text)
-        laCLausula.ShowDialog(Me)
+        Using laCLausula As New frmClausulasRGPG(Me.Text)
+            laCLausula.ShowDialog(Me)
+        End Using
     End Sub
 
 #End Region
