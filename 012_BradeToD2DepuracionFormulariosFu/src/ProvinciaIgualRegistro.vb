@@ -13,9 +13,9 @@ Public Class ProvinciaIgualRegistro
         If String.IsNullOrEmpty(pArg(0).ValStr) OrElse String.IsNullOrEmpty(pArg(1).ValStr) Then
             Return res
         End If
-        ' The first argument is padded to 2 digits and the second to 5. For example, "8" and
-        ' "8001" become "08" and "08001", which match.
-        Dim provCP As String = Trim(pArg(0).ValStr).PadLeft(2, "0"c)
+        ' Both arguments are five-digit codes and are padded to 5 digits. For example, "8001" and
+        ' "08001" become "08001" and "08001", which match.
+        Dim provCP As String = Trim(pArg(0).ValStr).PadLeft(5, "0"c)
         Dim cpReg As String = Trim(pArg(1).ValStr).PadLeft(5, "0"c)
         ' Only the first two characters are compared, so anything after them in the first argument
         ' is ignored.
