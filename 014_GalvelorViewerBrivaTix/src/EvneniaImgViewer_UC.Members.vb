@@ -560,17 +560,15 @@ Partial Public Class EvneniaImgViewer_UC
                 tscboSelImg.ComboBox.SelectedItem = tscboSelImg.ComboBox.Items.Item(0)
 
                 Row1 = table.NewRow()
-                ' Every entry gets the same text, the last segment of sPath. Path.GetFileName
-                ' returns an empty string when sPath ends in a separator.
-                Row1(0) = System.IO.Path.GetFileName(sPath) ' image names add combo
+                ' Each entry gets the file name of the image at the same index in the manager.
+                Row1(0) = System.IO.Path.GetFileName(_mgr.GetNomImg(i)) ' image names add combo
                 table.Rows.Add(Row1)
                 tscboSelNomImg.Items.Add(Row1(myStringArray))
 
             Next
             d.Tables.Add(table)
-            ' With zero images the list is empty and this throws ArgumentOutOfRangeException. The
-            ' method then ends before the flag, the fit and the name below are set.
-            Me.tscboSelNomImg.SelectedIndex = 0
+            ' With zero images the list is empty, so nothing is selected.
+            If _TotalImgCount > 0 Then Me.tscboSelNomImg.SelectedIndex = 0
         Catch ex As Exception
             Throw ex
         End Try
