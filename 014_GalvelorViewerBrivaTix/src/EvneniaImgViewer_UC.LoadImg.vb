@@ -259,7 +259,7 @@ Partial Public Class EvneniaImgViewer_UC
         Catch ex As Exception
             ' Loading is stopped and partial images removed before rethrowing; the worker passes
             ' the exception to RunWorkerCompleted, which then exits on PararCarga.
-            FinProceso()
+            Me.Invoke(New MethodInvoker(AddressOf FinProceso))
             Throw ex
         End Try
     End Sub
