@@ -75,7 +75,6 @@ Partial Public Class EvneniaImgViewer_UC
                 correccio = CInt(FactorResolucionParcal)
             End If
 
-            correccio = 1
             angle /= correccio
             rect.X /= correccio
             rect.Y /= correccio
@@ -441,7 +440,7 @@ Partial Public Class EvneniaImgViewer_UC
         Try
             If Len(index) = 0 Then Exit Sub
 
-            If index.EndsWith("-") Then index = index.Substring(1, index.Length - 1)
+            If index.EndsWith("-") Then index = index.Substring(0, index.Length - 1)
             Dim splitDes As String() = index.ToUpper().Split("-"c)
             splitDes = splitDes.Skip(splitDes.Length - 3).ToArray()
 
@@ -467,7 +466,7 @@ Partial Public Class EvneniaImgViewer_UC
 
             If Not _botonera.visibletsbNaCombo And _botonera.visibletsbNaNomImgCombo Then
                 If _mgr.IsMultitif(CInt(splitDes(1))) Then
-                    tscboSelNomImg.SelectedIndex = (CInt(splitDes(1)) + 1)
+                    tscboSelNomImg.SelectedIndex = CInt(splitDes(1))
                     tscboSelTif.SelectedItem = CInt(splitDes(2)) + 1
                 Else
                     tscboSelNomImg.SelectedIndex = CInt((splitDes(1)))
@@ -531,7 +530,7 @@ Partial Public Class EvneniaImgViewer_UC
 
                 If _botonera.visibletsbNaNomImgCombo Then
                     tscboSelNomImg.ComboBox.Text = CType(nomImg, String)
-                    tscboSelNomImg.SelectedIndex = CInt((splitDes(1)))
+                    tscboSelNomImg.SelectedIndex = Math.Min(CInt((splitDes(1))), tscboSelNomImg.Items.Count - 1)
                 End If
             Else
                 BorrarImgs()
