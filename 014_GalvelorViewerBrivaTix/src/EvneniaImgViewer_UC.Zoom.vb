@@ -315,12 +315,14 @@ Partial Public Class EvneniaImgViewer_UC
         If iContadorFactorZoom >= 1 Then
             FactorResolucionParcal = FactorResolucionParcal - 1
 
-            If FactorResolucionParcal > 0 Then
+            If FactorResolucionParcal >= 1 Then
 
                 Dim tranformmaWidth As Integer = CInt(ImgIniWidth / FactorResolucionParcal)
                 Dim tranformmaHeight As Integer = CInt(ImgIniHeight / FactorResolucionParcal)
 
+                Dim anterior As System.Drawing.Image = pbImage.Image
                 pbImage.Image = EscalarImg(imaOriginalDimensionar, tranformmaWidth, tranformmaHeight)
+                If Not anterior Is Nothing AndAlso Not anterior Is imaOriginalDimensionar AndAlso Not anterior Is _vwr.Img AndAlso Not anterior Is pbImage.Image AndAlso Not anterior Is _FrmZoom.pbPreview.Image Then anterior.Dispose()
 
             End If
         End If
@@ -349,7 +351,9 @@ Partial Public Class EvneniaImgViewer_UC
                 Dim tranformmaWidth As Integer = CInt(ImgIniWidth / FactorResolucionParcal)
                 Dim tranformmaHeight As Integer = CInt(ImgIniHeight / FactorResolucionParcal)
 
+                Dim anterior As System.Drawing.Image = pbImage.Image
                 pbImage.Image = EscalarImg(imaOriginalDimensionar, tranformmaWidth, tranformmaHeight)
+                If Not anterior Is Nothing AndAlso Not anterior Is imaOriginalDimensionar AndAlso Not anterior Is _vwr.Img AndAlso Not anterior Is pbImage.Image AndAlso Not anterior Is _FrmZoom.pbPreview.Image Then anterior.Dispose()
 
             End If
         End If
@@ -512,6 +516,7 @@ Partial Public Class EvneniaImgViewer_UC
         ' repaint of pbImage.
         Lg = Graphics.FromHwnd(pbImage.Handle)
         _FloatCrop.Dibuixa_Borra_Rectangle(Rect0Ext, Lg)
+        Lg.Dispose()
 
     End Sub
 #End Region
