@@ -940,6 +940,7 @@ Valid:
            End If
            Me.mouseMoving = True
            rectTemp.DrawXORRectangle(g, Me._DragStart.X, Me._DragStart.Y, dragCurrent.X, dragCurrent.Y)
+           g.Dispose()
 
            oldX = dragCurrent.X
            oldY = dragCurrent.Y
