@@ -99,7 +99,7 @@ Partial Public Class EvneniaImgViewer_UC
     Private Sub pbImage_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbImage.MouseLeave
         ' OJO MOUSELEAVE TB ES MOUSEENTER AL SALIR
         Try
-            If Not glob.AllowZoomWindow Then
+            If Not glob.ShowFrmZoom Then
                 If _thumbnail.ThumbnailEnabled Then Me.SplitContainer1.Panel1.Focus()
             End If
         Catch ex As Exception
