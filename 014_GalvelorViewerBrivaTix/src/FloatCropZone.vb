@@ -369,6 +369,9 @@ Partial Public Class FloatCropZone
 
             ''ahir: cada vegada que es veu la imatge, el cursos passiau fora de la imatge el pictureBOX
             'deixa de seguir apuntant a la imatge
+            If m_oDrawingSurface IsNot Nothing Then
+                m_oDrawingSurface.Dispose()
+            End If
             m_oDrawingSurface = _pbImage.CreateGraphics()
 
             If g Is Nothing Then
@@ -590,7 +593,11 @@ Partial Public Class FloatCropZone
                     Case zonaDelRectangleCrop.Fora
                         If cropRedimensionable Then
                             Dim punts As Point() = getPunts()
+                            bExcluirArea = True
+                            Dibuixa_Borra_Rectangle(punts) 'Esborrar el vell
                             insert2FirstPoints(punts(0), punts(1))
+                            bExcluirArea = True
+                            Dibuixa_Borra_Rectangle(getPunts()) 'Pintar el mateix, nou
                         End If
                     ' The move was already applied during mouseMove, so nothing is left to
                     ' commit.
