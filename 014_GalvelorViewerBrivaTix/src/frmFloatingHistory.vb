@@ -61,7 +61,7 @@ Public Class frmFloatingHistory
     End Sub
     ''' <summary>
     ''' The returned numbers are positions in ImageList, in the order its keys are set. 99 means the
-    ''' text matched nothing, and Additem then skips the entry. Texts are compared with the current
+    ''' text matched nothing, and Additem then adds the entry with no icon. Texts are compared with the current
     ''' language resources, so the manager's action text must use the same language.
     ''' </summary>
     Private Function FitIcoListView(ByVal sTextAction As String) As Integer
@@ -148,7 +148,7 @@ Public Class frmFloatingHistory
         Dim iSelectedVer As Integer
         Dim iTotal As Integer
         Dim lwSelected As ListViewItem = lvHistory.FocusedItem
-        iSelectedVer = lwSelected.Index
+        If lwSelected Is Nothing Then iSelectedVer = iActual Else iSelectedVer = lwSelected.Index
         iActual = iSelectedVer
         iTotal = lvHistory.Items.Count
         removeVersion(iSelectedVer, iTotal)
@@ -179,7 +179,7 @@ Public Class frmFloatingHistory
     Private Sub Additem(ByVal version As Integer)
         Dim action As String = mgr.GetAction(ImgIndex, version).ToString
         Dim InsertIco As Integer = FitIcoListView(action)
-        If InsertIco = 99 Then Exit Sub
+        If InsertIco = 99 Then InsertIco = -1
         Dim litem As New ListViewItem(action, InsertIco)
         ' Keeps the single column as wide as the window.
         lvHistory.Columns.Item(0).Width = Me.Width - 10
@@ -219,9 +219,8 @@ Public Class frmFloatingHistory
         AjustarImgNavigation()
         GetTransparency()
         FitlvHistroyText()
-        ' Entries with an unknown action are skipped, so the count can be lower than the
-        ' maxVersions passed in. List positions then no longer match the version numbers passed to
-        ' GetAction.
+        ' Entries with an unknown action are added with no icon, so list positions match the
+        ' version numbers passed to GetAction.
         maxVersions = lvHistory.Items.Count
     End Sub
     ''' <summary>
