@@ -95,7 +95,7 @@ Public Class LorvaLio
                 panFocus.BackColor = Globals.ColorIsfocused
                 panFocus.Update()
                 RaiseEvent CarregaImatgeEvent(Me, New System.EventArgs)
-            ElseIf IsSelected <> value Then
+            Else
                 panFocus.BackColor = Globals.ColorNotfocused
                 panFocus.Update()
             End If
@@ -223,7 +223,7 @@ Public Class LorvaLio
             f = CType(e.Data.GetData(DataFormats.Bitmap), Image)
             Visor.Image = f
             ' cPath is this tile, the drop target.
-            RaiseEvent GetPathDesti(PathOrigen, cPath)
+            RaiseEvent GetPathDesti(Globals.pathOrigen, cPath)
             Me.Cursor = Cursors.Default
         Catch ex As Exception
             Throw ex
