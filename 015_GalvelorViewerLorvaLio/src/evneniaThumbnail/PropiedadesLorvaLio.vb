@@ -19,7 +19,7 @@ Namespace evneniaThumbnail
     End Sub
 
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Visible), _
-    System.ComponentModel.DefaultValue(True)> Public Property ColorIsSelected() As Color
+    System.ComponentModel.DefaultValue(GetType(Color), "Control")> Public Property ColorIsSelected() As Color
         Get
             Return _colorIsSelected
         End Get
