@@ -52,7 +52,7 @@ Public Class usrPanelScroll
             desSelecciona(IdsIndexTH(index))
 
         End If
-        If IdsIndexTH.ContainsKey(index) Then
+        If index IsNot Nothing AndAlso IdsIndexTH.ContainsKey(index) Then
             DirectCast(Table.Controls(IdsIndexTH(index)), LorvaLio).HasFocus = True
             DirectCast(Table.Controls(IdsIndexTH(index)), LorvaLio).IsSelected = True
         End If
@@ -99,6 +99,7 @@ Public Class usrPanelScroll
         AddHandler uctobj.DesIsSelectedots, AddressOf Visor_DesIsSelectedots
         AddHandler uctobj.IniCreaThumbnailEvent, AddressOf Visor_IniCreaThumbnail
         AddHandler uctobj.FiCreaThumbnailEvent, AddressOf Visor_FiCreaThumbnail
+        RemoveHandler Globals.NumColchanged, AddressOf EstablirNumeroColumnes
         AddHandler Globals.NumColchanged, AddressOf EstablirNumeroColumnes
         AddHandler uctobj.EliminaTHSeleccionado, AddressOf EliminaVisor
         AddHandler uctobj.GetPathDesti, AddressOf GetPathdesti
@@ -179,9 +180,9 @@ Public Class usrPanelScroll
                 contador += 1
             End Try
         End While
-        Globals.PathImatges = tmppathImatges
+        Globals.PathImatges = New ArrayList(tmppathImatges)
         tmppathImatges.Clear()
-        Me.ImgsPendientes = imatges
+        Me.ImgsPendientes = New ArrayList()
         Resituar(False)
         Table.ResumeLayout()
         ' With no images no event is raised. Otherwise the host is told to show the first
@@ -210,8 +211,12 @@ Public Class usrPanelScroll
             RemoveHandler CType(Table.Controls(i), LorvaLio).SeleccionaFinsEvent, AddressOf Visor_SeleccionaFinsEvent
             RemoveHandler CType(Table.Controls(i), LorvaLio).DesIsSelectedots, AddressOf Visor_DesIsSelectedots
             RemoveHandler DirectCast(Me.Table.Controls(i), LorvaLio).EliminaTHSeleccionado, AddressOf EliminaVisor
+            RemoveHandler DirectCast(Me.Table.Controls(i), LorvaLio).GetPathDesti, AddressOf GetPathdesti
+            Dim visor As Control = Table.Controls(i)
             Table.Controls.RemoveAt(i)
+            visor.Dispose()
         Next
+        RemoveHandler Globals.NumColchanged, AddressOf EstablirNumeroColumnes
         Table.ResumeLayout()
         ImgsPendientes = Nothing
     End Sub
@@ -246,9 +251,13 @@ Public Class usrPanelScroll
         Dim obj As LorvaLio
         For Each obj In Table.Controls
             If obj.PathImatge = path Then
+                Dim pos As Integer = Table.Controls.IndexOf(obj)
                 obj.Dispose()
                 Table.Controls.Remove(obj)
                 IdsIndexTH.Remove(path)
+                For Each k As Object In New ArrayList(IdsIndexTH.Keys)
+                    If CInt(IdsIndexTH(k)) > pos Then IdsIndexTH(k) = CInt(IdsIndexTH(k)) - 1
+                Next
                 RaiseEvent ImgDelete(path)
                 ' Exit For is required, because the For Each runs over Table.Controls, which has
                 ' just changed.
