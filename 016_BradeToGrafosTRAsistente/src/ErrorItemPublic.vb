@@ -31,7 +31,9 @@ Public Class ErrorItemPublic
                 Dim bmp = New Bitmap(sz.Width, sz.Height)
                 Using g = Graphics.FromImage(bmp)
                     g.InterpolationMode = InterpolationMode.HighQualityBicubic
-                    g.DrawImage(si.ToBitmap(), New Rectangle(0, 0, sz.Width, sz.Height))
+                    Using src = si.ToBitmap()
+                        g.DrawImage(src, New Rectangle(0, 0, sz.Width, sz.Height))
+                    End Using
                 End Using
                 Return bmp
             Catch
