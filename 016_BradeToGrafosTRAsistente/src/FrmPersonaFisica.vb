@@ -90,9 +90,9 @@ Public Class frmPersonaFisica
         Me.txtApellidosNombre.Text = Me._persona.Denominacion
         Me.txtDocumento.Text = Me._persona.Documento
         If (Me._persona.FechaNacimiento.HasValue) Then
-            ' The date is written day/month/year without padding (5 March 1980 becomes "5/3/1980")
-            ' and read back on accept with the current culture.
-            Me.dtpFechaNacimiento.Text = Me._persona.FechaNacimiento.Value.Day & "/" & Me._persona.FechaNacimiento.Value.Month & "/" & Me._persona.FechaNacimiento.Value.Year
+            ' The control reads the date in the current culture's short date format and shows it
+            ' as day/month/year, the order accept reads it back in.
+            Me.dtpFechaNacimiento.Text = Me._persona.FechaNacimiento.Value.ToShortDateString()
         Else
             Me.dtpFechaNacimiento.Text = ""
         End If
@@ -187,9 +187,10 @@ Public Class frmPersonaFisica
         persona.Denominacion = nuevaDenominacion
         persona.Documento = nuevoDoc
         Dim fechaIng As Date
-        ' Empty or unparseable text stores no birth date instead of failing.
-        If (Date.TryParse(Me.dtpFechaNacimiento.Text, fechaIng)) Then
-            persona.FechaNacimiento = Date.Parse(Me.dtpFechaNacimiento.Text)
+        ' Empty or unparseable text stores no birth date instead of failing. The control always
+        ' shows day/month/year, whatever the culture.
+        If (Date.TryParseExact(Me.dtpFechaNacimiento.Text, {"dd/MM/yyyy", "dd/MM/yy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, fechaIng)) Then
+            persona.FechaNacimiento = fechaIng
         Else
             persona.FechaNacimiento = Nothing
         End If
