@@ -95,6 +95,13 @@ Public Class TablaErroresHandler
         AddHandler _grid.CellMouseEnter, AddressOf OnCellMouseEnter
         ' Handlers are added on every Setup call, so Setup should run once per grid.
         AddHandler _grid.CellMouseLeave, AddressOf OnCellMouseLeave
+        AddHandler _grid.Disposed, AddressOf OnGridDisposed
+    End Sub
+
+    Private Sub OnGridDisposed(ByVal sender As Object, ByVal e As EventArgs)
+        Dim popupFont As Font = _popupLabel.Font
+        _popupForm.Dispose()
+        popupFont.Dispose()
     End Sub
 
     ' ─── Muestra el popup bajo la celda de Error ────────
