@@ -46,6 +46,22 @@ Public Class TablaParticipadasHandler
     ''' those writes instead of validating and refreshing them again.
     ''' </summary>
     Private _suppressGridEvents As Boolean = False
+    ''' <summary>
+    ''' Fonts for the voting column, built once per base font and reused on every formatting
+    ''' call.
+    ''' </summary>
+    Private _fontVotoBase, _fontVotoBold, _fontVotoRegular As Font
+
+    Private Function FuenteVoto(baseFont As Font, estilo As FontStyle) As Font
+        If Not Object.ReferenceEquals(baseFont, _fontVotoBase) Then
+            _fontVotoBold?.Dispose()
+            _fontVotoRegular?.Dispose()
+            _fontVotoBold = New Font(baseFont, FontStyle.Bold)
+            _fontVotoRegular = New Font(baseFont, FontStyle.Regular)
+            _fontVotoBase = baseFont
+        End If
+        Return If(estilo = FontStyle.Bold, _fontVotoBold, _fontVotoRegular)
+    End Function
 
     Public Sub New(form As IAsistenteContext, grid As DataGridView, info As InfoParticipacionesTR, colorEditable As Color)
         MyBase.New(form, grid, info, colorEditable)
@@ -250,11 +266,11 @@ Public Class TablaParticipadasHandler
             If participacion IsNot Nothing Then
                 If participacion.DerechoDeVotoPorcentajeParticipacionDirecta.HasValue _
                    AndAlso participacion.DerechoDeVotoPorcentajeParticipacionDirecta.Value > 0 Then
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+                    e.CellStyle.Font = FuenteVoto(e.CellStyle.Font, FontStyle.Bold)
                     Return
                 End If
             End If
-            e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Regular)
+            e.CellStyle.Font = FuenteVoto(e.CellStyle.Font, FontStyle.Regular)
         End If
     End Sub
 
