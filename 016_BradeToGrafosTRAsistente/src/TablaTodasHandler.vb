@@ -26,6 +26,13 @@ Public Class TablaTodasHandler
     ''' </summary>
     Private _prevCellValue As Object
 
+    ''' <summary>
+    ''' Fuentes reutilizadas en el formato de la tabla de derecho de voto.
+    ''' </summary>
+    Private _fontBase As Font
+    Private _fontBold As Font
+    Private _fontRegular As Font
+
     Public Sub New(form As IAsistenteContext,
                    grid As DataGridView,
                    info As InfoParticipacionesTR,
@@ -56,19 +63,22 @@ Public Class TablaTodasHandler
         If _grid.Columns.Count <> _info.Empresas.Count Then Return False
         ' (2) Número de filas
         If _grid.Rows.Count <> _info.Sociedades.Count Then Return False
+        ' Mismo orden que usa la reconstrucción en RefreshData
+        Dim empresasOrdenadas = (From p As Sociedad In _info.Empresas Order By p.EsParticipadaPrincipal).ToList()
+        Dim sociedadesOrdenadas = (From ac As Sociedad In _info.Sociedades Order By Not ac.EsPersonaFisica, ac.EsParticipadaPrincipal).ToList()
         ' (3) Cada columna debe contener la misma Sociedad que en _info
         For i As Integer = 0 To _info.Empresas.Count - 1
             ' Tags are compared by Documento, not by reference, so a rebuilt but equal Sociedad
             ' still counts as matching.
             Dim colSoc As Sociedad = TryCast(_grid.Columns(i).Tag, Sociedad)
-            If colSoc Is Nothing OrElse colSoc.Documento <> _info.Empresas(i).Documento Then
+            If colSoc Is Nothing OrElse colSoc.Documento <> empresasOrdenadas(i).Documento Then
                 Return False
             End If
         Next
         ' (4) Cada fila debe contener la misma Sociedad que en _info
         For rIndex As Integer = 0 To _info.Sociedades.Count - 1
             Dim rowSoc As Sociedad = TryCast(_grid.Rows(rIndex).Tag, Sociedad)
-            If rowSoc Is Nothing OrElse rowSoc.Documento <> _info.Sociedades(rIndex).Documento Then
+            If rowSoc Is Nothing OrElse rowSoc.Documento <> sociedadesOrdenadas(rIndex).Documento Then
                 Return False
             End If
         Next
@@ -341,11 +351,20 @@ Public Class TablaTodasHandler
         If part IsNot Nothing AndAlso
        part.DerechoDeVotoPorcentajeParticipacionDirecta.HasValue AndAlso
        part.DerechoDeVotoPorcentajeParticipacionDirecta.Value > 0 Then
-            e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+            e.CellStyle.Font = GetFormatFont(e.CellStyle.Font, True)
         Else
-            e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Regular)
+            e.CellStyle.Font = GetFormatFont(e.CellStyle.Font, False)
         End If
     End Sub
+
+    Private Function GetFormatFont(baseFont As Font, bold As Boolean) As Font
+        If _fontBase Is Nothing OrElse Not _fontBase.Equals(baseFont) Then
+            _fontBase = baseFont
+            _fontBold = New Font(baseFont, FontStyle.Bold)
+            _fontRegular = New Font(baseFont, FontStyle.Regular)
+        End If
+        Return If(bold, _fontBold, _fontRegular)
+    End Function
 
     Public Overrides Sub ApplyTitle(lbl As Label)
         If lbl Is Nothing Then Return
