@@ -443,6 +443,7 @@ Public Class frmAsistente
         Dim valores25 As New List(Of String)
         For Each EsPersonaFisica In _infoTR.PersonasFisicas
             Dim EmpresaPrincipal = EsPersonaFisica.Participadas.FirstOrDefault(Function(p) p.SociedadParticipada.EsParticipadaPrincipal)
+            If EmpresaPrincipal Is Nothing Then Continue For
             'Verifica si alguna de las participaciones directas es inferior o igual al 25%
             If EmpresaPrincipal.TieneParticipacionCapital AndAlso EmpresaPrincipal.CapitalTotalPorcentajeParticipacionDirecta <= 25 Then
                 valores25.Add(String.Format("{0}: Participación total en el capital <= 25%", EsPersonaFisica.Documento))
@@ -466,6 +467,7 @@ Public Class frmAsistente
         valores25.Clear()
         For Each EmpresaPersonaFisica In _infoTR.PersonasFisicas
             Dim proveedorTR = EmpresaPersonaFisica.Participadas.FirstOrDefault(Function(p) p.SociedadParticipada.EsParticipadaPrincipal)
+            If proveedorTR Is Nothing Then Continue For
 
             ' A missing declared value counts as 0.0, so a person with no declared indirect
             ' capital still gets the calculated value written in.
