@@ -63,7 +63,11 @@ Public Class frmMensajeCYRANIA
 
         ' The result is whatever the click handlers set; closing the dialog from the title bar
         ' returns Cancel instead.
-        Return frmMensaje.ShowDialog()
+        Try
+            Return frmMensaje.ShowDialog()
+        Finally
+            frmMensaje.Dispose()
+        End Try
     End Function
 #End Region
 
