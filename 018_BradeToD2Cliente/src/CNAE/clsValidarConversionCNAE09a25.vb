@@ -71,6 +71,7 @@ Namespace CNAE
                         cnae25 = frmConversion.Codigo
                         descripcionCnae25 = frmConversion.Descripcion
                     End If
+                    frmConversion.Dispose()
                     Return True
                 End If
             End If
