@@ -167,7 +167,7 @@ Public Class frmConversionCNAE09a25
 
             ' The part before the first hyphen is the code. The part after it is the path, with
             ' levels separated by |.
-            vecMatrizFilas = fila.Split("-"c)
+            vecMatrizFilas = fila.Split(New Char() {"-"c}, 2)
 
             ' Codes are zero-padded to four digits, so "111" becomes "0111". The list passed in
             ' ListaCnaes25 must use the same padded form for Contains to match.
