@@ -65,7 +65,7 @@ Public Class frmSeleccionCnae
         ' Each entry reads "code - level|level|...|leaf". Only the last segment becomes a
         ' selectable node with the code.
         For Each codigoCnae As String In clsCnaes.DameListaCnaes(DepositoActual.IdInstCuest.COD_EJERCICIO_METADATOS)
-            Dim valor As String() = codigoCnae.Split("-"c)
+            Dim valor As String() = codigoCnae.Split(New Char() {"-"c}, 2)
             Dim codigo As String = valor(0).Trim()
             Dim listaLineas As String() = valor(1).Split("|"c)
             Dim nombreNodoPadre As String
