@@ -60,7 +60,11 @@ Public Class frmSeleccionCnae25
       Me.txtDescripcion.ReadOnly = True
       ' Set after the tree selection, so the stored description replaces the one that AfterSelect
       ' looked up for the preselected node.
-      Me.txtDescripcion.Text = Globales.DepositoActual("C2009")
+      If NodoSeleccionado IsNot Nothing Then
+         Me.txtDescripcion.Text = Globales.DepositoActual("C2009")
+      Else
+         Me.txtDescripcion.Text = ""
+      End If
    End Sub
 
    Private Sub btnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptar.Click
@@ -171,6 +175,10 @@ Public Class frmSeleccionCnae25
 
    Private Function BuscarNodoPorCNAE(ByVal codigo As String) As TreeNode
       Dim nodos As TreeNode()
+
+      If String.IsNullOrEmpty(codigo) Then
+         Return Nothing
+      End If
 
       nodos = Me.treeCnaes.Nodes.Find(codigo, True)
 
