@@ -109,9 +109,9 @@ Public Class usrSeleccionTipoDeposito
 
     Private Sub chkMemoriaNormalizada_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMemoriaNormalizada.CheckedChanged
 
-        ' A change made while Normal or Mixto is selected is not recorded into
+        ' A change made while a type that forces the box off is selected is not recorded into
         ' bMemoriaNormalizada.
-        If Not txtNormal.Checked And Not txtMixto.Checked Then
+        If Not (txtNormal.Checked OrElse txtMixto.Checked OrElse txtConsolidado.Checked OrElse txtConsolidadoESEF.Checked OrElse txtEmprendedor.Checked) Then
             bMemoriaNormalizada = (chkMemoriaNormalizada.Checked = CheckState.Checked)
         End If
     End Sub
