@@ -97,14 +97,17 @@ Public Class ControlVersiones
         web.Method = "GET"
 
         response = CType(web.GetResponse, HttpWebResponse)
+        Try
 
         If response.StatusCode = HttpStatusCode.OK Then
             readStream = New StreamReader(response.GetResponseStream)
             htm = readStream.ReadToEnd
         End If
 
+        Finally
         ' Closing the response also releases its stream and connection.
         response.Close()
+        End Try
 
         PeticionWeb = htm
 
