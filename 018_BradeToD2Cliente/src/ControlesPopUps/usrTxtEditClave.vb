@@ -77,8 +77,9 @@ Public Class usrTxtEditClave
     Private Sub TractaMovimentCamps(ByVal keyData As Keys)
 
         If keyData = Keys.F1 Then
-            Dim f As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.Informatiu)
-            f.ShowDialog(Me)
+            Using f As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.Informatiu)
+                f.ShowDialog(Me)
+            End Using
             Exit Sub
         End If
 
@@ -175,11 +176,12 @@ Public Class usrTxtEditClave
         If (_propiedadesEdit.tieneRangoMaximo AndAlso valor > _propiedadesEdit.rangoMaximo) _
             OrElse (_propiedadesEdit.tieneRangoMinimo AndAlso valor < _propiedadesEdit.rangoMinimo) Then
 
-            Dim frmAyudaRangoNoValido As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.RangNoValid)
-            ' Only Cancel rejects. Any other result keeps the out-of-range value.
-            If frmAyudaRangoNoValido.ShowDialog(Me) = DialogResult.Cancel Then
-                Return False
-            End If
+            Using frmAyudaRangoNoValido As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.RangNoValid)
+                ' Only Cancel rejects. Any other result keeps the out-of-range value.
+                If frmAyudaRangoNoValido.ShowDialog(Me) = DialogResult.Cancel Then
+                    Return False
+                End If
+            End Using
         End If
         Return True
 
