@@ -78,8 +78,9 @@ Public Class usrTxtEditClaveTexto
     Private Sub TractaMovimentCamps(ByVal keyData As Keys)
 
         If keyData = Keys.F1 Then
-            Dim f As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.Informatiu)
-            f.ShowDialog(Me)
+            Using f As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.Informatiu)
+                f.ShowDialog(Me)
+            End Using
             Exit Sub
         End If
 
@@ -159,12 +160,13 @@ Public Class usrTxtEditClaveTexto
         Dim valor As String = Me.Text
 
         If _propiedadesEdit.tieneLongitudMaxima AndAlso valor.Length > _propiedadesEdit.longitudMaxima Then
-            Dim frmAyudaLongitudNoValida As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.LongitudNoValida)
+            Using frmAyudaLongitudNoValida As frmAjudaCamp = New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.LongitudNoValida)
             ' Only Cancel rejects. Any other result keeps the text even though it is over the
             ' maximum length.
             If frmAyudaLongitudNoValida.ShowDialog(Me) = DialogResult.Cancel Then
                 Return False
             End If
+            End Using
         End If
 
         Return True
