@@ -34,8 +34,11 @@ Public Class usrSeleccionTipoDeposito
         Me.Formulario.btnSiguiente.Visible = True
         Me.Formulario.btnFinalizar.Visible = False
 
-        ' Takes the box state on each display as the choice to restore.
-        Me.bMemoriaNormalizada = (Me.chkMemoriaNormalizada.Checked = System.Windows.Forms.CheckState.Checked)
+        ' Takes the box state on display as the choice to restore, unless a locking type forces it off.
+        If Me.txtNormal.Checked = False And Me.txtMixto.Checked = False And
+           Me.txtConsolidado.Checked = False And Me.txtConsolidadoESEF.Checked = False And Me.txtEmprendedor.Checked = False Then
+            Me.bMemoriaNormalizada = (Me.chkMemoriaNormalizada.Checked = System.Windows.Forms.CheckState.Checked)
+        End If
 
         ' Emprendedor is offered only from that exercise year on.
         If Utiles.Constantes.EjercicioAplicacion >= Utiles.Constantes.EjercicioEmprendedor Then
