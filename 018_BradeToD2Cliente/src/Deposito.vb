@@ -43,8 +43,11 @@ Public Class Deposito
             Dim xmlDeSer As New System.Xml.Serialization.XmlSerializer(resultado.GetType)
             Dim fsIn As IO.Stream
             fsIn = New FileStream(fichero, FileMode.Open, FileAccess.Read, FileShare.Read)
-            resultado = xmlDeSer.Deserialize(fsIn)
-            fsIn.Close()
+            Try
+                resultado = xmlDeSer.Deserialize(fsIn)
+            Finally
+                fsIn.Close()
+            End Try
             Return resultado
         End Function
 
