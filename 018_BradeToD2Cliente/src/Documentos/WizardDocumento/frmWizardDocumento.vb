@@ -104,6 +104,7 @@ Public Class frmWizardDocumento
                     UsrAdjuntarOEditarTexto1.TextoEditado = necesarioEditar.txtEditor.Text
                     UsrConfirmacion1.Mostrar(Me)
                 End If
+                necesarioEditar.Dispose()
             Else
                 UsrSeleccionFichero1.Mostrar(Me)
             End If
@@ -173,7 +174,7 @@ Public Class frmWizardDocumento
     ''' </summary>
     Protected Overrides Sub Finalizar()
         MyBase.Finalizar()
-        If UsrAdjuntarOEditarTexto1.Editar Then
+        If UsrSeleccionTipoFichero1.TipoSeleccionadoEsTXT AndAlso DocumentoTipado AndAlso UsrAdjuntarOEditarTexto1.Editar Then
             CrearFicheroTexto()
         Else
             AdjuntarFichero()
@@ -250,7 +251,7 @@ Public Class frmWizardDocumento
     Private Sub Converti_Jpeg_A_Tif_BOE(ByVal pathOrigen As String, ByVal pathDestino As String, ByVal sobrescribir As Boolean)
 
         Dim fs As New FileStream(pathOrigen, FileMode.Open)
-        Dim bytes() As Byte = New Byte(CInt(fs.Length)) {}
+        Dim bytes() As Byte = New Byte(CInt(fs.Length) - 1) {}
         fs.Read(bytes, 0, CInt(fs.Length))
         fs.Close()
         Dim tif As New TIFFDocument
