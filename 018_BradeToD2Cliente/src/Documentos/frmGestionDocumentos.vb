@@ -211,7 +211,7 @@ Public Class frmGestionDocumentos
     End Sub
 
     Private Sub lnkLbAgregarDocumento_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLbAgregarDocumento.LinkClicked
-        Dim formWizard As New WizardDocumento.frmWizardDocumento
+        Using formWizard As New WizardDocumento.frmWizardDocumento
         formWizard.DocumentoTipado = False
         formWizard.NombreDestino = ""
         formWizard.DirectorioDestino = Globales.DepositoActual.PathOtrosDocumentosTMP
@@ -231,6 +231,7 @@ Public Class frmGestionDocumentos
             AgregarDocumentoNoTipado(formWizard.FicheroAsociado)
 
         End If
+        End Using
     End Sub
 
     Public Sub ActualizarTamañoTotal()
