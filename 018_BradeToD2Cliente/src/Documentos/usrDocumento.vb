@@ -224,10 +224,11 @@ Partial Public Class usrDocumento : Inherits UserControl
 
     Private Sub btnDesasociar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDesasociar.Click
         If Mensaje.MostrarPregunta("¿Está seguro de querer quitar el documento asociado?", "Desasociar documento", Mensaje.Respuesta.No, False, Me) = Mensaje.Respuesta.Si Then
-            ' When the file no longer exists, nothing is deleted and the attachment stays as it
-            ' is.
+            ' When the file no longer exists, nothing is deleted, but the attachment is still
+            ' removed.
             If File.Exists(Me.FicheroAsociado) Then
                 File.Delete(Me.FicheroAsociado)
+            End If
 
                 If Me.DocumentoTipado Then
                     Me.FicheroAsociado = ""
@@ -239,7 +240,6 @@ Partial Public Class usrDocumento : Inherits UserControl
                     Me.ParentForm.Cursor = Cursors.Default
                     Me.Parent.Controls.Remove(Me)
                 End If
-            End If
         End If
     End Sub
 
@@ -264,7 +264,9 @@ Partial Public Class usrDocumento : Inherits UserControl
                 Catch ex As Exception
                     Dim ioImagen As New System.IO.FileStream(Me.FicheroAsociado, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
-                    Dim reader As New TIFFReader(ioImagen)
+                    Dim reader As TIFFReader = Nothing
+                    Try
+                    reader = New TIFFReader(ioImagen)
                     Dim doc As TIFFDocument
                     doc = reader.Read(False)
 
@@ -281,8 +283,10 @@ Partial Public Class usrDocumento : Inherits UserControl
                         BradeTo.D2.Visor.frmVisor.VisualizarImagen(imagenes)
                         imagenes = Nothing
                     End If
-                    reader.Close()
-                    ioImagen.Close()
+                    Finally
+                        If reader IsNot Nothing Then reader.Close()
+                        ioImagen.Close()
+                    End Try
                 End Try
 
             Case ".PDF"
