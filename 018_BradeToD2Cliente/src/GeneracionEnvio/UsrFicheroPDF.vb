@@ -70,7 +70,7 @@ Public Class UsrFicheroPDF
     End Function
 
     Private Sub txtFicheroPDF_BotonClick(sender As Object, e As EventArgs) Handles txtFicheroPDF.BotonClick
-        Dim dialog As New OpenFileDialog()
+        Using dialog As New OpenFileDialog()
         dialog.InitialDirectory = BradeTo.D2.Utiles.PathTrabajo.DameDirectorioTrabajoActual()
         dialog.Filter = "Ficheros PDF (*.pdf)|*.pdf"
         dialog.ShowDialog()
@@ -78,6 +78,7 @@ Public Class UsrFicheroPDF
         If dialog.FileName <> "" Then
             txtFicheroPDF.Text = dialog.FileName
         End If
+        End Using
     End Sub
 
 End Class
