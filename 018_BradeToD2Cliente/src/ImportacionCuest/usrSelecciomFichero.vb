@@ -92,7 +92,7 @@ Public Class UsrSelecciomFichero
         End If
     End Function
     Private Sub txtFicheroDestino_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
-        Dim ofd As New OpenFileDialog
+        Using ofd As New OpenFileDialog
         ofd.InitialDirectory = Utiles.PathTrabajo.DameDirectorioTrabajoActual
 
         If Me.Formulario.UsrTipoFichero1.rbXML.Checked = True Then
@@ -108,6 +108,7 @@ Public Class UsrSelecciomFichero
         If ofd.FileName <> "" Then
             txtFicheroDestino.Text = ofd.FileName
         End If
+        End Using
 
         ' Runs even after a cancel, so the fingerprints of the kept file are worked out again. In
         ' previous-year mode they are never shown.
