@@ -97,11 +97,12 @@ Public Class ValidacionFicheros
                 End If
             ElseIf nombreFichero.ToUpper.EndsWith("TIF") OrElse _
                     nombreFichero.ToUpper.EndsWith("TIFF") Then
+                Dim imagen As Bitmap = Nothing
                 Try
                     ' If GDI+ cannot load the TIFF, the Catch below reads the same stream again
                     ' with TIFFReader. It applies the same limits and adds a JPEG extraction
                     ' check.
-                    Dim imagen As New Bitmap(contenido)
+                    imagen = New Bitmap(contenido)
 
                     If imagen.HorizontalResolution > 300 OrElse _
                         imagen.VerticalResolution > 300 Then
@@ -122,10 +123,11 @@ Public Class ValidacionFicheros
                         Return True
                     End If
                 Catch ex As Exception
-
+                    If imagen IsNot Nothing Then imagen.Dispose()
 
                     Dim tiffReader As New Galvelor.GARRATRA.Tiff.TIFFReader(contenido)
                     Dim tiffDocument As Galvelor.GARRATRA.Tiff.TIFFDocument = tiffReader.Read(False)
+                    Try
 
                     ' A TIFF with no pages is rejected before Pages(0) is read.
                     If tiffDocument.PageCount = 0 Then
@@ -163,6 +165,10 @@ Public Class ValidacionFicheros
                         tiffReader.Close()
                         Return True
                     End If
+                    Catch
+                        tiffReader.Close()
+                        Throw
+                    End Try
                 End Try
             Else
                 msgError = "La imagen '" & System.IO.Path.GetFileName(nombreFichero) & "' no tiene un tipo válido."
