@@ -72,7 +72,8 @@ Public Class VisorExcel
          ' Inicializaciones del control Excel.
          ActiveXExcel.Open(m_xlsArchivoExcel)
       Catch exc As Exception
-         ' No hay que mostrar error, si llega el evento vacio
+         ' Se muestra el error para que el formulario no quede vacio sin aviso
+         MessageBox.Show(exc.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
       End Try
    End Sub
 
