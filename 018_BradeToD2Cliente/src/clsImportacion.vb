@@ -24,9 +24,11 @@ Public Class clsImportacion
         Dim esXML As Boolean = False
 
         zip = New IO.FileStream(ficheroZIP, IO.FileMode.Open, IO.FileAccess.Read)
-        ficherosZip = BradeTo.D2.Utiles.Comprimir.DescomprimirEnMemoria(zip)
-
-        zip.Close()
+        Try
+            ficherosZip = BradeTo.D2.Utiles.Comprimir.DescomprimirEnMemoria(zip)
+        Finally
+            zip.Close()
+        End Try
 
         For Each nombrefichero In ficherosZip.Keys
             If nombrefichero.ToUpper = "DEPOSITO.XML".ToUpper Then
@@ -230,7 +232,9 @@ Public Class clsImportacion
                         Dim cod As String = "C80810XX".Replace("XX", (10 + op).ToString.PadLeft(2, "0"))
                         If DepositoCreado(cod) <> "" Then
                             'Renombramos el fichero
-                            If Not IO.File.Exists(direcDep & "Otros Documentos\" & DepositoCreado(cod) & IO.Path.GetExtension(nombre) & ".tmp") Then
+                            If IO.Path.GetFileName(DepositoCreado(cod)) <> DepositoCreado(cod) Then
+                                ListaWarnings.Add(New clsWarning(104, "El fichero '" & nombreSinDirectorio & "' no tiene el formato esperado."))
+                            ElseIf Not IO.File.Exists(direcDep & "Otros Documentos\" & DepositoCreado(cod) & IO.Path.GetExtension(nombre) & ".tmp") Then
                                 IO.File.Move(nombre, direcDep & "Otros Documentos\" & DepositoCreado(cod) & IO.Path.GetExtension(nombre) & ".tmp")
                             Else
                                 ListaWarnings.Add(New clsWarning(104, "El fichero '" & DepositoCreado(cod) & "' está repetido."))
@@ -302,9 +306,11 @@ Public Class clsImportacion
         Dim esXML As Boolean = False
 
         zip = New IO.FileStream(ficheroZIP, IO.FileMode.Open, IO.FileAccess.Read)
-        ficherosZip = BradeTo.D2.Utiles.Comprimir.DescomprimirEnMemoria(zip)
-
-        zip.Close()
+        Try
+            ficherosZip = BradeTo.D2.Utiles.Comprimir.DescomprimirEnMemoria(zip)
+        Finally
+            zip.Close()
+        End Try
 
         For Each nombrefichero In ficherosZip.Keys
             If nombrefichero.ToUpper = "DEPOSITO.XML".ToUpper Then
@@ -491,8 +497,11 @@ Public Class clsImportacion
 
             If ValidacionFicheros.ArchivoValido(nombre, ms, strError) Then
                 Dim fstr As New IO.FileStream(rutaDestino, IO.FileMode.CreateNew, IO.FileAccess.Write)
-                fstr.Write(contenido, 0, contenido.Length)
-                fstr.Close()
+                Try
+                    fstr.Write(contenido, 0, contenido.Length)
+                Finally
+                    fstr.Close()
+                End Try
             Else
                 Dim msg = strError & " No se va a importar."
                 listaWarnings.Add(New clsWarning(102, msg))
