@@ -805,8 +805,12 @@ Public Class frmPrincipal
 
         ' 5. Descomprimir previo a memoria
         Dim mem As IO.FileStream = New IO.FileStream(sFicheroZip, IO.FileMode.Open, IO.FileAccess.Read)
-        Dim dicContenidoFicheroCifradoPrevio As Dictionary(Of String, Byte()) = Comprimir.DescomprimirEnMemoria(mem)
-        mem.Close()
+        Dim dicContenidoFicheroCifradoPrevio As Dictionary(Of String, Byte())
+        Try
+            dicContenidoFicheroCifradoPrevio = Comprimir.DescomprimirEnMemoria(mem)
+        Finally
+            mem.Close()
+        End Try
 
 
         Dim sSinCifrarDocActual As String
