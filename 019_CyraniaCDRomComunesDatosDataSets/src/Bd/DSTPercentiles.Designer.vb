@@ -329,6 +329,11 @@ Public Class DSTPercentiles
         Me.CDR_T_PERCENTILES.ES_MEJORESColumn.ExtendedProperties("Enteros") = 1
         Me.CDR_T_PERCENTILES.ES_MEJORESColumn.ExtendedProperties("Decimales") = 0
         Me.CDR_T_PERCENTILES.FECHA_MODIFICACIONColumn.DefaultValue = Now
+        AddHandler Me.CDR_T_PERCENTILES.TableNewRow, AddressOf EstablecerFechaModificacion
+    End Sub
+    
+    Private Sub EstablecerFechaModificacion(ByVal sender As Object, ByVal e As Global.System.Data.DataTableNewRowEventArgs)
+        e.Row("FECHA_MODIFICACION") = Now
     End Sub
     
     Public ReadOnly Property MensajeValidacion() As String
