@@ -33,7 +33,7 @@ Public NotInheritable Class Utils
     Dim dt2 As DataTable
     For Each dt As DataTable In ds1.Tables
       dt2 = ds2.Tables(dt.TableName)
-      If Not Utils.comparaTablas(dt, dt2) Then
+      If dt2 Is Nothing OrElse Not Utils.comparaTablas(dt, dt2) Then
         rt.Add(dt.TableName)
       End If
     Next
