@@ -189,11 +189,13 @@ Public Class ObjectesPagina
                 g.Clear(_colorAreaNoImprimible)
                 brush = New SolidBrush(Color.White)
                 g.FillRectangle(brush, rectZonaImprimible)
+                brush.Dispose()
             Case Aplicacion.eModoPintarControles.PintarControlsNoDefinits
                 ' Blanc + zona imprimible en blanc
                 g.Clear(Color.White)
                 brush = New SolidBrush(Color.White)
                 g.FillRectangle(brush, rectZonaImprimible)
+                brush.Dispose()
         End Select
     End Sub
 
