@@ -200,8 +200,8 @@ Public Class ConjuntosWorkflow
                 rowExplic.Delete()
                 Exit Sub
             End If
-            If (rowExplic.IsEXPLICACION_CBNull() AndAlso sExplicacionCB = String.Empty) OrElse rowExplic.EXPLICACION_CB = sExplicacionCB Then
-                If (rowExplic.IsEXPLICACION_EMPRESANull() AndAlso sExplicacionEmpresa = String.Empty) OrElse rowExplic.EXPLICACION_EMPRESA = sExplicacionEmpresa Then
+            If (rowExplic.IsEXPLICACION_CBNull() AndAlso sExplicacionCB = String.Empty) OrElse (Not rowExplic.IsEXPLICACION_CBNull() AndAlso rowExplic.EXPLICACION_CB = sExplicacionCB) Then
+                If (rowExplic.IsEXPLICACION_EMPRESANull() AndAlso sExplicacionEmpresa = String.Empty) OrElse (Not rowExplic.IsEXPLICACION_EMPRESANull() AndAlso rowExplic.EXPLICACION_EMPRESA = sExplicacionEmpresa) Then
                     ' The values are unchanged. Leaving here keeps the row from being marked
                     ' as modified.
                     Exit Sub
