@@ -238,11 +238,10 @@ Public Class clsUtilPopup
                             End If
 
                             If Not row.IsMAXIMONull Then
-                                ' Unlike the annual version, limits are rounded to whole
-                                ' numbers here, e.g. 99.5 becomes 100 with length 3. Values
-                                ' outside the Integer range throw.
-                                longitudMaximaMaximo = CInt(row.MAXIMO).ToString.Length
-                                configuracionClave.rangoMaximo = CInt(row.MAXIMO)
+                                ' As in the annual version, the length is that of the
+                                ' formatted value, sign and decimals included.
+                                longitudMaximaMaximo = row.MAXIMO.ToString.Length
+                                configuracionClave.rangoMaximo = CDec(row.MAXIMO)
                                 configuracionClave.tieneRangoMaximo = True
                             Else
                                 longitudMaximaMaximo = 0
@@ -250,8 +249,8 @@ Public Class clsUtilPopup
                                 configuracionClave.tieneRangoMaximo = False
                             End If
                             If Not row.IsMINIMONull Then
-                                longitudMaximaMinimo = CInt(row.MINIMO).ToString.Length
-                                configuracionClave.rangoMinimo = CInt(row.MINIMO)
+                                longitudMaximaMinimo = row.MINIMO.ToString.Length
+                                configuracionClave.rangoMinimo = CDec(row.MINIMO)
                                 configuracionClave.tieneRangoMinimo = True
                             Else
                                 longitudMaximaMinimo = 0
