@@ -63,10 +63,11 @@ Public Class clsValidarConversionCNAE09a25
                     valor = fieldValue.ValStr
                     'convierto el valor del cnae09
                     ConvertirCampoCNAE09(idCuest, claveCNAE09, valor, propietario, False)
+                    valor = DameValorClave(idCuest, claveCNAE09)
 
                     'validación del campo que me lleva al cnae25
                     If Not String.IsNullOrEmpty(valor) Then
-                        ' valor still holds the text read before conversion, because the
+                        ' valor is read again after conversion, because the
                         ' conversion writes to the cache and not to this variable.
                         Dim claveCNAE25 As String = DameCodClaveCNAE25(claveCNAE09)
                         fieldValue = frmCache.GetCamp(claveCNAE25)
@@ -116,6 +117,7 @@ Public Class clsValidarConversionCNAE09a25
             End If
             'guardo el valor seleccionado
             CambiaValorClave(idCuest, codClaveCNAE09, valorActual)
+            frm.Dispose()
             frm = Nothing
         End If
 
@@ -166,7 +168,7 @@ Public Class clsValidarConversionCNAE09a25
                 End If
 
                 'si hay varios relacionados, muestro formulario para chequeo
-                Dim frm As New frmSeleccionCnae25
+                Using frm As New frmSeleccionCnae25
                 frm.CodigoCNAE09 = valorActual
                 ' The description comes from the CNAE09 dictionary and stays blank if the code
                 ' is not in it.
@@ -204,6 +206,7 @@ Public Class clsValidarConversionCNAE09a25
                         End If
                     End If
                 End If
+                End Using
             End If
         End If
     End Sub
