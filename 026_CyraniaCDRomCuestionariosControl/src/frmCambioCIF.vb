@@ -99,7 +99,7 @@ Public Class frmCambioCIF
         Exit Sub
       Case clsLogin.enumValidacionCIF.CIFNuevo
         ' The CIF is saved before the dialog closes with OK.
-        clsCambiosTutelados.CambiaCif(clsDatosGlobales.IdCuest, cif)
+        clsCambiosTutelados.CambiaCif(Me._idCuest, cif)
 
         'Se resetea el CIF y se pasa finalmente al cuestionario
         Me.DialogResult = Windows.Forms.DialogResult.OK
