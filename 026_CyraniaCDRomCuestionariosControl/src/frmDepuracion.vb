@@ -389,26 +389,31 @@ Partial Public Class frmDepuracion
                     Dim frm As New frmPopUpActivos
                     frm.IdCuest = Me._idCuest
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesPopup2.Contains(campo) Then
                     Dim frm As New frmPopUpPasivosVinculados
                     frm.IdCuest = Me._idCuest
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesPopup3.Contains(campo) Then
                     Dim frm As New frmPopUpOperacionesInterrumpidas
                     frm.IdCuest = Me._idCuest
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesPopup5.Contains(campo) Then
                     Dim frm As New frmPopUpIngresosCaracterFinanciero
                     frm.IdCuest = Me._idCuest
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesPopup6.Contains(campo) Then
                     Dim frm As New frmPopUpDeterioroPorEnajenaciones
                     frm.IdCuest = Me._idCuest
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesPopup7.Contains(campo) Then
                     ' The popup opens only for the value "1". Any other value, including empty, is
@@ -417,6 +422,7 @@ Partial Public Class frmDepuracion
                         Dim frm As New frmPopUpPlanesRemuneracionEmp
                         frm.IdCuest = Me._idCuest
                         frm.ShowDialog(Me)
+                        frm.Dispose()
 
                     End If
 
@@ -426,6 +432,7 @@ Partial Public Class frmDepuracion
                     Dim frm As New frmPopUpTrabajosOtrasEmpresas
                     frm.IdCuest = Me._idCuest
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesCbaMail.Contains(campo) Then
                     If VerificarMail(valor) = False Then
@@ -451,6 +458,7 @@ Partial Public Class frmDepuracion
                     frm.IdCuest = Me._idCuest
                     frm.TrimestreActivo = clsDatosGlobales.Trimestre
                     frm.ShowDialog(Me)
+                    frm.Dispose()
 
                 ElseIf clsDatosGlobales.ListaClavesCbtMail.Contains(campo) Then
                     If VerificarMail(valor) = False Then
@@ -1252,7 +1260,9 @@ Partial Public Class frmDepuracion
             ' Pending edits are saved before the import handler runs. The handler sets importar to
             ' True when it imported data, and only then is the view refreshed.
             If Me._modificacionesPendientes Then
-                Me.GuardarCuestionario(True)
+                If Me.GuardarCuestionario(True) = False Then
+                    Exit Sub
+                End If
             End If
 
             Dim importar As Boolean = False
