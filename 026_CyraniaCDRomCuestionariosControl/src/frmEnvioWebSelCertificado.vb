@@ -169,16 +169,28 @@ Public Class frmEnvioWebSelCertificado
     End Function
 
     Private Sub MostrarAvisoConexion()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(Sub() MostrarAvisoConexion()))
+            Return
+        End If
         ComunicacionTerminada()
         GestorMensajes.Mensaje.MostrarExclamacion(My.Resources.Missatges.frmEnvioWebSelCertificado_AvisoConexion, My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
     End Sub
 
     Private Sub MostrarAvisoComunicaciones()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(Sub() MostrarAvisoComunicaciones()))
+            Return
+        End If
         ComunicacionTerminada()
         GestorMensajes.Mensaje.MostrarExclamacion(My.Resources.Missatges.frmEnvioWebSelCertificado_AvisoComunicaciones, My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
     End Sub
 
     Private Sub MostrarAvisoPermisos(esPersonaJuridica As Boolean)
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(Sub() MostrarAvisoPermisos(esPersonaJuridica)))
+            Return
+        End If
         ComunicacionTerminada()
         ' The certificate kind that was checked is inserted into the message, so the user knows
         ' which permission is missing.
@@ -186,6 +198,10 @@ Public Class frmEnvioWebSelCertificado
     End Sub
 
     Private Sub MostrarErrorLeyendoFichero(rutaFicheroWebDestino As String, descError As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(Sub() MostrarErrorLeyendoFichero(rutaFicheroWebDestino, descError)))
+            Return
+        End If
         ComunicacionTerminada()
         GestorMensajes.Mensaje.MostrarExclamacion(String.Format(My.Resources.Missatges.frmEnvioWebSelCertificado_ErrorFicheroDatos, rutaFicheroWebDestino, descError), My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
     End Sub
@@ -291,6 +307,12 @@ Public Class frmEnvioWebSelCertificado
     End Sub
 
     Private Sub BackWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackWorker.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            envioITWFinalizadoCorrecto = False
+            ComunicacionTerminada()
+            GestorMensajes.Mensaje.MostrarError(e.Error.Message, e.Error, My.Resources.Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
+            Return
+        End If
         EnvioCompletado()
     End Sub
 
