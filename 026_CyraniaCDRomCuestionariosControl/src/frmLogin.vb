@@ -98,6 +98,7 @@ Public Class frmLogin
 
         '// Validamos CIF
         _CIF = Me.cmbCIF.Text.ToUpper
+        _esEmpresaNueva = False
 
         Dim estadoValidacionCIF As clsLogin.enumValidacionCIF
         Dim mensajeValidacionCIF As String = String.Empty
@@ -137,6 +138,7 @@ Public Class frmLogin
                         Negocio.clsConfigurador.ActualizaCodigo(_tipoCuestionario, _CIF, _codigoEmpresa)
 
                     End If
+                    frmCod.Dispose()
 
                 ElseIf estadoValidacionCIF = clsLogin.enumValidacionCIF.CIFNuevo Then
 
@@ -153,6 +155,7 @@ Public Class frmLogin
                         Negocio.clsConfigurador.CreaEmpresa(_tipoCuestionario, _CIF, _codigoEmpresa)
 
                     End If
+                    frmCod.Dispose()
 
                 End If
 
@@ -207,6 +210,7 @@ Public Class frmLogin
 
             Dim form As New frmClausulasRGPG(_tituloVentana)
             form.ShowDialog(Me)
+            form.Dispose()
         End If
 
     End Sub
@@ -244,6 +248,7 @@ Public Class frmLogin
 
         Dim form As New frmClausulasRGPG(_tituloVentana)
         form.ShowDialog(Me)
+        form.Dispose()
 
     End Sub
 
