@@ -146,7 +146,7 @@ Partial Class frmPopUpOperacionesInterrumpidas
         Me.pnlClaves.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 10.0!))
         Me.pnlClaves.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 15.0!))
         Me.pnlClaves.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 15.0!))
-        Me.pnlClaves.Controls.Add(Me.Label8, 0, 6)
+        Me.pnlClaves.Controls.Add(Me.Label8, 1, 6)
         Me.pnlClaves.Controls.Add(Me.Label7, 0, 6)
         Me.pnlClaves.Controls.Add(Me.editClave814309, 3, 6)
         Me.pnlClaves.Controls.Add(Me.editClave81430, 2, 6)
