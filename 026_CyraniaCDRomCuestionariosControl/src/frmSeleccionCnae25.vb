@@ -22,6 +22,7 @@ Public Class frmSeleccionCnae25
     Private _codigoCNAE09 As String
     Private _descripcionCNAE09 As String
     Private _listaCnaes25 As List(Of String)
+    Private _ultimoNodoArbol As TreeNode
 
 #Region "       Métodos de acceso a miembros públicos       "
 
@@ -194,7 +195,7 @@ Public Class frmSeleccionCnae25
         If Not _listaCnaes25 Is Nothing Then
             listaCodigosAMostrar = _listaCnaes25
         Else
-            listaCodigosAMostrar = listaCnaes
+            listaCodigosAMostrar = Nothing
         End If
 
         ' Each row is "code - activity | activity | ... | activity". For "0111 - A | B | C", A
@@ -202,13 +203,13 @@ Public Class frmSeleccionCnae25
         For Each filaCnae As String In listaCnaes
 
             'Separamos el texto para obtener el código de cnae y el agrupado de nombres de actividad
-            splitSeparadorCodigoDescripcion = filaCnae.Split("-")
+            splitSeparadorCodigoDescripcion = filaCnae.Split(New Char() {"-"c}, 2)
 
             'Referencia a cnae
             codigoCnae = splitSeparadorCodigoDescripcion(0).Trim
 
             'Si el código del cnae no está en la lista a mostrar, no lo procesamos
-            If listaCodigosAMostrar.Contains(codigoCnae) Then
+            If listaCodigosAMostrar Is Nothing OrElse listaCodigosAMostrar.Contains(codigoCnae) Then
                 'Separamos las actividades
                 splitSeparadorCnaes = splitSeparadorCodigoDescripcion(1).Split("|")
 
@@ -266,20 +267,25 @@ Public Class frmSeleccionCnae25
             'Obtenemos la lista de nodos del arbol
             listaNodos = treeCnaes.Nodes
         Else
-            'Buscamos el nodo
-            BuscarNodo(nombreNodoPadre, nivel - 1, treeCnaes.Nodes, nodoPadre)
+            'Buscamos el nodo entre los hermanos del nodo tratado en el paso anterior de la fila
+            BuscarNodo(nombreNodoPadre, nivel - 1, If(_ultimoNodoArbol.Parent Is Nothing, treeCnaes.Nodes, _ultimoNodoArbol.Parent.Nodes), nodoPadre)
 
             'Obtenemos la lista de nodos del nodo 
             listaNodos = nodoPadre.Nodes()
         End If
 
 
-        ' A node with the same text at the same level counts as already present. The existing node
-        ' keeps its image and Tag, so a later row that ends on that name does not attach its code
-        ' to it.
+        ' A node with the same text at the same level counts as already present. An existing node
+        ' with an empty Tag takes the code and image of a later row that ends on that name.
         For Each nodo As TreeNode In listaNodos
             'Buscar si existe ya el nodo
             If nodo.Text = nombreNodo AndAlso nodo.Level = nivel Then
+                If Not codigo = String.Empty AndAlso CType(nodo.Tag, String) = String.Empty Then
+                    nodo.Tag = codigo
+                    nodo.ImageIndex = 1
+                    nodo.SelectedImageIndex = 1
+                End If
+                _ultimoNodoArbol = nodo
                 'No insertamos el registro en el arbol porque ya está creado
                 Exit Sub
             End If
@@ -297,6 +303,7 @@ Public Class frmSeleccionCnae25
 
         '17/10/2016, incidencia #: 10964
         nuevoNodo.Tag = codigo
+        _ultimoNodoArbol = nuevoNodo
     End Sub
 
     ''' <summary>Buscar un nodo por el nombre y el nivel al que pertenece para su posterior incorporación en arbol.
