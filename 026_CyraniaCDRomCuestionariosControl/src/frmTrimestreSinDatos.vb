@@ -40,7 +40,7 @@ Public Class frmTrimestreSinDatos
         End If
 
         Me.Text = My.Resources.Textos.frmTrimestreSinDatos_Text
-        lblGenerar.Text = String.Format(My.Resources.Textos.frmTrimestreSinDatos_Text, _numTrimestre)
+        lblGenerar.Text = String.Format(My.Resources.Textos.frmTrimestreSinDatos_lblGenerar_Text, _numTrimestre)
         ' Both placeholders get the previous quarter. For quarter 3 the text suggests quarter 2
         ' twice.
         lblIntencion.Text = String.Format(My.Resources.Textos.frmTrimestreSinDatos_lblIntencion_Text, _numTrimestre - 1, _numTrimestre - 1)
