@@ -56,6 +56,10 @@ Public Class frmWizard
         Dim resultadoGuardar As Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.Respuesta
         Dim frmDestinoCBA As frmDestinoFicherosEnvioCBA = Nothing
         Dim frmDestinoCBT As frmDestinoFicherosEnvioCBT = Nothing
+        Dim frmSeleccionTipoEnvio As frmSeleccionTipoEnvio = Nothing
+        Dim frmEnviowebCertificado As frmEnvioWebSelCertificado = Nothing
+        Dim frmEnvioWeb As frmEnvioWeb = Nothing
+        Dim frmEnvioCorreo As frmEnvioCorreoElectronico = Nothing
 
 
         Try
@@ -73,10 +77,10 @@ Public Class frmWizard
 
             ' Step forms are created once and reused, so going back shows them with their earlier
             ' state.
-            Dim frmSeleccionTipoEnvio As New frmSeleccionTipoEnvio(DatosEnvio)
-            Dim frmEnviowebCertificado As New frmEnvioWebSelCertificado(DatosEnvio)
-            Dim frmEnvioWeb As New frmEnvioWeb(DatosEnvio)
-            Dim frmEnvioCorreo As New frmEnvioCorreoElectronico(DatosEnvio)
+            frmSeleccionTipoEnvio = New frmSeleccionTipoEnvio(DatosEnvio)
+            frmEnviowebCertificado = New frmEnvioWebSelCertificado(DatosEnvio)
+            frmEnvioWeb = New frmEnvioWeb(DatosEnvio)
+            frmEnvioCorreo = New frmEnvioCorreoElectronico(DatosEnvio)
 
             ' Step protocol: Yes advances, No goes back, OK finishes, Cancel aborts, and Retry on
             ' step 4 returns to step 3. No on step 1 reaches step 0, which ends with result No.
@@ -148,8 +152,9 @@ Public Class frmWizard
                         resultadoGuardar = Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarPregunta(mensaje, titulo, Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.Botones.SiNo, False, Me.Parent)
                         If resultadoGuardar = Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.Respuesta.Si Then
                             'LLAMAR AL FORMULARIO DE COPIA DE SEGURIDAD
-                            Dim frmCopiaSeguridad As New frmGeneracionCopiaSeguridad(clsDatosGlobales.IdCuest, Nothing)
-                            frmCopiaSeguridad.ShowDialog(Me)
+                            Using frmCopiaSeguridad As New frmGeneracionCopiaSeguridad(clsDatosGlobales.IdCuest, Nothing)
+                                frmCopiaSeguridad.ShowDialog(Me)
+                            End Using
                         End If
                         Me.DialogResult = Windows.Forms.DialogResult.OK
                         fin = True
@@ -163,15 +168,22 @@ Public Class frmWizard
 
             End While
 
-            ' Runs on every normal exit from the loop. An exception skips it.
-            clsEnvio.BorrarDirectorioTmp(_datosEnvio.idCuest)
         Catch ex As Exception
             Dim msg As String = ex.Message
-            Dim frm As New frmErrores(msg, False)
-            frm.ShowDialog(Me)
+            Using frm As New frmErrores(msg, False)
+                frm.ShowDialog(Me)
+            End Using
         Finally
+            If frmDestinoCBA IsNot Nothing Then frmDestinoCBA.Dispose()
+            If frmDestinoCBT IsNot Nothing Then frmDestinoCBT.Dispose()
+            If frmSeleccionTipoEnvio IsNot Nothing Then frmSeleccionTipoEnvio.Dispose()
+            If frmEnviowebCertificado IsNot Nothing Then frmEnviowebCertificado.Dispose()
+            If frmEnvioWeb IsNot Nothing Then frmEnvioWeb.Dispose()
+            If frmEnvioCorreo IsNot Nothing Then frmEnvioCorreo.Dispose()
             ' Closing from Load returns control to the caller with the DialogResult set above.
             Me.Close()
+            ' Runs on every exit, normal or by exception.
+            clsEnvio.BorrarDirectorioTmp(_datosEnvio.idCuest)
         End Try
 
     End Sub
