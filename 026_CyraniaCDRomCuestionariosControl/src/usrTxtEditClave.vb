@@ -61,8 +61,9 @@ Public Class usrTxtEditClave
     Private Sub TractaMovimentCamps(ByVal keyData As System.Windows.Forms.Keys)
         If keyData = Keys.F1 Then
             ' F1 only shows the help dialog and never moves focus.
-            Dim ajuda As New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.Informatiu)
-            ajuda.ShowDialog(Me)
+            Using ajuda As New frmAjudaCamp(_propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.Informatiu)
+                ajuda.ShowDialog(Me)
+            End Using
             Exit Sub
         End If
         If TypeOf (Me.Parent) Is TableLayoutPanel Then
@@ -155,10 +156,11 @@ Public Class usrTxtEditClave
 
         If (_propiedadesEdit.tieneRangoMaximo AndAlso valor > _propiedadesEdit.rangoMaximo) OrElse _
                 (_propiedadesEdit.tieneRangoMinimo AndAlso valor < _propiedadesEdit.rangoMinimo) Then
-            Dim dlgError As New frmAjudaCamp(Me._propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.RangNoValid)
-            If dlgError.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
-                Return False
-            End If
+            Using dlgError As New frmAjudaCamp(Me._propiedadesEdit, frmAjudaCamp.eModeDialegAjuda.RangNoValid)
+                If dlgError.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+                    Return False
+                End If
+            End Using
         End If
         Return True
     End Function
