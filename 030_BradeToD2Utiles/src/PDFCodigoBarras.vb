@@ -65,7 +65,7 @@ Public Class PDFCodigoBarras
     ''' <returns>True o false en funcion de si esta firmado o no</returns>
     Public Shared Function PdfFirmado(ByVal pdf As String) As Boolean
         Dim estaFirmado As Boolean = False
-        Dim reader As PdfReader
+        Dim reader As PdfReader = Nothing
         Dim acroFields As AcroFields
         Dim nombreFirma As String
 
@@ -78,6 +78,10 @@ Public Class PDFCodigoBarras
             Next
         Catch e As Exception
             'no hay firma o no se ha podido saber si hay o no
+        Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
         End Try
         Return estaFirmado
     End Function
@@ -95,7 +99,9 @@ Public Class PDFCodigoBarras
 
         ' Pages are numbered from 1. An error on one page skips only that page, and the first
         ' fingerprint found ends the scan.
+        Try
         For nPagina = 1 To pdfReader.NumberOfPages
+            imgs = Nothing
             Try
                 imgs = ExtraccionImagenes.ExtraerImagenesPagina(pdfReader.GetPageN(nPagina), pdfReader)
                 For Each img In imgs
@@ -105,9 +111,18 @@ Public Class PDFCodigoBarras
                 Next
             Catch ex As Exception
                 ' No muestro el error.
+            Finally
+                If imgs IsNot Nothing Then
+                    For Each img In imgs
+                        img.Dispose()
+                    Next
+                End If
             End Try
 
         Next
+        Finally
+            pdfReader.Close()
+        End Try
 
         Return False
     End Function
