@@ -261,6 +261,7 @@ Public Class MemoriaNormal
             mXmlMemoria = ClavesD2Persistencia.FusionarDepositos(XbrlMemoria, XmlD2Memoria, True)
 
             'Cargamos el deposito completo: fusionamos el XML y XBRL replicables, del deposito completo
+            mXmlReplicables.Clear()
             For Each XmlReplicable As System.Xml.XmlDocument In XbrlReplicablesD2
                 ' The same deposit XML is merged with each replicable, so every replicable
                 ' keeps the deposit keys.
