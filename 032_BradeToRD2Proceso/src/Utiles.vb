@@ -283,10 +283,11 @@ Public Class Utiles
             Dim fInfo As New FileInfo(RutaDepositoZip)
             ' The folder is joined by plain concatenation, so RutaDestinoImagenes must end with a
             ' path separator here. GeneraZIP_Flei uses Path.Combine instead.
-            Dim strmZIPDest As Stream = New FileStream(RutaDestinoImagenes + fInfo.Name + ".flei.zip", FileMode.Create, FileAccess.Write)
-            MemoryZip.Comprime(FicherosZipOriginal, 9, strmZIPDest)
+            Using strmZIPDest As Stream = New FileStream(RutaDestinoImagenes + fInfo.Name + ".flei.zip", FileMode.Create, FileAccess.Write)
+                MemoryZip.Comprime(FicherosZipOriginal, 9, strmZIPDest)
 
-            strmZIPDest.Close()
+                strmZIPDest.Close()
+            End Using
         End If
     End Sub
 
