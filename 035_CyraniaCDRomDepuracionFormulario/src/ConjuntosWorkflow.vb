@@ -228,9 +228,9 @@ Public Class ConjuntosWorkflow
                 ' false. A null column counts as equal to an empty string, matching how empty
                 ' values are stored below.
                 If (fila.IsEXPLICACION_CBNull AndAlso sExplicacionCB = String.Empty _
-                    OrElse fila.EXPLICACION_CB = sExplicacionCB) _
+                    OrElse Not fila.IsEXPLICACION_CBNull AndAlso fila.EXPLICACION_CB = sExplicacionCB) _
                     AndAlso (fila.IsEXPLICACION_EMPRESANull AndAlso sExplicacionEmpresa = String.Empty _
-                             OrElse fila.EXPLICACION_EMPRESA = sExplicacionEmpresa) _
+                             OrElse Not fila.IsEXPLICACION_EMPRESANull AndAlso fila.EXPLICACION_EMPRESA = sExplicacionEmpresa) _
                 Then
                     ' Si los datos son iguales, no hay que actualizar la fila
                     ' las condiciones son muy poquito amigables.
@@ -299,7 +299,7 @@ Public Class ConjuntosWorkflow
         Dim fila As CDROM_EXPLICACION_RELACIONESRow
 
         If Not explicaciones Is Nothing Then
-            For Each fila In explicaciones
+            For Each fila In explicaciones.Select()
                 If fila.COD_TRIMESTRE = trimestre Then
                     fila.Delete()
                 End If
@@ -322,7 +322,7 @@ Public Class ConjuntosWorkflow
 
         If Not explicaciones Is Nothing Then
             For Each fila In explicaciones
-                If Not fila.IsEXPLICACION_CBNull AndAlso fila.COD_TRIMESTRE = trimestre Then
+                If fila.RowState <> DataRowState.Deleted AndAlso Not fila.IsEXPLICACION_CBNull AndAlso fila.COD_TRIMESTRE = trimestre Then
                     result.Add(fila.COD_REGLARELACION, fila.EXPLICACION_CB)
                 End If
             Next
