@@ -53,15 +53,15 @@ Public MustInherit Class IEvneniaImgHelper
             If TypeOf obj Is IEvneniaImgHelper Then
                 Return CType(obj, IEvneniaImgHelper)
             Else
-                ' This is thrown inside the Try, so the Catch below absorbs it like any load
+                ' This is thrown inside the Try, so the Catch below reports it like any load
                 ' error.
                 Throw New InvalidOperationException("The provider specified does not extends the AdoHelper abstract class.")
             End If
         Catch e As System.Exception
+            Throw New InvalidOperationException("Could not create provider '" & className & "' from assembly '" & assemblyName & "'.", e)
         End Try
 
-        ' Reached only after an exception was caught: returns Nothing if loading failed, and
-        ' throws InvalidCastException if obj is some other type.
+        ' Not reached in practice: the Catch above rethrows every error with its cause.
         Return CType(obj, IEvneniaImgHelper)
 
     End Function
