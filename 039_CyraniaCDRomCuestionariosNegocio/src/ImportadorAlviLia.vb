@@ -27,10 +27,11 @@ Public Class ImportadorAlviLia
     End Sub
 
     ''' <summary>
-    ''' Loads only the answers file. The explanations document is left as it was.
+    ''' Loads only the answers file. The explanations document is left empty.
     ''' </summary>
     Public Sub CargaDatosCuestionarioRuta(rutaFicheroDatos As String) Implements IImportadorCuestionarios.CargaDatosCuestionarioRuta
         CargaDatosFichero(rutaFicheroDatos, _datosCuestionario)
+        _datosExplicaciones = New XmlDocument
         _datosCuestionarioCargados = True
     End Sub
 
@@ -52,8 +53,8 @@ Public Class ImportadorAlviLia
     Public Function ObtenerCampoValor(ByVal clave As String, ByRef valor As String) As Boolean Implements IImportadorCuestionarios.ObtenerCampoValor
         CompruebaDatosCargados()
 
-        ' The key is placed directly inside the XPath literal.
-        Dim nodos As XmlNodeList = _datosCuestionario.SelectNodes("/miroRen/evneniaFieldBodys/evneniaFieldBody[@evneniaCode='" & clave & "']")
+        ' The key is placed inside the XPath expression as a quoted literal.
+        Dim nodos As XmlNodeList = _datosCuestionario.SelectNodes("/miroRen/evneniaFieldBodys/evneniaFieldBody[@evneniaCode=" & LiteralXPath(clave) & "]")
 
         ' Keys must be unique. No match returns False with an empty value. Duplicates throw
         ' rather than picking one.
@@ -128,5 +129,11 @@ Public Class ImportadorAlviLia
             Throw New Exception(My.Resources.Missatges.DatosCuestionarioNoCargados)
         End If
     End Sub
+
+    Private Shared Function LiteralXPath(ByVal texto As String) As String
+        If Not texto.Contains("'") Then Return "'" & texto & "'"
+        If Not texto.Contains("""") Then Return """" & texto & """"
+        Return "concat('" & texto.Replace("'", "',""'"",'") & "')"
+    End Function
 
 End Class
