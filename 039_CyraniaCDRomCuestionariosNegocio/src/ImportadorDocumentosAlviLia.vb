@@ -49,8 +49,8 @@ Public Class ImportadorDocumentosAlviLia
         Dim sTamano As String = nodo.Attributes.ItemOf("evneniaAttachmentSize").InnerText
         Dim iTamano As Double
         ' A non-numeric or missing size value yields 0.
-        If Double.TryParse(sTamano, iTamano) Then
-            tamano = Convert.ToInt32(sTamano)
+        If Double.TryParse(sTamano, iTamano) AndAlso iTamano >= Integer.MinValue AndAlso iTamano <= Integer.MaxValue Then
+            tamano = Convert.ToInt32(iTamano)
         Else
             tamano = 0
         End If
