@@ -5,7 +5,7 @@ Imports Galvelor.AlviLia.MiroRen
 
 ''' <summary>
 ''' Shared cache of economic activity codes for annual questionnaires. All callers see the same
-''' lists, and they are rebuilt only when the classification year changes.
+''' lists, and they are rebuilt when the classification year or the fiscal year changes.
 ''' </summary>
 Public Class clsCnaes
 
@@ -16,6 +16,9 @@ Public Class clsCnaes
     ''' year of the questionnaire.
     ''' </summary>
     Private Shared ejercicioCnae As Integer
+
+    ' Ejercicio del cuestionario con el que se cargó la lista
+    Private Shared ejercicioCuest As Integer
 
     Private Shared listaCnaes As New List(Of String)
     ''' <summary>
@@ -35,14 +38,15 @@ Public Class clsCnaes
         Dim camp As Camp
 
         If idCuest.COD_TIPO_CUESTIONARIO = "CBA" Then
-            ' Rebuilds when nothing is loaded yet, or when the fiscal year maps to a different
-            ' classification than the cached one.
-            If listaCnaes.Count = 0 OrElse clsCnaes.ObtenerEjercicioCnae(idCuest.COD_EJERCICIO) <> clsCnaes.ejercicioCnae Then
+            ' Rebuilds when nothing is loaded yet, when the fiscal year maps to a different
+            ' classification than the cached one, or when the fiscal year itself changes.
+            If listaCnaes.Count = 0 OrElse clsCnaes.ObtenerEjercicioCnae(idCuest.COD_EJERCICIO) <> clsCnaes.ejercicioCnae OrElse idCuest.COD_EJERCICIO <> clsCnaes.ejercicioCuest Then
                 listaCnaes.Clear()
                 codigosCnaes.Clear()
 
                 clsCnaes.diccCnaeDesc.Clear()
                 clsCnaes.ejercicioCnae = clsCnaes.ObtenerEjercicioCnae(idCuest.COD_EJERCICIO)
+                clsCnaes.ejercicioCuest = idCuest.COD_EJERCICIO
 
                 With clsDatosGlobales.Cnaes
                     For Each fila As DSTJerarquiaAAEE.GEM_JERARQUIA_AAEERow In .GEM_JERARQUIA_AAEE.Rows
@@ -57,10 +61,9 @@ Public Class clsCnaes
                         cnae = Convert.ToInt32(fila.CNAE)
                         cnaeStr = cnae.ToString.PadLeft(4, "0"c)
 
-                        ' The sector is read from the raw string, not the padded one, so a raw
-                        ' code must have at least two characters. For example, "0111" gives
-                        ' sector 1.
-                        sector = Convert.ToInt32(fila.CNAE.Substring(0, 2))
+                        ' The sector is taken from the normalised code. For example, "0111"
+                        ' gives sector 1.
+                        sector = cnae \ 100
 
                         ' From 2025 the filter below is skipped and every row is listed.
                         If idCuest.COD_EJERCICIO < 2025 Then
@@ -114,9 +117,9 @@ Public Class clsCnaes
                             End If
 
                             ' Clase
-                            sbCnae.Append(fila.CNAE.Substring(0, 2))
+                            sbCnae.Append(cnaeStr.Substring(0, 2))
                             sbCnae.Append(".")
-                            sbCnae.Append(fila.CNAE.Substring(2))
+                            sbCnae.Append(cnaeStr.Substring(2))
                             sbCnae.Append(" : ")
 
                             Dim desc As String = ""
@@ -126,9 +129,8 @@ Public Class clsCnaes
                             End If
 
                             clsCnaes.listaCnaes.Add(sbCnae.ToString)
-                            ' Unlike codigosCnaes, this Add has no guard, so a repeated code
-                            ' throws ArgumentException here.
-                            clsCnaes.diccCnaeDesc.Add(cnaeStr, desc)
+                            ' As in codigosCnaes, a repeated code keeps its first description.
+                            If Not clsCnaes.diccCnaeDesc.ContainsKey(cnaeStr) Then clsCnaes.diccCnaeDesc.Add(cnaeStr, desc)
 
                             ' Empties the builder so the next row starts a fresh line.
                             sbCnae.Remove(0, sbCnae.Length)
