@@ -215,6 +215,7 @@ Public Class clsConfigurador
             ' so the four assignments below always have a row to write to.
             If filaConfig Is Nothing Then
                 filaConfig = ds.DATOS_ESPECIFICOS_CBT.NewDATOS_ESPECIFICOS_CBTRow()
+                filaConfig.CIF = cif
                 ds.DATOS_ESPECIFICOS_CBT.AddDATOS_ESPECIFICOS_CBTRow(filaConfig)
             End If
             ' The quoted slashes make '/' a literal, so the text is always day/month/year with
@@ -243,6 +244,7 @@ Public Class clsConfigurador
             ' When there is no specific-data row yet, one is added before the quarter is set.
             If filaConfig Is Nothing Then
                 filaConfig = ds.DATOS_ESPECIFICOS_CBT.NewDATOS_ESPECIFICOS_CBTRow()
+                filaConfig.CIF = cif
                 ds.DATOS_ESPECIFICOS_CBT.AddDATOS_ESPECIFICOS_CBTRow(filaConfig)
             End If
             ' The number is stored as given. No range check against the four quarters is made
@@ -289,6 +291,7 @@ Public Class clsConfigurador
             ' row is added only when the company has none.
             If fila.GetDEPURACION_CBARows.Length = 0 Then
                 filaDep = ds.DEPURACION_CBA.NewDEPURACION_CBARow()
+                filaDep.CIF = cif
                 ds.DEPURACION_CBA.AddDEPURACION_CBARow(filaDep)
             Else
                 filaDep = fila.GetDEPURACION_CBARows(0)
@@ -330,6 +333,7 @@ Public Class clsConfigurador
         Else
             If fila.GetDEPURACION_CBTRows.Length = 0 Then
                 filaDep = ds.DEPURACION_CBT.NewDEPURACION_CBTRow()
+                filaDep.CIF = cif
                 ds.DEPURACION_CBT.AddDEPURACION_CBTRow(filaDep)
             Else
                 filaDep = fila.GetDEPURACION_CBTRows(0)
