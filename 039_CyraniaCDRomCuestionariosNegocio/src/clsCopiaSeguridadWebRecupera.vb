@@ -78,7 +78,7 @@ Public Class clsCopiaSeguridadWebRecupera
                 Return False
             End If
             'Analizamos el contenido del fichero de empresas
-            Dim jsonEmpresas As String = System.Text.Encoding.Default.GetString(entradasZip(nomFicheroEmpresas))
+            Dim jsonEmpresas As String = System.Text.Encoding.UTF8.GetString(entradasZip(nomFicheroEmpresas))
             Dim existeEmresa = False
             listaEmpresas = clsCopiaSeguridadWebApi.Json2ListaEmpresa(jsonEmpresas)
             If listaEmpresas Is Nothing Then
