@@ -257,7 +257,7 @@ Public Class clsDocumentosCuestionario
     ds.CDROM_DOCUMENTOS.AddCDROM_DOCUMENTOSRow(drDocumento)
 
     'Copia el fichero al directorio local de documentos del cuestionario
-    EscribirFichero(rutaDocumento, contenidoFichero, DateTime.Now)
+    EscribirFichero(rutaDocumento, contenidoFichero, drDocumento.FECHA_DOCUMENTO)
 
   End Sub
 
@@ -312,7 +312,7 @@ Public Class clsDocumentosCuestionario
     ds.CDROM_DOCUMENTOS.AddCDROM_DOCUMENTOSRow(drDocumento)
 
     'Copia el fichero al directorio local de documentos del cuestionario
-    EscribirFichero(rutaDocumento, contenidoFichero, DateTime.Now)
+    EscribirFichero(rutaDocumento, contenidoFichero, drDocumento.FECHA_DOCUMENTO)
 
   End Sub
   ' ---------------------------------------------------------------------------------------
