@@ -280,6 +280,7 @@ Public Class clsEnvio
 
 
 		Catch ex As Exception
+			Throw
 		End Try
 
 	End Sub
