@@ -268,18 +268,6 @@ Public Class clsExportacionXBRL
                 listaClaves.Add("4102", "0")
             End If
         End If
-        ' Totals 41019 and 41029 are zero-filled when any of their listed member keys is
-        ' present.
-        If listaClaves.ContainsKey("41209") OrElse listaClaves.ContainsKey("41229") Then
-            If Not listaClaves.ContainsKey("41019") Then
-                listaClaves.Add("41019", "0")
-            End If
-        End If
-        If listaClaves.ContainsKey("41219") OrElse listaClaves.ContainsKey("41239") Then
-            If Not listaClaves.ContainsKey("41029") Then
-                listaClaves.Add("41029", "0")
-            End If
-        End If
         If listaClaves.ContainsKey("41209") AndAlso Not listaClaves.ContainsKey("41219") Then
             listaClaves.Add("41219", "0")
         End If
@@ -291,6 +279,18 @@ Public Class clsExportacionXBRL
         End If
         If listaClaves.ContainsKey("41239") AndAlso Not listaClaves.ContainsKey("41229") Then
             listaClaves.Add("41229", "0")
+        End If
+        ' Totals 41019 and 41029 are zero-filled when any of their listed member keys is
+        ' present.
+        If listaClaves.ContainsKey("41209") OrElse listaClaves.ContainsKey("41229") Then
+            If Not listaClaves.ContainsKey("41019") Then
+                listaClaves.Add("41019", "0")
+            End If
+        End If
+        If listaClaves.ContainsKey("41219") OrElse listaClaves.ContainsKey("41239") Then
+            If Not listaClaves.ContainsKey("41029") Then
+                listaClaves.Add("41029", "0")
+            End If
         End If
     End Sub
 
