@@ -212,13 +212,13 @@ Public Class clsHojaDatos
             My.Computer.FileSystem.CreateDirectory(directorioFichero)
         End If
         ' Overwrites any existing file. Encoding.UTF8 writes a byte order mark first.
-        Dim fichero As New StreamWriter(rutaFichero, False, System.Text.Encoding.UTF8)
+        Using fichero As New StreamWriter(rutaFichero, False, System.Text.Encoding.UTF8)
         fichero.WriteLine("CIF;" + clsDatosGlobales.CifEmpresa + ";CÓDIGO;" + clsDatosGlobales.CodigoAcceso)
         fichero.WriteLine("")
         fichero.WriteLine("CLAVE;CONCEPTO;TRIMESTRE 1;TRIMESTRE 2;TRIMESTRE 3;TRIMESTRE 4")
         Dim columna As HojaDatos.DSTHoja.COLUMNASRow
-        For Each row As DataRow In dtColumnas.Rows
-            columna = CType(row, HojaDatos.DSTHoja.COLUMNASRow)
+        For Each vistaFila As DataRowView In dtColumnas.DefaultView
+            columna = CType(vistaFila.Row, HojaDatos.DSTHoja.COLUMNASRow)
             Dim clave, descripcion, valor1, valor2, valor3, valor4 As String
             clave = columna.NOMBRE_CLAVE
             ' Null columns become empty fields so every line keeps six fields.
@@ -250,6 +250,7 @@ Public Class clsHojaDatos
             fichero.WriteLine(clave & ";" & descripcion & ";" & valor1 & ";" & valor2 & ";" & valor3 & ";" & valor4)
         Next
         fichero.Close()
+        End Using
     End Sub
 
 End Class
