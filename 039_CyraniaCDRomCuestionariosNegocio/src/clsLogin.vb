@@ -208,7 +208,12 @@ Public Class clsLogin
         If FilasEncontradas Is Nothing OrElse FilasEncontradas.Length = 0 Then
             codigoEncontrado = String.Empty
         Else
-            codigoEncontrado = CType(FilasEncontradas(0), DSTConfigCuestionarios.DATOS_EMPRESARow).CODIGO
+            Dim filaEncontrada As DSTConfigCuestionarios.DATOS_EMPRESARow = CType(FilasEncontradas(0), DSTConfigCuestionarios.DATOS_EMPRESARow)
+            If filaEncontrada.IsCODIGONull Then
+                codigoEncontrado = String.Empty
+            Else
+                codigoEncontrado = filaEncontrada.CODIGO
+            End If
         End If
 
         Return codigoEncontrado
