@@ -441,10 +441,13 @@ Imports BradeTo.GrafosTR
         Dim fichero As System.IO.FileStream
         fichero = New System.IO.FileStream(RutaDepositoZip, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim ficheros As Dictionary(Of String, Byte())
-        ' The whole package is decompressed into memory just to check entry names.
-        ficheros = BradeTo.D2.Utiles.Comprimir.DescomprimirEnMemoria(fichero)
-        fichero.Close()
-        fichero.Dispose()
+        Try
+            ' The whole package is decompressed into memory just to check entry names.
+            ficheros = BradeTo.D2.Utiles.Comprimir.DescomprimirEnMemoria(fichero)
+        Finally
+            fichero.Close()
+            fichero.Dispose()
+        End Try
         For Each fi In ficheros.Keys
             ' Only the entry name is uppercased, so NombreDocumento must be passed in
             ' uppercase. The match is by prefix, not exact name.
@@ -464,9 +467,13 @@ Imports BradeTo.GrafosTR
     Private Sub RasterizaFormulario(formulario As Formul, RutaDestinoImagenes As String, resolucionDPI As Integer, ByRef imagenes As Dictionary(Of String, Byte()))
         Dim NetTramitPrint As New Galvelor.AlviLia.NetTramitPrint.NetTramitPrint
         NetTramitPrint.Open(formulario)
-        NetTramitPrint.EspacioSeparacionTexto = Galvelor.AlviLia.NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.Separacion
-        Dim Paginas As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria) = NetTramitPrint.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
-        NetTramitPrint.Close()
+        Dim Paginas As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria)
+        Try
+            NetTramitPrint.EspacioSeparacionTexto = Galvelor.AlviLia.NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.Separacion
+            Paginas = NetTramitPrint.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
+        Finally
+            NetTramitPrint.Close()
+        End Try
 
         For Each pag As Galvelor.alviLia.Visor.Negocio.stImagenMemoria In Paginas
             Dim vNomFich As String = pag.nombre
