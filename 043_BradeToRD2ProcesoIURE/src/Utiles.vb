@@ -301,7 +301,7 @@ Public Class Utiles
         Descomprime(strmZIPOrigen, FicheroXML, estructuraCorrecta)
 
         If estructuraCorrecta Then
-            Return ConsultarXML(LeeDepositoXML(FicheroXML), True)
+            Return ConsultarXML(LeeDepositoXML(FicheroXML), conClaves)
         Else
             Throw New Exception("Estructura del depósito incorrecta")
         End If
