@@ -132,7 +132,7 @@ Public Class Importador
                             listaClavesNoImportadas.Add(infoClave)
                         Else
                             ' This runs before the Add and puts the derived keys on the same page.
-                            ' Dictionary.Add throws if any derived key is already there.
+                            ' A derived key already on the page is overwritten.
                             TratarCamposEspeciales(codiCamp, valorCamp, claveValorActual)
                             claveValorActual.Add(codiCamp, valorCamp)
 
@@ -183,8 +183,8 @@ Public Class Importador
         End While
 
         ' Only page 0 backs ObtenerCampoValor and DameClavesCuestionario. If the report gave no
-        ' node on page 0, this lookup throws KeyNotFoundException and the loaded flag stays False.
-        _claveValorInstancia = _listaClaveValorInstancia(0)
+        ' node on page 0, an empty dictionary is used.
+        If Not _listaClaveValorInstancia.TryGetValue(0, _claveValorInstancia) Then _claveValorInstancia = New Dictionary(Of String, String)
 
         _datosCuestionarioCargados = True
 
@@ -256,36 +256,36 @@ Public Class Importador
                     fechaMes = valor.Substring(5, 2)
                     fechaDia = valor.Substring(8, 2)
                 End If
-                claveValorTratando.Add("C11021".Substring(1), fechaAno)
-                claveValorTratando.Add("C11022".Substring(1), fechaMes)
-                claveValorTratando.Add("C11023".Substring(1), fechaDia)
+                claveValorTratando("C11021".Substring(1)) = fechaAno
+                claveValorTratando("C11022".Substring(1)) = fechaMes
+                claveValorTratando("C11023".Substring(1)) = fechaDia
             Case "C11029".Substring(1)
                 If valor.Length = 10 Then
                     fechaAno = valor.Substring(0, 4)
                     fechaMes = valor.Substring(5, 2)
                     fechaDia = valor.Substring(8, 2)
                 End If
-                claveValorTratando.Add("C110219".Substring(1), fechaAno)
-                claveValorTratando.Add("C110229".Substring(1), fechaMes)
-                claveValorTratando.Add("C110239".Substring(1), fechaDia)
+                claveValorTratando("C110219".Substring(1)) = fechaAno
+                claveValorTratando("C110229".Substring(1)) = fechaMes
+                claveValorTratando("C110239".Substring(1)) = fechaDia
             Case "C1101".Substring(1)
                 If valor.Length = 10 Then
                     fechaAno = valor.Substring(0, 4)
                     fechaMes = valor.Substring(5, 2)
                     fechaDia = valor.Substring(8, 2)
                 End If
-                claveValorTratando.Add("C11011".Substring(1), fechaAno)
-                claveValorTratando.Add("C11012".Substring(1), fechaMes)
-                claveValorTratando.Add("C11013".Substring(1), fechaDia)
+                claveValorTratando("C11011".Substring(1)) = fechaAno
+                claveValorTratando("C11012".Substring(1)) = fechaMes
+                claveValorTratando("C11013".Substring(1)) = fechaDia
             Case "C11019".Substring(1)
                 If valor.Length = 10 Then
                     fechaAno = valor.Substring(0, 4)
                     fechaMes = valor.Substring(5, 2)
                     fechaDia = valor.Substring(8, 2)
                 End If
-                claveValorTratando.Add("C110119".Substring(1), fechaAno)
-                claveValorTratando.Add("C110129".Substring(1), fechaMes)
-                claveValorTratando.Add("C110139".Substring(1), fechaDia)
+                claveValorTratando("C110119".Substring(1)) = fechaAno
+                claveValorTratando("C110129".Substring(1)) = fechaMes
+                claveValorTratando("C110139".Substring(1)) = fechaDia
         End Select
     End Sub
 
@@ -431,7 +431,7 @@ Public Class Importador
         Dim dr As DataSetsCDRom.Metadatos.DSTClaves.GTC_T_CLAVESRow
         Dim importe As Decimal
         Dim numDecimales As Integer = 1
-        Dim separadorDecimal As String = System.Threading.Thread.CurrentThread.CurrentUICulture.NumberFormat.CurrencyDecimalSeparator
+        Dim separadorDecimal As String = System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.CurrencyDecimalSeparator
 
 
         If Decimal.TryParse(clave, idClave) Then
