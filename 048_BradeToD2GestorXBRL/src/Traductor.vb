@@ -203,6 +203,7 @@ End Function
         infoCuest.COD_ID_EMPRESA = "test"
         infoCuest.COD_PLAN_CONTABLE = planContable
         infoCuest.COD_TIPO_CUESTIONARIO = tipoCuestionario
+        infoCuest.COD_SUBTIPO_CUESTIONARIO = Comunes.DataSets.SubtipoCuest.NombreCorto(subTipo)
         infoCuest.COD_EJERCICIO_METADATOS = ejercicioMetaInfo
         Dim tabCfgClaves As DataSetsCDRom.Metadatos.DSTClaves = BradeTo.D2.Depuracion.Formularios.Cache.Claves.DameClaves(infoCuest, versionMetadatos)
         listaClavesNoImportadas = importLoc.CargaDatosInstancia(tabCfgClaves)
