@@ -9,9 +9,9 @@ Public Class Utils
 	''' </summary>
 	Public Shared Function TieneMemoria(ByVal claveValor As Dictionary(Of String, String), ByVal ejercicio As Integer, ByVal subtipo As SubtipoCuest.Subtipos) As Boolean
 		For Each k As String In claveValor.Keys
-			' A non-numeric key ends the check with False, so key order matters.
+			' A non-numeric key is skipped, so key order does not matter.
 			If Not IsNumeric(k) Then
-				Return False
+				Continue For
 			End If
 			If EsClaveMemoria(CInt(k), ejercicio, subtipo) = True Then
 				Return True
