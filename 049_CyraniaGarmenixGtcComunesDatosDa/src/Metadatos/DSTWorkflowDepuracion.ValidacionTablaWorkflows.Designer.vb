@@ -26,6 +26,7 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_WORKFLOWS.SITU_AUTOFIRMA_PERFECTOColumn.ExtendedProperties.Item("Enteros") = 3
         GTC_T_WORKFLOWS.SITU_AUTOFIRMA_PERFECTOColumn.ExtendedProperties.Item("Decimales") = 0
         GTC_T_WORKFLOWS.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_WORKFLOWS.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_WORKFLOWS.USU_MODIFICACIONColumn.MaxLength = 40
 
         GTC_T_WORKFLOW_CONJUNTOS.COD_PLAN_CONTABLEColumn.ExtendedProperties.Item("Enteros") = 4
@@ -44,6 +45,7 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_WORKFLOW_CONJUNTOS.ORDENColumn.ExtendedProperties.Item("Enteros") = 4
         GTC_T_WORKFLOW_CONJUNTOS.ORDENColumn.ExtendedProperties.Item("Decimales") = 0
         GTC_T_WORKFLOW_CONJUNTOS.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_WORKFLOW_CONJUNTOS.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_WORKFLOW_CONJUNTOS.USU_MODIFICACIONColumn.MaxLength = 40
 
         GTC_T_CONJUNTOS.COD_PLAN_CONTABLEColumn.ExtendedProperties.Item("Enteros") = 4
@@ -73,6 +75,7 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_CONJUNTOS.EXPRESION_CONDICIONColumn.MaxLength = 2000
         GTC_T_CONJUNTOS.DESC_CONDICIONColumn.MaxLength = 100
         GTC_T_CONJUNTOS.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_CONJUNTOS.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_CONJUNTOS.USU_MODIFICACIONColumn.MaxLength = 40
 
         GTC_T_CONDICIONES.COD_PLAN_CONTABLEColumn.ExtendedProperties.Item("Enteros") = 4
@@ -88,6 +91,7 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_CONDICIONES.EXPRESION_CONDICIONColumn.MaxLength = 4000
         GTC_T_CONDICIONES.DESC_CONDICIONColumn.MaxLength = 400
         GTC_T_CONDICIONES.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_CONDICIONES.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_CONDICIONES.USU_MODIFICACIONColumn.MaxLength = 40
 
         GTC_T_REGLASRELACIONES.COD_PLAN_CONTABLEColumn.ExtendedProperties.Item("Enteros") = 4
@@ -112,6 +116,7 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_REGLASRELACIONES.DESC_CONCEPTOColumn.MaxLength = 800
         GTC_T_REGLASRELACIONES.DESC_CONCEPTO2Column.MaxLength = 800
         GTC_T_REGLASRELACIONES.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_REGLASRELACIONES.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_REGLASRELACIONES.USU_MODIFICACIONColumn.MaxLength = 40
         GTC_T_REGLASRELACIONES.MOTIVO_MODIFICACIONColumn.MaxLength = 400
 
@@ -138,6 +143,7 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_EXPRESIONCONJUNTOS.SITUColumn.ExtendedProperties.Item("Enteros") = 3
         GTC_T_EXPRESIONCONJUNTOS.SITUColumn.ExtendedProperties.Item("Decimales") = 0
         GTC_T_EXPRESIONCONJUNTOS.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_EXPRESIONCONJUNTOS.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_EXPRESIONCONJUNTOS.USU_MODIFICACIONColumn.MaxLength = 40
         GTC_T_EXPRESIONCONJUNTOS.DESFIRMA_SI_INCUMPLEColumn.ExtendedProperties.Item("Enteros") = 1
         GTC_T_EXPRESIONCONJUNTOS.DESFIRMA_SI_INCUMPLEColumn.ExtendedProperties.Item("Decimales") = 0
@@ -159,7 +165,12 @@ Partial Public Class DSTWorkflowDepuracion
         GTC_T_ACCESOS_CONJUNTOS.ACCESO_A_CONCEPTOSColumn.ExtendedProperties.Item("Enteros") = 1
         GTC_T_ACCESOS_CONJUNTOS.ACCESO_A_CONCEPTOSColumn.ExtendedProperties.Item("Decimales") = 0
         GTC_T_ACCESOS_CONJUNTOS.FECHA_MODIFICACIONColumn.DefaultValue = CType(Date.Now, Date)
+        AddHandler GTC_T_ACCESOS_CONJUNTOS.TableNewRow, AddressOf Tabla_TableNewRow
         GTC_T_ACCESOS_CONJUNTOS.USU_MODIFICACIONColumn.MaxLength = 40
+    End Sub
+
+    Private Sub Tabla_TableNewRow(ByVal sender As Object, ByVal e As Global.System.Data.DataTableNewRowEventArgs)
+        e.Row("FECHA_MODIFICACION") = Date.Now
     End Sub
 
     Public ReadOnly Property MensajeValidacion() As String
