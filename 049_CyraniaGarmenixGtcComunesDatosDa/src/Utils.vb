@@ -35,7 +35,7 @@ Public NotInheritable Class Utils
      Public Shared Function ComparaDataSets(ByVal ds1 As DataSet, ByVal ds2 As DataSet) As Collection
         Dim res As New Collection
         For Each tabla As DataTable In ds1.Tables
-           If Not comparaTablas(tabla, ds2.Tables(tabla.TableName)) Then _
+           If ds2.Tables(tabla.TableName) Is Nothing OrElse Not comparaTablas(tabla, ds2.Tables(tabla.TableName)) Then _
               res.Add(tabla.TableName)
         Next
         Return res
@@ -201,7 +201,7 @@ Public NotInheritable Class Utils
            For Each columnaKey As DataColumn In tabla.PrimaryKey
               Dim nombreColumnaKey As String
               nombreColumnaKey = columnaKey.ColumnName
-              If fila(nombreColumnaKey) <> filaBorrada(nombreColumnaKey, DataRowVersion.Original) Then
+              If fila(nombreColumnaKey, If(fila.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Default)) <> filaBorrada(nombreColumnaKey, DataRowVersion.Original) Then
                  kk = Nothing
                  Exit For
               End If
@@ -256,6 +256,6 @@ Public NotInheritable Class Utils
      Public Shared Function NormalizaExpresion(ByVal expresion As String) As String
         If String.IsNullOrEmpty(expresion) Then _
            Return expresion
-        Return Regex.Replace(expresion.Trim.Replace(Chr(10), " ").Replace(Chr(9), " "), " {2,}", " ")
+        Return Regex.Replace(expresion.Trim.Replace(Chr(13), " ").Replace(Chr(10), " ").Replace(Chr(9), " "), " {2,}", " ")
      End Function
   End Class
