@@ -176,6 +176,8 @@ Public Class Desencriptador
 
         Catch ex As Exception
             Throw New CryptographicException(ex.Message)
+        Finally
+            x509Store.Close()
         End Try
     End Sub
 
@@ -347,15 +349,15 @@ Public Class Desencriptador
 
                 End Try
             Loop
+            If noEncontrado Then
+                Throw New CryptographicException("No se ha encontrado ningún archivo de clave Privada válido.")
+            End If
 
         Catch ex As Exception
             Throw New CryptographicException(ex.Message)
 
         Finally
             DesCarregarCertificatsSTORE()
-            If noEncontrado Then
-                Throw New CryptographicException("No se ha encontrado ningún archivo de clave Privada válido.")
-            End If
         End Try
     End Sub
     Private Sub desencriptarArchivoBDERSA(ByVal strArchivoOrigen As String, ByVal strArchivoDestino As String,
@@ -414,6 +416,7 @@ Public Class Desencriptador
                     'Agregar el Certificado al objeto CMS
                     CMSDec.Certificates.Add(X509Cert)
 
+                    Try
                     'Codificar el Archivo recuperado
                     CMSDec.Decode(arBytesArchivoOrigen)
 
@@ -428,9 +431,11 @@ Public Class Desencriptador
                         Desencriptado = False
                     End Try
 
+                    Finally
                     'Quitar el Certificado del almacén del Sistema Operativo
                     x509Store.Remove(X509Cert)
                     x509Store.Close()
+                    End Try
 
                     'Grabar el archivo si se ha desencriptado con este certificado
                     If Desencriptado AndAlso CMSDec.ContentInfo.Content.Length > 0 Then
@@ -503,6 +508,7 @@ Public Class Desencriptador
                     'Agregar el Certificado al objeto CMS
                     CMSDec.Certificates.Add(X509Cert)
 
+                    Try
                     'Codificar el Archivo recuperado
                     CMSDec.Decode(arBytesArchivoOrigen)
 
@@ -517,9 +523,11 @@ Public Class Desencriptador
                         Desencriptado = False
                     End Try
 
+                    Finally
                     'Quitar el Certificado del almacén del Sistema Operativo
                     x509Store.Remove(X509Cert)
                     x509Store.Close()
+                    End Try
 
                     'Grabar el archivo si se ha desencriptado con este certificado
                     If Desencriptado AndAlso CMSDec.ContentInfo.Content.Length > 0 Then
