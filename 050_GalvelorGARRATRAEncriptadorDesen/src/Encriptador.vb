@@ -74,7 +74,7 @@ Public Class Encriptador
         End If
         Dim dataBase64 As String
 
-        Dim asciiEncoding As New System.Text.ASCIIEncoding
+        Dim asciiEncoding As New System.Text.UTF8Encoding(False)
         Dim ContentInfo1 = New ContentInfo(asciiEncoding.GetBytes(strOrigen))
         Dim AlgorithmIdentifier1 = New AlgorithmIdentifier()
         Dim EnvelopedCms1 = New EnvelopedCms(ContentInfo1, AlgorithmIdentifier1)
