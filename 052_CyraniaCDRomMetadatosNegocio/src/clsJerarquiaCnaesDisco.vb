@@ -10,6 +10,7 @@ Public Class clsJerarquiaCnaesDisco
 
     Private _cache As Boolean
     Private _htCnaes As New Dictionary(Of Interfaz.IDJerarquiaCnaes, Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE)
+    Private _htAnterior2025 As New Dictionary(Of Interfaz.IDJerarquiaCnaes, Boolean)
 
     Private _directorioMetadatos As String
 
@@ -35,12 +36,13 @@ Public Class clsJerarquiaCnaesDisco
 
     Public Sub VaciarCache() Implements Interfaz.IJerarquiaCnaes.VaciarCache
         _htCnaes.Clear()
+        _htAnterior2025.Clear()
     End Sub
 
     Public Function DameCnaes(idJerarquiaCnaes As Interfaz.IDJerarquiaCnaes, ejercicioCuest As Integer) As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE Implements Interfaz.IJerarquiaCnaes.DameCnaes
-        ' The cache key is idJerarquiaCnaes alone. ejercicioCuest only decides which file is
-        ' read on a miss.
-        If _cache AndAlso _htCnaes.ContainsKey(idJerarquiaCnaes) Then
+        ' The cache key is idJerarquiaCnaes, and an entry is only reused when ejercicioCuest
+        ' falls on the same side of 2025 as when it was read.
+        If _cache AndAlso _htCnaes.ContainsKey(idJerarquiaCnaes) AndAlso _htAnterior2025.ContainsKey(idJerarquiaCnaes) AndAlso _htAnterior2025(idJerarquiaCnaes) = (ejercicioCuest < 2025) Then
             Return _htCnaes(idJerarquiaCnaes)
         Else
             Dim cnaes As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE
@@ -55,7 +57,10 @@ Public Class clsJerarquiaCnaesDisco
                 Throw
             End Try
 
-            If _cache Then _htCnaes.Add(idJerarquiaCnaes, cnaes)
+            If _cache Then
+                _htCnaes(idJerarquiaCnaes) = cnaes
+                _htAnterior2025(idJerarquiaCnaes) = (ejercicioCuest < 2025)
+            End If
 
             Return cnaes
         End If
