@@ -769,6 +769,7 @@ Public Class NetTramitNet
 
             AddHandler _aplicacio.ActiveFormulario.Pagines.OnItemClicked, AddressOf Formulario_OnItemClicked
 
+            RemoveHandler _aplicacio.OnVisorCampShow, AddressOf Aplicacion_OnVisorCampShow
             AddHandler _aplicacio.OnVisorCampShow, AddressOf Aplicacion_OnVisorCampShow
 
             _aplicacio.ActiveFormulario.Show()
