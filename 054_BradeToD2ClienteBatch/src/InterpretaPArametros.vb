@@ -447,7 +447,7 @@ Module InterpretaPArametros
         ' With no arguments the loop does nothing. The run then stops at the first required
         ' switch, which is reported as missing.
         For i = 0 To nParametros - 1
-            If CStr(params(i).Chars(0)) <> "/" Then
+            If params(i).Length = 0 OrElse CStr(params(i).Chars(0)) <> "/" Then
                 Console.WriteLine("Formato de parámetros incorrecto.")
                 FinProceso(2)
             End If
