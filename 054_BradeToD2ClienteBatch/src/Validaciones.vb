@@ -203,7 +203,7 @@ Friend Module Validaciones
 
         Try
             'COMPRUEBA QUE SE PUEDE ESCRIBIR EN EL DIRECTORIO. Si no se puede, sale.
-            Dim rutaArchivo As String = IO.Path.Combine(dirTrabajo, "test.txt")
+            Dim rutaArchivo As String = IO.Path.Combine(dirTrabajo, "test_" & Guid.NewGuid().ToString("N") & ".txt")
             ' The check writes a small file and deletes it again. Any failure in either step is
             ' reported as error 209.
             My.Computer.FileSystem.WriteAllText(rutaArchivo, "test", True)
