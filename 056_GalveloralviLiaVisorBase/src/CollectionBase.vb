@@ -126,8 +126,10 @@ Public MustInherit Class CollectionBase
     ''' events, or become dirty.
     ''' </summary>
     Public Sub CopyTo(ByVal col As CollectionBase, ByVal index As Integer)
+        Dim pos As Integer = index
         For Each itm As ItemBase In Me.Items
-            col.Items.Add(itm)
+            col.Items.Insert(pos, itm)
+            pos += 1
         Next
     End Sub
 
