@@ -490,6 +490,13 @@ Public MustInherit Class SelectableCollectionBase : Inherits CollectionBase
                     SelectedItems.Clear()
                 Else
                     If (Not SelectedItems.Contains(value)) Then
+                        Dim previous(SelectedItems.Count - 1) As ItemBase
+                        For i As Integer = 0 To previous.Length - 1
+                            previous(i) = SelectedItems(i)
+                        Next
+                        For Each old As ItemBase In previous
+                            old.Selected = False
+                        Next
                         SelectedItems.Clear()
                         SelectedItems.Add(value)
                     End If
@@ -526,6 +533,10 @@ Public MustInherit Class SelectableCollectionBase : Inherits CollectionBase
     Public Overrides Sub Remove(ByVal item As ItemBase)
 
         RemoveHandler item.OnSelect, AddressOf item_OnSelect
+
+        If SelectedItems.Contains(item) Then
+            SelectedItems.Remove(item)
+        End If
 
         MyBase.Remove(item)
 
