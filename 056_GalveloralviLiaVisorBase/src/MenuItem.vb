@@ -99,6 +99,7 @@ Public Class MenuItemCollection
     ''' <summary>Remueve un elemento de la colección</summary>
     ''' <param name="MenuItem">Elemento del menú a ser removido de la colección</param>
     Public Shadows Sub Remove(ByVal MenuItem As MenuItem)
+        RemoveHandler MenuItem.OnClick, AddressOf MenuItem_OnClick
         MyBase.Remove(MenuItem)
     End Sub
 
