@@ -26,8 +26,8 @@ Public Class ToolBarCollection
     ''' <summary>Quita una barra de herramientas de esta colección</summary>
     ''' <param name="ToolBar">Barra de herramientas a quitar</param>
     Public Sub Remove(ByVal ToolBar As ToolBar)
-        ' Removes the toolbar from the collection without going through Add's counterpart; the
-        ' handler attached in Add is not detached here.
+        ' Removes the toolbar from the collection and detaches the handler attached in Add.
+        If Not ToolBar Is Nothing Then RemoveHandler ToolBar.OnClick, AddressOf ToolBar_OnClick
         MyBase.Remove(ToolBar)
     End Sub
 
@@ -40,8 +40,11 @@ Public Class ToolBarCollection
             Return CType(MyBase.Item(index), ToolBar)
         End Get
         Set(ByVal Value As ToolBar)
-            ' Setting by position attaches no handler, so item clicks on a toolbar placed this
-            ' way do not reach this collection's OnClick.
+            ' Setting by position detaches the replaced toolbar and attaches the new one, so
+            ' its item clicks reach this collection's OnClick.
+            Dim old As ToolBar = CType(MyBase.Item(index), ToolBar)
+            If Not old Is Nothing Then RemoveHandler old.OnClick, AddressOf ToolBar_OnClick
+            If Not Value Is Nothing Then AddHandler Value.OnClick, AddressOf ToolBar_OnClick
             MyBase.Item(index) = Value
         End Set
     End Property
