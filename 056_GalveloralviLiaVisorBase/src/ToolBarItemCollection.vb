@@ -24,6 +24,7 @@ Public Class ToolBarItemCollection
     ''' <param name="ToolBarItem">Elemento a remover</param>
     Public Overloads Sub Remove(ByVal ToolBarItem As ToolBarItem)
         MyBase.Remove(ToolBarItem)
+        RemoveHandler ToolBarItem.OnClick, AddressOf ToolBarItem_OnClick
     End Sub
 
     ''' <summary>Accede al elemento en la posición indicada</summary>
@@ -35,9 +36,11 @@ Public Class ToolBarItemCollection
             Return CType(MyBase.Item(index), ToolBarItem)
         End Get
         Set(ByVal Value As ToolBarItem)
-            ' Setting by position attaches no click handler, so an item placed this way does
-            ' not raise this collection's OnClick.
+            ' Setting by position moves the click handler from the replaced item to the new one.
+            Dim old As ToolBarItem = CType(MyBase.Item(index), ToolBarItem)
             MyBase.Item(index) = Value
+            If Not old Is Nothing Then RemoveHandler old.OnClick, AddressOf ToolBarItem_OnClick
+            If Not Value Is Nothing Then AddHandler Value.OnClick, AddressOf ToolBarItem_OnClick
         End Set
     End Property
 
