@@ -50,12 +50,13 @@ Public Class frmCambios
 
     Private Function CambiarCif() As Boolean
         Dim hecho As Boolean
-        Dim frmCambioCIF As New frmCambioCIF(_idcuest)
-        If frmCambioCIF.ShowDialog = DialogResult.OK Then
-            hecho = True
-        Else
-            hecho = False
-        End If
+        Using frmCambioCIF As New frmCambioCIF(_idcuest)
+            If frmCambioCIF.ShowDialog = DialogResult.OK Then
+                hecho = True
+            Else
+                hecho = False
+            End If
+        End Using
         Return hecho
 
     End Function
@@ -66,12 +67,13 @@ Public Class frmCambios
         ' the current questionnaire type, not the id passed to the constructor.
         Dim _dst As DSTConfigCuestionarios = clsConfigurador.DameConfiguracion(clsDatosGlobales.TipoCuestionario)
 
-        Dim frmCambioCodigo As New frmCambioCodigo(clsDatosGlobales.IdCuest.COD_ID_EMPRESA, _dst)
-        If frmCambioCodigo.ShowDialog = DialogResult.OK Then
-            hecho = True
-        Else
-            hecho = False
-        End If
+        Using frmCambioCodigo As New frmCambioCodigo(clsDatosGlobales.IdCuest.COD_ID_EMPRESA, _dst)
+            If frmCambioCodigo.ShowDialog = DialogResult.OK Then
+                hecho = True
+            Else
+                hecho = False
+            End If
+        End Using
         Return hecho
 
     End Function
