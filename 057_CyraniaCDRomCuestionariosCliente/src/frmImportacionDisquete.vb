@@ -121,18 +121,19 @@ Public Class frmImportacionDisquete
             End If
 
             'Solicita los trimestres a importar del fichero
-            Dim oFormTipoImportacionTrim As New frmTipoImportacionTrim
             Dim trimestresSelec As List(Of Integer) = Nothing
-            ' The quarters offered come from the loaded file, so they must be set after
-            ' CargaDatosFichero and before ShowDialog.
-            oFormTipoImportacionTrim.EstablecerTrimestresSeleccionables(bd.ObtenerTrimestresFichero())
-            ' Cancelling the quarter selection returns False with no message, so this form stays
-            ' open and nothing is imported.
-            If oFormTipoImportacionTrim.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                trimestresSelec = oFormTipoImportacionTrim.ObtenerTrimestresSeleccionados()
-            Else
-                Return False
-            End If
+            Using oFormTipoImportacionTrim As New frmTipoImportacionTrim
+                ' The quarters offered come from the loaded file, so they must be set after
+                ' CargaDatosFichero and before ShowDialog.
+                oFormTipoImportacionTrim.EstablecerTrimestresSeleccionables(bd.ObtenerTrimestresFichero())
+                ' Cancelling the quarter selection returns False with no message, so this form stays
+                ' open and nothing is imported.
+                If oFormTipoImportacionTrim.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    trimestresSelec = oFormTipoImportacionTrim.ObtenerTrimestresSeleccionados()
+                Else
+                    Return False
+                End If
+            End Using
 
             ' sólo se procede a la importación y actualización de la BD si todo es coherente
             bd.ImportarClavesCuestionario(_idCuest, enumEjercicioImportacion.Todo, trimestresSelec, True)
