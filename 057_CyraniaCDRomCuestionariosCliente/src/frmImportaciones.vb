@@ -92,24 +92,26 @@ Public Class frmImportaciones
 
     Private Function ImportarDisquete() As Boolean
 
-        Dim imp As New frmImportacionDisquete(_idcuest, False)
+        Using imp As New frmImportacionDisquete(_idcuest, False)
 
-        If imp.ShowDialog() = DialogResult.OK Then
-            Return True
-        Else
-            Return False
-        End If
+            If imp.ShowDialog() = DialogResult.OK Then
+                Return True
+            Else
+                Return False
+            End If
+        End Using
     End Function
 
     Private Function ImportarCopiaSeguridad() As Boolean
 
-        Dim imp As New frmRecuperacionCopiaSeguridad(_idcuest)
+        Using imp As New frmRecuperacionCopiaSeguridad(_idcuest)
 
-        If imp.ShowDialog() = DialogResult.OK Then
-            Return True
-        Else
-            Return False
-        End If
+            If imp.ShowDialog() = DialogResult.OK Then
+                Return True
+            Else
+                Return False
+            End If
+        End Using
 
     End Function
 
