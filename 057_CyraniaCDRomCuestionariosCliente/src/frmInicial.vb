@@ -101,6 +101,7 @@ Public Class frmInicial
           ' The dates window gets the unclamped value, not Trimestre.
           frmFechas.TrimestreActual = trimestre_max
           Dim resultado As DialogResult = frmFechas.ShowDialog(Me)
+          frmFechas.Dispose()
           ResituaVentana()
           If resultado = DialogResult.Cancel Then
             visible_acceso = True
@@ -152,6 +153,7 @@ Public Class frmInicial
 
           Dim frmPrincipal As New frmPrincipal
           Dim ret As DialogResult = frmPrincipal.ShowDialog(Me)
+          frmPrincipal.Dispose()
           ' Retry from the main window restarts sign-in. Any other result ends the application
           ' window.
           If ret = Windows.Forms.DialogResult.Retry Then
