@@ -45,6 +45,7 @@ Public Class frmPrincipal
             RemoveHandler frm.EvMostrarAyuda, AddressOf HacerAyuda
             RemoveHandler frm.EvNormasCumplimentacion, AddressOf HacerNormasCumplimentacion
             RemoveHandler frm.EvImportarDisquete, AddressOf HacerImportarDisquete
+            frm.Dispose()
             ' Once the questionnaire closes, a prompt on exit is armed only if no submission file
             ' has been generated. HacerEnvioBE sets GeneradoEnvio, so a send made from inside the
             ' questionnaire disarms it.
@@ -150,7 +151,7 @@ Public Class frmPrincipal
 
             End If
 
-            If Math.Min(clsDatosGlobales.TrimestreMaximoEnvio, 4) <= 4 Then
+            If clsDatosGlobales.TrimestreMaximoEnvio <= 4 Then
                 clsDatosGlobales.Trimestre = clsDatosGlobales.TrimestreMaximoEnvio
             End If
 
