@@ -19,7 +19,7 @@ Public Class frmTrimestreSinDatos
 
     Private Sub Inicializar()
         Me.Text = My.Resources.Textos.frmTrimestreSinDatos_Text
-        Me.lblGenerar.Text = String.Format(My.Resources.Textos.frmTrimestreSinDatos_Text, _numTrimestre)
+        Me.lblGenerar.Text = String.Format(My.Resources.Textos.frmTrimestreSinDatos_lblGenerar_Text, _numTrimestre)
         ' Both placeholders receive the previous quarter, so quarter 3 gives 2 in both. Nothing
         ' wraps, so quarter 1 gives 0.
         Me.lblIntencion.Text = String.Format(My.Resources.Textos.frmTrimestreSinDatos_lblIntencion_Text, _numTrimestre - 1, _numTrimestre - 1)
