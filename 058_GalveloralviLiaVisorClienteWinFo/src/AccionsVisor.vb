@@ -312,7 +312,7 @@ Public Class AccionsVisor
     ''' 13/06/2012 Pase a la nueva version del visor
     ''' </remarks>
     Public Sub MostrarCalculadora()
-        If TypeOf _aplicacio.ActiveVisorCamp.EditorCamp Is ControlEdicioTexte Then
+        If (Not _aplicacio.ActiveVisorCamp Is Nothing) AndAlso TypeOf _aplicacio.ActiveVisorCamp.EditorCamp Is ControlEdicioTexte Then
             CType(_aplicacio.ActiveVisorCamp.EditorCamp, ControlEdicioTexte).MostrarCalculadora()
         End If
     End Sub
