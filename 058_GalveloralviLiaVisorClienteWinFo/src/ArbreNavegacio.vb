@@ -78,7 +78,7 @@ Public Class ArbreNavegacio
 
         Dim hasCurrentLocation = False
         For Each iconKvp As KeyValuePair(Of TreeNode, Rectangle) In _iconBounds
-            If iconKvp.Value.Contains(e.Location) Then
+            If iconKvp.Value.Contains(e.Location) AndAlso GetNodeAt(e.Location) Is iconKvp.Key Then
                 ' The cursor is assigned only when the hand state changes, not on every move.
                 If Not _isCursorHand Then
                     Me.Cursor = Cursors.Hand
@@ -101,7 +101,7 @@ Public Class ArbreNavegacio
         For Each iconKvp As KeyValuePair(Of TreeNode, Rectangle) In _iconBounds
             ' The first matching icon rectangle wins, and the event is raised after the base click
             ' handling.
-            If iconKvp.Value.Contains(e.Location) Then
+            If iconKvp.Value.Contains(e.Location) AndAlso GetNodeAt(e.Location) Is iconKvp.Key Then
                 OnAdditionalIconClick(New TreeNodeMouseClickEventArgs(iconKvp.Key, e.Button, e.Clicks, e.X, e.Y))
                 Exit For
             End If
