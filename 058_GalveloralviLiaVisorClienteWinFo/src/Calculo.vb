@@ -132,10 +132,10 @@ Public Class Calculo
 
       Dim format As NumberFormatInfo = ObtenerFormatProvider()
       format.NumberDecimalDigits = numDecimals
-      ' A custom format string ignores NumberDecimalDigits. Any positive numDecimals gives five
-      ' decimals, for example 2.5 gives "2,50000" with a comma culture, and zero gives none.
+      ' The "F" format uses NumberDecimalDigits, so a positive numDecimals gives that many
+      ' decimals, for example 2.5 with two gives "2,50" with a comma culture, and zero gives none.
       If numDecimals > 0 Then
-         Return valor.Value.ToString("0.00000", format)
+         Return valor.Value.ToString("F", format)
       Else
          Return valor.Value.ToString("0", format)
       End If
