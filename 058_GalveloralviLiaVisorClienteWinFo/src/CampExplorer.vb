@@ -40,6 +40,7 @@ Public Class CampExplorer
 
     Private Sub InitTree(ByVal pagina As Pagina)
         _pagina = pagina
+        EliminaHandlersNodes()
         treeExplorer.Nodes.Clear()
         ' The root node is always added first. Every handler below reaches the field nodes through
         ' Nodes(0).
@@ -81,8 +82,10 @@ Public Class CampExplorer
     Private Sub Paginas_OnItemCollectionAdd(ByVal collection As Base.CollectionBase, ByVal e As Base.ItemEventArgs)
         If TypeOf collection Is CampCollection AndAlso TypeOf e.Item Is Camp Then
             Dim campAfegit As Camp = DirectCast(e.Item, Camp)
-            Dim nodeCamp As New CampNode(campAfegit)
-            treeExplorer.Nodes(0).Nodes.Add(nodeCamp)
+            If Not Me._mostrarNomesModificables OrElse campAfegit.Modificable Then
+                Dim nodeCamp As New CampNode(campAfegit)
+                treeExplorer.Nodes(0).Nodes.Add(nodeCamp)
+            End If
         End If
     End Sub
 
@@ -98,6 +101,7 @@ Public Class CampExplorer
             Next
             If Not nodeCamp Is Nothing Then
                 treeExplorer.Nodes.Remove(nodeCamp)
+                DirectCast(nodeCamp, CampNode).Dispose()
             End If
         End If
     End Sub
