@@ -138,16 +138,11 @@ Partial Public MustInherit Class ControlBase
             ' Keys.LButton (1) Or Keys.Back (8) gives 9, which is Keys.Tab, so this value is
             ' Shift+Tab.
             Case (Keys.LButton Or Keys.Back Or Keys.Shift)   ' Retrocés
-                resMoviment = m_aplicacio.ActiveFormulario.MoureCamp(eTipusMovimentCamps.Anterior, posCampNou)
 
             Case Keys.Up
-                resMoviment = m_aplicacio.ActiveFormulario.MoureCamp(eTipusMovimentCamps.Amunt, posCampNou)
             Case Keys.Down
-                resMoviment = m_aplicacio.ActiveFormulario.MoureCamp(eTipusMovimentCamps.Avall, posCampNou)
             Case Keys.Right
-                resMoviment = m_aplicacio.ActiveFormulario.MoureCamp(eTipusMovimentCamps.Cap_Dreta, posCampNou)
             Case Keys.Left
-                resMoviment = m_aplicacio.ActiveFormulario.MoureCamp(eTipusMovimentCamps.Cap_Esquerra, posCampNou)
             Case Keys.F1
                 MostrarAjuda()
 
@@ -330,15 +325,16 @@ Partial Public MustInherit Class ControlBase
                 ' function returns False, the Boolean default. Any result not listed also
                 ' returns False.
                 If mostrarMissatge Then
-                    Dim dlg As New frmAjudaCamp(m_camp, frmAjudaCamp.eModeDialegAjuda.RangNoValid)
-                    If dlg.ShowDialog() = DialogResult.OK Then
-                        'S'ha de tornar a cridar a ModificaValor del camp
-                        m_camp.ModificaValor(ValorEditat)
-                        m_camp.EndUpdate()
-                        Return True
-                    Else
-                        Return False
-                    End If
+                    Using dlg As New frmAjudaCamp(m_camp, frmAjudaCamp.eModeDialegAjuda.RangNoValid)
+                        If dlg.ShowDialog() = DialogResult.OK Then
+                            'S'ha de tornar a cridar a ModificaValor del camp
+                            m_camp.ModificaValor(ValorEditat)
+                            m_camp.EndUpdate()
+                            Return True
+                        Else
+                            Return False
+                        End If
+                    End Using
                 End If
             Case Negocio.Camp.eValidacioValor.ErrorCreu
                 If mostrarMissatge Then MsgBox(My.Resources.Missatges.ControlBase_ErrorCreu, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.Missatges.ControlBase_Alerta)
