@@ -74,6 +74,7 @@ Public Class ControlBoto
         ' Drawn one pixel short on each side so the right and bottom edges stay inside the
         ' control.
         g.DrawRectangle(p, 0, 0, Me.Width - 1, Me.Height - 1)
+        p.Dispose()
     End Sub
 
 End Class
