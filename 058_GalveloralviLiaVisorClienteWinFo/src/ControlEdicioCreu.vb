@@ -59,9 +59,10 @@ Public Class ControlEdicioCreu
         If _activat Then
             Dim g As Graphics
             g = e.Graphics
-            Dim p As New Pen(Color.Blue, 3)
-            g.DrawLine(p, 0, 0, Me.Width, Me.Height)
-            g.DrawLine(p, 0, Me.Height - 2, Me.Width - 2, 0)
+            Using p As New Pen(Color.Blue, 3)
+                g.DrawLine(p, 0, 0, Me.Width, Me.Height)
+                g.DrawLine(p, 0, Me.Height - 2, Me.Width - 2, 0)
+            End Using
         End If
     End Sub
 
@@ -150,7 +151,7 @@ Public Class ControlEdicioCreu
     End Sub
 
     Private Sub Camp_OnChange(ByVal sender As Object, ByVal e As System.EventArgs)
-        _activat = (m_camp.Valor <> String.Empty AndAlso m_camp.Valor <> "0")
+        _activat = (m_camp.Valor <> String.Empty AndAlso m_camp.Valor <> "0" AndAlso m_camp.Valor <> "NO")
         Me.Invalidate()
     End Sub
 
