@@ -73,7 +73,9 @@ Public Class ControlEdicioLlista
             val = obj.ToString
         End If
 
-        Clipboard.SetText(val)
+        If val <> String.Empty Then
+            Clipboard.SetText(val)
+        End If
 
     End Sub
     Public Overrides Sub EnganxarContingut()
@@ -124,12 +126,12 @@ Public Class ControlEdicioLlista
             Return
         End If
 
-        ' Numeric fields match codes by integer value, so a stored "05" selects code "5"; if
+        ' Numeric fields match codes by numeric value, so a stored "05" selects code "5"; if
         ' nothing matches, the selection stays unchanged.
         If (m_camp.TipusCamp = Camp.eTipusCamp.Camp_numero OrElse m_camp.TipusCamp = Camp.eTipusCamp.Camp_integer) Then
             If IsNumeric(valor) Then
                 For index = 0 To llistaCodis.Count - 1
-                    If IsNumeric(llistaCodis(index)) AndAlso Convert.ToInt32(valor) = Convert.ToInt32(llistaCodis(index)) Then
+                    If IsNumeric(llistaCodis(index)) AndAlso Convert.ToDouble(valor) = Convert.ToDouble(llistaCodis(index)) Then
                         comboEdicio.SelectedIndex = index
                         Return
                     End If
@@ -179,6 +181,7 @@ Public Class ControlEdicioLlista
                 width = newWidth
             End If
         Next
+        g.Dispose()
 
         Dim p As Point = PointToCurrentScreen(Me.ClientRectangle.Location)
 
