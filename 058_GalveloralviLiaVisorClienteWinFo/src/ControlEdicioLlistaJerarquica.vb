@@ -18,9 +18,9 @@ Partial Public Class ControlEdicioLlistaJerarquica
         CanviaLocalitzacio(rect, zoom)
 
         ' The tree must be filled before the value is set, because the value is found by searching
-        ' nodes that already exist.
+        ' nodes that already exist. The stored value is the code, whatever the field displays.
         Me.OmplirArbre(Me.m_camp.ObtenirValorsLlista())
-        Me.EstablirValorLlista(Me.m_camp.Valor)
+        Me.EstablirValorLlista(Me.m_camp.ValorInternVCExpr)
 
     End Sub
 
@@ -191,8 +191,8 @@ Partial Public Class ControlEdicioLlistaJerarquica
     End Sub
 
     ''' <summary>
-    ''' Same search as BuscarNode but on text alone, at any level including the root; the Tag is not
-    ''' compared.
+    ''' Same search as BuscarNode but on the Tag alone, at any level including the root; the text is
+    ''' not compared.
     ''' </summary>
     Private Sub BuscarNodePerValor(ByVal valor As String, ByVal llistaNodes As TreeNodeCollection, ByRef nodeTrobat As TreeNode)
         ' busca el node amb el valor valor i el retorna a la variable nodeTrobat
@@ -202,8 +202,8 @@ Partial Public Class ControlEdicioLlistaJerarquica
         End If
         ' iterem per tots els nodes
         For Each node As TreeNode In llistaNodes
-            ' comparem el text del node amb el node que busquem
-            If node.Text = valor Then
+            ' comparem el codi (Tag) del node amb el valor que busquem
+            If Convert.ToString(node.Tag) = valor Then
                 nodeTrobat = node
                 Exit Sub
             End If
@@ -215,7 +215,7 @@ Partial Public Class ControlEdicioLlistaJerarquica
     End Sub
 
     Private Sub Camp_OnChange(sender As Object, e As System.EventArgs)
-        Me.EstablirValorLlista(Me.Camp.Valor)
+        Me.EstablirValorLlista(Me.Camp.ValorInternVCExpr)
     End Sub
 
     Private Sub ControlEdicioLlistaJerarquica_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
