@@ -229,7 +229,7 @@ Public Class ControlEdicioTexte
         If m_aplicacio.Propietats.MostrarCalculadora Then
             If Me.Camp.TipusCamp = Negocio.Camp.eTipusCamp.Numero OrElse Me.Camp.TipusCamp = Negocio.Camp.eTipusCamp.Dato Then
 
-                Dim np As New ClienteWinForms.frmCalc()
+                Using np As New ClienteWinForms.frmCalc()
 
                 Dim scn As Screen
                 scn = Screen.FromControl(Me)
@@ -281,6 +281,7 @@ Public Class ControlEdicioTexte
                         txtEdicio.Text = .ResultadoVisu(Me.Camp.NumDecimals)
                     End If
                 End With
+                End Using
             End If
         End If
     End Sub
