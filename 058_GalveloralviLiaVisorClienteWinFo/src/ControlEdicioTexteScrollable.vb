@@ -249,15 +249,18 @@ Public Class ControlEdicioTexteScrollable
             Dim uc = CType(Me.Parent, UserControl)
             ' obtenim la posicio real del quadre de text
             Me._posLocationY = Me.Location.Y
-            ' Caret y in the parent's view is the caret y in the box plus the control's top minus
-            ' the scroll offset. Caret 30, top 500 and scroll 400 give 130. At zoom 1 with a
-            ' parent 300 high, 130 plus the 42 pixel margin fits, so no scroll happens.
-            Dim nova_posY As Integer = pt_lloc.Y + Me._posLocationY - uc.VerticalScroll.Value
+            ' Location is already in the parent's view, which moves its children when it scrolls,
+            ' so caret y in the view is the caret y in the box plus the control's top. Caret 30
+            ' and top 100 give 130. At zoom 1 with a parent 300 high, 130 plus the 42 pixel
+            ' margin fits, so no scroll happens.
+            Dim nova_posY As Integer = pt_lloc.Y + Me._posLocationY
 
             ' mirem si estem dintre de la zona visible
             If nova_posY + Convert.ToInt32(42 * Me._zoom) > uc.Height OrElse nova_posY < 0 Then
                 ' fem scroll per que torni a ser visible
-                uc.AutoScrollPosition = pt_lloc
+                ' The target is in page terms: the caret's place in the view plus the current
+                ' offset. The horizontal position is kept.
+                uc.AutoScrollPosition = New Point(uc.HorizontalScroll.Value, nova_posY + uc.VerticalScroll.Value)
             End If
 
         End If
