@@ -20,12 +20,14 @@ Public Class ControlTooltip
     Private _texte As String
     Private _font As Font
     Private Sub CanviaLocalitzacio(ByVal localitzacioControlAsociat As Rectangle, ByVal parent As Control)
-        Dim gr As System.Drawing.Graphics = Me.CreateGraphics
         ' Wrap width is clamped to 200..400 px, e.g. a 120 px control gives 200 and a 650 px
         ' control gives 400.
         Dim ample As Int32 = Math.Min(localitzacioControlAsociat.Width, 400)
         If ample < 200 Then ample = 200
-        Dim fr As SizeF = gr.MeasureString(_texte, _font, ample, ObtenirStringFormat)
+        Dim fr As SizeF
+        Using gr As System.Drawing.Graphics = Me.CreateGraphics, sf As StringFormat = ObtenirStringFormat()
+            fr = gr.MeasureString(_texte, _font, ample, sf)
+        End Using
         Dim r As New Rectangle(localitzacioControlAsociat.Left, localitzacioControlAsociat.Bottom + 10, Convert.ToInt32(fr.Width), Convert.ToInt32(fr.Height))
         ' Adds 2 px on every side, e.g. 180x30 becomes 184x34.
         r.Inflate(2, 2)
@@ -51,8 +53,10 @@ Public Class ControlTooltip
     Private Sub ControlTooltip_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim gr As System.Drawing.Graphics = e.Graphics
         Try
-            gr.DrawString(_texte, _font, New SolidBrush(Color.Black), _
-                        New RectangleF(0, 0, Me.Width, Me.Height), ObtenirStringFormat())
+            Using br As New SolidBrush(Color.Black), sf As StringFormat = ObtenirStringFormat()
+                gr.DrawString(_texte, _font, br, _
+                            New RectangleF(0, 0, Me.Width, Me.Height), sf)
+            End Using
         Catch ex As Exception
             ' A drawing failure hides the tip instead of letting the exception leave Paint.
             Me.Visible = False
