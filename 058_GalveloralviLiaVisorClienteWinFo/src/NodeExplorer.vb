@@ -126,6 +126,7 @@ Public Class NodeExplorer
 
                 Dim newNodeNavegacio As New NodeArbreNavegacioNode(nodeArbreNavegacio, _aplicacio)
                 Me.treeExplorer.Nodes(0).Nodes.Add(newNodeNavegacio)
+                Me._llista(nodeArbreNavegacio.Codi) = newNodeNavegacio
 
             End If
         End If
@@ -142,7 +143,9 @@ Public Class NodeExplorer
 
                 node = TrobaNodeCtrl(nodeArbreNavegacio)
                 If node IsNot Nothing Then
-                    Me.treeExplorer.Nodes.Remove(node)
+                    ' The node sits under the root, so it is taken from its own parent.
+                    node.Remove()
+                    Me._llista.Remove(nodeArbreNavegacio.Codi)
                     CType(node, NodeArbreNavegacioNode).Dispose()
                 End If
             End If
@@ -233,6 +236,7 @@ Public Class NodeExplorer
         If Me._aplicacio.ActiveVisorCamp IsNot Nothing Then
             If Me._aplicacio.ActiveVisorCamp.EditorCamp.ValidarValor(True, error_) = False Then
                 e.Cancel = True
+                Me._esClick = False
             End If
         End If
 
@@ -284,7 +288,7 @@ Public Class NodeExplorer
     End Sub
 
     Private Sub treeExplorer_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles treeExplorer.NodeMouseClick
-        Me._esClick = True
+        Me._esClick = (e.Node IsNot Me.treeExplorer.SelectedNode)
     End Sub
 
     ''' <summary>
@@ -314,6 +318,7 @@ Public Class NodeExplorer
         If Me._nodeToShowHelp IsNot Nothing Then
             Dim frm As New frmAjudaEpigraf(Me._nodeToShowHelp.NodeArbreNavegacio)
             frm.ShowDialog()
+            frm.Dispose()
             Me._nodeToShowHelp = Nothing
         End If
     End Sub
