@@ -33,6 +33,7 @@ Partial Class PaginaExplorer
         Me.treeExplorer.Dock = System.Windows.Forms.DockStyle.Fill
         Me.treeExplorer.FullRowSelect = True
         Me.treeExplorer.HideSelection = False
+        Me.treeExplorer.ImageList = Me.ilSolutionTree
         Me.treeExplorer.Location = New System.Drawing.Point(0, 0)
         Me.treeExplorer.Name = "treeExplorer"
         Me.treeExplorer.ShowLines = False
