@@ -24,6 +24,7 @@ Public Class PaginaExplorer
     End Sub
     Private Sub InitTree(ByVal formulario As Negocio.Formulari)
         _formulari = formulario
+        EliminaHandlersNodes()
         treeExplorer.Nodes.Clear()
         ' The root node is always index 0; the add, rename and remove handlers rely on Nodes(0)
         ' existing.
@@ -78,6 +79,7 @@ Public Class PaginaExplorer
             Next
             If nodeEliminar IsNot Nothing Then
                 treeExplorer.Nodes.Remove(nodeEliminar)
+                CType(nodeEliminar, PaginaNode).Dispose()
             End If
         End If
 
