@@ -291,6 +291,7 @@ Private Sub Formularis_OnItemCollectionRemove(ByVal collection As CollectionBase
 
     For Each ctrl As Control In panel.Controls
       panel.Controls.Remove(ctrl)
+      ctrl.Dispose()
     Next
 
     If panel Is Me.splitContenidor.Panel1 Then
