@@ -430,8 +430,9 @@ Public Class SuperficiePagina
 
   Private Sub SuperficiePagina_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
     If _pintarRectangle Then
-      e.Graphics.DrawRectangle(New System.Drawing.Pen(System.Drawing.Color.Red, 2), _
-                               New Rectangle(1, 1, Width - 2, Height - 2))
+      Using pen As New System.Drawing.Pen(System.Drawing.Color.Red, 2)
+        e.Graphics.DrawRectangle(pen, New Rectangle(1, 1, Width - 2, Height - 2))
+      End Using
     End If
   End Sub
 
