@@ -616,7 +616,7 @@ Public Class ToolBarVisorStandard
             Dim be2 As ToolBarItem = _standardToolBar.Items(BOTO_VISTA_PREVIA)
             be2.Enabled = True
             be2.NotifyChange("Enabled")
-            Dim be20 As ToolBarItem = _standardToolBar.Items(SEPARADOR_4)
+            Dim be20 As ToolBarItem = _standardToolBar.Items(SEPARADOR_1)
             be20.Enabled = True
             ' This separator is shown only together with cut, copy and paste, which all depend on
             ' Modificable.
@@ -744,6 +744,7 @@ Public Class ToolBarVisorStandard
 
         Dim lblDecimal As ToolBarItem = _standardToolBar.Items(LABEL_NUMDECIMALS)
         lblDecimal.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
+        lblDecimal.Enabled = True
         lblDecimal.NotifyChange("Visible")
         ' The label text is not among what toolbar_OnChange copies, so it is written to the
         ' control directly. While hidden, the label keeps its previous text. Example:
