@@ -163,6 +163,7 @@ Public Class Visor
   Private Sub MostraAjudaNodeArbreNavegacio(ByVal node As NodeArbreNavegacio)
     Dim frmAjuda As New frmAjudaEpigraf(node)
     frmAjuda.ShowDialog()
+    frmAjuda.Dispose()
   End Sub
 
   Private Sub MostraNode(ByVal node As NodeArbreNavegacio)
