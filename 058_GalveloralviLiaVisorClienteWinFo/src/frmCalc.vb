@@ -11,6 +11,10 @@ Public Class frmCalc
     Private WithEvents _frmClaves As frmClaves = Nothing
     Private _ListaVCamp As List(Of ClauNumericaValor)
 
+    <System.Runtime.InteropServices.DllImport("user32.dll")>
+    Private Shared Function DestroyIcon(handle As IntPtr) As Boolean
+    End Function
+
     Public Sub New()
         InitializeComponent()
         Calc = New Calculo(Me)
@@ -35,7 +39,14 @@ Public Class frmCalc
         btnHistorial.ImageList = imageList
         btnHistorial.ImageIndex = 4
         btnIgual.Select()
-        Icon = System.Drawing.Icon.FromHandle(New Bitmap(imageList.Images(2)).GetHicon)
+        Using bmpIcono As New Bitmap(imageList.Images(2))
+            Dim hIcono As IntPtr = bmpIcono.GetHicon
+            Using iconoTemporal As Icon = System.Drawing.Icon.FromHandle(hIcono)
+                Icon = CType(iconoTemporal.Clone(), Icon)
+            End Using
+            ' user32.dll exists only on Windows, so only there is the handle destroyed this way.
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcono)
+        End Using
         Text = My.Resources.Strings.ToolBarVisorStandard_btnCalculadora_Text
     End Sub
 
@@ -348,7 +359,7 @@ Public Class frmCalc
 
     Private Sub EditarComentario()
 
-        Dim frm As frmEditarComentario = New frmEditarComentario()
+        Using frm As frmEditarComentario = New frmEditarComentario()
         frm.CodigoClave = lblClave.Text
         frm.Comentario = OperacionesComentario
         ' The comment is applied only on OK. It goes through the property so the change flag is
@@ -356,6 +367,7 @@ Public Class frmCalc
         If frm.ShowDialog(Me) = DialogResult.OK Then
             OperacionesComentario = frm.Comentario
         End If
+        End Using
 
     End Sub
 
@@ -402,7 +414,7 @@ Public Class frmCalc
 
     Private Sub btnHistorial_Click(sender As System.Object, e As System.EventArgs) Handles btnHistorial.Click
 
-        Dim frm As frmHistorial = New frmHistorial()
+        Using frm As frmHistorial = New frmHistorial()
         frm.Calc = Calc
         frm.CodigoClave = lblClave.Text
         frm.OperacionesDesglose = Me.OperacionesDesglose
@@ -414,6 +426,7 @@ Public Class frmCalc
             lblOperacion.Text = ""
             lblResultado.Text = Calc.ResultadoExpresion
         End If
+        End Using
 
     End Sub
 
