@@ -198,11 +198,13 @@ Public Class frmHistorial
         drow = Me.DataGridView1.Rows(fila)
         expActual = drow.Cells(1).Value.ToString
 
-        ' A row that already starts with the new value is left alone and its ByRef outputs are not
-        ' written.
+        ' A row that already starts with the new value is left alone, and its current result is
+        ' passed on as both ByRef outputs.
         If ExpresionEmpiezaValor(expActual, valorActual) Then
 
             'Nada, ya esta calculada
+            valorRecalculadoAnterior = drow.Cells(2).Value.ToString()
+            valorRecalculado = valorRecalculadoAnterior
             Return True
 
         ElseIf ExpresionEmpiezaValor(expActual, valorAnterior) Then
@@ -374,6 +376,8 @@ Public Class frmHistorial
                     End If
 
                 End If
+
+                dlg.Dispose()
 
             ElseIf e.ColumnIndex = 4 Then
 
