@@ -119,8 +119,8 @@ Public Class FormulsEmpresa
                 htFormulValors.Remove(idInstCuestCursor)
                 htFormulValors.Add(nuevoIdInstCuest, fv)
                 ' Item throws KeyNotFoundException when the key has no initial situation.
-                ' DescargarCuestionariosModificables clears this dictionary for all keys,
-                ' including read-only ones that stay in htFormulValors.
+                ' DescargarCuestionariosModificables removes only the keys of the editable
+                ' questionnaires it unloads.
                 Dim sitInicial As Integer = htSituInicial.Item(idInstCuestCursor)
                 htSituInicial.Remove(idInstCuestCursor)
                 htSituInicial.Add(nuevoIdInstCuest, sitInicial)
@@ -155,11 +155,11 @@ Public Class FormulsEmpresa
         'Eliminamos los formulsvalors modificables
         For Each idInstCuest In keysToDelete
             htFormulValors.Remove(idInstCuest)
+            htSituInicial.Remove(idInstCuest)
         Next
 
         dsInstCuestModificables.Clear()
-        ' Clears the initial situation of every questionnaire, read-only ones included.
-        htSituInicial.Clear()
+        ' Only the initial situations of the unloaded editable questionnaires are removed (in the loop above).
     End Sub
 
     Friend Sub DescargarCuestionariosConsulta()
