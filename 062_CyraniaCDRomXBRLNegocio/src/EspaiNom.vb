@@ -101,7 +101,7 @@ Public Class EspaiNom
         Dim http As String = _manager.LookupNamespace(idNamespaceCuest)
         ' The dictionary is keyed by namespace URI. A URI with no entry keeps the document's
         ' prefix.
-        If _colHttpIdConversio.ContainsKey(http) Then
+        If http IsNot Nothing AndAlso _colHttpIdConversio.ContainsKey(http) Then
             Return _colHttpIdConversio(http)
         End If
         Return idNamespaceCuest
