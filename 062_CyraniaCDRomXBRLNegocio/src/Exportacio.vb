@@ -165,7 +165,7 @@ Public Class Exportacio
     ''' <remarks></remarks>
     Public Sub EstablirInstruccioProcessament(ByVal codiCamp As String, ByVal valor As String)
         Dim dadesConversio As DadesConversio = _conversor.CodiClau2CodiXBRL(codiCamp)
-        _plantilla.PosaValorProcessament(dadesConversio.codiXBRL, valor)
+        If Not dadesConversio Is Nothing Then _plantilla.PosaValorProcessament(dadesConversio.codiXBRL, valor)
     End Sub
 
     ''' <summary>
@@ -185,6 +185,7 @@ Public Class Exportacio
         ' as valors.
         For i = 0 To valors.Length - 1
             dadesConversio = _conversor.CodiClau2CodiXBRL(codisCamps(i))
+            If dadesConversio Is Nothing Then Continue For
             Dim esValorTrobat As Boolean
             If dadesConversio.llistaConversio <> String.Empty Then
                 valorConvertit = _conversorLlistes.CodiLlista2CodiXBRL(dadesConversio.llistaConversio, valors(i), esValorTrobat)
