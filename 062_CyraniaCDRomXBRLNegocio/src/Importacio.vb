@@ -439,9 +439,8 @@ Public Class Importacio
                             Dim contextRef0X1 As XmlNode = nodeFill.Attributes.GetNamedItem("contextRef")
                             If Not contextRef0X1 Is Nothing Then 'pot ser una cel·la
                                 contextRef1 = contextRef0X1.InnerText
-                                ' The footnote is looked up by the id of the tuple element, not by
-                                ' the id of the child fact.
-                                Dim idNode = nodePrinc.Attributes.GetNamedItem("id")
+                                ' The footnote is looked up by the id of the child fact.
+                                Dim idNode = nodeFill.Attributes.GetNamedItem("id")
                                 If Not idNode Is Nothing Then
                                     idNodeXbrl = idNode.InnerText 'amb l'identificador cerca el text de la nota al peu de l'XBRL
                                     notaPeu = _notesPeu.DonaTextNota(idNodeXbrl)
