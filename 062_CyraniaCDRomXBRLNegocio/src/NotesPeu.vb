@@ -59,6 +59,7 @@ Public Class NotesPeu
                     'Node Locator
                     sHRefLocator = String.Empty
                     id_NotePeu = String.Empty
+                    descripcion = String.Empty
                     'Obtenim el id de la nota
                     sHRefLocator = ObtenirIdNota(node.Attributes("xlink:href").Value)
 
@@ -221,7 +222,7 @@ Public Class NotesPeu
         Dim dict As New SortedList(Of Decimal, String)
         Dim _to As String
         Dim orden As Decimal
-        Dim separador As String = System.Threading.Thread.CurrentThread.CurrentUICulture.NumberFormat.CurrencyDecimalSeparator
+        Dim separador As String = System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator
 
         If nodeNotes IsNot Nothing Then
             For Each node As XmlNode In nodeNotes.ChildNodes
@@ -232,7 +233,7 @@ Public Class NotesPeu
                     _to = node.Attributes("xlink:to").Value
                     If from = fromBuscar Then
                         ' The order attribute is written with a dot, so the dot is swapped for the
-                        ' current UI culture's decimal separator before CDec parses it. For
+                        ' current culture's decimal separator before CDec parses it. For
                         ' example, "1.0" becomes "1,0" under a comma culture.
                         orden = CDec(node.Attributes("order").Value.Replace(".", separador))
                         ' When two arcs from the same locator share an order value, only the first
