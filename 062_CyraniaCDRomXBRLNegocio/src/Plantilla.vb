@@ -510,10 +510,17 @@ Public Class Plantilla
                         ' Each clone goes before the first tuple, which is usually the previous
                         ' clone. Rows therefore end up in reverse order of creation, with the
                         ' template row last; it is pruned unless set.
+                        ' A field not yet recorded means the template row itself was never set.
+                        Dim filaPlantillaBuida As Boolean = Not _llistaNodesModificats.Contains(codiclauXBRL + "@" + descRol)
                         nouNode = nodeTupla.ParentNode.InsertBefore(nodeTupla.CloneNode(True), nodeTupla)
                         ' Every fact of the clone is set to the marker so EstablirValorNode
                         ' accepts the new values.
                         NetejarValorsFills(nouNode)
+                        ' The unset template row shares its keys with the clones, so it is
+                        ' marked to be pruned.
+                        If filaPlantillaBuida Then
+                            NetejarValorsFills(nodeTupla)
+                        End If
                         ' Recursing with the clone takes the Else branch and fills the field
                         ' inside it.
                         PosaValorTupla(codiclauXBRL, rol, nomTupla, valor, nouNode)
@@ -558,8 +565,8 @@ Public Class Plantilla
                 esMoneda = _unitats.EsUnitatMonetaria(nodeMoneda.InnerText)
             End If
             If esMoneda Then
-                ' "0" is written unscaled, but decimals is still set below.
-                If valor <> "0" Then
+                ' "0" and empty are written unscaled, but decimals is still set below.
+                If valor <> "0" AndAlso valor <> String.Empty Then
                     ' Parses with "." as decimal separator, no grouping and a leading minus,
                     ' regardless of the es-ES defaults.
                     separador = New CultureInfo("es-ES", True).NumberFormat
@@ -682,6 +689,10 @@ Public Class Plantilla
     ''' node was removed.
     ''' </summary>
     Private Function EsborrarFillsRec(ByVal node As XmlNode) As Boolean
+        ' Nodes without attributes (comments and the like) hold no facts and do not keep a parent.
+        If node.Attributes Is Nothing Then
+            Return True
+        End If
         Dim unAtributContextRef As XmlNode = node.Attributes.GetNamedItem("contextRef")
         Dim nouNom As String
         If Not unAtributContextRef Is Nothing Then
