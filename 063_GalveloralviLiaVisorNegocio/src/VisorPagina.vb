@@ -102,8 +102,9 @@ Public Class VisorPagina
     End Sub
 
     Public Sub FerZoom(ByVal factorZoom As Double)
-        ' The event reports NoAjustar, but _tipusZoom keeps its previous value, so a later
-        ' FerZoom() pairs that mode with this factor.
+        ' Stores NoAjustar as the mode together with the new factor, so a later
+        ' FerZoom() keeps this factor.
+        _tipusZoom = eTipusZoomAjustament.NoAjustar
         _factorZoom = factorZoom
         RaiseEvent OnZoom(Me, New ZoomEventArgs(eTipusZoomAjustament.NoAjustar, _factorZoom))
     End Sub
