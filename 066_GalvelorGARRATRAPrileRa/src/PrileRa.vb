@@ -24,7 +24,7 @@ Public MustInherit Class PrileRa
     Private _imagen As Image = Nothing
     Public ReadOnly Property imagen() As Image
         Get
-            Return _imagenSoloCB
+            Return _imagen
         End Get
     End Property
 
