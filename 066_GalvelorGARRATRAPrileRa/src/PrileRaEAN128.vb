@@ -85,6 +85,10 @@ Public Class PrileRaEAN128
                 dat = Asc(codi_cs.Chars(i)) - 32
             Else
                 ' Set C: each digit pair forms one value from 00 to 99.
+                If Not Char.IsDigit(codi_cs.Chars(i)) OrElse Not Char.IsDigit(codi_cs.Chars(i + 1)) Then
+                    codi_ean128 = "ERROR"
+                    Return False
+                End If
                 tipoStartAux = codi_cs.Chars(i)
                 dat = Char.GetNumericValue(codi_cs.Chars(i)) * 10
                 tipoStartAux = codi_cs.Chars(i + 1)
