@@ -177,7 +177,15 @@ Namespace Ayuda
 
 				' The chosen file replaces the whole document and is saved over the help file at
 				' once. Edits made in this session are discarded.
-				Me.XmlDoc.Load(openFD.FileName)
+				Dim docImportado As New XmlDocument
+				docImportado.XmlResolver = Nothing
+				Try
+					docImportado.Load(openFD.FileName)
+				Catch ex As XmlException
+					MsgBox(ex.Message)
+					Return
+				End Try
+				Me.XmlDoc = docImportado
 				Me.XmlDoc.Save(Me.FicheroDocXml)
 				Me.Close()
 
