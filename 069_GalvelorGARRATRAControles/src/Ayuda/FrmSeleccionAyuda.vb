@@ -47,7 +47,9 @@ Public Class FrmSeleccionAyuda
 
         frm.ShowDialog()
         ' Cancel or closing the window returns Nothing.
-        Return frm.AyudaSeleccionada
+        Dim resultado As String = frm.AyudaSeleccionada
+        frm.Dispose()
+        Return resultado
     End Function
 
     Public Sub ClickLb(sender As Object, e As EventArgs)
