@@ -279,7 +279,8 @@ Namespace BarraNavegacion
         End Sub
         Private Sub OnComponentChanged(ByVal sender As Object, ByVal e As ComponentChangedEventArgs)
             If e.Component Is Me.Component AndAlso Not (e.Member Is Nothing) AndAlso e.Member.Name = "ItemBarraNavegacion" Then
-                MyBase.RaiseComponentChanged(e.Member, e.OldValue, e.NewValue)
+                Dim prop As PropertyDescriptor = TypeDescriptor.GetProperties(Me.Component)("Items")
+                MyBase.RaiseComponentChanged(prop, Nothing, Nothing)
             End If
         End Sub
         ''' <summary>
