@@ -18,6 +18,7 @@ Namespace Botones
         Private iImagen As Image
         Private iImageList As ImageList
         Private iImageIndex As Integer = 0
+        Private mImagenTipo As Image
 
         Private bMostrarTexto As Boolean
         Private bDibujarElipse As Boolean
@@ -599,6 +600,9 @@ Namespace Botones
         Private Sub EstableceImagen()
             ' Every named type always uses its built-in icon and ignores Imagen and ImageList. A
             ' new bitmap is made from the resource on each call.
+            Dim anterior As Image = mImagenTipo
+            mImagenTipo = Nothing
+            Try
             Select Case mTipoBoton
                 Case TipologiaBoton.Aceptar
                     btnBoton.Image = My.Resources.BotonAceptar.ToBitmap
@@ -640,6 +644,10 @@ Namespace Botones
                     End If
                     btnBoton.Image = Nothing
             End Select
+            Finally
+                If mTipoBoton <> TipologiaBoton.SinTipo Then mImagenTipo = btnBoton.Image
+                If anterior IsNot Nothing AndAlso anterior IsNot btnBoton.Image Then anterior.Dispose()
+            End Try
         End Sub
 
 
@@ -712,25 +720,29 @@ Namespace Botones
             Dim estado As System.Windows.Forms.VisualStyles.PushButtonState = btnBoton.State
             Select Case estado
                 Case VisualStyles.PushButtonState.Disabled
-                    Dim brush = New SolidBrush(Color.FromKnownColor(KnownColor.Control))
+                    Using brush = New SolidBrush(Color.FromKnownColor(KnownColor.Control))
                     e.Graphics.FillRectangle(brush, btnBoton.Bounds)
+                    End Using
                 Case VisualStyles.PushButtonState.Default, VisualStyles.PushButtonState.Normal
-                    Dim brush = New LinearGradientBrush(btnBoton.Bounds, ColorFondo, ColorFondoFin, ModoGradiente)
+                    Using brush = New LinearGradientBrush(btnBoton.Bounds, ColorFondo, If(AplicarGradiente, ColorFondoFin, ColorFondo), ModoGradiente)
                     e.Graphics.FillRectangle(brush, btnBoton.Bounds)
+                    End Using
                 Case VisualStyles.PushButtonState.Hot
-                    Dim brush = New LinearGradientBrush(btnBoton.Bounds, ColorFondoOver, ColorFondoOverFin, ModoGradiente)
+                    Using brush = New LinearGradientBrush(btnBoton.Bounds, ColorFondoOver, If(AplicarGradiente, ColorFondoOverFin, ColorFondoOver), ModoGradiente)
                     If DibujarElipse Then
                         e.Graphics.FillEllipse(brush, btnBoton.Bounds)
                     Else
                         e.Graphics.FillRectangle(brush, btnBoton.Bounds)
                     End If
+                    End Using
                 Case VisualStyles.PushButtonState.Pressed
-                    Dim brush = New LinearGradientBrush(btnBoton.Bounds, ColorFondoPressed, ColorFondoPressedFin, ModoGradiente)
+                    Using brush = New LinearGradientBrush(btnBoton.Bounds, ColorFondoPressed, If(AplicarGradiente, ColorFondoPressedFin, ColorFondoPressed), ModoGradiente)
                     If DibujarElipse Then
                         e.Graphics.FillEllipse(brush, btnBoton.Bounds)
                     Else
                         e.Graphics.FillRectangle(brush, btnBoton.Bounds)
                     End If
+                    End Using
             End Select
         End Sub
 
