@@ -222,7 +222,7 @@ Namespace Botones
                 ' above.
                 rectClient.Width -= Me.PushButtonWidth
 
-                If rectClient.Contains(PointToClient(Cursor.Position)) Then
+                If Me.FlatStyle = FlatStyle.Flat AndAlso rectClient.Contains(PointToClient(Cursor.Position)) Then
                     ' Lanzamos el evento OnClick
                     Me.OnClick(New EventArgs)
                 End If
@@ -317,9 +317,9 @@ Namespace Botones
             ' Only a close caused by clicking elsewhere in the application can arm skipNextOpen.
             ' Item clicks and keyboard closes leave it unchanged.
             If e.CloseReason = ToolStripDropDownCloseReason.AppClicked Then
-                ' This zone also includes Padding.Right. Example with Width 100, border 1 and
-                ' padding 8: X above 77 arms the flag.
-                Me.skipNextOpen = PointToClient(Cursor.Position).X > (Width - PushButtonWidth - Me.FlatAppearance.BorderSize) - Padding.Right
+                ' This zone matches the press test in OnMouseDown. Example with Width 100 and
+                ' border 1: X above 85 arms the flag.
+                Me.skipNextOpen = PointToClient(Cursor.Position).X > (Width - PushButtonWidth - Me.FlatAppearance.BorderSize)
             End If
         End Sub
 
