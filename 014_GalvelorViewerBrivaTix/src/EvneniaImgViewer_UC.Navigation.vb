@@ -925,6 +925,7 @@ Valid:
 
            Me.mouseMoving = True
            rectTemp.DrawXORRectangle(g, _DragStart.X, _DragStart.Y, _DragEnded.X, _DragEnded.Y)
+           g.Dispose()
            oldX = _DragEnded.X
            oldY = _DragEnded.Y
 
