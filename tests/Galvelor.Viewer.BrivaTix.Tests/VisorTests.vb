@@ -411,6 +411,15 @@ Public Class VisorTests
         Assert.Equal(New Size(300, 200), Tamano())
     End Sub
 
+    <Fact>
+    Public Sub Lista_de_nombres_con_el_de_cada_imagen_de_la_carpeta()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Dim nombres As ToolStripComboBox = CType(Boton("tscboSelNomImg"), ToolStripComboBox)
+        Assert.Equal(_visor.GetNomImgsVisor.Select(Function(n) Path.GetFileName(n)), nombres.Items.Cast(Of Object)().Select(Function(o) CStr(o)))
+        Assert.Equal(0, nombres.SelectedIndex)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Dispose()
         If _frm IsNot Nothing Then _frm.Dispose()
