@@ -420,6 +420,15 @@ Public Class VisorTests
         Assert.Equal(0, nombres.SelectedIndex)
     End Sub
 
+    <Fact>
+    Public Sub El_panel_de_miniaturas_cuenta_cada_imagen_una_vez()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Dim panel = CType(_visor.Controls.Find("UsrPanelScroll1", True)(0), Galvelor.Viewer.LorvaLio.usrPanelScroll)
+        ' a.png, b.jpg y las tres páginas de c.tif
+        Assert.Equal(5, panel.NumeroImatges())
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Dispose()
         If _frm IsNot Nothing Then _frm.Dispose()
