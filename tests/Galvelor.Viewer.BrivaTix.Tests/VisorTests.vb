@@ -429,6 +429,31 @@ Public Class VisorTests
         Assert.Equal(5, panel.NumeroImatges())
     End Sub
 
+    <Fact>
+    Public Sub Borrar_la_ultima_miniatura_con_la_lista_de_nombres_visible()
+        ' carpeta sin guion en el nombre
+        Dim carpeta As String = Path.Combine(Path.GetTempPath(), "imagenes" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(carpeta)
+        Try
+            Imagen(80, 120, Color.Green).Save(Path.Combine(carpeta, "a.png"), ImageFormat.Png)
+            Imagen(60, 40, Color.Blue).Save(Path.Combine(carpeta, "b.png"), ImageFormat.Png)
+            Imagen(40, 60, Color.Yellow).Save(Path.Combine(carpeta, "c.png"), ImageFormat.Png)
+            Abrir()
+            _visor.AdViewerBotonera.visibletsbNaCombo = False
+            _visor.AdViewerBotonera.visibletsbNaNomImgCombo = True
+            _visor.LoadImg(carpeta)
+            Dim tabla As Control = _visor.Controls.Find("Table", True)(0)
+            Dim ultima As Control = tabla.Controls(tabla.Controls.Count - 1)
+            ' menú contextual de la miniatura > Eliminar
+            CType(ultima.GetType().GetProperty("tsmTHEliminar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ultima), ToolStripMenuItem).PerformClick()
+            Dim nombres As ToolStripComboBox = CType(Boton("tscboSelNomImg"), ToolStripComboBox)
+            Assert.Equal(2, nombres.Items.Count)
+            Assert.Equal(1, nombres.SelectedIndex)
+        Finally
+            Directory.Delete(carpeta, True)
+        End Try
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Dispose()
         If _frm IsNot Nothing Then _frm.Dispose()
