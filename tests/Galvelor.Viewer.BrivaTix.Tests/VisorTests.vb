@@ -454,6 +454,24 @@ Public Class VisorTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Zoom_de_una_imagen_de_150_ppp_escalada()
+        Dim ruta As String = Path.Combine(_dir, "d.jpg")
+        Dim ms As New MemoryStream
+        Imagen(300, 200, Color.Green).Save(ms, ImageFormat.Jpeg)
+        ' cabecera JFIF: 150 puntos por pulgada (libgdiplus no guarda la resolución)
+        Dim jpg() As Byte = ms.ToArray()
+        jpg(13) = 1 : jpg(15) = 150 : jpg(17) = 150
+        File.WriteAllBytes(ruta, jpg)
+        Abrir()
+        CType(GetType(EvneniaImgViewer_UC).GetField("glob", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Globals).EscalarImg = True
+        _visor.LoadImg(New String() {ruta})
+        Assert.Equal(200, PbImage.Image.Width)
+        ' al acercar no se pinta más grande que la imagen original
+        _visor.DoZoomIn()
+        Assert.InRange(PbImage.Image.Width, 200, 300)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _reloj.Dispose()
         If _frm IsNot Nothing Then _frm.Dispose()
