@@ -90,4 +90,31 @@ Public Class ReglasTests
         Assert.Equal(-1, cjt.SITU)
     End Sub
 
+    <Fact>
+    Public Sub ExplicacionesDeLasReglasSeCambianListanYBorranPorTrimestre()
+        Dim id = CuestionarioPrueba.Id("CBA", "N", 2025)
+        Dim cuest As New CuestionarioPrueba
+        cuest.Alta(id)
+        Dim ds = cuest.ConsultaCuestionarioID(id)
+        Dim wkf As New ConjuntosWorkflow
+        wkf.CargarExplicacionesCuestionarioDS(id, ds)
+
+        ' La empresa explica R1 y R2; guardado el cuestionario, el CB añade su explicación a R1.
+        wkf.ActualizarExplicacionesRelacion("R1", "Explica la empresa", "")
+        wkf.ActualizarExplicacionesRelacion("R2", "Otra explicación", "Del CB")
+        ds.AcceptChanges()
+        wkf.ActualizarExplicacionesRelacion("R1", "Explica la empresa", "Explica el CB")
+        Dim empresa As String = Nothing, cb As String = Nothing
+        wkf.ObtenerExplicacionesRelacion("R1", empresa, cb)
+        Assert.Equal("Explica el CB", cb)
+
+        ' R2 se vacía y ya no se lista; R3 se añade y el trimestre se borra entero.
+        wkf.ActualizarExplicacionesRelacion("R2", "", "")
+        Assert.Equal({"R1"}, wkf.ObtenerExplicaciones(id.COD_TRIMESTRE).Keys)
+        wkf.ActualizarExplicacionesRelacion("R3", "", "Nueva")
+        wkf.BorraExplicaciones(id.COD_TRIMESTRE)
+        Assert.Empty(wkf.ObtenerExplicaciones(id.COD_TRIMESTRE))
+        Assert.Equal(0, ds.CDROM_EXPLICACION_RELACIONES.Rows.Count)
+    End Sub
+
 End Class
