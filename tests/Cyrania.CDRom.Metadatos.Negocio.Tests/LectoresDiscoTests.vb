@@ -81,6 +81,18 @@ Public Class LectoresDiscoTests
     End Sub
 
     <Fact>
+    Public Sub JerarquiaCnaesEnCacheSegunElEjercicioDelCuestionario()
+        Dim jerarquia As IJerarquiaCnaes = New clsJerarquiaCnaesDisco(True, DirectoriosCuestionarios.MetadatosCuestionarios)
+        Dim id As New IDJerarquiaCnaes With {.planContable = 2007, .tipo = IDJerarquiaCnaes.eTipoCnae.actividades,
+                                             .nivel = IDJerarquiaCnaes.eNivelCnae.Niveles_3_Digitos}
+        Dim cnaes2025 = jerarquia.DameCnaes(id, 2025)
+        Assert.Same(cnaes2025, jerarquia.DameCnaes(id, 2026))
+        ' Un cuestionario de 2024 pide la CNAE-2009 aunque la de 2025 esté en la caché.
+        Dim ex = Assert.Throws(Of Exception)(Sub() jerarquia.DameCnaes(id, 2024))
+        Assert.EndsWith("JerarquiasAAEE_2009_CB_3.alviLia", ex.Message)
+    End Sub
+
+    <Fact>
     Public Sub VisualizacionDelSubtipoYFicheroInexistente()
         Dim lector As IVisualizaciones = New clsVisualizacionesDisco(True)
         Dim json = lector.DameVisualizacion(New IDVisualizacion With {.COD_TIPO_CUESTIONARIO = "CBA", .COD_SUBTIPO_CUESTIONARIO = "N", .COD_EJERCICIO = 2025})
