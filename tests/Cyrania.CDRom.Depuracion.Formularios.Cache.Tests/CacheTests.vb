@@ -64,4 +64,27 @@ Public Class CacheTests
         Assert.NotSame(formul, singletonGestorVisualizacion.Instancia.DameFormul(id, True))
     End Sub
 
+    <Fact>
+    Public Sub LosCuestionariosDeConsultaConservanSuSituacionInicialAlDescargarLosModificables()
+        Dim cuest As New CuestionarioPrueba
+        Dim anterior = CuestionarioPrueba.Id("CBA", "N", 2024)
+        Dim id = CuestionarioPrueba.Id("CBA", "N", 2025)
+        cuest.Alta(anterior, "100=50")
+        cuest.Alta(id, "100=60")
+        cuest.Guardados(anterior).CDROM_INST_CUESTIONARIOS(0).SITU = 2
+        Dim fg As New FormulsGlob(cuest)
+        fg.DameFormulValor(anterior, False)
+        fg.DameFormulValor(id, True)
+
+        fg.DescargarCuestionariosModificables(id.COD_ID_EMPRESA)
+        Assert.Equal(2, fg.DameSituInicial(anterior))
+
+        ' El cambio de CIF lleva el de consulta, con su situación, a la nueva empresa.
+        fg.CambiaIdEmpresa(anterior, "B00000002")
+        Dim nuevo = anterior
+        nuevo.COD_ID_EMPRESA = "B00000002"
+        Assert.Equal(2, fg.DameSituInicial(nuevo))
+        Assert.Equal(50D, fg.DameFormulValor(nuevo, False).GetCamp("C100").Valor)
+    End Sub
+
 End Class
