@@ -2,6 +2,7 @@ Imports Cyrania.CDRom.Cuestionarios.Negocio
 
 Public Class frmSeleccionCnae
     Private _valorSeleccionado As String
+    Private _ultimoNodoArbol As TreeNode
 
     Public Sub New()
         InitializeComponent()
@@ -79,7 +80,7 @@ Public Class frmSeleccionCnae
     ''' </summary>
     Private Sub RellenarArbolCnaes(ByVal codEjercicio As Integer)
         For Each linea As String In clsCnaes.DameListaCnaes
-            Dim textosLinea() As String = linea.Split("-"c)
+            Dim textosLinea() As String = linea.Split(New Char() {"-"c}, 2)
             Dim login As String = textosLinea(0).Trim
             Dim listaActividades() As String = textosLinea(1).Split("|"c)
 
@@ -107,19 +108,26 @@ Public Class frmSeleccionCnae
         Dim nodoBusqueda As TreeNode
         Dim listaNodos As TreeNodeCollection
 
-        ' The parent is always inserted in the previous step of the same row, so the search finds
-        ' it. nodoEncontrado stays Nothing when no node matches.
+        ' The parent is always inserted in the previous step of the same row, so the search among
+        ' that node's siblings finds it. nodoEncontrado stays Nothing when no node matches.
         If nombreNodoPadre = String.Empty Then
             listaNodos = treeCnaes.Nodes
         Else
-            BuscarNodo(nombreNodoPadre, nivel - 1, treeCnaes.Nodes, nodoEncontrado)
+            BuscarNodo(nombreNodoPadre, nivel - 1, If(_ultimoNodoArbol.Parent Is Nothing, treeCnaes.Nodes, _ultimoNodoArbol.Parent.Nodes), nodoEncontrado)
             listaNodos = nodoEncontrado.Nodes
         End If
 
         ' A sibling with the same text and level is reused, so rows that share a prefix share
-        ' those nodes, and a repeated leaf keeps its first code.
+        ' those nodes, and a repeated leaf keeps its first code. A group node with an empty Tag
+        ' takes the code of a later row that ends on its name.
         For Each nodoBusqueda In listaNodos
             If nodoBusqueda.Text = nombreNodo AndAlso nodoBusqueda.Level = nivel Then
+                If codigo <> String.Empty AndAlso DirectCast(nodoBusqueda.Tag, String) = String.Empty Then
+                    nodoBusqueda.Tag = codigo
+                    nodoBusqueda.ImageIndex = 1
+                    nodoBusqueda.SelectedImageIndex = 1
+                End If
+                _ultimoNodoArbol = nodoBusqueda
                 Exit Sub
             End If
         Next
@@ -133,6 +141,7 @@ Public Class frmSeleccionCnae
         End If
         nodoBusqueda = listaNodos.Add(nombreNodo, nombreNodo, numIcono, numIcono)
         nodoBusqueda.Tag = codigo
+        _ultimoNodoArbol = nodoBusqueda
     End Sub
 
     Private Sub BuscarNodo(ByVal nombreNodo As String, ByVal nivel As Integer, _
