@@ -21,8 +21,10 @@ Public Class usrSeleccionTipoDeposito
         Me.Formulario.btnAnterior.Enabled = True
         Me.Formulario.btnSiguiente.Visible = True
         Me.Formulario.btnFinalizar.Visible = False
-        ' The choice is captured before any radio change can force the box off.
-        bMemoriaNormalizada = chkMemoriaNormalizada.Checked = CheckState.Checked
+        ' The choice is captured on display, unless a type that forces the box off is selected.
+        If Not (txtNormal.Checked OrElse txtMixto.Checked OrElse txtConsolidado.Checked OrElse txtConsolidadoESEF.Checked OrElse txtEmprendedor.Checked) Then
+            bMemoriaNormalizada = chkMemoriaNormalizada.Checked = CheckState.Checked
+        End If
 
         ' A consolidated filing can only switch between the consolidated types, and an individual
         ' filing only between the individual types.
