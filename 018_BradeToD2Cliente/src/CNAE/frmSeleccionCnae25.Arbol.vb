@@ -101,9 +101,9 @@ Public Class frmSeleccionCnae25
       Dim lineaCnae As String
 
       For Each lineaCnae In clsCnaes25.DameListaCnaes(Constantes.EjercicioAplicacion)
-         ' Each line is read as "code - level|level|...|leaf". Only the text between the first and
-         ' second hyphen is used.
-         agrupacionesCNAE = lineaCnae.Split("-"c)
+         ' Each line is read as "code - level|level|...|leaf". The code is the text before the
+         ' first hyphen; hyphens after it belong to the path.
+         agrupacionesCNAE = lineaCnae.Split(New Char() {"-"c}, 2)
          codigoAgrupacion = agrupacionesCNAE(0).Trim
          descripcion = agrupacionesCNAE(1).Split("|"c)
 
