@@ -145,13 +145,16 @@ Public Class ControlVersiones
         web.Proxy = prox
 
         response = CType(web.GetResponse, HttpWebResponse)
+        Try
 
         If response.StatusCode = HttpStatusCode.OK Then
             readStream = New StreamReader(response.GetResponseStream)
             htm = readStream.ReadToEnd
         End If
 
+        Finally
         response.Close()
+        End Try
 
         Return htm
 
