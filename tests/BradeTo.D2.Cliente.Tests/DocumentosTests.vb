@@ -168,6 +168,95 @@ Public Class DocumentosTests
         End Using
     End Sub
 
+    ' Informe de gestión: TXT escrito en el editor, luego, atrás, cambiado por un PDF: se adjunta el PDF elegido,
+    ' no el texto del editor.
+    <Fact>
+    Public Sub TextoEditadoCambiadoPorUnPdf()
+        Using g As New Guion()
+            Dim pdf = Path.Combine(g.Carpeta, "gestion.pdf")
+            File.WriteAllText(pdf, "%PDF-1.4" & vbLf & "1 0 obj<</Type/Catalog/Pages 2 0 R>>endobj" & vbLf & "2 0 obj<</Type/Pages/Kids[3 0 R]/Count 1>>endobj" & vbLf &
+                              "3 0 obj<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 200]>>endobj" & vbLf & "trailer<</Root 1 0 R>>" & vbLf & "%%EOF")
+            Dim gestion = ""
+            ArranqueTests.NuevoDeposito(g)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Gestión de documentos").PerformClick())
+            g.Paso("frmGestionDocumentos", Sub(f) Guion.Pulsar(Documento(f, "GESTION"), "btnAdjuntar"))
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Marcar(f, "UsrSeleccionTipoFichero1.rbTXT")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Marcar(f, "UsrAdjuntarOEditarTexto1.rbEditar")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                         End Sub)
+            g.Paso("frmEditorTexto", Sub(f)
+                                         Guion.Control(Of Control)(f, "txtEditor").Text = "Borrador"
+                                         Guion.Pulsar(f, "btnAceptar")
+                                     End Sub)
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Guion.Pulsar(f, "btnAnterior")
+                                             Guion.Pulsar(f, "btnAnterior")
+                                             Guion.Control(Of Control)(f, "rbTipoFicheros").Text = "3"
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = pdf
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               gestion = Documento(f, "GESTION").FicheroAsociado
+                                               Guion.Pulsar(f, "btnCerrar")
+                                           End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
+            g.Ejecutar(60)
+            Assert.EndsWith("GESTION.pdf", gestion)
+            Assert.Equal(File.ReadAllText(pdf), File.ReadAllText(gestion))
+        End Using
+    End Sub
+
+    ' Otros documentos: un JPG se guarda como TIF con la imagen tal cual; borrado el TIF fuera del programa, quitarlo
+    ' lo quita de la lista.
+    <Fact>
+    Public Sub JpegGuardadoTalCualYQuitadoSinFichero()
+        Using g As New Guion()
+            Dim foto = Path.Combine(g.Carpeta, "foto.jpg")
+            Using b As New Drawing.Bitmap(40, 30)
+                b.Save(foto, Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
+            Dim tif = ""
+            Dim jpgs As New List(Of Byte())
+            ArranqueTests.NuevoDeposito(g)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Gestión de documentos").PerformClick())
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Dim enlace = Guion.Control(Of LinkLabel)(f, "lnkLbAgregarDocumento")
+                                               GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(enlace, {New LinkLabelLinkClickedEventArgs(enlace.Links(0))})
+                                           End Sub)
+            g.Paso("frmWizardDocumento", Sub(f)
+                                             Marcar(f, "UsrSeleccionTipoFichero1.rbJPG")
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             CType(Guion.Miembro(f, "UsrSeleccionFichero1.lblFichero"), Control).Text = foto
+                                             Guion.Pulsar(f, "btnSiguiente")
+                                             Guion.Pulsar(f, "btnFinalizar")
+                                         End Sub)
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               tif = Documento(f, "foto").FicheroAsociado
+                                               Using fs As New FileStream(tif, FileMode.Open, FileAccess.Read)
+                                                   Dim lector As New Galvelor.GARRATRA.Tiff.TIFFReader(fs)
+                                                   lector.Read(False).ExtraerJpgs(jpgs)
+                                               End Using
+                                               File.Delete(tif)
+                                               Guion.Pulsar(Documento(f, "foto"), "btnDesasociar")
+                                           End Sub)
+            g.Mensaje("¿Está seguro de querer quitar el documento asociado?")
+            g.Paso("frmGestionDocumentos", Sub(f)
+                                               Assert.Throws(Of ArgumentException)(Function() Documento(f, "foto"))
+                                               Guion.Pulsar(f, "btnCerrar")
+                                           End Sub)
+            g.Paso("frmPrincipal", Sub(f) Guion.Menu(f, "Salir").PerformClick())
+            g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
+            g.Ejecutar(60)
+            Assert.EndsWith("foto.tif", tif)
+            Assert.Equal(File.ReadAllBytes(foto), jpgs.Single())
+        End Using
+    End Sub
+
     ' Gestión de documentos de un consolidado: el documento ESEF (un ZIP que no se descomprime rechazado, luego
     ' uno bueno, con su huella SHA256) y el ISPXP en XHTML, que se abre.
     <Fact>
