@@ -22,6 +22,36 @@ Public Class SubtiposTests
         End Using
     End Sub
 
+    ' Depósito nuevo: con la memoria normalizada marcada se elige Normal (que la desmarca), se sigue, se vuelve y se
+    ' elige Abreviado: la memoria normalizada vuelve marcada y el depósito la lleva.
+    <Fact>
+    Public Sub MemoriaNormalizadaTrasVolverDeNormal()
+        Using g As New Guion()
+            g.Paso("frmSeleccion", Sub(f) Guion.Pulsar(f, "btnNuevo"))
+            g.Paso("frmWizardCreacionDeposito", Sub(f)
+                                                    Guion.Pulsar(f, "btnSiguiente")
+                                                    Guion.Control(Of Control)(f, "txtTipoFormulario").Text = "0"
+                                                    Guion.Pulsar(f, "btnSiguiente")
+                                                    Guion.Pulsar(f, "btnAnterior")
+                                                    Guion.Control(Of Control)(f, "txtTipoFormulario").Text = "1"
+                                                    Guion.Pulsar(f, "btnSiguiente")
+                                                    Guion.Pulsar(f, "btnSiguiente")
+                                                    Guion.Control(Of Control)(f, "txtNombre").Text = "DEP1"
+                                                    Guion.Control(Of Control)(f, "txtCIF").Text = "B12345674"
+                                                    Guion.Control(Of Control)(f, "txtDescripcion").Text = "Cuentas"
+                                                    Guion.Control(Of Control)(f, "txtEjercicio").Text = CStr(BradeTo.D2.Utiles.Constantes.EjercicioAplicacion)
+                                                    Guion.Pulsar(f, "btnSiguiente")
+                                                    Guion.Pulsar(f, "btnFinalizar")
+                                                End Sub)
+            g.Paso("frmPrincipal", Sub(f)
+                                       Assert.Equal(SubtipoCuest.Subtipos.Abreviado, Globales.DepositoActual.SubTipo)
+                                       Assert.True(Globales.DepositoActual.MemoriaNormalizada)
+                                       Guion.Menu(f, "Salir").PerformClick()
+                                   End Sub)
+            g.Ejecutar(60)
+        End Using
+    End Sub
+
     ' Instrucciones de cumplimentación de un depósito nuevo de cada subtipo que tiene guía propia: se abre su guía.
     <Theory, InlineData("1", "Abreviado"), InlineData("2", "Pymes"), InlineData("4", "Consolidado"), InlineData("5", "ConsolidadoESEF")>
     Public Sub InstruccionesDelSubtipo(ByVal tipo As String, ByVal guia As String)
