@@ -5,6 +5,12 @@ Imports Xunit
 
 Public Class SubtiposTests
 
+    ' Pulsa con el ratón la opción (TextoRadioButtonItem) de la ruta.
+    Private Shared Sub Pinchar(ByVal f As Control, ByVal ruta As String)
+        Dim boton = CType(Guion.Miembro(f, ruta & ".RButton"), Control)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(boton, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
     ' Depósito nuevo de un subtipo distinto de Normal y Consolidado (Abreviado): el asistente lo crea y la ventana
     ' principal lo abre con sus claves.
     <Fact>
@@ -48,6 +54,34 @@ Public Class SubtiposTests
                                        Assert.True(Globales.DepositoActual.MemoriaNormalizada)
                                        Guion.Menu(f, "Salir").PerformClick()
                                    End Sub)
+            g.Ejecutar(60)
+        End Using
+    End Sub
+
+    ' Cambio de tipo de un Abreviado con memoria normalizada: elegido Emprendedor (que la desmarca) y luego PYMES, la
+    ' memoria normalizada vuelve marcada y el depósito nuevo la lleva.
+    <Fact>
+    Public Sub CambioDeTipoPasandoPorEmprendedor()
+        Using g As New Guion()
+            ArranqueTests.NuevoDeposito(g, "1")
+            g.Paso("frmPrincipal", Sub(f)
+                                       Assert.True(Globales.DepositoActual.MemoriaNormalizada)
+                                       Guion.Menu(f, "Cambiar el tipo del formulario...").PerformClick()
+                                   End Sub)
+            g.Paso("FrmCambioTipo", Sub(f)
+                                        Guion.Pulsar(f, "btnSiguiente")
+                                        Pinchar(f, "UsrSeleccionTipoDeposito1.txtEmprendedor")
+                                        Pinchar(f, "UsrSeleccionTipoDeposito1.txtPYMES")
+                                        Guion.Pulsar(f, "btnSiguiente")
+                                        Guion.Pulsar(f, "btnSiguiente")
+                                        Guion.Pulsar(f, "btnFinalizar")
+                                    End Sub)
+            g.Paso("frmPrincipal", Sub(f)
+                                       Assert.Equal(SubtipoCuest.Subtipos.PYMES, Globales.DepositoActual.SubTipo)
+                                       Assert.True(Globales.DepositoActual.MemoriaNormalizada)
+                                       Guion.Menu(f, "Salir").PerformClick()
+                                   End Sub)
+            g.Mensaje("¿Desea guardar los cambios?", DialogResult.No)
             g.Ejecutar(60)
         End Using
     End Sub
