@@ -79,9 +79,9 @@ Public Class clsCnaes25
                     End If
 
                     'especifico del CNAE25
-                    str.Append(jerarquia.CNAE.Substring(0, 2))
+                    str.Append(cod25Str.Substring(0, 2))
                     str.Append(".")
-                    str.Append(jerarquia.CNAE.Substring(2))
+                    str.Append(cod25Str.Substring(2))
                     str.Append(" : ")
                     desc25 = ""
                     If Not jerarquia.IsNOMBRE_LARGO_CNAENull Then
@@ -90,9 +90,8 @@ Public Class clsCnaes25
                     End If
                     ' List order follows the row order of the hierarchy table.
                     listaCnaes25.Add(str.ToString)
-                    ' Unlike the code dictionary, this Add throws if two rows give the same
-                    ' padded code.
-                    diccCnaeDesc25.Add(key:=cod25Str, value:=desc25)
+                    ' As in the code dictionary, a repeated code keeps its first description.
+                    If Not diccCnaeDesc25.ContainsKey(cod25Str) Then diccCnaeDesc25.Add(key:=cod25Str, value:=desc25)
                     str.Remove(0, str.Length)
                 Next
             End If
