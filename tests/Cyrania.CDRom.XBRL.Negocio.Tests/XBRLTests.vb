@@ -101,6 +101,72 @@ Public Class XBRLTests
         Assert.Equal("2025-12-31", doc.SelectSingleNode("//xbrli:context[@id='ACT']//xbrli:endDate", ns).InnerText)
     End Sub
 
+    <Fact>
+    Public Sub NotasAlPieSeImportanConSuHecho()
+        File.WriteAllText(Path.Combine(_dir, "conversionCBAN.xml"),
+            "<Conversion><Clave><CodigoXBRL>p:ImporteNeto</CodigoXBRL><CodigoCampo>1001</CodigoCampo><Rol>ACTUAL</Rol></Clave>" &
+            "<Clave><CodigoXBRL>p:Importe</CodigoXBRL><CodigoCampo>5001</CodigoCampo><Rol>ACTUAL</Rol><Tupla>p:Fila</Tupla></Clave>" &
+            "<Clave><CodigoXBRL>p:EsPyme</CodigoXBRL><CodigoCampo>4001</CodigoCampo><Rol>ACTUAL</Rol><ListaConversion>SINO</ListaConversion></Clave></Conversion>")
+        ' La nota de la fila cuelga del hecho dentro de la tupla; el hecho f3 tiene localizador pero ninguna nota.
+        Dim instancia As String = String.Format(CABECERA, "p") &
+            Contexto("c1", "2025-01-01", "2025-12-31") & Contexto("c0", "2024-01-01", "2024-12-31") &
+            "<xbrli:unit id=""eur""><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>" &
+            "<p:ImporteNeto contextRef=""c1"" unitRef=""eur"" decimals=""0"" id=""f1"">1500000</p:ImporteNeto>" &
+            "<p:Fila><p:Importe contextRef=""c1"" unitRef=""eur"" decimals=""0"" id=""f2"">700</p:Importe></p:Fila>" &
+            "<p:EsPyme contextRef=""c1"" id=""f3"">true</p:EsPyme>" &
+            "<link:footnoteLink xlink:type=""extended"" xlink:role=""http://www.xbrl.org/2003/role/link"">" &
+            "<link:loc xlink:type=""locator"" xlink:href=""#f1"" xlink:label=""L1""/>" &
+            "<link:footnoteArc xlink:type=""arc"" xlink:arcrole=""http://www.xbrl.org/2003/arcrole/fact-footnote"" xlink:from=""L1"" xlink:to=""N1"" order=""1.0""/>" &
+            "<link:footnote xlink:type=""resource"" xlink:label=""N1"" xlink:role=""http://www.xbrl.org/2003/role/footnote"">Nota del importe</link:footnote>" &
+            "<link:loc xlink:type=""locator"" xlink:href=""#f2"" xlink:label=""L2""/>" &
+            "<link:footnoteArc xlink:type=""arc"" xlink:arcrole=""http://www.xbrl.org/2003/arcrole/fact-footnote"" xlink:from=""L2"" xlink:to=""N2"" order=""1.0""/>" &
+            "<link:footnote xlink:type=""resource"" xlink:label=""N2"" xlink:role=""http://www.xbrl.org/2003/role/footnote"">Nota de la fila</link:footnote>" &
+            "<link:loc xlink:type=""locator"" xlink:href=""#f3"" xlink:label=""L3""/>" &
+            "</link:footnoteLink></xbrli:xbrl>"
+
+        Dim importador As New Importacio(New MemoryStream(Text.Encoding.UTF8.GetBytes(instancia)))
+        importador.ObtenirInfoDocument(Path.Combine(_dir, "tiposCuestionario.xml"), _dir)
+        Dim notas As New Dictionary(Of String, String)
+        Dim nodo As New DadesImportacioNode
+        While importador.ImportarNode(nodo)
+            notas.Add(nodo.CodiCamp, nodo.NotaPie)
+        End While
+        Assert.Equal("Nota del importe", notas("1001"))
+        Assert.Equal("Nota de la fila", notas("5001"))
+        Assert.Equal("", notas("4001"))
+    End Sub
+
+    <Fact>
+    Public Sub FilasDeTuplaSeExportanSinLaFilaDePlantilla()
+        File.WriteAllText(Path.Combine(_dir, "conversionCBAN.xml"),
+            "<Conversion><Clave><CodigoXBRL>p:Importe</CodigoXBRL><CodigoCampo>5001</CodigoCampo><Rol>ACTUAL</Rol><Tupla>p:Fila</Tupla></Clave></Conversion>")
+        Dim plantilla As String = Path.Combine(_dir, "plantillaCBAN.xml")
+        File.WriteAllText(plantilla, String.Format(CABECERA, "p") &
+            Contexto("ACT", "@FECHA_INICIO_ACTUAL@", "@FECHA_CIERRE_ACTUAL@") &
+            "<xbrli:unit id=""EUR""><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>" &
+            "<p:Fila><p:Importe contextRef=""ACT"" unitRef=""EUR"" decimals=""0""></p:Importe></p:Fila></xbrli:xbrl>")
+        Dim salida As String = Path.Combine(_dir, "salida.xbrl")
+
+        Dim exportador As New Exportacio()
+        exportador.InicialitzarGeneracioDocument(plantilla, Path.Combine(_dir, "conversionCBAN.xml"), salida, Path.Combine(_dir, "listas.xml"),
+                                                 "2024-01-01", "2024-12-31", "2025-01-01", "2025-12-31")
+        ' Como ExportarDatosAdicionalesCuestionario: una fila por llamada; 9999 no tiene conversión.
+        exportador.EstablirValorsTupla({"5001", "9999"}, {"700", "x"})
+        exportador.EstablirValorsTupla({"5001", "9999"}, {"800", "y"})
+        exportador.FinalitzarGeneracioDocument()
+
+        Dim doc As New XmlDocument
+        doc.Load(salida)
+        Dim ns As New XmlNamespaceManager(doc.NameTable)
+        ns.AddNamespace("p", "http://ejemplo.test/cba/2025")
+        Dim filas As New List(Of String)
+        For Each n As XmlNode In doc.SelectNodes("//p:Fila/p:Importe", ns)
+            filas.Add(n.InnerText)
+        Next
+        Assert.Equal({"800000", "700000"}, filas)
+        Assert.Equal(2, doc.SelectNodes("//p:Fila", ns).Count)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(_dir, True)
     End Sub
