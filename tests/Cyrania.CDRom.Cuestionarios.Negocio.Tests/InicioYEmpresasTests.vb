@@ -65,4 +65,23 @@ Public Class InicioYEmpresasTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DepuracionSeGuardaParaEmpresaSinFilaDeDepuracion()
+        Using New Entorno(enumTipoCuestionario.CBA)
+            ' Configuración en la que la empresa aún no tiene fila de depuración.
+            Dim ds = clsConfigurador.DameConfiguracion(enumTipoCuestionario.CBA)
+            For Each f In ds.DEPURACION_CBA.ToArray()
+                f.Delete()
+            Next
+            clsConfigurador.GuardaConfiguracion(enumTipoCuestionario.CBA, ds)
+
+            clsConfigurador.ActualizaDepuracionCBA(Entorno.Cif, True, 5, 1, 0, 3, 0, 2)
+            Dim depurado As Boolean
+            Dim bc, be, bi, cc, ce, ci As Integer
+            clsConfigurador.DameDepuracionCBA(Entorno.Cif, depurado, bc, be, bi, cc, ce, ci)
+            Assert.True(depurado)
+            Assert.Equal({5, 1, 0, 3, 0, 2}, {bc, be, bi, cc, ce, ci})
+        End Using
+    End Sub
+
 End Class
