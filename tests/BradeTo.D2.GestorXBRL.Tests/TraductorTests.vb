@@ -55,4 +55,26 @@ Public Class TraductorTests
         Assert.Contains("euros", errorXBRL)
     End Sub
 
+    <Fact>
+    Public Sub ImporteSeLeeIgualConFormatoEspanolEInterfazEnIngles()
+        Dim xmlD2 As XmlDocument = Nothing, errorXBRL As String = Nothing, noImportadas As List(Of stClaveNoImportada) = Nothing
+        Dim hilo = Threading.Thread.CurrentThread
+        Dim cultura = hilo.CurrentCulture, culturaInterfaz = hilo.CurrentUICulture
+        Try
+            hilo.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+            hilo.CurrentUICulture = Globalization.CultureInfo.InvariantCulture
+            Assert.True(New Traductor().ObtenerD2(Instancia("EUR"), 2025, "", 2007, "CBB", xmlD2, errorXBRL, noImportadas), errorXBRL)
+            Dim activo As String = ClavesD2Persistencia.ConsultarXML(xmlD2, True).Claves("10000")
+
+            ' Números en formato español y la interfaz del sistema en inglés.
+            hilo.CurrentCulture = New Globalization.CultureInfo("es-ES")
+            hilo.CurrentUICulture = New Globalization.CultureInfo("en-US")
+            Assert.True(New Traductor().ObtenerD2(Instancia("EUR"), 2025, "", 2007, "CBB", xmlD2, errorXBRL, noImportadas), errorXBRL)
+            Assert.Equal(activo, ClavesD2Persistencia.ConsultarXML(xmlD2, True).Claves("10000"))
+        Finally
+            hilo.CurrentCulture = cultura
+            hilo.CurrentUICulture = culturaInterfaz
+        End Try
+    End Sub
+
 End Class
