@@ -784,6 +784,10 @@ Public Class Plantilla
     ''' Recurses down to facts, meaning elements with contextRef, and sets them to the marker.
     ''' </summary>
     Private Sub NetejarValorsFills(ByVal node As XmlNode)
+        ' Nodes without attributes (comments and the like) hold no facts.
+        If node.Attributes Is Nothing Then
+            Return
+        End If
         If node.Attributes.GetNamedItem("contextRef") IsNot Nothing Then
             node.InnerText = VAL_NUL_TUPLA
         Else
