@@ -144,7 +144,7 @@ Public Class XBRLTests
         File.WriteAllText(plantilla, String.Format(CABECERA, "p") &
             Contexto("ACT", "@FECHA_INICIO_ACTUAL@", "@FECHA_CIERRE_ACTUAL@") &
             "<xbrli:unit id=""EUR""><xbrli:measure>iso4217:EUR</xbrli:measure></xbrli:unit>" &
-            "<p:Fila><p:Importe contextRef=""ACT"" unitRef=""EUR"" decimals=""0""></p:Importe></p:Fila></xbrli:xbrl>")
+            "<!-- Filas de la tabla --><p:Fila><!-- Una fila --><p:Importe contextRef=""ACT"" unitRef=""EUR"" decimals=""0""></p:Importe></p:Fila></xbrli:xbrl>")
         Dim salida As String = Path.Combine(_dir, "salida.xbrl")
 
         Dim exportador As New Exportacio()
