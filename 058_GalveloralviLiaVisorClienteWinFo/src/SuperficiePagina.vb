@@ -436,6 +436,11 @@ Public Class SuperficiePagina
     End If
   End Sub
 
+  ' A surface closed in its pane is disposed there, so its page and quit hooks go with it.
+  Private Sub SuperficiePagina_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+    SortirAplicacio()
+  End Sub
+
   Private Sub ParentForm_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
     SortirAplicacio()
   End Sub
