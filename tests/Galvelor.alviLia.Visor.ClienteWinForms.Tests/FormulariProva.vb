@@ -4,8 +4,8 @@ Imports Galvelor.AlviLia.MiroRen
 
 ''' <summary>
 ''' Formulari de prova de dues pàgines A4 a 150 ppp: C1 (decimal, rang 0-10000) i C2 (text) a la
-''' pàgina 1, C3 (decimal) i C4 (llista) a la 2. L'arbre té l'arrel i un epígraf per pàgina, que
-''' porta al primer camp de cadascuna.
+''' pàgina 1, C3 (decimal), C4 (llista) i C5 (llista jeràrquica, amb el codi "02") a la 2. L'arbre
+''' té l'arrel i un epígraf per pàgina, que porta al primer camp de cadascuna.
 ''' </summary>
 Friend Module FormulariProva
 
@@ -17,6 +17,7 @@ Friend Module FormulariProva
         Afegeix(fv, "C2", "hola", EVisuTipus.e_VT_TEXTE)
         Afegeix(fv, "C3", "", EVisuTipus.e_VT_DECIMAL)
         Afegeix(fv, "C4", "", EVisuTipus.e_VT_TEXTE)
+        Afegeix(fv, "C5", "02", EVisuTipus.e_VT_TEXTE)
 
         Dim f As New Formul("PROVA")
         f.AddFull(New Full())
@@ -26,10 +27,13 @@ Friend Module FormulariProva
         NouVisual(f, 0, "C2", idx, New Rectangle(150, 400, 600, 40))
         Dim c3 As Visual = NouVisual(f, 1, "C3", idx, New Rectangle(150, 200, 300, 40))
         Dim c4 As Visual = NouVisual(f, 1, "C4", idx, New Rectangle(150, 400, 600, 40))
+        Dim c5 As Visual = NouVisual(f, 1, "C5", idx, New Rectangle(150, 600, 600, 40))
         c1.MaxRang = "10000"
         c1.DescVisual = "Import"
         c1.AjudaVisual = "Import en euros"
         c4.SetDiccionari(New List(Of String) From {"01 - Barcelona", "02 - Girona"}, False)
+        c5.SetDiccionari(New List(Of String) From {"01 - Catalunya|Barcelona", "02 - Catalunya|Girona"}, False)
+        c5.ComboCodi = True
         Dim fons As Byte() = System.Text.Encoding.UTF8.GetBytes("<svg xmlns=""http://www.w3.org/2000/svg"" width=""210mm"" height=""297mm""/>")
         For i As Integer = 0 To 1
             f.GetFull(i).SetFons(New Rectangle(0, 0, 1240, 1754), New MemoryStream(fons))

@@ -88,6 +88,15 @@ Public Class VisorTests
         Return CType(app.ActiveVisorCamp.EditorCamp, Control)
     End Function
 
+    ''' <summary>Clica al mig del camp de la pàgina activa que té aquest codi.</summary>
+    Private Shared Sub Clica(ByVal frm As Form, ByVal app As Aplicacion, ByVal codi As String)
+        Dim sup As SuperficieGrafica = Troba(Of SuperficieGrafica)(frm)
+        Dim camp As Camp = (From c As Camp In app.ActivePagina.Camps Where c.Codi = codi).First()
+        Dim r As Rectangle = sup.ObtenirRectangleClientCamp(camp)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sup, {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+        Application.DoEvents()
+    End Sub
+
     <Fact>
     Public Sub LArbreDEpigrafsPortaALaPaginaIAlCamp()
         Dim app As Aplicacion = Nothing, fv As FormulValor = Nothing
@@ -217,6 +226,51 @@ Public Class VisorTests
             End Using
             Assert.Equal("20000", fv.GetCamp("C1").ValStr)
             Assert.Equal("C2", app.ActiveCamp.Codi)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShiftTabAlPrimerCampDeLaPaginaDesaElValorEscrit()
+        Dim app As Aplicacion = Nothing, fv As FormulValor = Nothing
+        Using frm As Form = Obre(app, fv)
+            Prem(frm, "btnPagSeguent")
+            Assert.Equal("C3", app.ActiveCamp.Codi)
+            Dim txt As Control = Editor(app).Controls.Find("txtEdicio", True)(0)
+            txt.Text = "7"
+            ' Deixar el camp cap a la pàgina anterior: el valor escrit es desa abans de la pregunta.
+            Using pregunta As New Dialeg()
+                Tecla(txt, Keys.Tab Or Keys.Shift)
+            End Using
+            Assert.Equal("7", fv.GetCamp("C3").ValStr)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaLlistaJerarquicaMostraIConservaElCodiDesat()
+        Dim app As Aplicacion = Nothing, fv As FormulValor = Nothing
+        Using frm As Form = Obre(app, fv)
+            Prem(frm, "btnPagSeguent")
+            Clica(frm, app, "C5")
+            Assert.Equal("C5", app.ActiveCamp.Codi)
+            Dim arbre As TreeView = CType(Editor(app).Controls.Find("treeLlista", True)(0), TreeView)
+            Assert.Equal("Girona", arbre.SelectedNode?.Text)
+            ' C5 és el darrer camp: l'avís de final de formulari es tanca.
+            Using avis As New Dialeg()
+                Tecla(arbre, Keys.Tab)
+            End Using
+            Assert.Equal("02", fv.GetCamp("C5").ValStr)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopiarUnaLlistaSenseValorNoFalla()
+        Dim app As Aplicacion = Nothing, fv As FormulValor = Nothing
+        Using frm As Form = Obre(app, fv)
+            Prem(frm, "btnPagSeguent")
+            Clica(frm, app, "C4")
+            Assert.Equal("C4", app.ActiveCamp.Codi)
+            Prem(frm, "btnCopiar")
+            Assert.Equal("C4", app.ActiveCamp.Codi)
         End Using
     End Sub
 End Class
