@@ -5,11 +5,12 @@ Public Class UtilesClaves
         For Each campo As DictionaryEntry In fv
             Dim valorCampo As ValorCampExpr = CType(campo.Value, ValorCampExpr)
             If Not String.IsNullOrEmpty(valorCampo.ValStr) Then
-                If valorCampo.Nom.StartsWith("C") Then
-                    valorCampo.Nom = valorCampo.Nom.Substring(1)
+                Dim nombre As String = valorCampo.Nom
+                If nombre.StartsWith("C") Then
+                    nombre = nombre.Substring(1)
                 End If
-                If listaClavesAnonimizadas.ContainsKey(valorCampo.Nom) Then
-                    valorCampo.ValStr = listaClavesAnonimizadas(valorCampo.Nom)
+                If listaClavesAnonimizadas.ContainsKey(nombre) Then
+                    valorCampo.ValStr = listaClavesAnonimizadas(nombre)
                 End If
 
             End If
