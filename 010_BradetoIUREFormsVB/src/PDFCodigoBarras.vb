@@ -81,14 +81,21 @@ Public Class PDFCodigoBarras
 			' Pages are numbered from 1. A page whose images fail to extract is skipped, and the
 			' search stops at the first fingerprint.
 			For pagina As Integer = 1 To pdfr.NumberOfPages
+				Dim imagenes As List(Of Image) = Nothing
 				Try
-					Dim imagenes As List(Of Image) = ExtraccionImagenes.ExtraerImagenesPagina(pdfr.GetPageN(pagina), pdfr)
+					imagenes = ExtraccionImagenes.ExtraerImagenesPagina(pdfr.GetPageN(pagina), pdfr)
 					For Each imagen In imagenes
 						If ExisteHuella(imagen) Then
 							Return True
 						End If
 					Next
 				Catch ex As Exception
+				Finally
+					If imagenes IsNot Nothing Then
+						For Each imagen In imagenes
+							imagen.Dispose()
+						Next
+					End If
 				End Try
 			Next
 			Finally
