@@ -190,9 +190,10 @@ Public Property ExtensionesPermitidas() As String
 
     Private Sub btnDesasociar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesasociar.Click
         If (Mensaje.MostrarPregunta("¿Está seguro de querer quitar el documento asociado?", "Desasociar documento", Mensaje.Respuesta.No, False, Me) = Mensaje.Respuesta.Si) Then
-            ' If the file no longer exists, nothing is deleted or cleared.
+            ' If the file no longer exists, nothing is deleted, but the attachment is still cleared.
             If IO.File.Exists(Me.FicheroAsociado) Then
                 File.Delete(Me.FicheroAsociado)
+            End If
                 ' A typed slot stays and is emptied. An untyped one removes its whole control from
                 ' the parent.
                 If Me.DocumentoTipado Then
@@ -202,7 +203,6 @@ Public Property ExtensionesPermitidas() As String
                     Me.ParentForm.Cursor = Cursors.Default
                     Me.Parent.Controls.Remove(Me)
                 End If
-            End If
         End If
     End Sub
 
