@@ -79,4 +79,57 @@ Public Class ImpressioExportacioTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Teclea en el control amb el focus: per cada tecla, els missatges de tecla avall i amunt a la cua,
+    ''' com els del servidor X; el bucle de missatges en treu el caràcter.
+    ''' </summary>
+    Private Shared Sub Teclejar(ctrl As Control, texte As String)
+        Dim tipus = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        Dim encuar = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), tipus, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        For Each lletra In texte
+            For Each missatge In {&H100, &H101}
+                encuar.Invoke(Nothing, {ctrl.Handle, [Enum].ToObject(tipus, missatge), New IntPtr(AscW(lletra)), IntPtr.Zero})
+            Next
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Un número de pàgina amb més xifres de les que caben en un Integer es rebutja amb l'avís d'intervals
+    ''' no vàlids, i la finestra no es tanca.
+    ''' </summary>
+    <Fact>
+    Public Sub IntervalAmbMassaXifresEsRebutjaAmbAvis()
+        Using frm As New frmSeleccioIntervalsImpressio
+            frm.NumPagines = 3
+            frm.Show()
+            Application.DoEvents()
+            Dim txt = frm.Controls.Find("txtIntervals", True)(0)
+            txt.Focus()
+            Application.DoEvents()
+            Teclejar(txt, "99999999999")
+            Assert.Equal("99999999999", txt.Text)
+
+            Dim avisos As Integer = 0
+            Dim h As EventHandler = Sub()
+                                        For Each f As Form In Application.OpenForms
+                                            If f.GetType().Name = "MessageBoxForm" Then
+                                                avisos += 1
+                                                f.DialogResult = DialogResult.OK
+                                                Exit For
+                                            End If
+                                        Next
+                                    End Sub
+            AddHandler Application.Idle, h
+            Try
+                CType(frm.Controls.Find("btnAcceptar", True)(0), Button).PerformClick()
+            Finally
+                RemoveHandler Application.Idle, h
+            End Try
+            Assert.Equal(1, avisos)
+            Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+            Assert.True(frm.Visible)
+        End Using
+    End Sub
+
 End Class
