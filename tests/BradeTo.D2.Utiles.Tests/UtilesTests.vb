@@ -69,4 +69,25 @@ Public Class UtilesTests
         File.Delete(fichero)
     End Sub
 
+    ''' <summary>
+    ''' La lista de claves sin la C no cambia los nombres de los campos del formulario: una segunda lectura
+    ''' da la misma lista y el campo sigue llamándose C1010.
+    ''' </summary>
+    <Fact>
+    Public Sub ListaDeClavesSinCNoRenombraLosCampos()
+        Dim id As New Galvelor.AlviLia.IdFormul()
+        Dim fv As New Galvelor.AlviLia.FormulValor(id)
+        For Each campo In {"C1010", "CC1", "C1020"}
+            Dim v As New Galvelor.AlviLia.ValorCampExpr()
+            v.Init(campo, "B12345674")
+            fv.AddVar(v)
+        Next
+
+        Dim primera = UtilesClaves.DameListaClavesSinC(fv)
+        Dim segunda = UtilesClaves.DameListaClavesSinC(fv)
+        Assert.Equal({"1010", "1020", "C1"}, primera.Keys.OrderBy(Function(k) k))
+        Assert.Equal(primera, segunda)
+        Assert.Equal("C1010", fv.GetCamp("C1010").Nom)
+    End Sub
+
 End Class
