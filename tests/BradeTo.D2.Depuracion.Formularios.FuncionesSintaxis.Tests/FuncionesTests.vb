@@ -48,4 +48,25 @@ Public Class FuncionesTests
         Assert.False(otro.CompilarExpresion("HayAdjuntos(""Otros"") = 1", fv, 0, Nothing))
     End Sub
 
+    ''' <summary>
+    ''' ProvinciaIgualRegistro(<codigo postal>, <codigo registro>): un código postal de Barcelona escrito sin
+    ''' el cero inicial ("8001") es de la provincia del registro 08001; uno de Madrid no.
+    ''' </summary>
+    <Fact>
+    Public Sub ProvinciaIgualRegistroConCodigoPostalSinCeroInicial()
+        Dim fv As New FormulValor(New IdFormul())
+        Dim casos As New Dictionary(Of String, eRESULTADO_EVALUACION) From {
+            {"ProvinciaIgualRegistro(""8001"", ""08001"") = 1", eRESULTADO_EVALUACION.CIERTO},
+            {"ProvinciaIgualRegistro(""08001"", ""8001"") = 1", eRESULTADO_EVALUACION.CIERTO},
+            {"ProvinciaIgualRegistro(""28001"", ""08001"") = 1", eRESULTADO_EVALUACION.FALSO}}
+        For Each caso In casos
+            Dim evaluador As New clsEvaluadorExpresiones
+            evaluador.CargarOperadoresFunciones("RelacionesD2")
+            Dim pos As Integer, msg As String = Nothing
+            Assert.True(evaluador.CompilarExpresion(caso.Key, fv, pos, msg), caso.Key & ": " & msg)
+            Dim valor As IValorCampExpr = Nothing
+            Assert.True(caso.Value = evaluador.Evaluar(fv, valor), caso.Key)
+        Next
+    End Sub
+
 End Class
