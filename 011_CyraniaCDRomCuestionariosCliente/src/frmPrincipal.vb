@@ -66,6 +66,7 @@ Public Class frmPrincipal
             RemoveHandler frmDepuracion.EvImportarXBRL, AddressOf HacerImportarXBRL
             RemoveHandler frmDepuracion.EvImportarDisquete, AddressOf HacerImportarDisquete
             RemoveHandler frmDepuracion.EvImportarD2, AddressOf HacerImportarD2
+            frmDepuracion.Dispose()
 
             ' Recomputed each time the questionnaire closes, even after an error. Closing the menu
             ' will then offer to generate the submission file unless one was already generated
