@@ -54,6 +54,53 @@ Public Class EnvioTests
         End Using
     End Sub
 
+    ' Envío del cuarto trimestre cuando es el máximo: el máximo pasa a 5, pero el trimestre de trabajo se
+    ' queda en el 4, el último que hay.
+    <Fact>
+    Public Sub EnvioDelCuartoTrimestre()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
+        Using p As New Programa
+            Dim destino = Path.Combine(p.Carpeta, "envio")
+            Directory.CreateDirectory(destino)
+            InicioTests.Entrar(p, Sub(f) Programa.Pulsar(f, "btnCuestionario"))
+            p.Paso("frmDepuracion", Sub(f)
+                                        CuestionarioTests.Escribir(f, "C100", "5")
+                                        Programa.Menu(f, "Guardar").PerformClick()
+                                        f.Close()
+                                    End Sub)
+            p.Mensaje("antes de salir", DialogResult.OK)
+            p.Paso("frmDepuracion", Sub(f) f.Close())
+            p.Paso("frmPrincipal", Sub(f)
+                                       ' Como queda tras enviar el tercer trimestre.
+                                       clsDatosGlobales.TrimestreMaximoEnvio = 4
+                                       clsDatosGlobales.Trimestre = 4
+                                       Programa.Pulsar(f, "btnEnvioBE")
+                                   End Sub)
+            p.Paso("frmDestinoFicherosEnvioCBT", Sub(f)
+                                                     Programa.Control(Of Control)(f, "txtDirectorioDestino").Text = destino
+                                                     Programa.Pulsar(f, "btnSiguiente")
+                                                 End Sub)
+            p.Paso("frmTrimestreSinDatos", Sub(f) Programa.Pulsar(f, "btnAceptar"))
+            p.Paso("frmSeleccionTipoEnvio", Sub(f)
+                                                Programa.Control(Of RadioButton)(f, "rbCorreoElectronico").Checked = True
+                                                Programa.Pulsar(f, "btnSiguiente")
+                                            End Sub)
+            p.Paso("frmEnvioCorreoElectronico", Sub(f)
+                                                    Programa.Pulsar(f, "btnConstruirCorreo")
+                                                    Programa.Pulsar(f, "btnFinalizar")
+                                                End Sub)
+            p.Mensaje("¿Ha enviado los ficheros por correo electrónico?")
+            p.Mensaje("copia de seguridad", DialogResult.No)
+            p.Paso("frmPrincipal", Sub(f)
+                                       Assert.Equal(5, clsDatosGlobales.TrimestreMaximoEnvio)
+                                       Assert.Equal(4, clsDatosGlobales.Trimestre)
+                                       Programa.Pulsar(f, "btnSalir")
+                                   End Sub)
+            p.Mensaje("")
+            p.Ejecutar(Sub() Application.Run(New frmInicial))
+        End Using
+    End Sub
+
     ' Certificado autofirmado con su clave, instalado como lo hace un usuario: certmgr lo añade al almacén
     ' personal (My) y guarda su clave. Devuelve el resumen con que certmgr lo nombra, que es también el
     ' contenedor de su clave.
