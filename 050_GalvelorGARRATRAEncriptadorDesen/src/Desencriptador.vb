@@ -478,7 +478,7 @@ Public Class Desencriptador
             Throw New Exception("El sistema no puede hallar el archivo de clave privada.")
         End If
 
-        Dim asciiEncoding As New System.Text.ASCIIEncoding
+        Dim asciiEncoding As New System.Text.UTF8Encoding(False)
         Dim arBytesArchivoOrigen() As Byte = Convert.FromBase64String(strOrigen)
 
         Dim sinClaveValida As Boolean = True
