@@ -760,9 +760,13 @@ Imports BradeTo.GrafosTR
         Dim NetTramitPrint As New Galvelor.AlviLia.NetTramitPrint.NetTramitPrint
 
         NetTramitPrint.Open(formulario)
-        NetTramitPrint.EspacioSeparacionTexto = Galvelor.AlviLia.NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.Separacion
-        Dim Paginas_ As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria) = NetTramitPrint.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
-        NetTramitPrint.Close()
+        Dim Paginas_ As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria)
+        Try
+            NetTramitPrint.EspacioSeparacionTexto = Galvelor.AlviLia.NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.Separacion
+            Paginas_ = NetTramitPrint.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
+        Finally
+            NetTramitPrint.Close()
+        End Try
         Dim imagenes As Dictionary(Of String, Byte()) = New Dictionary(Of String, Byte())
         For Each pag As Galvelor.alviLia.Visor.Negocio.stImagenMemoria In Paginas_
             Dim vNomFich As String = pag.nombre
