@@ -808,11 +808,15 @@ Public Class Agente
                                     ByVal RasterizaPaginasSR As Boolean)
         Dim ntp As New NetTramitPrint.NetTramitPrint
         ntp.Open(formulario)
-        ntp.EspacioSeparacionTexto = NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.ESTDos
-        Dim ListaImagenesMemoria As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria) = ntp.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
-        ' The renderer is closed before any file is written. The images are already held in memory
-        ' in ListaImagenesMemoria.
-        ntp.Close()
+        Dim ListaImagenesMemoria As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria)
+        Try
+            ntp.EspacioSeparacionTexto = NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.ESTDos
+            ListaImagenesMemoria = ntp.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
+        Finally
+            ' The renderer is closed before any file is written. The images are already held in
+            ' memory in ListaImagenesMemoria.
+            ntp.Close()
+        End Try
         Dim NetTramitBoolConfig As Object = ConfigurationManager.GetSection("NetTramitBool")
         Dim RasterizaFicheroImgMem As Boolean
         Dim NombreFichero As String
@@ -866,9 +870,13 @@ Public Class Agente
                                                            ByVal Paginas As List(Of String)) As Dictionary(Of String, Byte())
         Dim ntp As New NetTramitPrint.NetTramitPrint
         ntp.Open(formulario)
-        ntp.EspacioSeparacionTexto = NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.ESTDos
-        Dim ListaImagenesMemoria As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria) = ntp.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
-        ntp.Close()
+        Dim ListaImagenesMemoria As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria)
+        Try
+            ntp.EspacioSeparacionTexto = NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.ESTDos
+            ListaImagenesMemoria = ntp.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
+        Finally
+            ntp.Close()
+        End Try
 
         Dim NombreFichero As String
         Dim ImagenesRasterizadas As New Dictionary(Of String, Byte())
