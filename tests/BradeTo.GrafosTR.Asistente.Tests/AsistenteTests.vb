@@ -222,6 +222,47 @@ Public Class AsistenteTests
     End Sub
 
     <Fact>
+    Public Sub ModificarLaPersonaConservaLaFechaDeNacimientoConLaCulturaDeEEUU()
+        Dim claves = ClavesConTitular()
+        claves("8230005") = "25/03/1980"
+        Dim info As New InfoParticipacionesTR()
+        Assert.True(info.LlenarInfo(claves, 2023))
+        Dim persona = info.PersonasFisicas.Single()
+        Assert.Equal(New Date(1980, 3, 25), persona.FechaNacimiento.Value)
+        ' Con el mes delante del día, la fecha se muestra y se vuelve a leer igual
+        CultureInfo.CurrentCulture = New CultureInfo("en-US")
+        Try
+            Dim mostrada As String = Nothing
+            Dim avisos As New List(Of String)
+            Using frm As New frmAsistente(info, 2023, False)
+                frm.Show()
+                Application.DoEvents()
+                SeleccionarParticipante(frm, "12345678Z")
+                ' Un aviso de validación se anota y se cierra, y con él el diálogo de la persona
+                Using Atender(Function(f) TypeOf f Is frmPersonaFisica,
+                              Sub(f)
+                                  mostrada = Control(Of Control)(f, "dtpFechaNacimiento").Text
+                                  Using Atender(Function(a) Not TypeOf a Is frmPersonaFisica AndAlso Not TypeOf a Is frmAsistente,
+                                                Sub(a)
+                                                    avisos.Add(a.Text)
+                                                    a.DialogResult = DialogResult.Cancel
+                                                End Sub)
+                                      Pulsar(f, "btnAceptar")
+                                  End Using
+                                  If f.Visible Then f.Close()
+                              End Sub)
+                    Pulsar(frm, "btnModParticipante")
+                End Using
+            End Using
+            Assert.Empty(avisos)
+            Assert.Equal("25/03/1980", mostrada)
+            Assert.Equal(Of Date?)(New Date(1980, 3, 25), persona.FechaNacimiento)
+        Finally
+            CultureInfo.CurrentCulture = New CultureInfo("es-ES")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LosErroresDeCargaImpidenContinuarYLosAvisosNo()
         Dim resultado As DialogResult
         Using frm As New frmErroresCarga() With {.ListaErrores = New List(Of String) From {"Falta el documento"}, .DejarContinuar = False}
