@@ -111,6 +111,12 @@ Public Class ClienteBatchTests
     End Sub
 
     <Fact>
+    Public Sub UnParametroVacioEsUnFormatoIncorrecto()
+        Assert.Equal(2, Ejecuta("/VALIDAR", "", "/NOMBRE:D", "/ERRORES:" & _errores))
+        Assert.Contains("Formato de parámetros incorrecto.", _salida)
+    End Sub
+
+    <Fact>
     Public Sub UnaVersionNuevaOUnaComprobacionFallidaParanLaOrdenCon2()
         Dim args = {"/VALIDAR", "/NOMBRE:NOEXISTE", "/DIRTRABAJO:" & _carpeta, "/ERRORES:" & _errores}
         Publica("99.0.0.0")
