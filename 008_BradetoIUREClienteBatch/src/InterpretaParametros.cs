@@ -246,9 +246,7 @@ namespace Bradeto.IURE.ClienteBatch
         {
             foreach (String parametro in parametros)
             {
-                // Substring(0, 1) throws on an empty argument. That exception is not caught here
-                // and reaches the handler in Main.
-                if (parametro.Substring(0, 1) != "/")
+                if (parametro.Length == 0 || parametro.Substring(0, 1) != "/")
                 {
                     Console.WriteLine("Formato de parámetros incorrecto.");
                     Program.FinProceso(2);
