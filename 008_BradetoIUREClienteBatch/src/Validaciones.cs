@@ -112,7 +112,7 @@ namespace Bradeto.IURE.ClienteBatch
 
             try
             {
-                String rutaArchivo = Path.Combine(directorio, "test.txt");
+                String rutaArchivo = Path.Combine(directorio, "test_" + Guid.NewGuid().ToString("N") + ".txt");
                 File.AppendAllText(rutaArchivo, "test");
                 File.Delete(rutaArchivo);
             }
