@@ -38,15 +38,14 @@ Public Class UsrCarpetaDestino
 
     Private Sub txtFicheroDestino_BotonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
 
-        Dim dialogo As System.Windows.Forms.FolderBrowserDialog
-        dialogo = New System.Windows.Forms.FolderBrowserDialog
+        Using dialogo As New System.Windows.Forms.FolderBrowserDialog
         dialogo.SelectedPath = DepositoActual.PathTrabajo() & "Envio\"
-        dialogo.ShowDialog()
 
-        ' Cancelling keeps the preset path, so the box returns to the default folder.
-        If dialogo.SelectedPath <> "" Then
+        ' The text is only replaced when the dialog is accepted.
+        If dialogo.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso dialogo.SelectedPath <> "" Then
             Me.txtFicheroDestino.Text = dialogo.SelectedPath
         End If
+        End Using
 
     End Sub
 
