@@ -109,6 +109,7 @@ Public Class usrSeleccionTipoFichero
     ''' This also runs on uncheck. With nothing checked, the previous icon stays.
     ''' </summary>
     Private Sub RadioButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbTXT.CheckedChanged, rbTIF.CheckedChanged, rbPDF.CheckedChanged, rbJPG.CheckedChanged, rbZip.CheckedChanged, rbHTML.CheckedChanged
+        Dim imagenAnterior As System.Drawing.Image = lblIcono.Image
         If rbTXT.Checked Then
             lblIcono.Image = My.Resources.TxtIcon.ToBitmap
         ElseIf rbJPG.Checked Then
@@ -121,6 +122,9 @@ Public Class usrSeleccionTipoFichero
             lblIcono.Image = My.Resources.ZipIcon.ToBitmap
         ElseIf rbHTML.Checked Then
             lblIcono.Image = My.Resources.XHTMLIcon.ToBitmap
+        End If
+        If imagenAnterior IsNot Nothing AndAlso imagenAnterior IsNot lblIcono.Image Then
+            imagenAnterior.Dispose()
         End If
         ' Any change of type clears the file name shown in the file step, so a file picked for
         ' another type is not kept. This needs the control to already sit on a frmWizardDocumento,
