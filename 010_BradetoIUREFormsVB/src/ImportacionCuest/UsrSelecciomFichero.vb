@@ -44,7 +44,7 @@ Public Class UsrSelecciomFichero
     End Function
 
     Private Sub txtFicheroDestino_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
-        Dim ofd As New OpenFileDialog
+        Using ofd As New OpenFileDialog
         ofd.Filter = "Ficheros ZIP (*.zip)|*.zip"
 
         ofd.ShowDialog()
@@ -53,6 +53,7 @@ Public Class UsrSelecciomFichero
         If ofd.FileName <> "" Then
             txtFicheroDestino.Text = ofd.FileName
         End If
+        End Using
 
         If (Me.txtFicheroDestino.Text <> "") And (System.IO.File.Exists(Me.txtFicheroDestino.Text)) Then
             lbMD5.Text = "La huella digital (SHA256) del formulario es: " + Bradeto.IURE.Utiles.CalculoSHA256.ObtnerSHA256Base64(Me.txtFicheroDestino.Text)
