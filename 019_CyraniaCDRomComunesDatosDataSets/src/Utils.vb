@@ -210,7 +210,7 @@ Public NotInheritable Class Utils
       Dim filaActual As DataRow = filaDEL
       For Each pk As DataColumn In tabla.PrimaryKey
         Dim clName As String = pk.ColumnName
-        If Not fila.Item(clName).Equals(filaDEL.Item(clName, _
+        If Not fila.Item(clName, If(fila.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Default)).Equals(filaDEL.Item(clName, _
             DataRowVersion.Original)) Then
           filaActual = Nothing
           Exit For
