@@ -40,7 +40,7 @@ Namespace Botones
                     Me.ColorFondoOver = Me.ColorOverSeleccionado
                     Me.ColorFondoOverFin = Util.Oscurecer(Me.ColorOverSeleccionado, 30)
                     Me.ColorFondoPressed = Util.Oscurecer(Me.ColorOverSeleccionado, 30)
-                    Me.ColorFondoPressed = Me.ColorOverSeleccionado
+                    Me.ColorFondoPressedFin = Me.ColorOverSeleccionado
 
                     ' White text is used only while selected. Deselecting returns to the system
                     ' control text colour.
