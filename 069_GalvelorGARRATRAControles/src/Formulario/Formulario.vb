@@ -187,9 +187,10 @@ Namespace Formulario
                 End If
 
                 RaiseEvent Cerrando(Me, e)
-                QuitarFormulario(Me)
             Catch ex As Exception
                 GestorMensajes.Mensaje.MostrarError(ex, Me)
+            Finally
+                If Not e.Cancel Then QuitarFormulario(Me)
             End Try
         End Sub
 
