@@ -113,7 +113,7 @@ Public NotInheritable Class Mensaje
 
         'Comprobamos el título del cuadro. En caso de estar sin titulo, se
         'tomará el del formulario propietario o se mostrara uno por defecto.
-        If titulo = "" AndAlso Not propietario Is Nothing Then
+        If titulo = "" Then
             If TypeOf (propietario) Is Form Then
                 titulo = CType(propietario, Form).Text
             Else
@@ -213,7 +213,7 @@ Public NotInheritable Class Mensaje
 
         'Comprobamos el título del cuadro. En caso de estar sin titulo, se
         'tomará el del formulario propietario o se mostrara uno por defecto.
-        If titulo = "" AndAlso Not propietario Is Nothing Then
+        If titulo = "" Then
             If TypeOf (propietario) Is Form Then
                 titulo = CType(propietario, Form).Text
             Else
@@ -273,7 +273,7 @@ Public NotInheritable Class Mensaje
 
         'Comprobamos el título del cuadro. En caso de estar sin titulo, se
         'tomará el del formulario propietario o se mostrara uno por defecto.
-        If titulo = "" AndAlso Not propietario Is Nothing Then
+        If titulo = "" Then
             If TypeOf (propietario) Is Form Then
                 titulo = CType(propietario, Form).Text
             Else
@@ -346,7 +346,7 @@ Public NotInheritable Class Mensaje
 
         'Comprobamos el título del cuadro. En caso de estar sin titulo, se
         'tomará el del formulario propietario o se mostrará uno por defecto.
-        If titulo = "" AndAlso Not propietario Is Nothing Then
+        If titulo = "" Then
             If TypeOf (propietario) Is Form Then
                 titulo = CType(propietario, Form).Text
             Else
