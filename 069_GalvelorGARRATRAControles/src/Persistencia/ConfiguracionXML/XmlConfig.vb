@@ -258,6 +258,7 @@ Namespace Persistencia.ConfiguracionXML
                     Else
                         style.NivelAgrupacion = 0
                         style.OrdenDescAgrupacion = (False)
+                        style.ItemSeleccionAgrupacion = ""
                     End If
                     ' The order counts only matched entries. For example, saved A, unknown X, B
                     ' gives A=0 and B=1.
@@ -389,14 +390,15 @@ Namespace Persistencia.ConfiguracionXML
         Friend Function ModificadoFiltrosAntiguos(ByVal filtros As List(Of String)) As Boolean
             Dim nodos As XmlNodeList
             nodos = Raiz.SelectNodes("//FiltroAntiguo")
-            ' Order is ignored, and only stored values are looked up in the new list. With equal
-            ' counts, stored ["a","a"] against ["a","b"] reports no change.
+            ' Order is ignored, and each stored value uses up one matching entry of the new list,
+            ' so repeated values must repeat equally often in both.
             If nodos.Count <> filtros.Count Then
                 Return True
             End If
+            Dim restantes As New List(Of String)(filtros)
             For Each nodo As XmlNode In nodos
                 If nodo.Attributes("filtro") IsNot Nothing Then
-                    If Not filtros.Contains(nodo.Attributes("filtro").InnerText) Then
+                    If Not restantes.Remove(nodo.Attributes("filtro").InnerText) Then
                         Return True
                     End If
                 End If
