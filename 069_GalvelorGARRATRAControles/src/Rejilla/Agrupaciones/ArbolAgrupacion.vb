@@ -12,6 +12,8 @@ Namespace Rejilla.Agrupaciones
 #Region " VARIABLES "
 		Private bNodeDragDrop As clsNodoArbol
 		Private cursorBMPNode As System.Windows.Forms.Cursor
+		Private hIconCursor As IntPtr = IntPtr.Zero
+		Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 		Private bCreandoArbol As Boolean
 		Private asistente As XMLConfigRejilla
 #End Region
@@ -91,6 +93,11 @@ Namespace Rejilla.Agrupaciones
 						ElseIf e.Button = Windows.Forms.MouseButtons.Left AndAlso Me.AllowDrop Then
 							' The previous drag cursor is released before it is replaced.
 							If Me.cursorBMPNode IsNot Nothing Then Me.cursorBMPNode.Dispose()
+							If Me.hIconCursor <> IntPtr.Zero Then
+								' user32.dll exists only on Windows, so only there is the handle destroyed this way.
+								If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(Me.hIconCursor)
+								Me.hIconCursor = IntPtr.Zero
+							End If
 
 							Dim r As Rectangle = n.Bounds
 							' The captured area is clipped to the client area for nodes that are
@@ -100,10 +107,12 @@ Namespace Rejilla.Agrupaciones
 
 							r.X += 2
 							r.Y += 2
-							Dim bmp As Bitmap = Util.DameCapturaPantalla(Me, r.Location, r.Size)
-							bmp = Util.AplicaImageAlpha(bmp, 370)
-							Me.cursorBMPNode = New Cursor(bmp.GetHicon())
+							Dim captura As Bitmap = Util.DameCapturaPantalla(Me, r.Location, r.Size)
+							Dim bmp As Bitmap = Util.AplicaImageAlpha(captura, 370)
+							Me.hIconCursor = bmp.GetHicon()
+							Me.cursorBMPNode = New Cursor(Me.hIconCursor)
 							bmp.Dispose()
+							captura.Dispose()
 						End If
 					End If
 				End If
