@@ -86,6 +86,7 @@ Friend NotInheritable Class DataGridPrinter
 
         ' A new document per call, so the WithEvents handlers bind to this job.
         ThePrintDocument = New PrintDocument
+        bPaginasConfiguradas = False
         ThePreviewDialog = New PrintPreviewDialog
         ' An icon that fails to load is ignored so the preview still opens.
         Try
@@ -132,7 +133,9 @@ Friend NotInheritable Class DataGridPrinter
             g.DrawString(lblTitulo.Text, lblTitulo.Font, oBrushForeTitulo, rtitulo, sformat)
         Else
             'Imagen
-            g.DrawImage(New Bitmap(lblTitulo.Image, 16, 16), New PointF(rtitulo.X + 2, rtitulo.Y + 2))
+            Using bmpTitulo As New Bitmap(lblTitulo.Image, 16, 16)
+                g.DrawImage(bmpTitulo, New PointF(rtitulo.X + 2, rtitulo.Y + 2))
+            End Using
             'Texto
             rtitulo.X += 20
             g.DrawString(lblTitulo.Text, lblTitulo.Font, oBrushForeTitulo, rtitulo, sformat)
@@ -223,7 +226,7 @@ Friend NotInheritable Class DataGridPrinter
                 celda = New RectangleF(currentLeft, fila.Y, col.Ancho, fila.Height - 1)
                 'Fondo
                 'Pintar con estilo las celdas
-                Dim estilo As DataGridViewCellStyle = TheDataGrid.PintarCelda(oRow.Index, i, oRow.Cells(col.Nombre).Value)
+                Dim estilo As DataGridViewCellStyle = TheDataGrid.PintarCelda(oRow.Index, oRow.Cells(col.Nombre).ColumnIndex, oRow.Cells(col.Nombre).Value)
 
                 Dim brush As New SolidBrush(estilo.BackColor)
                 g.FillRectangle(brush, celda)
