@@ -40,7 +40,8 @@ Friend NotInheritable Class DragDropGrid
         End If
 
         'Obtengo el estilo de la fila
-        Dim eventoPintarCelda As New DataGridViewCellPaintingEventArgs(Me, Me.CreateGraphics,
+        Using graficos As Graphics = Me.CreateGraphics
+        Dim eventoPintarCelda As New DataGridViewCellPaintingEventArgs(Me, graficos,
                    New Rectangle(0, 0, Nothing, Nothing),
                                                                                  New Rectangle(0, 0, Nothing, Nothing),
                                                                                  rowIndex,
@@ -58,6 +59,7 @@ Friend NotInheritable Class DragDropGrid
 
         ' This is the copied style as the handlers left it, or unchanged if no handler touched it.
         Return eventoPintarCelda.CellStyle
+        End Using
     End Function
 
 
