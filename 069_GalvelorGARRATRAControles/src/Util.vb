@@ -515,7 +515,7 @@ Public NotInheritable Class Util
                 sWhere = agrupacion.Nombre & " < #" & Format(tomorrow, "MM/dd/yyyy") & "# AND " & agrupacion.Nombre & " >= #" & Format(valor, "MM/dd/yyyy") & "#"
                 sTexto = sTexto & Format(valor, "dd/MM/yyyy")
 
-            Case "Int32", "Int64", "Integer", "Long", "Short"
+            Case "Int32", "Int64", "Int16", "Integer", "Long", "Short"
                 sWhere = agrupacion.Nombre & " = " & valor.ToString
                 If agrupacion.NumerosPuntuados Then
                     sTexto = sTexto & Format(valor, "#,##0")

@@ -40,7 +40,7 @@ Namespace Rejilla
             Dim dataType As Type = Me.TipoDatos
             If Not dataType Is Nothing Then
                 Select Case dataType.Name
-                    Case "Int32", "Int64", "Integer", "Long", "Short"
+                    Case "Int32", "Int64", "Int16", "Integer", "Long", "Short"
                         Alineacion = DataGridViewContentAlignment.MiddleRight
                         ' The decimal count is ignored for integer types.
                         If numerosPuntuados Then
