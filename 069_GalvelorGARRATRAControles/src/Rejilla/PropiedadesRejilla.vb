@@ -45,8 +45,8 @@ Namespace Rejilla
         <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
         Public Property Permisos() As Permisos
             Get
-                ' The PermisoCambiado handler is attached only here, when the getter creates the
-                ' instance.
+                ' The PermisoCambiado handler is attached here, when the getter creates the
+                ' instance, and in the setter for an assigned instance.
                 If mPermisos Is Nothing Then
                     mPermisos = New Permisos
                     AddHandler mPermisos.PermisoCambiado, AddressOf Permisos_PermisoCambiado
@@ -54,7 +54,9 @@ Namespace Rejilla
                 Return mPermisos
             End Get
             Set(ByVal value As Permisos)
+                If mPermisos IsNot Nothing Then RemoveHandler mPermisos.PermisoCambiado, AddressOf Permisos_PermisoCambiado
                 mPermisos = value
+                If mPermisos IsNot Nothing Then AddHandler mPermisos.PermisoCambiado, AddressOf Permisos_PermisoCambiado
             End Set
         End Property
         Private mPermisos As Permisos
