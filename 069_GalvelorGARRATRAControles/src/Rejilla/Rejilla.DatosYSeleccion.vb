@@ -55,6 +55,7 @@ Namespace Rejilla
                 Dim columnaEraVisible As Boolean = True
                 If Not columna Is Nothing Then
                     columnaEraVisible = columna.Visible
+                    columna.Visible = True
                 End If
 
                 If Not (_binding Is Nothing) Then
