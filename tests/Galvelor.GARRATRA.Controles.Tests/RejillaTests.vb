@@ -88,6 +88,10 @@ Public Class RejillaTests
             Assert.True(rj.DameColumna("Nombre").Visible)
             Assert.Equal(2, rj.NumeroFilasEnVista)
             Assert.Contains("Madrid", String.Join("|", NodosArbol(rj)))
+
+            ' Ocultar una columna por la que se agrupa quita su nivel del árbol de agrupaciones.
+            rj.EstablecerVisibilidadColumnas(False, "Ciudad")
+            Assert.DoesNotContain("Madrid", String.Join("|", NodosArbol(rj)))
         End Using
     End Sub
 

@@ -52,8 +52,8 @@ Partial Public Class Rejilla
 
                 If Not visibilidad Then
                     For Each columna As String In columnas
-                        For Each iColAgr As IColumna In DameAgrupaciones()
-                            If columna = iColAgr.Nombre Then
+                        For Each iColAgr As IColumna In DameColumnas()
+                            If columna = iColAgr.Nombre AndAlso iColAgr.NivelAgrupacion > 0 Then
                                 ActualizaAgrupaciones(False)
                                 Exit Sub
                             End If
@@ -782,7 +782,7 @@ Partial Public Class Rejilla
                 m_mouseOverColumnRect = Rectangle.Empty
             End If
 
-            If Me.Cursor = Cursors.Hand Then Me.Cursor = Cursors.Default
+            If dtGrid.Cursor = Cursors.Hand Then dtGrid.Cursor = Cursors.Default
 
         Catch ex As Exception
             Mensaje.MostrarError(ex, Nothing)
