@@ -61,7 +61,7 @@ Namespace Rejilla
         Private Sub dtGrid_ColumnDividerDoubleClick(ByVal sender As Object, ByVal e As DataGridViewColumnDividerDoubleClickEventArgs) Handles dtGrid.ColumnDividerDoubleClick
             ' Handled = True skips the grid's automatic column resize on divider double-click.
             ' That happens only when the column is already at least as wide as the control.
-            If DameColumnas()(e.ColumnIndex).Ancho < Me.Width Then
+            If e.ColumnIndex < 0 OrElse DameColumnas()(e.ColumnIndex).Ancho < Me.Width Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -413,8 +413,9 @@ Namespace Rejilla
 
         Private Sub BarraPrincipal_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles BarraPrincipal.Paint
             'Pintamos el degradado de la rejilla
-            Dim mBrush As New LinearGradientBrush(e.ClipRectangle, Util.ColorAzul(), Util.ColorAzulOscuro(), LinearGradientMode.Vertical)
-            e.Graphics.FillRectangle(mBrush, e.ClipRectangle)
+            Using mBrush As New LinearGradientBrush(Me.BarraPrincipal.ClientRectangle, Util.ColorAzul(), Util.ColorAzulOscuro(), LinearGradientMode.Vertical)
+                e.Graphics.FillRectangle(mBrush, e.ClipRectangle)
+            End Using
         End Sub
 
         Private Sub BarraPrincipal_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles BarraPrincipal.MouseDown
