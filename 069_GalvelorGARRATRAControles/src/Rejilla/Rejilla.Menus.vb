@@ -158,6 +158,7 @@ Partial Public Class Rejilla
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 Dim mnMenu As ContextMenuStrip = ObtenerMenuContextualPrincipal()
+                AddHandler mnMenu.Closed, AddressOf MenuContextualTemporal_Closed
                 Dim panel As ToolStripStatusLabel = CType(sender, ToolStripStatusLabel)
                 ' e.X and e.Y are relative to the panel, so the panel's offset is added to place
                 ' the menu in status strip coordinates.
@@ -166,6 +167,16 @@ Partial Public Class Rejilla
         Catch ex As Exception
             Galvelor.GARRATRA.Controles.GestorMensajes.Mensaje.MostrarError(ex, Me)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Releases a menu built for a single display once it closes. The release is deferred so
+    ''' the clicked item's handler runs first.
+    ''' </summary>
+    Private Sub MenuContextualTemporal_Closed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs)
+        Dim mnMenu As ContextMenuStrip = CType(sender, ContextMenuStrip)
+        RemoveHandler mnMenu.Closed, AddressOf MenuContextualTemporal_Closed
+        Me.BeginInvoke(New MethodInvoker(AddressOf mnMenu.Dispose))
     End Sub
 #End Region
 #Region " Menu Columnas "
