@@ -653,7 +653,7 @@ Namespace Rejilla
                         For i As Integer = 0 To hti.ColumnIndex - 1
                             ammount += dtGrid.Columns(i).Width
                         Next
-                        MoveHorizScrollBar(ammount)
+                        MoveHorizScrollBar(columnX)
                         columnX = 0
                     End If
                     Dim pnt As New Point(columnX, columnY)
