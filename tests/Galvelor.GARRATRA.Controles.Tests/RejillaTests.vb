@@ -95,6 +95,43 @@ Public Class RejillaTests
         End Using
     End Sub
 
+    ' Dos columnas de datos que solo difieren en mayúsculas dan un identificador repetido: el diálogo de personalizar
+    ' columnas lo avisa y se abre igualmente.
+    <Fact>
+    Public Sub PersonalizarColumnasSeAbreConUnIdentificadorRepetido()
+        Dim abierto As Boolean = False
+        Using frm As New Form
+            Dim rj As New Rejilla.Rejilla With {.Dock = DockStyle.Fill}
+            frm.Controls.Add(rj)
+            frm.Show()
+            Dim ds = Datos()
+            ds.Tables("Personas").Columns.Add("CIUDAD", GetType(String))
+            rj.DataSource = ds
+            rj.DataMember = "Personas"
+            Using t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms
+                                           If f.Visible AndAlso f.Name = "frmPersonalizarColumnas" Then
+                                               t.Stop()
+                                               abierto = True
+                                               CType(f.Controls.Find("cmdCancelar", True)(0), Boton).PerformClick()
+                                               Return
+                                           ElseIf f.Visible AndAlso TypeOf f Is GestorMensajes.Mensaje Then
+                                               CType(f.Controls.Find("cmdAceptar", True)(0), Boton).PerformClick()
+                                               Return
+                                           End If
+                                       Next
+                                   End Sub
+                t.Start()
+                Dim btnColumnas = CType(CType(rj.Controls.Find("BarraPrincipal", True)(0), ToolStrip).Items("btnColumnas"), ToolStripDropDownButton)
+                btnColumnas.ShowDropDown()
+                Dim texto = New Resources.ResourceManager("Galvelor.GARRATRA.Controles.Resources", GetType(Rejilla.Rejilla).Assembly).GetString("InfoRejillaPersonalizarColumnas")
+                btnColumnas.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = texto).PerformClick()
+            End Using
+        End Using
+        Assert.True(abierto)
+    End Sub
+
     ''' <summary>
     ''' Teclea en el control con el foco de la ventana: por cada letra, los mensajes de tecla abajo y arriba en la
     ''' cola, como los del servidor X; el bucle de mensajes saca el carácter (en minúscula).

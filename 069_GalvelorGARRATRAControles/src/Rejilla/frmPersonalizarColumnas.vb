@@ -51,6 +51,7 @@ Partial Friend NotInheritable Class frmPersonalizarColumnas
                         row.Identificador = col.Nombre
                     Else
                         eventLog &= String.Format(My.Resources.ErrorPersColsIdentRepetido, col.Nombre) & ControlChars.NewLine
+                        Continue For
                     End If
                     ' Single quotes are doubled so that the header can sit inside the quoted
                     ' Select filter.
