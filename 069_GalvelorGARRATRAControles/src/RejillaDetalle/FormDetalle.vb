@@ -145,6 +145,7 @@ Friend NotInheritable Class FormDetalle
                         mPicBox.Dispose()
                         mPicBox = Nothing
                     End If
+                    mRejillaGrupo = Nothing
                 End If
             Else
                 ' Se hace la asignación.
