@@ -36,11 +36,12 @@ Public Class PanelNavegacion
         If Width > 0 AndAlso Height > 0 Then
             Dim rect As New Rectangle(0, 0, Width, Height)
 
-            Dim blend As New Drawing2D.LinearGradientBrush(rect, _
+            Using blend As New Drawing2D.LinearGradientBrush(rect, _
                                                            Color.FromArgb(121, 165, 187), _
                                                            Color.FromArgb(25, 102, 187), _
                                                            Drawing2D.LinearGradientMode.Vertical)
-            e.Graphics.FillRectangle(blend, rect)
+                e.Graphics.FillRectangle(blend, rect)
+            End Using
         Else
             MyBase.OnPaintBackground(e)
         End If
