@@ -1242,9 +1242,9 @@ Partial Public Class RejillaGrupo
             Finally
                 ' The form's link to this control is cleared even if Mostrar throws.
                 tmpForm.RejillaGrupo = Nothing
+                tmpForm.Dispose()
             End Try
 
-            tmpForm.Dispose()
             tmpForm = Nothing
         End If
     End Sub
