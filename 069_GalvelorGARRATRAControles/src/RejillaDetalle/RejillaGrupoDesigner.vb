@@ -58,8 +58,8 @@ Friend Class RejillaGrupoDesigner
 
         ''' <summary>
         ''' Raises change notifications for AltoPanelDetalle and TamañoPanelDetalleEnDiseño so the
-        ''' designer marks them changed. It then stores the container's current size and resets the
-        ''' splitter's MinSize to 0.
+        ''' designer marks them changed, storing the container's current size between the latter's
+        ''' notifications. It then resets the splitter's MinSize to 0.
         ''' </summary>
         Private Sub SizeChanged(ByVal sender As Object, ByVal e As EventArgs)
             Dim oProperty As PropertyDescriptor
@@ -72,10 +72,11 @@ Friend Class RejillaGrupoDesigner
             oProperty = TypeDescriptor.GetProperties(Me.Component)("TamañoPanelDetalleEnDiseño")
             ' Alert the component it's about change  
             RaiseComponentChanging(oProperty)
-            ' Alert the component it's been changed  
-            RaiseComponentChanged(oProperty, Nothing, Nothing)
 
             MyControl.TamañoPanelDetalleEnDiseño = MyControl.PanelDetalleContenedor.Size
+
+            ' Alert the component it's been changed  
+            RaiseComponentChanged(oProperty, Nothing, Nothing)
 
             MyControl.splDetalle.MinSize = 0
         End Sub
@@ -169,7 +170,7 @@ Friend Class RejillaGrupoDesigner
         ''' </summary>
         Private Sub CambioVisualizacion(ByVal modo As RejillaGrupo.ModoDeVisualizacion)
             Dim member As MemberDescriptor
-            member = TypeDescriptor.GetProperties(Component)("Dock")
+            member = TypeDescriptor.GetProperties(Component)("ModoVisualizacion")
             If DesignerHost() IsNot Nothing Then
                 Dim transaction As DesignerTransaction = Nothing
                 Try
