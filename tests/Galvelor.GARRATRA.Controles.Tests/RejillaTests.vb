@@ -182,4 +182,40 @@ Public Class RejillaTests
             Assert.Equal(0, grid.Rows.Count)
         End Using
     End Sub
+
+    ' Pedidos con número Int16 obligatorio y sus líneas en una rejilla dentro del detalle: Insertar abre el detalle,
+    ' con una fila provisional del pedido para las líneas.
+    <Fact>
+    Public Sub InsertarConLineasYNumeroCorto()
+        Dim ds As New DataSet
+        ds.Tables.Add("Pedidos").Columns.Add(New DataColumn("Numero", GetType(Short)) With {.AllowDBNull = False})
+        ds.Tables("Pedidos").PrimaryKey = {ds.Tables("Pedidos").Columns("Numero")}
+        ds.Tables.Add("Lineas").Columns.Add("Numero", GetType(Short))
+        ds.Tables("Lineas").Columns.Add("Articulo", GetType(String))
+        ds.Relations.Add("PedidoLineas", ds.Tables("Pedidos").Columns("Numero"), ds.Tables("Lineas").Columns("Numero"))
+        Using frm As New Form With {.ClientSize = New Size(800, 700)}
+            Dim rg As New RejillaDetalle.RejillaGrupo With {.Dock = DockStyle.Fill}
+            Dim lineas As New RejillaDetalle.RejillaGrupo With {.Dock = DockStyle.Fill, .RelacionPadre = "PedidoLineas"}
+            rg.pnDetalle.Controls.Add(lineas)
+            lineas.DataSource = ds : lineas.DataMember = "Lineas"
+            rg.DataSource = ds : rg.DataMember = "Pedidos"
+            frm.Controls.Add(rg)
+            frm.Show()
+            rg.Persistencia.Cargar(New AgenteMemoria)
+
+            Dim abierto As String = Nothing
+            Using t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                       If f Is Nothing Then Return
+                                       t.Stop()
+                                       abierto = f.Name
+                                       CType(f.Controls.Find(If(TypeOf f Is GestorMensajes.Mensaje, "cmdAceptar", "btnCancelar"), True)(0), Boton).PerformClick()
+                                   End Sub
+                t.Start()
+                CType(rg.Controls.Find("btnInsertar", True).Single(Function(b) Not lineas.Contains(b)), Boton).PerformClick()
+            End Using
+            Assert.Equal("frmDetallePedidos", abierto)
+        End Using
+    End Sub
 End Class

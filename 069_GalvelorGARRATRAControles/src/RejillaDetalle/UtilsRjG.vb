@@ -53,7 +53,7 @@ Public Class UtilsRjG
                 Select Case dc.DataType.Name
                     Case "Date", "DateTime"
                         fFicticia.Item(dc) = Date.MinValue
-                    Case "Int32", "Int64", "Integer", "Long", "Short", "Double", "Single", "Decimal"
+                    Case "Int32", "Int64", "Int16", "Byte", "Integer", "Long", "Short", "Double", "Single", "Decimal"
                         fFicticia.Item(dc) = 0
                     Case "String"
                         fFicticia.Item(dc) = ""
