@@ -58,7 +58,7 @@ Friend Class CabeceraGantt
 
         ' Width of one day in pixels: 0.4 px/h gives 9.6 px.
         Dim AnchuraHora As Single = 24 * PixelesPorHora  
-        Dim sf As New StringFormat
+        Using sf As New StringFormat
 
         Dim DesdeX As Single
         Dim fechaMostrar As DateTime
@@ -147,6 +147,8 @@ Friend Class CabeceraGantt
             DesdeX += AnchuraHora
 
         End While
+
+        End Using
 
     End Sub
 
