@@ -334,6 +334,7 @@ Namespace Scheduler.Gantt
         ''' </summary>
         Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
             MyBase.OnMouseMove(e)
+            If Me.Gestor Is Nothing Then Return
 
             For Each t As Item In Me.Gestor.DameListaItems
                 If Me.ObtenerRectanguloBarra(t).Contains(e.X, e.Y) Then
@@ -351,6 +352,7 @@ Namespace Scheduler.Gantt
         Public Event ItemGanttSeleccionado As EventHandler
         Protected Overrides Sub OnMouseClick(ByVal e As System.Windows.Forms.MouseEventArgs)
             MyBase.OnMouseClick(e)
+            If Me.Gestor Is Nothing Then Return
 
             For Each t As Item In Me.Gestor.DameListaItems
                 If Me.ObtenerRectanguloFila(t).Contains(e.X, e.Y) Then
@@ -365,6 +367,7 @@ Namespace Scheduler.Gantt
 
         Protected Overrides Sub OnMouseDoubleClick(ByVal e As System.Windows.Forms.MouseEventArgs)
             MyBase.OnMouseDoubleClick(e)
+            If Me.Gestor Is Nothing Then Return
 
             For Each t As Item In Me.Gestor.DameListaItems
                 If Me.ObtenerRectanguloFila(t).Contains(e.X, e.Y) Then
