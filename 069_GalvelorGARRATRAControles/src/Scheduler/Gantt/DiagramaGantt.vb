@@ -33,6 +33,13 @@ Namespace Scheduler.Gantt
             brSeleccion = New SolidBrush(Util.ColorSeleccion)
             bSabadosFestivos = True
 
+            AddHandler Me.Disposed, AddressOf LiberarPinceles
+
+        End Sub
+
+        Private Sub LiberarPinceles(ByVal sender As Object, ByVal e As System.EventArgs)
+            brAlternado.Dispose()
+            brSeleccion.Dispose()
         End Sub
 
         Public Property Gestor() As GestorItems

@@ -40,6 +40,14 @@ Friend Class GridItems
 
         Me.BackColor = Color.DimGray
 
+        AddHandler Me.Disposed, AddressOf LiberarPinceles
+
+    End Sub
+
+    Private Sub LiberarPinceles(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.brAlternado.Dispose()
+        Me.brSeleccion.Dispose()
+        Me.brGris.Dispose()
     End Sub
 
     Public Property Gestor() As GestorItems
@@ -162,6 +170,9 @@ Friend Class GridItems
             Next
             gr.DrawLine(Pens.Black, 0, 0, Me.Width, 0)
 
+            fm.Dispose()
+            textFormat.Dispose()
+
         End If
 
     End Sub
@@ -169,6 +180,8 @@ Friend Class GridItems
     Public Event ItemGanttSeleccionado As EventHandler
     Protected Overrides Sub OnMouseClick(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseClick(e)
+
+        If Me.Gestor Is Nothing Then Return
 
         For Each t As Item In Me.Gestor.DameListaItems
             If Me.ObtenerRectanguloFila(t).Contains(e.X, e.Y) Then
@@ -183,6 +196,8 @@ Friend Class GridItems
 
     Protected Overrides Sub OnMouseDoubleClick(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseDoubleClick(e)
+
+        If Me.Gestor Is Nothing Then Return
 
         For Each t As Item In Me.Gestor.DameListaItems
             If Me.ObtenerRectanguloFila(t).Contains(e.X, e.Y) Then

@@ -57,6 +57,16 @@ Namespace Scheduler.Pert
 			fuenteBold = Util.FuenteMayor(0, True)
 
 			bMostrarSeleccion = True
+
+			AddHandler Me.Disposed, AddressOf LiberarRecursosGraficos
+		End Sub
+
+		Private Sub LiberarRecursosGraficos(ByVal sender As Object, ByVal e As System.EventArgs)
+			penSeleccion.Dispose()
+			penFlecha.Dispose()
+			penFlechaDisc.Dispose()
+			formatString.Dispose()
+			fuenteBold.Dispose()
 		End Sub
 		<System.ComponentModel.DefaultValue(GetType(GestorItems), Nothing)> _
 		Friend Property Gestor() As GestorItems
