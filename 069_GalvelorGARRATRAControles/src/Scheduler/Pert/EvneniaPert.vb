@@ -312,6 +312,7 @@ Namespace Scheduler.Pert
 			Next
 		End Sub
 		Private Sub EvneniaPert_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDoubleClick
+			If Me.Gestor Is Nothing Then Exit Sub
 			For Each it As Item In Me.Gestor.DameListaItems()
 				If it.MarcoItem.Contains(e.X, e.Y) Then
 					Me.ToolTip1.Hide(Me)
@@ -361,6 +362,7 @@ Namespace Scheduler.Pert
 		End Sub
 
 		Private Sub EvneniaPert_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseClick
+			If Me.Gestor Is Nothing Then Exit Sub
 			'Buscamos el item sobre el que se ha hecho clik:
 			For Each it As Item In Me.Gestor.DameListaItems()
 				If it.MarcoItem.Contains(e.X, e.Y) Then
@@ -378,6 +380,7 @@ Namespace Scheduler.Pert
 
 		End Sub
 		Private Sub EvneniaPert_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+			If Me.Gestor Is Nothing Then Exit Sub
 			For Each it As Item In Me.Gestor.DameListaItems()
 				Dim rect As Rectangle = it.MarcoItem
 				If rect.Contains(e.X, e.Y) Then
@@ -388,10 +391,10 @@ Namespace Scheduler.Pert
 						If Not ItemMouseOver Is Nothing Then
 							Dim r As New Rectangle()
 							r = ItemMouseOver.MarcoItem
-							Me.Invalidate(New Region(r))
+							Me.Invalidate(r)
 						End If
 						ItemMouseOver = it
-						Me.Invalidate(New Region(rect))
+						Me.Invalidate(rect)
 					End If
 					Me.Cursor = Cursors.Hand
 					Exit Sub
@@ -401,7 +404,7 @@ Namespace Scheduler.Pert
 			Me.ToolTip1.SetToolTip(Me, "")
 			If Not Me.ItemMouseOver Is Nothing Then
 				Dim rect As Rectangle = Me.ItemMouseOver.MarcoItem
-				Me.Invalidate(New Region(rect))
+				Me.Invalidate(rect)
 				Me.ItemMouseOver = Nothing
 			End If
 			Me.Cursor = Cursors.Default
