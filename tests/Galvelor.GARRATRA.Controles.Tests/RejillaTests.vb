@@ -218,4 +218,21 @@ Public Class RejillaTests
             Assert.Equal("frmDetallePedidos", abierto)
         End Using
     End Sub
+
+    ' Con SoloRejilla, elegir después la vista PERT o Gantt (el orden en que lo escribe el diseñador) deja la rejilla
+    ' a la vista.
+    <Fact>
+    Public Sub SoloRejillaNoMuestraLosDiagramas()
+        Using frm As New Form With {.ClientSize = New Size(800, 600)}
+            Dim gantt As New Scheduler.RejillaGanttPertDetalle With {.Dock = DockStyle.Fill, .SoloRejilla = True}
+            frm.Controls.Add(gantt)
+            frm.Show()
+            For Each vision In {Scheduler.RejillaGanttPertDetalle.EnumTipoVision.VisionPert, Scheduler.RejillaGanttPertDetalle.EnumTipoVision.VisionGantt}
+                gantt.TipoVision = vision
+                Application.DoEvents()
+                Assert.False(gantt.Controls.Find("EvneniaPert1", True)(0).Visible)
+                Assert.False(gantt.Controls.Find("EvneniaGantt1", True)(0).Visible)
+            Next
+        End Using
+    End Sub
 End Class

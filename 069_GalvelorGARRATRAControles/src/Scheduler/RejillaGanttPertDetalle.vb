@@ -313,8 +313,8 @@ Public Class RejillaGanttPertDetalle
 
         ' In the grid view both diagrams are hidden, which uncovers the grid that they fill over
         ' in pnRejilla.
-        EvneniaPert1.Visible = (bTipoVision = EnumTipoVision.VisionPert)
-        EvneniaGantt1.Visible = (bTipoVision = EnumTipoVision.VisionGantt)
+        EvneniaPert1.Visible = (bTipoVision = EnumTipoVision.VisionPert) AndAlso Not bSoloRejilla
+        EvneniaGantt1.Visible = (bTipoVision = EnumTipoVision.VisionGantt) AndAlso Not bSoloRejilla
 
 
         Select Case TipoVision
