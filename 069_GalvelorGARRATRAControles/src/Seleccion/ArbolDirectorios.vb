@@ -14,6 +14,7 @@ Public Class ArbolDirectorios
 	Private ccTextoNuevoNodo As String
 	Private bEventoNodoSeleccionadoHabilitado As Boolean
 	Private mPersistente As clsPersistente
+	Private ndPendiente As Nodo
 
 	''' <summary>
 	''' Every node in Arbol is a Nodo and the constructor adds the root, so Nodes(0) always exists.
@@ -251,7 +252,9 @@ Public Class ArbolDirectorios
 		If Not Arbol.SelectedNode Is Nothing Then
 			Dim ndNuevo As New Nodo(ccTextoNuevoNodo)
 			Arbol.SelectedNode.Nodes.Add(ndNuevo)
+			' Set after the selection moves, as that can end a pending edit of the previous new folder.
 			Arbol.SelectedNode = ndNuevo
+			ndPendiente = ndNuevo
 			' BeginEdit requires LabelEdit to be True, so it is set first.
 			Arbol.LabelEdit = True
 			If Not Arbol.SelectedNode.IsEditing Then Arbol.SelectedNode.BeginEdit()
@@ -269,10 +272,13 @@ Public Class ArbolDirectorios
 
 
 	''' <summary>
-	''' e.Label is Nothing when the edit ended with no change, and nothing is done then.
+	''' e.Label is Nothing when the edit ended with no change, and nothing is done then, except for
+	''' a folder just created from the menu, whose current name is taken as the label.
 	''' </summary>
 	Private Sub Arbol_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles Arbol.AfterLabelEdit
-		If Not (e.Label Is Nothing) Then
+		Dim ccEtiqueta As String = e.Label
+		If ccEtiqueta Is Nothing AndAlso e.Node Is ndPendiente Then ccEtiqueta = e.Node.Text
+		If Not (ccEtiqueta Is Nothing) Then
 			If e.Node.Parent Is Nothing Then
 				'Operación no permitida
 				e.CancelEdit = True
@@ -281,7 +287,7 @@ Public Class ArbolDirectorios
 			End If
 
 			' Cancelling and calling BeginEdit again keeps the user in edit mode to retry.
-			If e.Label.Length = 0 Then
+			If ccEtiqueta.Length = 0 Then
 				Mensaje.MostrarExclamacion(My.Resources.ErrorArbolDirTextoVacio, ParentForm)
 				e.CancelEdit = True
 				e.Node.BeginEdit()
@@ -290,8 +296,8 @@ Public Class ArbolDirectorios
 
 			' Only the first character of PathSeparator is checked. A label containing it would
 			' split the folder when paths are built from FullPath.
-			If e.Label.IndexOfAny(New Char() {CChar(Arbol.PathSeparator)}) = -1 Then
-				If TieneHermanosIguales(e.Node, e.Label) Then
+			If ccEtiqueta.IndexOfAny(New Char() {CChar(Arbol.PathSeparator)}) = -1 Then
+				If (e.Label Is Nothing AndAlso TieneOtroHermanoIgual(e.Node, ccEtiqueta)) OrElse (e.Label IsNot Nothing AndAlso TieneHermanosIguales(e.Node, ccEtiqueta)) Then
 					Mensaje.MostrarExclamacion(My.Resources.ErrorArbolDirNombreRepetido, ParentForm)
 					e.CancelEdit = True
 					e.Node.BeginEdit()
@@ -299,10 +305,11 @@ Public Class ArbolDirectorios
 				End If
 				e.Node.EndEdit(False)
 				Arbol.LabelEdit = False
+				ndPendiente = Nothing
 				' e.Node.Text still holds the old label here, so the path is built from the
 				' parent. With separator "\", parent "Raíz\Docs" and label "Facturas", the path is
 				' "Raíz\Docs\Facturas".
-				RaiseEvent NodoEditado(Me, New NodoEditadoEventArgs(e.Node.Parent.FullPath & Arbol.PathSeparator & e.Label))
+				RaiseEvent NodoEditado(Me, New NodoEditadoEventArgs(e.Node.Parent.FullPath & Arbol.PathSeparator & ccEtiqueta))
 			Else
 				Mensaje.MostrarExclamacion(String.Format(My.Resources.ErrorArbolDirCaracterInvalido, Arbol.PathSeparator), ParentForm)
 				e.CancelEdit = True
@@ -408,6 +415,15 @@ Public Class ArbolDirectorios
 	Private Shared Function TieneHermanosIguales(ByVal ndNodo As Nodo, ByVal ccTexto As String) As Boolean
 		For Each nd As Nodo In ndNodo.Parent.Nodes
 			If nd.Text.ToUpper.Trim = ccTexto.ToUpper.Trim Then
+				Return True
+			End If
+		Next
+		Return False
+	End Function
+
+	Private Shared Function TieneOtroHermanoIgual(ByVal ndNodo As TreeNode, ByVal ccTexto As String) As Boolean
+		For Each nd As TreeNode In ndNodo.Parent.Nodes
+			If nd IsNot ndNodo AndAlso nd.Text.ToUpper.Trim = ccTexto.ToUpper.Trim Then
 				Return True
 			End If
 		Next
