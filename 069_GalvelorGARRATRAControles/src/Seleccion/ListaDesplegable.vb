@@ -90,12 +90,10 @@ Friend Class ListaDesplegable
     ''' impido el scroll de mouse, antes de llegar al onmousewheel
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' Same filter at the window procedure, for messages that skip PreProcessMessage.
-        If m.Msg = &H100 Then
-            If m.LParam.ToInt32 = 0 Then
-                If PermitirEventoMouseWheel = False Then
-                    Exit Sub
-                End If
+        ' &H20A is WM_MOUSEWHEEL; it is swallowed here when PermitirEventoMouseWheel is False.
+        If m.Msg = &H20A Then
+            If PermitirEventoMouseWheel = False Then
+                Exit Sub
             End If
         End If
         MyBase.WndProc(m)
