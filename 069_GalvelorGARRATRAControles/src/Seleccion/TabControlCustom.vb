@@ -60,6 +60,9 @@ Namespace Seleccion
 
             'Descarto cualquier transformación
             e.Graphics.ResetTransform()
+            br.Dispose()
+            brBack.Dispose()
+            sf.Dispose()
         End Sub
 
 
