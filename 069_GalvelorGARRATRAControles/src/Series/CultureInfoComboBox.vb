@@ -9,9 +9,9 @@ Namespace Series
         MyBase.New()
         MyBase.DisplayMember = "nombre"
         MyBase.ValueMember = "id"
-        ' Every instance binds to the same cached table from CultureinfoDB.
-        DataSource = CultureInfoDB.GetCultures
-        Me.Sorted = True
+        ' Every instance binds to the same cached table from CultureinfoDB, through a view sorted by
+        ' name: Sorted can't be used with a data source.
+        DataSource = New DataView(CultureInfoDB.GetCultures, "", "nombre", DataViewRowState.CurrentRows)
 
     End Sub
 
