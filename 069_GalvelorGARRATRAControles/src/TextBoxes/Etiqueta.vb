@@ -125,8 +125,9 @@ Namespace TextBoxes
         Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
             If (AplicarGradiente) Then
                 Dim rect As Rectangle = New Rectangle(0, 0, Width, Height)
-                Dim brush As LinearGradientBrush = New LinearGradientBrush(rect, ColorInicio, ColorFin, ModoGradiente)
-                pevent.Graphics.FillRectangle(brush, rect)
+                Using brush As LinearGradientBrush = New LinearGradientBrush(rect, ColorInicio, ColorFin, ModoGradiente)
+                    pevent.Graphics.FillRectangle(brush, rect)
+                End Using
                 Exit Sub
             End If
 
