@@ -375,7 +375,7 @@ Partial Public Class TextoCadenaRich
 
 #Region " Control de menu contextual "
     Private Sub CambiarColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CambiarColorToolStripMenuItem.Click
-        Dim dialogo As New System.Windows.Forms.ColorDialog
+        Using dialogo As New System.Windows.Forms.ColorDialog
         dialogo.Color = ctlTexto.SelectionColor
 
         If dialogo.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -384,11 +384,12 @@ Partial Public Class TextoCadenaRich
                 ctlTexto.SelectionColor = dialogo.Color
             End If
         End If
+        End Using
 
     End Sub
 
     Private Sub CambiarFuenteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CambiarFuenteToolStripMenuItem.Click
-        Dim dialogo As New System.Windows.Forms.FontDialog
+        Using dialogo As New System.Windows.Forms.FontDialog
         dialogo.Font = ctlTexto.SelectionFont
 
         If dialogo.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -397,6 +398,7 @@ Partial Public Class TextoCadenaRich
                 ctlTexto.SelectionFont = dialogo.Font
             End If
         End If
+        End Using
     End Sub
 #End Region
 
