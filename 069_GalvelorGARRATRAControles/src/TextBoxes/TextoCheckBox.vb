@@ -319,10 +319,11 @@ Namespace TextBoxes
         Dim miSizeF As SizeF
         miPen.DashStyle = Drawing2D.DashStyle.Dot
         miSizeF = New SizeF(labelCheck.Width, labelCheck.Height)
-        miSizeF = e.Graphics.MeasureString(labelCheck.Text, Font, miSizeF)
+        miSizeF = e.Graphics.MeasureString(labelCheck.Text, labelCheck.Font, miSizeF)
         ' The rectangle is centred on the text height. For example, a 20-pixel label with 13-pixel
         ' text starts at y = 3.5.
         e.Graphics.DrawRectangle(miPen, 0, (labelCheck.Height - miSizeF.Height) / 2, miSizeF.Width, miSizeF.Height)
+        miPen.Dispose()
       End If
     End Sub
 
