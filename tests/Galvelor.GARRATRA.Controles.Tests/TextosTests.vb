@@ -83,4 +83,28 @@ Public Class TextosTests
         Assert.True(txtFecha.ValidarCampo(mensaje))
         Assert.Throws(Of Exception)(Sub() chkActivo.Text = "quizá")
     End Sub
+
+    <Fact>
+    Public Sub ElComboSinSeleccionDaTextoVacioYGuardaElAnchoDelSelector()
+        Dim categorias As New DataTable
+        categorias.Columns.Add("Id", GetType(Integer))
+        categorias.Columns.Add("Nombre", GetType(String))
+        categorias.Rows.Add(1, "Facturas")
+        categorias.Rows.Add(2, "Contratos")
+        Dim cbCategoria As New TextoComboBox With {.NombreCampo = "Categoria", .Top = 200}
+        frm.Controls.Add(cbCategoria)
+        cbCategoria.DataSource = categorias
+        cbCategoria.ValueMember = "Id"
+        cbCategoria.DisplayMember = "Nombre"
+        cbCategoria.SelectedIndex = 1
+        Assert.Equal("Contratos", cbCategoria.DisplayedText)
+        cbCategoria.Filtro = "Id = 3"
+        Assert.Equal("", cbCategoria.DisplayedText)
+
+        Dim combo = CType(cbCategoria.Controls.Find("Combo", True)(0), ComboBox)
+        cbCategoria.AnchoSelector = combo.Width
+        cbCategoria.AnchoSelector = 400
+        combo.Focus()
+        Assert.Equal(400, combo.DropDownWidth)
+    End Sub
 End Class

@@ -46,7 +46,7 @@ Partial Public Class TextoComboBox
         End Get
         Set(ByVal value As Integer)
 
-            If _anchoSelector = Me.Combo.Width Then
+            If value = Me.Combo.Width Then
                 _anchoSelector = 0
             Else
                 _anchoSelector = value
@@ -580,7 +580,8 @@ Partial Public Class TextoComboBox
                 Return Combo.Text
             ElseIf Me.ValueMember <> "" AndAlso _
                 Me.DisplayMember <> "" AndAlso _
-                Not Me.DataSource Is Nothing Then
+                Not Me.DataSource Is Nothing AndAlso _
+                Combo.SelectedItem IsNot Nothing Then
                 ' This path is taken only with a table source and both members set, where each
                 ' item is a row view of that table.
                 Return CType(Combo.SelectedItem, DataRowView)(Combo.DisplayMember).ToString()
