@@ -193,9 +193,9 @@ Public Class TextoLinkBox
         End Get
         Set(ByVal value As Boolean)
             bVisibleMantenimiento = value
-            ' While read-only, the flag is only stored; the button stays hidden until ReadOnly is
-            ' turned off.
-            If (Not Me.ReadOnly) Then btnMantenimiento.Visible = value
+            ' The button is refreshed for the current mode; while read-only it is only shown when
+            ' there is a link.
+            RefrescarBotonMantenimiento()
         End Set
     End Property
 
@@ -408,16 +408,12 @@ Public Class TextoLinkBox
         Dim oldCursor As Cursor = Me.ParentForm.Cursor
         Me.ParentForm.Cursor = Cursors.WaitCursor
         Try
-            If e.KeyCode = Keys.Enter Then
+            If e.KeyCode = Keys.Enter AndAlso Not Me.ReadOnly Then
                 Buscar()
             ElseIf e.KeyCode = Keys.B AndAlso e.Alt AndAlso btnSeleccionar.Visible Then
                 Buscar()
             ElseIf e.KeyCode = Keys.I AndAlso e.Alt AndAlso btnMantenimiento.Visible Then
-                If Not HayValores() Then
-                    Insertar()
-                Else
-                    Modificar()
-                End If
+                btnInsertar_Click(btnMantenimiento, EventArgs.Empty)
             ElseIf e.KeyCode = Keys.E AndAlso e.Alt AndAlso btnDesasignar.Visible Then
                 Desasignar()
             End If
