@@ -189,6 +189,7 @@ Public Class TextoRadioButtonItem
                 p.DashStyle = Drawing2D.DashStyle.Dot
                 rec = New Rectangle(16, yy, CInt(sz.Width), CInt(sz.Height))
                 pevent.Graphics.DrawRectangle(p, rec)
+                p.Dispose()
             End If
 
         End Sub
