@@ -54,6 +54,7 @@ Public NotInheritable Class Util
 
             location = ctl.PointToScreen(location)
             g.CopyFromScreen(location.X, location.Y, 0, 0, size)
+            g.Dispose()
             Return bm
         Else
             Return Nothing
