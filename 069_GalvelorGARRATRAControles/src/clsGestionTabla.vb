@@ -119,9 +119,10 @@ Public Class clsGestionTabla
                     ' Date columns are rejected rather than formatted, so a relation with a
                     ' date key column always throws here.
                     Throw New Exception("No debe haber fechas en PK")
-                Case "Int32", "Int64", "Integer", "Long", "Short", "Double", "Single", "Decimal"
+                Case "Int32", "Int64", "Integer", "Long", "Short", "Double", "Single", "Decimal", _
+                    "Int16", "Byte", "SByte", "UInt16", "UInt32", "UInt64"
                     Linea1 = Linea1 & _
-                        FilaPadre.Item(relacion.ParentColumns(columnapk).ColumnName).ToString
+                        Convert.ToString(FilaPadre.Item(relacion.ParentColumns(columnapk).ColumnName), System.Globalization.CultureInfo.InvariantCulture)
                 Case "String"
                     Linea1 = Linea1 & _
                         "'" & _
@@ -168,15 +169,25 @@ Public Class clsGestionTabla
 
     End Sub
 
+    Private mTablasEnCurso As New List(Of String)
+
     ''' <summary>
     ''' Depth first: a table's own parent tables are filled before the table itself.
     ''' </summary>
     Private Sub AgregarTablasPadre(ByVal dsOriginal As DataSet, ByVal dsCopia As DataSet, ByVal nombreTabla As String)
 
-        Dim relacion As DataRelation
-        For Each relacion In dsCopia.Tables(nombreTabla).ParentRelations
-            AgregarTablasPadre(dsOriginal, dsCopia, relacion.ParentTable.TableName)
-        Next
+        If mTablasEnCurso.Contains(nombreTabla) Then
+            Return
+        End If
+        mTablasEnCurso.Add(nombreTabla)
+        Try
+            Dim relacion As DataRelation
+            For Each relacion In dsCopia.Tables(nombreTabla).ParentRelations
+                AgregarTablasPadre(dsOriginal, dsCopia, relacion.ParentTable.TableName)
+            Next
+        Finally
+            mTablasEnCurso.Remove(nombreTabla)
+        End Try
 
         ' Tables carrying the "TablaOriginal" extended property are left untouched, as are
         ' tables that already hold rows. Only empty tables are filled, so repeated calls do

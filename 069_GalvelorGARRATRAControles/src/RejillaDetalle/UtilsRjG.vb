@@ -43,8 +43,8 @@ Public Class UtilsRjG
 
         For Each dr As DataRelation In dt.ParentRelations
             ' The returned parent row is not used; the call exists for its side effect of making
-            ' sure a parent row is present.
-            CrearFilaFicticia(ds, dr.ParentTable.TableName)
+            ' sure a parent row is present. A relation of the table to itself is skipped.
+            If dr.ParentTable IsNot dt Then CrearFilaFicticia(ds, dr.ParentTable.TableName)
         Next
 
         Dim fFicticia As DataRow = dt.NewRow
@@ -123,7 +123,7 @@ Public Class UtilsRjG
                 ByVal nombreTabla As String)
 
         For Each dr As DataRelation In dsCopia.Tables(nombreTabla).ParentRelations()
-            AgregarSincronizacionTablasPadre(iGTInicial, dsCopia, dr.ParentTable.TableName)
+            If dr.ParentTable IsNot dr.ChildTable Then AgregarSincronizacionTablasPadre(iGTInicial, dsCopia, dr.ParentTable.TableName)
         Next
 
         If Not dsCopia.Tables(nombreTabla).ExtendedProperties.ContainsKey("TablaOriginal") Then
