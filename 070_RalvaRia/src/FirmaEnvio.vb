@@ -105,6 +105,7 @@ Public Class FirmaEnvio
                     ' signing and compression, because only then is the real upload size
                     ' known.
                     If Not ValidarTamanioMaximoEnvio() Then
+                        _zipgeneradocorrectamente = False
                         e.Cancel = True
                         Return
                     End If
@@ -614,7 +615,7 @@ Public Class FirmaEnvio
                 ' GenerarXmlRespuesta reports this file if it was written.
                 Tramite.PathFicheroAcuseEntrada = IO.Path.Combine(Tramite.ParametrosEntrada.PathFicheros, IO.Path.GetFileNameWithoutExtension(Tramite.PathFicheroAcuseEntrada) & ".Xml")
                 If Not xmltexto.GuardarEnFichero(Tramite.PathFicheroAcuseEntrada, "ISO-8859-1") Then
-                    cerror = cerror & Environment.NewLine & Idioma.ObtenerMensaje(cIdioma.enumMensajes.ErrorAlCrearFichero, Tramite.strXmlAcuseEntrada, Nothing, Nothing)
+                    cerror = cerror & Environment.NewLine & Idioma.ObtenerMensaje(cIdioma.enumMensajes.ErrorAlCrearFichero, Tramite.PathFicheroAcuseEntrada, Nothing, Nothing)
                 End If
                 Throw New Exception(cerror)
             End If
@@ -839,7 +840,7 @@ Public Class FirmaEnvio
             ' reads and BorraXmlTemporal removes.
             Select Case ozip.DescomprimirUnFichero(Tramite.PathFicheroZip, Tramite.PathFicheroDPR, _vprogreso, caderror)
                 Case cZipUtil.eCodigoRetorno.CanceladoPorElUsuario
-                    Tramite.AsignaRespuesta(eCodigoRespuesta.GenerarZipCancelado, String.Empty, Nothing, Nothing)
+                    Tramite.AsignaRespuesta(eCodigoRespuesta.ExtraerZipCancelado, String.Empty, Nothing, Nothing)
                     Return False
                 Case cZipUtil.eCodigoRetorno.Excepcion
                     Tramite.AsignaRespuesta(eCodigoRespuesta.ErrorExtraerZip, caderror, Nothing, Nothing)
@@ -888,6 +889,8 @@ Public Class FirmaEnvio
             ' Starts as ErrorNoContemplado, so a path that never records a response reports
             ' 999.
             CodigoRespuesta = eCodigoRespuesta.ErrorNoContemplado
+            _zipgeneradocorrectamente = False
+            _zipenvidadocorrectamente = False
             XmlRespuesta = String.Empty
             If Not Inicializa(caderror) Then
                 Tramite.AsignaRespuesta(eCodigoRespuesta.ErrorNoContemplado, caderror, Nothing, Nothing)
@@ -1046,6 +1049,8 @@ Public Class FirmaEnvio
         Try
 
             CodigoRespuesta = eCodigoRespuesta.ErrorNoContemplado
+            _zipgeneradocorrectamente = False
+            _zipenvidadocorrectamente = False
             XmlRespuesta = String.Empty
             If Not Inicializa(caderror) Then
                 Tramite.AsignaRespuesta(eCodigoRespuesta.ErrorNoContemplado, caderror, Nothing, Nothing)

@@ -124,6 +124,34 @@ Public Class RalvaRiaTests
     End Sub
 
     <Fact>
+    Public Sub FirmarEnviar_ZipPorEncimaDelMaximoNoSeEnvia()
+        ' Configuración de desarrollo junto a la DLL, igual que la del ensamblado pero con 1 MB como máximo de envío.
+        Dim config As String = Path.Combine(Path.GetDirectoryName(GetType(FirmaEnvio).Assembly.Location), "RalvaRiaConfiguracion.Xml")
+        Dim configuracion As XDocument
+        Using recurso = GetType(FirmaEnvio).Assembly.GetManifestResourceStream("RalvaRia.xConfiguracionApp.xml")
+            configuracion = XDocument.Load(recurso)
+        End Using
+        configuracion.Root.<Servicio>.<MegaBytesMaximoEnvio>.Value = "1"
+        configuracion.Save(config)
+        ' Un acta de 3 MB que no se comprime.
+        Dim datos(3 * 1024 * 1024 - 1) As Byte
+        Dim azar As New Random(1)
+        azar.NextBytes(datos)
+        File.WriteAllBytes(Path.Combine(_carpeta, "acta.pdf"), datos)
+        Dim servicio = Iniciar(8070)
+        Try
+            Dim codigo As CodigoRespuesta
+            Dim xml As String = Nothing
+            Assert.False(EnHiloDeInterfaz(Function() New FirmaEnvio().FirmarEnviar("PRUEBAS", "1.0", "deposito", _edoc, False, False, codigo, xml)))
+            Assert.Equal(CodigoRespuesta.ErrorTamanioMaximoSuperado, codigo)
+            Assert.Empty(servicio.Envios)
+        Finally
+            servicio.Detener()
+            File.Delete(config)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Errores_FirmaRechazadaServicioCaidoYCancelaciones()
         Dim codigo As CodigoRespuesta
         Dim xml As String = Nothing
