@@ -276,7 +276,7 @@ Class ReportePreviewService
 
             ' CodigoBarras de ejemplo: 20 0000001
             ' 2 dígitos del código de registro + 7 dígitos del Numero (0000000-9999999).
-            NumeroEntradaContenido = MGeneral.Tramite.Id_Tramite & Numero
+            NumeroEntradaContenido = MGeneral.Tramite.Id_Tramite & Numero.PadLeft(7, "0")
             CodigoBarras = NumeroEntradaContenido
 
         End If
