@@ -107,7 +107,13 @@ Friend Class Base64
         ' The files are opened outside the Try, so a missing input or unwritable output raises an
         ' exception instead of returning False.
         Dim objFicheroInput As New System.IO.FileStream(inFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        Dim objFicheroOutput As New System.IO.FileStream(outFileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+        Dim objFicheroOutput As System.IO.FileStream = Nothing
+        Try
+            objFicheroOutput = New System.IO.FileStream(outFileName, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+        Catch
+            objFicheroInput.Close()
+            Throw
+        End Try
         Dim ArrayConvertir(objFicheroInput.Length - 1) As Byte
         Dim Posicion As Integer
 
@@ -119,9 +125,9 @@ Friend Class Base64
             ' TransformFinalBlock, which handles the = padding. With 8 characters, one block goes
             ' through the loop and 4 go to the final call.
             While (ArrayConvertir.Length - Posicion) > 4
-                ConversionBase64.TransformBlock(ArrayConvertir, Posicion, 4, ArrayConvertido, 0)
+                Dim BytesConvertidos As Integer = ConversionBase64.TransformBlock(ArrayConvertir, Posicion, 4, ArrayConvertido, 0)
                 Posicion = Posicion + 4
-                objFicheroOutput.Write(ArrayConvertido, 0, ConversionBase64.OutputBlockSize)
+                objFicheroOutput.Write(ArrayConvertido, 0, BytesConvertidos)
             End While
 
             ArrayConvertido = ConversionBase64.TransformFinalBlock(ArrayConvertir, Posicion, ArrayConvertir.Length - Posicion)
@@ -154,7 +160,13 @@ Friend Class Base64
         ' A missing source returns False before the destination file is created.
         If System.IO.File.Exists(pathFicheroBinario) Then
             Dim objFicheroOrigen As New System.IO.FileStream(pathFicheroBinario, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            Dim objFicheroDestino As New System.IO.FileStream(pathFicheroDestino, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            Dim objFicheroDestino As System.IO.FileStream = Nothing
+            Try
+                objFicheroDestino = New System.IO.FileStream(pathFicheroDestino, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            Catch
+                objFicheroOrigen.Close()
+                Throw
+            End Try
             Dim ConversionBase64 As New System.Security.Cryptography.ToBase64Transform
             Dim ArrayConvertido(ConversionBase64.OutputBlockSize - 1) As Byte
             Dim ArrayConvertir(objFicheroOrigen.Length - 1) As Byte
@@ -216,7 +228,7 @@ Friend Class Base64
             Dim buffer() As Byte
             buffer = Convert.FromBase64String(CadenaBase64)
 
-            Dim fs As New System.IO.FileStream(PathFicheroDestino, FileMode.OpenOrCreate, FileAccess.Write)
+            Dim fs As New System.IO.FileStream(PathFicheroDestino, FileMode.Create, FileAccess.Write)
             fs.Write(buffer, 0, buffer.Length)
             fs.Close()
 
