@@ -352,7 +352,7 @@ Friend Class Ficheros
     End Function
 
     ''' <summary>
-    ''' Lee un fichero completo en ISO-8859-1 y lo devuelve como cadena
+    ''' Lee un fichero completo con la codificación indicada (ISO-8859-1 si es Nothing) y lo devuelve como cadena
     ''' </summary>
     ''' <param name="cFichero">Ruta del fichero a leer</param>
     ''' <param name="endoding">Codificación</param>
@@ -376,10 +376,14 @@ Friend Class Ficheros
             strmFichero.Read(bytFichero, 0, Formato.ConvInt(strmFichero.Length, 0))
             strmFichero.Close()
             strmFichero = Nothing
-            ' The bytes are taken as ISO-8859-1, converted to the system ANSI code page and then
-            ' decoded from it.
-            bytFichero = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding("ISO-8859-1"), System.Text.Encoding.Default, bytFichero, 0, bytFichero.Length)
-            cCAD = System.Text.Encoding.Default.GetString(bytFichero, 0, bytFichero.Length)
+            ' The bytes are decoded with the given encoding. Without one, they are taken as
+            ' ISO-8859-1, converted to the system ANSI code page and then decoded from it.
+            If Not Formato.ValorNulo((endoding)) Then
+                cCAD = endoding.GetString(bytFichero, 0, bytFichero.Length)
+            Else
+                bytFichero = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding("ISO-8859-1"), System.Text.Encoding.Default, bytFichero, 0, bytFichero.Length)
+                cCAD = System.Text.Encoding.Default.GetString(bytFichero, 0, bytFichero.Length)
+            End If
             FicheroACadena = True
         Catch ex As Exception
             bytFichero = Nothing
@@ -1103,12 +1107,14 @@ Friend Class Ficheros
             ' Compruega si borrar el directorio.
             subdirectorios = Directory.GetDirectories(directorio)
             If Not Formato.ValorNulo(subdirectorios) AndAlso subdirectorios.Length > 0 Then Return True ' no lo borra   
-            ' The stop test is a suffix match on a separator plus directorioStop, so
-            ' directorioStop is given as a folder name or trailing path fragment. With "datos" the
+            ' The stop test is a suffix match on a separator plus directorioStop, or an exact
+            ' match on the full path, so directorioStop may be a folder name, a trailing path
+            ' fragment or a rooted path. With "datos" the
             ' climb halts at C:\x\datos and keeps that folder. The stop folder's files have
             ' already been deleted above; only the folder itself survives.
             If directorio.EndsWith("/" & directorioStop) OrElse _
-               directorio.EndsWith("\" & directorioStop) Then Return True
+               directorio.EndsWith("\" & directorioStop) OrElse _
+               String.Equals(directorio, Regex.Replace(directorioStop, "\\+$", ""), StringComparison.OrdinalIgnoreCase) Then Return True
             If Not DirectorioBorra(directorio, True) Then Return False
             Return LimpiaDirectorios(Directory.GetParent(directorio).FullName, directorioStop)
 
@@ -1500,6 +1506,7 @@ Friend Class Ficheros
             'Cierra
             objStreamWriter.Flush()
             objStreamWriter.Close()
+            GuardarFichero = True
             'Si se ha marcado con estado de solo lectura, se marca ese estado
             If SoloLectura Then
                 GuardarFichero = FicheroSoloLectura(FicheroDestino, SoloLectura)
