@@ -408,7 +408,7 @@ Friend Class Formato
                 Dim cadenaConvert As String
                 If tipoTransf = TipoTransfNumeroALetraEnum.Importe Then
                     cadenaConvert = PasaNumeroAPalabras(Math.Abs(numero), 1, 0, "M", "").Trim.Replace("uno", "un")
-                    If CInt(Math.Abs(numero)) > 1 Then
+                    If CInt(Math.Abs(numero)) <> 1 Then
                         cadenaConvert = cadenaConvert & " euros"
                     Else
                         cadenaConvert = "un euro"
@@ -1392,7 +1392,7 @@ Friend Class Formato
                 Return "cero"
             End If
             Dim unidad, decena, centena, unidadDeMillar, decenaDeMillar, centenaDeMillar As Integer
-            Dim unidadDeMillon, decenaDeMillon, centenaDeMillon As Integer
+            Dim unidadDeMillon, decenaDeMillon, centenaDeMillon, unidadDeMillarDeMillon As Integer
 
             Dim cifraDecenaUnidad As Integer
             Dim cifraDecenaUnidadDeMillar As Integer
@@ -1437,7 +1437,7 @@ Friend Class Formato
                 porcionCadena = 3
             End If
 
-            ' Digits are read from the right, one per place, up to nine places (hundreds of
+            ' Digits are read from the right, one per place, up to ten places (thousands of
             ' millions). Places the number does not reach stay 0.
             inicioNumerio = numero.ToString()
             longNumero = inicioNumerio.Length
@@ -1468,13 +1468,16 @@ Friend Class Formato
             If longNumero >= 9 Then
                 centenaDeMillon = CInt(inicioNumerio.Substring(longNumero - 9, 1))
             End If
+            If longNumero >= 10 Then
+                unidadDeMillarDeMillon = CInt(inicioNumerio.Substring(longNumero - 10, 1))
+            End If
 
 
             cifraDecenaUnidad = (decena * 10) + unidad
             cifraDecenaUnidadDeMillar = (decenaDeMillar * 10) + unidadDeMillar
             cifraDecenaUnidadDeMillon = (decenaDeMillon * 10) + unidadDeMillon
 
-            cifraCentenaDecenaUnidadDeMillon = (centenaDeMillon * 100) + cifraDecenaUnidadDeMillon
+            cifraCentenaDecenaUnidadDeMillon = (unidadDeMillarDeMillon * 1000) + (centenaDeMillon * 100) + cifraDecenaUnidadDeMillon
             cifraCentenaDecenaUnidadDeMillar = (centenaDeMillar * 100) + cifraDecenaUnidadDeMillar
             cifraCentenaDecenaUnidad = (centena * 100) + cifraDecenaUnidad
 
@@ -1484,6 +1487,14 @@ Friend Class Formato
 
 
             cifra = ""
+
+            Total = ""
+            If unidadDeMillarDeMillon > 1 Then
+                Total = EscribirDecenasUnidades(0, unidadDeMillarDeMillon) + " "
+            End If
+            If unidadDeMillarDeMillon > 0 Then
+                Total = Total + "MIL "
+            End If
 
             ' Pasamos a letras el numero
             If centenaDeMillon > 0 Then
@@ -1506,7 +1517,7 @@ Friend Class Formato
             End If
 
 
-            Total = cifra
+            Total = Total + cifra
 
             cifra = ""
 
@@ -1516,7 +1527,7 @@ Friend Class Formato
             End If
 
             If cifraCentenaDecenaUnidadDeMillon > 0 Then
-                Total = Total + " MILLON"
+                Total = Total.TrimEnd() + " MILLON"
 
             End If
 
