@@ -364,7 +364,7 @@ Namespace Util
             Catch ex As Exception
                 Throw ex
             Finally
-                textWriter.Close()
+                If textWriter IsNot Nothing Then textWriter.Close()
                 stream.Close()
             End Try
 
@@ -385,7 +385,7 @@ Namespace Util
             Catch ex As Exception
                 Throw ex
             Finally
-                textWriter.Close()
+                If textWriter IsNot Nothing Then textWriter.Close()
             End Try
         End Sub
 
@@ -432,7 +432,7 @@ Namespace Util
             Catch e As Exception
                 Throw e
             Finally
-                textReader.Close()
+                If textReader IsNot Nothing Then textReader.Close()
             End Try
 
         End Function
@@ -458,7 +458,7 @@ Namespace Util
             Catch ex As Exception
                 Throw ex      'Necesario para que, si se produce un error, no se envíe vacío
             Finally
-                xmlReader.Close()
+                If xmlReader IsNot Nothing Then xmlReader.Close()
             End Try
         End Function
 
