@@ -152,7 +152,7 @@ Namespace Util
             Dim iAlto As Integer = 0
 
             Try
-                Dim ObjetoGrafico As Graphics = txt.CreateGraphics()
+                Using ObjetoGrafico As Graphics = txt.CreateGraphics()
                 Dim myFont As Font = txt.Font
 
                 ' The trailing "." is measured so trailing spaces, which MeasureString otherwise
@@ -165,6 +165,7 @@ Namespace Util
                 txt.Height = iAlto
 
                 txt.Refresh()
+                End Using
 
             Catch ex As Exception
             End Try
