@@ -45,6 +45,7 @@ Class XmlTexto
     Dim Pos4 As Integer 'posicion del primer caracter ">". En que termina el nodo final, /nodo
     Dim nodo As String
     Dim CadAux As String
+    Dim Desplazamiento As Integer 'caracteres de Cad anteriores al contenido de CadAux
 
     'Inicializamos la variable de valor devuelto
     LeeNodo = False
@@ -81,12 +82,13 @@ Class XmlTexto
           If Not LeeNodoAux(Pos1, Pos2, CadAux, nodo, Pos3, Pos4) Then
             Exit Function
           End If
+          Desplazamiento += Pos3
 
         Loop
       End If
 
       'Leemos el valor de los atributos:
-      LeeAtributos(Cad, PathNodo, ValorAtributos)
+      LeeAtributos(CadAux, PathNodo, ValorAtributos)
       nodo = PathNodo
 
       If LeeNodoAux(Pos1, Pos2, CadAux, nodo, Pos3, Pos4) Then
@@ -98,9 +100,9 @@ Class XmlTexto
         End If
         ValorNodo = ValorSiNulo(ValorNodo)
         If QuitarLoLeido Then
-          ' With a plain node name, Pos1 and Pos4 are positions in Cad. For Cad = "x<A>1</A>y",
-          ' Pos1 = 2 and Pos4 = 9, which leaves "xy".
-          Cad = Left$(Cad, Pos1 - 1) & Right$(Cad, Len(Cad) - Pos4)
+          ' Pos1 and Pos4 are positions in CadAux, which starts after Desplazamiento characters of
+          ' Cad. For Cad = "x<A>1</A>y", Pos1 = 2 and Pos4 = 9, which leaves "xy".
+          Cad = Left$(Cad, Desplazamiento + Pos1 - 1) & Right$(Cad, Len(Cad) - Desplazamiento - Pos4)
         End If
         ' The node has already been removed above even when False is returned here because
         ' Formato.ValorNulo holds for the value.
@@ -139,10 +141,12 @@ End Function
     bOK = False
 
     ' The argument 1 is CompareMethod.Text, so the name matches without regard to case. "<Nodo>"
-    ' is tried before "<Nodo ", so a longer name with the same prefix is not taken.
+    ' and "<Nodo " are both sought and the earlier is taken, so a longer name with the same
+    ' prefix is not taken.
     Pos1 = InStr(1, CadNodo, "<" & Nodo & ">", 1)
-    If Pos1 = 0 Then 'Buscamos la búsqueda el nodo con atributos
-      Pos1 = InStr(1, CadNodo, "<" & Nodo & " ", 1)
+    PosAux = InStr(1, CadNodo, "<" & Nodo & " ", 1) 'Buscamos la búsqueda el nodo con atributos
+    If PosAux <> 0 AndAlso (Pos1 = 0 OrElse PosAux < Pos1) Then
+      Pos1 = PosAux
     End If
 
     If Pos1 <> 0 Then
@@ -191,6 +195,7 @@ End Function
 
     Dim bOK As Boolean
     Dim Pos As Integer
+    Dim PosAtrib As Integer
 
     'Inicializamos la variable de valor devuelto
     bOK = False
@@ -200,8 +205,9 @@ End Function
     Pos1Fin += 1
     Pos2Fin += 1
     Pos = InStr(Pos1Fin, CadNodo, "<" & NODO & ">", 1)
-    If Pos = 0 Then 'Buscamos la búsqueda el nodo con atributos
-      Pos = InStr(Pos1Fin, CadNodo, "<" & NODO & " ", 1)
+    PosAtrib = InStr(Pos1Fin, CadNodo, "<" & NODO & " ", 1) 'Buscamos la búsqueda el nodo con atributos
+    If PosAtrib <> 0 AndAlso (Pos = 0 OrElse PosAtrib < Pos) Then
+      Pos = PosAtrib
     End If
     ' On a match, Pos1Fin is left at that tag's ">", which is where the caller's next check
     ' starts.
@@ -248,13 +254,13 @@ End Function
 
       'Reemplazamos los caracteres especiales
       For pos = 0 To _arrayCaracteresSustituir.GetUpperBound(0)
-        ' Writing maps each character to its entity. Reading maps entities back, in the same row
+        ' Writing maps each character to its entity. Reading maps entities back, in reverse row
         ' order.
         If Operacion = eOperacion.Escribir Then
           CadAux = CadAux.Replace(_arrayCaracteresSustituir(pos, 0), _arrayCaracteresSustituir(pos, 1))
         End If
         If Operacion = eOperacion.Leer Then
-          CadAux = CadAux.Replace(_arrayCaracteresSustituir(pos, 1), _arrayCaracteresSustituir(pos, 0))
+          CadAux = CadAux.Replace(_arrayCaracteresSustituir(_arrayCaracteresSustituir.GetUpperBound(0) - pos, 1), _arrayCaracteresSustituir(_arrayCaracteresSustituir.GetUpperBound(0) - pos, 0))
         End If
       Next
 
@@ -289,7 +295,7 @@ End Function
       If Pos1 > 0 Then
         Pos1 += Len(NomAtrib)
         Do While True
-          If Mid$(Cad, Pos1, 1) = Chr(34) Then
+          If Pos1 > Len(Cad) OrElse Mid$(Cad, Pos1, 1) = Chr(34) Then
             Exit Do
           End If
           ValorAtributo &= Mid$(Cad, Pos1, 1)
@@ -330,8 +336,8 @@ End Function
         ' Skips "<", the name and the following space. For "<A b="1">", Pos1 = 4 and Pos2 = 9, so
         ' VALOR is b="1".
         Pos1 += Len(CadNodo) + 1
-        Pos2 = InStr(Pos1, Cad, ">", CompareMethod.Text)
-        If Pos2 > 0 Then
+        Pos2 = InStr(Pos1 - 1, Cad, ">", CompareMethod.Text)
+        If Pos2 >= Pos1 Then
           CadValor = Mid$(Cad, Pos1, Pos2 - Pos1)
           VALOR = CadValor
         End If
@@ -430,8 +436,9 @@ End Function
     Catch ex As Exception
     Finally
       Try
-        ' Close may run a second time or on Nothing. The empty Catch absorbs what that raises.
-        vStreamWriter.Close()
+        ' Close may run a second time. The empty Catch absorbs what that raises.
+        If vStreamWriter IsNot Nothing Then vStreamWriter.Close()
+        If vStream IsNot Nothing Then vStream.Close()
       Catch ex As Exception
 
       End Try
