@@ -11,8 +11,7 @@ Public Class cBarCode
     ''' </summary>
     Public Function DameImagenCode128(cadcontenido As String) As String
         Try
-            Dim cd As Image
-            cd = GeneraImageCode128(cadcontenido)
+            Using cd As Image = GeneraImageCode128(cadcontenido)
             Dim img As Byte() = Nothing
             Using ms As New IO.MemoryStream()
                 ' BMP is uncompressed, so the base64 text grows with image size.
@@ -20,6 +19,7 @@ Public Class cBarCode
                 img = ms.ToArray()
             End Using
             Return Convert.ToBase64String(img)
+            End Using
         Catch ex As Exception
             Return String.Empty
         End Try
