@@ -304,9 +304,9 @@ Friend Class cComunicaciones
             ' still reported as a web error and not as Correcto.
             _CodError = eCodigoRespuesta.ExcepcionWeb
 
-            ' The raw body is stored first so that, if the charset-based re-read below throws (for
-            ' example when the response has no Content-Type), the swallowing Catch still leaves a
-            ' usable message. On success it is replaced at the later assignment.
+            ' The raw body is stored first so that, if the charset-based re-read below throws, the
+            ' swallowing Catch still leaves a usable message. On success it is replaced at the
+            ' later assignment.
             _DesError = Response.StatusCode.ToString & ": " & Response.Content.ReadAsStringAsync().Result
 
             MGeneral.Log(cLog.enumNivelLog.ErrorControlado, "_DesError: " & _DesError)
@@ -314,15 +314,15 @@ Friend Class cComunicaciones
             'NO se obtiene un status web correcto
             Dim cadenaerror As String = ""
             Using stream As IO.Stream = Response.Content.ReadAsStreamAsync().Result
-                ' The body is decoded with the charset declared in Content-Type rather than
-                ' assuming UTF-8.
-                Using reader As New IO.StreamReader(stream, System.Text.Encoding.GetEncoding(Response.Content.Headers.ContentType.CharSet))
+                ' The body is decoded with the charset declared in Content-Type, and with UTF-8
+                ' only when none is declared.
+                Using reader As New IO.StreamReader(stream, If(Response.Content.Headers.ContentType Is Nothing OrElse String.IsNullOrEmpty(Response.Content.Headers.ContentType.CharSet), System.Text.Encoding.UTF8, System.Text.Encoding.GetEncoding(Response.Content.Headers.ContentType.CharSet)))
                     cadenaerror = reader.ReadToEnd()
                 End Using
             End Using
             ' Only text/html bodies are stripped. For example, "<h1>Error &amp; fallo</h1>"
             ' becomes "Error & fallo".
-            If Response.Content.Headers.ContentType.MediaType = "text/html" Then
+            If Response.Content.Headers.ContentType IsNot Nothing AndAlso Response.Content.Headers.ContentType.MediaType = "text/html" Then
                 cadenaerror = ConvertHtmlToPlainTextBasic(cadenaerror)
             End If
 
@@ -644,8 +644,8 @@ Friend Class cComunicaciones
 
 #Region "Llamada servidor ASYNC"
     ''' <summary>
-    ''' Only the failure paths set _CodError. After a successful upload it keeps the value it had
-    ''' before this call, and the server's reply is left in CadenaRespuesta.
+    ''' A successful upload sets _CodError to Correcto, and the server's reply is left in
+    ''' CadenaRespuesta.
     ''' </summary>
     Friend Async Function LlamadaServidorMultiPartHttpCLient(url As String, listaParametros As List(Of ClasParametro), pathficherozip As String, Progreso As frmProgreso, CancellationTokenSource As CancellationTokenSource) As Task
         _sehacompletadoelenviodelfichero = False
@@ -675,7 +675,13 @@ Friend Class cComunicaciones
                                                                                            End If
                                                                                        End If
                                                                                    Else
-                                                                                       Progreso.UpdateUploadProgressUI(bytesSent, totalBytes, _sehacompletadoelenviodelfichero, EsPrimerBloque)
+                                                                                       If Not Progreso.UpdateUploadProgressUI(bytesSent, totalBytes, _sehacompletadoelenviodelfichero, EsPrimerBloque) Then
+                                                                                           If Not CancellationTokenSource Is Nothing Then
+                                                                                               If Not CancellationTokenSource.IsCancellationRequested Then
+                                                                                                   CancellationTokenSource.Cancel()
+                                                                                               End If
+                                                                                           End If
+                                                                                       End If
                                                                                    End If
                                                                                End If
                                                                            End Sub
@@ -706,6 +712,9 @@ Friend Class cComunicaciones
                                 Using response As HttpResponseMessage = Await client.PostAsync(url, multiPartContent, CancellationTokenSource.Token)
 
                                     If response.IsSuccessStatusCode Then
+                                        _CodError = eCodigoRespuesta.Correcto
+                                        _DesError = String.Empty
+                                        _envioreintentable = FirmaEnvio.eEnvioReintentable.NoActivo
                                         Using responseStream As IO.Stream = response.Content.ReadAsStreamAsync().Result
                                             Using stream As New IO.StreamReader(responseStream, System.Text.Encoding.UTF8)
                                                 respuesta = stream.ReadToEnd()
