@@ -154,7 +154,11 @@ Friend Class cConfiguracion
             xml_stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(_xml_ruta)
             ' If no resource has that name the stream is Nothing and Load throws.
             ' CargaConfiguracion turns that into caderror.
-            _xml_Document.Load(xml_stream)
+            Try
+                _xml_Document.Load(xml_stream)
+            Finally
+                If xml_stream IsNot Nothing Then xml_stream.Dispose()
+            End Try
         End If
     End Sub
 
@@ -295,9 +299,10 @@ Friend Class cConfiguracion
 
             Dim node As System.Xml.XmlNode = _xml_Document.SelectSingleNode(PathNodo)
             If node IsNot Nothing Then
-                ' InnerXml returns markup. An escaped character such as &amp; in a URL comes back
-                ' still escaped, and child elements come back as XML text.
-                _valor = node.InnerXml
+                ' A plain value is read as text, so an escaped character such as &amp; in a URL
+                ' comes back unescaped. A node with child elements (ConfiguracionLDAP) keeps its
+                ' markup.
+                _valor = If(node.SelectSingleNode("*") Is Nothing, node.InnerText, node.InnerXml)
             End If
             ' A missing node and an empty one are treated alike. For a mandatory node this bare
             ' exception only jumps to the handler below, which names the path.
