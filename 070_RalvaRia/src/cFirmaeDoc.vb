@@ -67,8 +67,8 @@ Friend Class cFirmaeDoc
 
             If vProgreso IsNot Nothing Then
                 ' The maximum adds 10% to the total size, e.g. 1,000,000 bytes gives 1,100,000.
-                ' CInt throws OverflowException once the total passes about 1,952,000,000 bytes.
-                vProgreso.IniciarProcesoConValorMaximo(CInt(Tramite.eDocEntrada.TamanioFicheros * 1.1), Configuracion.GenerareDocCancelable)
+                ' The maximum is capped at Integer.MaxValue for very large totals.
+                vProgreso.IniciarProcesoConValorMaximo(CInt(Math.Min(Tramite.eDocEntrada.TamanioFicheros * 1.1, Integer.MaxValue)), Configuracion.GenerareDocCancelable)
                 'le pongo 1.1 porque en la codificación en base64 el tamaño aumenta una tercera
                 'parte, y necesito un plus de 10% para que sea cancelable durante el proceso en los
                 'ficheros más grandes
