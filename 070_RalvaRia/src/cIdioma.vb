@@ -200,8 +200,9 @@ Friend Class cIdioma
         Try
             If Not (xml_ruta Is Nothing Or xml_ruta = String.Empty) Then
                 'Se carga el XML
-                Dim stream As IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(xml_ruta)
-                _xml_Document.Load(stream)
+                Using stream As IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(xml_ruta)
+                    _xml_Document.Load(stream)
+                End Using
             End If
             ' This is also True when no path is set and nothing was loaded.
             ok = True
@@ -398,9 +399,11 @@ Friend Class cIdioma
 
     End Sub
 
+    Private _ttOpciones As ToolTip
+
     Private Sub SetToolTip(control As Control, texto As String)
-        Dim ttOpciones As New ToolTip
-        ttOpciones.SetToolTip(control, texto)
+        If _ttOpciones Is Nothing Then _ttOpciones = New ToolTip
+        _ttOpciones.SetToolTip(control, texto)
     End Sub
 
     ''' <summary>
@@ -656,9 +659,10 @@ Friend Class cIdioma
                 ' Top-level items are keyed as <menu strip name>/<item name>/Text. Their drop-down
                 ' entries are keyed by each entry's own Name under the same item.
                 Dim txtmenu As String = ObtenerValor("Formularios", objetoFormulario.Name, objetomenu.Name, menu.Name, "Text")
-                menu.Text = txtmenu
+                If txtmenu <> String.Empty Then menu.Text = txtmenu
                 For Each submenu As ToolStripItem In menu.DropDownItems
-                    submenu.Text = ObtenerValor("Formularios", objetoFormulario.Name, objetomenu.Name, menu.Name, submenu.Name)
+                    Dim txtsubmenu As String = ObtenerValor("Formularios", objetoFormulario.Name, objetomenu.Name, menu.Name, submenu.Name)
+                    If txtsubmenu <> String.Empty Then submenu.Text = txtsubmenu
                 Next
             Next
 
