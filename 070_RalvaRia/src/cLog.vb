@@ -194,8 +194,9 @@ Public Class cLog
                 ' Empty values are ignored and the current file is kept. For a new path, the file
                 ' and its version header are created only when the path differs from the current
                 ' one.
-                If value <> _ficheroLog Then CrearFicheroSiNoExiste(value)
+                Dim cambiaFichero As Boolean = (value <> _ficheroLog)
                 _ficheroLog = value
+                If cambiaFichero Then CrearFicheroSiNoExiste(value)
             End If
         End Set
         Get
@@ -454,7 +455,7 @@ Public Class cLog
                 If IsHelpkey Then
                     'La saltamos porque no nos interesa añadirla a la traza
                 Else
-                    strDescripcion &= vbCrLf & item.ToString & ": " & CStr(ex.Data.Item(item))
+                    strDescripcion &= vbCrLf & item.ToString & ": " & Convert.ToString(ex.Data.Item(item))
                 End If
             End If
         Next
@@ -659,6 +660,8 @@ Public Class cLog
                 Exit Sub
             End If
             If ValorNulo(PrimeraLineaNoInfo) Then
+                ' Solo hay líneas de información, que no están en el fichero: se añaden al final
+                File.AppendAllText(_ficheroLog, sblog.ToString)
                 Exit Sub
             End If
             If FicheroExiste(_ficheroLog) = ExistFicheroEnum.NoExiste Then
@@ -736,7 +739,7 @@ Public Class cLog
             If _megastamaniomaximo <= 0 Then Exit Sub
 
             ' Establecer tamaño en bytes
-            Dim bytesTamanioMaximo As Long = _megastamaniomaximo * 1024 * 1024
+            Dim bytesTamanioMaximo As Long = CLng(_megastamaniomaximo) * 1024 * 1024
             ' Obtener tamaño del fichero actual
             If FileLen(_ficheroLog) <= bytesTamanioMaximo Then Exit Sub
 
