@@ -250,7 +250,11 @@ Friend Class cProgreso
                 FinalizarProgreso()
             End If
 
-            _frmProg.Invoke(New DelegateMostrarMensaje(AddressOf showMessage), Mensaje)
+            If _frmProg IsNot Nothing Then
+                _frmProg.Invoke(New DelegateMostrarMensaje(AddressOf showMessage), Mensaje)
+            Else
+                showMessage(Mensaje)
+            End If
         End If
 
     End Sub
