@@ -769,9 +769,9 @@ Friend Class cTramite
                 ' day/month/year h:m:s, and a shorter value throws, which makes the method return
                 ' False.
                 TimeStamp = String.Format("{0}/{1}/{2} {3}:{4}:{5}", TimeStamp.Substring(6, 2), TimeStamp.Substring(4, 2), TimeStamp.Substring(0, 4), TimeStamp.Substring(8, 2), TimeStamp.Substring(10, 2), TimeStamp.Substring(12, 2))
-                ' The string becomes a Date through the current culture. That culture must read
-                ' the day first to match the order built above.
-                Dim dtTimeStamp As Date = TimeStamp
+                ' The string becomes a Date by reading it in the exact day-first order built above,
+                ' whatever the current culture.
+                Dim dtTimeStamp As Date = Date.ParseExact(TimeStamp, "dd/MM/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                 'Mostramos la fecha convertida a la zona horaria local
                 dtTimeStamp = dtTimeStamp.ToLocalTime()
                 TimeStamp = dtTimeStamp.ToString("dd/MM/yyyy HH:mm:ss")
