@@ -201,8 +201,8 @@ Class cXmlSalida
 	End Sub
 
 	Public Sub EscribeAtributo(ByVal NombreAtributo As String, ByVal ValorAtributo As String, ByVal CerrarNombreNodo As Boolean)
-		' Name and value are trimmed, but the value is not escaped.
-		Dim inicio As String = " " & NombreAtributo.Trim & "=""" & ValorAtributo.Trim & """"
+		' Name and value are trimmed, and the value is escaped.
+		Dim inicio As String = " " & NombreAtributo.Trim & "=""" & SustituirCaracteres(ValorAtributo.Trim) & """"
 		If CerrarNombreNodo Then inicio &= ">"
 		EscribeTexto(inicio)
 	End Sub
