@@ -143,8 +143,8 @@ Friend Class cProgreso
     ''' <param name="ValorIncrementado"></param>
     ''' <remarks></remarks>
     Public Function ActualizarProgreso(TextoProgreso As String, Optional ValorIncrementado As Integer = 1) As Boolean
-        ' The counter advances even without user interface.
-        _valoractual += ValorIncrementado
+        ' The counter advances even without user interface, and stops at Integer.MaxValue.
+        _valoractual = CInt(Math.Min(CLng(_valoractual) + ValorIncrementado, Integer.MaxValue))
         If _coninterfazusuario Then
             ' Actualizar progreso
             _frmProg.ActualizarEtiquetaProgreso(TextoProgreso)

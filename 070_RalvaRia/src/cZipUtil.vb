@@ -83,9 +83,9 @@ Friend Class cZipUtil : Implements IDisposable
 
         Dim blnMostrarProgreso As Boolean
         Dim lngTamañoZip As Long = 0
-        ' Integer counter: an output above Integer.MaxValue bytes makes CInt throw, and the
-        ' outer Catch returns that as Excepcion.
-        Dim lngTamañoZipDescomprimido As Integer = 0
+        ' Long counter, so an output above Integer.MaxValue bytes is counted without
+        ' overflow.
+        Dim lngTamañoZipDescomprimido As Long = 0
 
         ' VB array bounds are inclusive, so this buffer holds 2048 * 512 + 1 = 1,048,577
         ' bytes.
@@ -127,9 +127,9 @@ Friend Class cZipUtil : Implements IDisposable
                 lngTamañoZip = 0
             End If
             If Not vProgreso Is Nothing Then
-                ' The maximum is 0 when sizing failed; CInt throws for totals above
-                ' Integer.MaxValue.
-                vProgreso.IniciarProcesoConValorMaximo(CInt(lngTamañoZip), True, 0)
+                ' The maximum is 0 when sizing failed, and is capped at Integer.MaxValue for
+                ' very large entries.
+                vProgreso.IniciarProcesoConValorMaximo(CInt(Math.Min(lngTamañoZip, Integer.MaxValue)), True, 0)
                 vProgreso.ActualizarProgresoGeneral("1/3")
             End If
             ' Only the first entry is extracted and later entries are ignored. With no
@@ -143,7 +143,7 @@ Friend Class cZipUtil : Implements IDisposable
                             If bytesRead <= 0 Then Exit Do
 
                             strSalida.Write(data, 0, bytesRead)
-                            lngTamañoZipDescomprimido = CInt(lngTamañoZipDescomprimido + bytesRead)
+                            lngTamañoZipDescomprimido += bytesRead
                             If Not vProgreso Is Nothing Then
                                 ' A False return from ActualizarProgreso means the user
                                 ' cancelled.
@@ -170,7 +170,7 @@ Friend Class cZipUtil : Implements IDisposable
                 Ficheros.FicheroBorra(PathFicheroSalida)
                 Return eCodigoRetorno.CanceladoPorElUsuario
             Else
-                If Formato.ValorNulo(PathFicheroSalida) Then
+                If Formato.ValorNulo(PathFicheroSalida) OrElse objEntrada Is Nothing Then
                     CadError = Idioma.ObtenerMensaje(cIdioma.enumMensajes.FicheroNoExiste, "DPR")
                     Return eCodigoRetorno.Excepcion
                 Else
@@ -259,7 +259,10 @@ Friend Class cZipUtil : Implements IDisposable
         entradas = Contenido(zipFic)
         ' Nothing from Contenido (missing file, unreadable archive or no entries) gives False.
         If Not entradas Is Nothing Then
+            Dim strNombre As String = IO.Path.GetFileNameWithoutExtension(zipFic)
             For Each entry As ZipEntry In entradas
+                If String.Equals(entry.Name, strNombre & ".xml", StringComparison.OrdinalIgnoreCase) Then blnAtomico = True
+                If String.Equals(entry.Name, strNombre, StringComparison.OrdinalIgnoreCase) Then blnFrancesco = True
                 If blnAtomico And blnFrancesco Then Exit For
             Next
             If blnAtomico And blnFrancesco Then
