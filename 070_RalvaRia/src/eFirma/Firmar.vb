@@ -187,7 +187,7 @@ Friend Class Firmar
     ''' string.
     ''' </summary>
     Public Function FicheroBinarioABase64(FicheroOrigen As String, ByRef CadenaB64Resultante As String, ByRef CadError As String) As Boolean
-        Dim FileS As FileStream
+        Dim FileS As FileStream = Nothing
         Dim BufferedS As BufferedStream
         Dim bytBuffer As Byte()
         Dim CadenaB64 As String
@@ -217,6 +217,8 @@ Friend Class Firmar
         Catch e As Exception
             CadError = e.Message
             FicheroBinarioABase64 = False
+        Finally
+            If FileS IsNot Nothing Then FileS.Close()
         End Try
     End Function
 
