@@ -528,8 +528,12 @@ Partial Class frmProgreso
 
         ' Construye el request multipart para el envio del tramite
         Dim lista As New List(Of cComunicaciones.ClasParametro)
-        ' Sends the first IPv4 address found for the local host name.
-        Dim ip As String = System.Net.Dns.GetHostEntry(My.Computer.Name).AddressList.FirstOrDefault(Function(i) i.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork).ToString
+        ' Sends the first IPv4 address found for the local host name, or an empty value if there is none.
+        Dim ip As String = String.Empty
+        Try
+            ip = If(System.Net.Dns.GetHostEntry(My.Computer.Name).AddressList.FirstOrDefault(Function(i) i.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork)?.ToString, String.Empty)
+        Catch ex As Exception
+        End Try
         lista.Add(New cComunicaciones.ClasParametro("idTramite", Me._id_tramite))
         lista.Add(New cComunicaciones.ClasParametro("codAccesoNif", Me._codaccesonif))
         lista.Add(New cComunicaciones.ClasParametro("tipoRegistro", Me._tiporegistro))
