@@ -311,12 +311,14 @@ Public Class usrDepuracion
 
       panelAltura = Me.splitContenidor.SplitterDistance
       Me.btnMinimitzarDepuracio.Text = chrMinimitzar
+      bDepuracionMaximizada = True
 
     Else
 
       ' Snaps a drag that reached the bottom to the exact collapsed position.
       MaximizarDepuracion(False)
       Me.btnMinimitzarDepuracio.Text = chrMaximitzar
+      bDepuracionMaximizada = False
 
     End If
 

@@ -108,4 +108,35 @@ Public Class UsrDepuracionTests
         End Try
     End Sub
 
+    ' Arrastra el separador con el ratón hasta y (coordenadas del SplitContainer).
+    Private Shared Sub Arrastrar(ByVal split As SplitContainer, ByVal y As Integer)
+        Dim x As Integer = split.Width \ 2
+        For Each paso In {New KeyValuePair(Of String, Integer)("OnMouseDown", split.SplitterDistance + 1),
+                          New KeyValuePair(Of String, Integer)("OnMouseMove", y),
+                          New KeyValuePair(Of String, Integer)("OnMouseUp", y)}
+            GetType(SplitContainer).GetMethod(paso.Key, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(split, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, paso.Value, 0)})
+            Application.DoEvents()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ElBotonDelPanelRestauraLaDepuracionPlegadaArrastrando()
+        Using frm As New Form With {.Width = 1000, .Height = 600}
+            Dim depuracion As New usrDepuracion With {.Dock = DockStyle.Fill}
+            frm.Controls.Add(depuracion)
+            frm.Show()
+            Application.DoEvents()
+            Dim split = Buscar(Of SplitContainer)(depuracion, "splitContenidor")
+            Dim boton = Buscar(Of Button)(depuracion, "btnMinimitzarDepuracio")
+
+            ' El usuario pliega la depuración arrastrando el separador hasta abajo; un clic la vuelve a abrir.
+            Arrastrar(split, split.Height - 2)
+            Dim plegado As Integer = split.SplitterDistance
+            Assert.True(plegado >= depuracion.Height - boton.Height - 3)
+            boton.PerformClick()
+            Application.DoEvents()
+            Assert.True(split.SplitterDistance < plegado)
+        End Using
+    End Sub
+
 End Class
