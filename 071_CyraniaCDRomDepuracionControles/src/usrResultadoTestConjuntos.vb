@@ -531,6 +531,7 @@ Friend NotInheritable Class usrResultadoTestConjuntos
         End If
         g.RotateTransform(270)
         g.DrawString(headerLabel.Text, f, Brushes.Black, 0, 0)
+        f.Dispose()
 
     End Sub
 
