@@ -129,9 +129,10 @@ Public Class EvneniaAfegirCapaSegell
 
             CBAmpli.SaveState()
             CBAmpli.AddImage(fitxerImatgeLogo)
-            CBAmpli.EndLayer()
+            CBAmpli.RestoreState()
 
             CBAmpli.RestoreState()
+            CBAmpli.EndLayer()
             CBAmpli.Stroke()
 
             ' Close writes the finished document into MSFrontal. It must run before ToArray, or
@@ -258,9 +259,10 @@ Public Class EvneniaAfegirCapaSegell
 
             CBAmpli.SaveState()
             CBAmpli.AddImage(fitxerImatgeLogo)
-            CBAmpli.EndLayer()
+            CBAmpli.RestoreState()
 
             CBAmpli.RestoreState()
+            CBAmpli.EndLayer()
             CBAmpli.Stroke()
 
             StamperPrincipal.Close()
