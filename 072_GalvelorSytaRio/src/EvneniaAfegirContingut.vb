@@ -155,7 +155,7 @@ Public Class SytaRioCrea
 
             If Not llistaParaules Is Nothing Then
                 CBPdfUnder.BeginLayer(TextLayer)
-                InsertarText(CBPdf, llistaParaules)
+                InsertarText(CBPdfUnder, llistaParaules)
                 CBPdfUnder.EndLayer()
             End If
 
@@ -201,10 +201,8 @@ Public Class SytaRioCrea
                 End If
             End If
 
-            If dimensionsPagina <> eTamanoPagina.MidaPagina Then
-                ImgDpiVt = yResolution
-                ImgDpiHz = xResolution
-            End If
+            ImgDpiVt = yResolution
+            ImgDpiHz = xResolution
 
             InsertarImatge(docPdf, CBPdf, imatgeMemStr, dimensionsPagina)
 
@@ -252,6 +250,8 @@ Public Class SytaRioCrea
             ImgDpiHz = imgSDW.HorizontalResolution
 
             InsertarImatge(docPdf, CBPdf, imatgeMemStr, dimensionsPagina)
+            imgItext.SetAbsolutePosition(0, 0)
+            CBPdf.AddImage(imgItext, False)
 
             InsertarRectangles(CBPdf, llistaParaules)
 
@@ -285,6 +285,8 @@ Public Class SytaRioCrea
             ImgDpiHz = imgSDW.HorizontalResolution
 
             InsertarImatge(docPdf, CBPdf, imatgeMemStr, dimensionsPagina)
+            imgItext.SetAbsolutePosition(0, 0)
+            CBPdf.AddImage(imgItext, False)
 
             InsertarText(CBPdf, llistaParaules)
             InsertarRectangles(CBPdf, llistaParaules)
@@ -556,11 +558,17 @@ Public Class SytaRioCrea
 
             pdfDoc.NewPage()
             ' ScaleToFit sets an absolute size, so this call decides the final size at 72 / dpi
-            ' points per pixel.
+            ' points per pixel; on an A3 or A4 page, no larger than the page.
+            Dim maxAmple As Single = Single.MaxValue
+            Dim maxAlt As Single = Single.MaxValue
+            If dimensionsPag = eTamanoPagina.A3 OrElse dimensionsPag = eTamanoPagina.A4 Then
+                maxAmple = pdfDoc.PageSize.Width
+                maxAlt = pdfDoc.PageSize.Height
+            End If
             If ImgDpiHz > 0 AndAlso ImgDpiVt > 0 Then
-                imgItext.ScaleToFit(imgItext.Width / ImgDpiHz * 72, imgItext.Height / ImgDpiVt * 72)
+                imgItext.ScaleToFit(Math.Min(imgItext.Width / ImgDpiHz * 72, maxAmple), Math.Min(imgItext.Height / ImgDpiVt * 72, maxAlt))
             Else
-                imgItext.ScaleToFit(imgItext.Width, imgItext.Height)
+                imgItext.ScaleToFit(Math.Min(imgItext.Width, maxAmple), Math.Min(imgItext.Height, maxAlt))
             End If
 
             Return 0
@@ -713,7 +721,7 @@ Public Class SytaRioCrea
                                 If ImgDpiHz > 0 AndAlso ImgDpiVt > 0 Then
                                     textElevacion = (textElevacion * 72) / ImgDpiHz
                                 Else
-                                    textElevacion = (textElevacion / ImgDpiHz)
+                                    If ImgDpiHz > 0 Then textElevacion = (textElevacion / ImgDpiHz)
                                 End If
                                 cb.SetTextRise(textElevacion)
                             End If

@@ -162,6 +162,35 @@ Public Class SytaRioTests
         Assert.Equal(PdfFormField.FF_READ_ONLY, flags.IntValue And PdfFormField.FF_READ_ONLY)
     End Sub
 
+    ' Ancho y alto (en puntos) con que la página 1 dibuja su imagen: la matriz "w 0 0 h x y cm" previa al Do.
+    Private Shared Function TamanoImagenDibujada(pdf As Byte()) As SizeF
+        Dim contenido As String = System.Text.Encoding.ASCII.GetString(New PdfReader(pdf).GetPageContent(1))
+        Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(contenido, "([\d.]+) 0 0 ([\d.]+) [\d.-]+ [\d.-]+ cm\s*/\w+ Do")
+        Assert.True(m.Success, contenido)
+        Return New SizeF(Single.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), Single.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture))
+    End Function
+
+    <Fact>
+    Public Sub PaginaA4ConImagenMayorQueLaPaginaLaContiene()
+        ' Como 054: una imagen por página A4. Esta mide el doble de un A4 a su resolución.
+        Dim ppp As Single = Image.FromStream(Pagina(2480, 3508, 150, Imaging.ImageFormat.Png)).HorizontalResolution
+        Dim grande As MemoryStream = Pagina(CInt(2 * 595 * ppp / 72), CInt(2 * 842 * ppp / 72), 150, Imaging.ImageFormat.Png)
+        Dim pdf As New SytaRioCrea
+        pdf.InicialitzarPDF(SytaRioCrea.eTipoPDF.PDF, "", "", "", "", "", Nothing)
+        pdf.InsertarImatge(New MemoryStream(grande.ToArray), TipoTamanoPagina.eTamanoPagina.A4, "", "")
+        pdf.FinalitzarPDF()
+        Dim pdf416 As New SytaRioCrea416
+        pdf416.InicialitzarPDF(False, "", "", "", "", "")
+        pdf416.InsertarImatge(New MemoryStream(grande.ToArray), TipoTamanoPagina.eTamanoPagina.A4, "", "")
+        pdf416.FinalitzarPDF()
+
+        For Each bytes As Byte() In {pdf.PdfOnMemory.ToArray, pdf416.PdfOnMemory.ToArray}
+            Dim dibujada As SizeF = TamanoImagenDibujada(bytes)
+            Assert.InRange(dibujada.Width, 590.0F, 595.5F)
+            Assert.InRange(dibujada.Height, 836.0F, 842.5F)
+        Next
+    End Sub
+
     ' Certificado autofirmado con su clave; el de sello de tiempo lleva el uso timeStamping.
     Private Shared Function Certificado(dn As String, claves As AsymmetricCipherKeyPair, selloTiempo As Boolean) As Org.BouncyCastle.X509.X509Certificate
         Dim gen As New X509V3CertificateGenerator()
