@@ -14,7 +14,7 @@ Public Class SytaRioAnnotations
     ''' writes through them, so helpers only work between document.Open and document.Close in
     ''' CreaAnnotations.
     ''' </summary>
-    Private Shared writer As PdfWriter = PdfWriter.GetInstance(document, New FileStream("C:\Proves\Prova.pdf", FileMode.OpenOrCreate))
+    Private Shared writer As PdfWriter = PdfWriter.GetInstance(document, New FileStream("C:\Proves\Prova.pdf", FileMode.Create))
 
     Private Shared Sub CrearAnotacions()
         ' Each note icon is 20 x 20 points; the boolean sets whether its popup starts open and the
@@ -52,7 +52,7 @@ Public Class SytaRioAnnotations
         document.Add(movie)
 
         ' Link annotations
-        Dim javascript As PdfAnnotation = PdfAnnotation.CreateLink(writer, New Rectangle(200, 700, 300, 800), PdfAnnotation.HIGHLIGHT_INVERT, PdfAction.JavaScript("app.alert('Hello');\r", writer))
+        Dim javascript As PdfAnnotation = PdfAnnotation.CreateLink(writer, New Rectangle(200, 700, 300, 800), PdfAnnotation.HIGHLIGHT_INVERT, PdfAction.JavaScript("app.alert('Hello');" & vbCr, writer))
         writer.AddAnnotation(javascript)
         ' Here we only define the name of the destination.
         Dim internal1 As PdfAnnotation = PdfAnnotation.CreateLink(writer, New Rectangle(200, 550, 300, 650), PdfAnnotation.HIGHLIGHT_OUTLINE, "top")
@@ -213,6 +213,7 @@ Public Class SytaRioAnnotations
         field.SetWidget(New Rectangle(40, 780, 120, 800), PdfAnnotation.HIGHLIGHT_NONE)
         field.FieldName = "languageCombo"
 
+        field.SetAppearance(PdfAnnotation.APPEARANCE_NORMAL, appearance)
         field.SetAppearance(PdfAnnotation.APPEARANCE_ROLLOVER, appearance)
         field.ValueAsString = "Angles"
         writer.AddAnnotation(field)
@@ -336,8 +337,8 @@ Public Class SytaRioAnnotations
             ' gives 766 to 748, and i = 2 gives 726 to 708.
             Dim r As Rectangle = New Rectangle(40, 806 - i * 40, 60, 788 - i * 40)
             addRadioButton(writer, r, group, languages(i), appearances, i = 0)
-            writer.AddAnnotation(group)
         Next
+        writer.AddAnnotation(group)
     End Sub
 
 
