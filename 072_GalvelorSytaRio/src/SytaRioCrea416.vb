@@ -42,8 +42,8 @@ Public Class SytaRioCrea416
         Dim metadades As String
         Dim b() As Byte = reader.Metadata
         b = reader.Metadata
-        ' ASCII decoding turns every non-ASCII byte of the metadata into "?".
-        Dim enc As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding
+        ' The metadata bytes are decoded as UTF-8.
+        Dim enc As System.Text.UTF8Encoding = New System.Text.UTF8Encoding
         metadades = enc.GetString(b)
 
         fileOutput = metadades
@@ -569,6 +569,14 @@ Public Class SytaRioCrea416
                     ' per això es torna a crear el camp.
 
                     Dim CheckBox As RadioCheckField
+                    Dim marcat As Boolean
+                    If Not Boolean.TryParse(valor, marcat) Then
+                        If IsNumeric(valor) Then
+                            marcat = CBool(valor)
+                        Else
+                            marcat = Len(valor) > 0 AndAlso Not String.Equals(valor, "Off", StringComparison.OrdinalIgnoreCase)
+                        End If
+                    End If
 
                     ' The new field is added under the same name through the class-level stamper.
                     ' That stamper is opened by AfegirClauValor, so this method only works when
@@ -578,9 +586,10 @@ Public Class SytaRioCrea416
                     CheckBox = New RadioCheckField(stamper.Writer, New Rectangle(PosicioCamp.X, PosicioCamp.Y, PosicioCamp.Xtr, PosicioCamp.Ytr), ConceAct, "On")
                     ' Checkbox
                     CheckBox.CheckType = RadioCheckField.TYPE_CROSS
-                    ' CBool accepts "True" or "False" in any case, and numeric strings, where any
-                    ' nonzero number checks the box. Any other text raises an exception.
-                    CheckBox.Checked = CBool(valor)
+                    ' "True" or "False" in any case, and numeric strings, where any nonzero number
+                    ' checks the box, are accepted. Any other text is taken as a state name, and
+                    ' every state but "Off" or an empty value checks the box.
+                    CheckBox.Checked = marcat
                     CheckBox.Options = 0
                     CheckBox.Options = TextField.READ_ONLY
                     CheckBox.BorderWidth = 0
@@ -725,7 +734,9 @@ Public Class SytaRioCrea416
             docPdf = New Document
             wtr = PdfWriter.GetInstance(docPdf, pdfMS)
 
-            wtr.SetFullCompression()
+            If Not esPDFA Then
+                wtr.SetFullCompression()
+            End If
             ' Document info and the PDF/A level are set before Open, because iText reads them when
             ' the document opens. The output intent is added after Open, because it needs an open
             ' writer to put the ICC profile in the body.
@@ -733,6 +744,7 @@ Public Class SytaRioCrea416
 
             If esPDFA Then
                 wtr.PDFXConformance = PdfWriter.PDFA1A
+                wtr.SetTagged()
             End If
 
             docPdf.Open()
@@ -790,6 +802,7 @@ Public Class SytaRioCrea416
             imgSDW = System.Drawing.Image.FromStream(imatgeMemStr)
             imatgeSDW_VTdpi = imgSDW.VerticalResolution
             imatgeSDW_HZdpi = imgSDW.HorizontalResolution
+            imgSDW.Dispose()
 
             ' The private overload reads the image from the same stream again and leaves the
             ' result in imgItext, which is drawn below at the page's lower-left corner.
@@ -857,8 +870,12 @@ Public Class SytaRioCrea416
 
             pdfDoc.NewPage()
 
-            ' Aquest ScaleToFit fa que no capigui la imatge
-            imgItext.ScaleToFit((imgItext.Width / imgSDW.HorizontalResolution) * 72.0F, (imgItext.Height / imgSDW.VerticalResolution) * 72.0F)
+            ' Aquest ScaleToFit no fa la imatge més gran que una pàgina A3 o A4
+            If dimensionsPag = eTamanoPagina.A3 OrElse dimensionsPag = eTamanoPagina.A4 Then
+                imgItext.ScaleToFit(Math.Min((imgItext.Width / imgSDW.HorizontalResolution) * 72.0F, pdfDoc.PageSize.Width), Math.Min((imgItext.Height / imgSDW.VerticalResolution) * 72.0F, pdfDoc.PageSize.Height))
+            Else
+                imgItext.ScaleToFit((imgItext.Width / imgSDW.HorizontalResolution) * 72.0F, (imgItext.Height / imgSDW.VerticalResolution) * 72.0F)
+            End If
             Return 0
 
         Catch ex As Exception
@@ -1049,6 +1066,7 @@ Public Class SytaRioCrea416
         outCopy.AddPage(page9)
 
         docOutput.Close()
+        PrincipalReader.Close()
         System.IO.File.WriteAllBytes("Z:\scratch\dev\fusió\PDF\Temp\1.prova.pdf", ms2.ToArray)
     End Sub
 
@@ -1083,8 +1101,8 @@ Public Class SytaRioCrea416
 
         Dim docOutput As Document = New Document(PrincipalReader.GetPageSizeWithRotation(1))
         Dim outCopy As PdfCopy
-        ' Append mode writes the new PDF after any bytes already in the file.
-        outCopy = New PdfCopy(docOutput, New IO.FileStream("Z:\scratch\dev\fusió\PDF\Temp\11.pdf", IO.FileMode.Append))
+        ' Create mode replaces any file already at this path.
+        outCopy = New PdfCopy(docOutput, New IO.FileStream("Z:\scratch\dev\fusió\PDF\Temp\11.pdf", IO.FileMode.Create))
         docOutput.Open()
 
         Dim page1 As PdfImportedPage
