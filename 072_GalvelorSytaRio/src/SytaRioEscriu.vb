@@ -9,7 +9,8 @@ Public Class SytaRioEscriu
             ' doc.Close has already closed this stream, and ToArray still works on a closed
             ' MemoryStream.
             Dim ms As IO.MemoryStream = AfegirParaula(doc, paraula, rect)
-            Dim pdfPag As New iTextSharp.text.pdf.PdfReader(New iTextSharp.text.pdf.RandomAccessFileOrArray(ms), Nothing)
+            Dim pdfPag As New iTextSharp.text.pdf.PdfReader(ms.ToArray)
+            pdfPag.Close()
 
             'guardem el fitxer
             IO.File.WriteAllBytes(pdf, ms.ToArray)
