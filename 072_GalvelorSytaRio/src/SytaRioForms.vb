@@ -126,7 +126,6 @@ Public Class SytaRioForms
           ' Type 2 is a checkbox. It is removed and recreated in the same place as a cross,
           ' which must happen before the field is regenerated.
           Case 2
-            formModificado.RemoveField(NomCampCheck)
             'Creem el nou CheckBox del tipus que sigui
             Dim nouCB As New RadioCheckField(stamper.Writer, New Rectangle(CType(rect.X, Single), CType(rect.Y, Single), CType(rect.Xtr, Single), CType(rect.Ytr, Single)), NomCampCheck, "On")
             nouCB.CheckType = RadioCheckField.TYPE_CROSS
@@ -136,7 +135,9 @@ Public Class SytaRioForms
             nouCB.Options = PdfFormField.FF_READ_ONLY
             nouCB.BorderWidth = 0
             nouCB.FontSize = 10
-            stamper.AddAnnotation(nouCB.CheckField, NumpagActual)
+            Dim campCB As PdfFormField = nouCB.CheckField
+            formModificado.RemoveField(NomCampCheck)
+            stamper.AddAnnotation(campCB, NumpagActual)
           Case Else
             formModificado.SetField(NomCampCheck, valor, valor)
         End Select
