@@ -249,11 +249,12 @@ Partial Public Class SytaRioLee
                     End If
 
                     Dim imagenNueva As New ImagenLeida
-                    ' The TIFF branch depends only on a BitsPerComponent of 1, not on the filter.
+                    ReDim Preserve obI(lngImageNumber)
+                    ' The TIFF branch needs a BitsPerComponent of 1 and CCITT fax data.
                     ' The G4 header is built from this image's Width, Height and data length and
                     ' written ahead of the data. For example, 2480 x 3508 with 50000 bytes of data
                     ' gives a header describing those values, then the 50000 bytes.
-                    If obI(lngImageNumber) = True Then
+                    If obI(lngImageNumber) = True AndAlso tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.TIF Then
                         ReDim Preserve lobjK(lngImageNumber)
                         lobjK(lngImageNumber) = bytes.Length
                         Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(dobjXAmp(lngImageNumber), dobjYLuz(lngImageNumber), lobjK(lngImageNumber), 0, 0)
@@ -367,20 +368,20 @@ Partial Public Class SytaRioLee
 
 
                 Dim rectangulo_x0 As String = CType(PdfReader.GetPdfObject(anotacion.Get(PdfName.RECT)), PdfArray).ArrayList(0).ToString()
-                ' The dot is swapped for a comma before CDbl, so "12.5" parses as 12.5 only under
-                ' a culture whose decimal separator is a comma.
-                rectangulo_x0 = rectangulo_x0.Replace(".", ",")
+                ' The dot is swapped for the current culture's decimal separator before CDbl, so
+                ' "12.5" parses as 12.5 under any culture.
+                rectangulo_x0 = rectangulo_x0.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                 Dim RectP1 As Point
                 RectP1.X = CDbl(rectangulo_x0)
                 Dim rectangulo_y0 As String = CType(PdfReader.GetPdfObject(anotacion.Get(PdfName.RECT)), PdfArray).ArrayList(1).ToString()
-                rectangulo_y0 = rectangulo_y0.Replace(".", ",")
+                rectangulo_y0 = rectangulo_y0.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                 RectP1.Y = CDbl(rectangulo_y0)
                 Dim rectangulo_x1 As String = CType(PdfReader.GetPdfObject(anotacion.Get(PdfName.RECT)), PdfArray).ArrayList(2).ToString()
-                rectangulo_x1 = rectangulo_x1.Replace(".", ",")
+                rectangulo_x1 = rectangulo_x1.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                 Dim RectP2 As Point
                 RectP2.X = CDbl(rectangulo_x1)
                 Dim rectangulo_y1 As String = CType(PdfReader.GetPdfObject(anotacion.Get(PdfName.RECT)), PdfArray).ArrayList(3).ToString()
-                rectangulo_y1 = rectangulo_y1.Replace(".", ",")
+                rectangulo_y1 = rectangulo_y1.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                 RectP2.Y = CDbl(rectangulo_y1)
 
                 ' Point and Rectangle hold integers, so coordinates are rounded. PDF Rect is [x0
@@ -415,6 +416,7 @@ Partial Public Class SytaRioLee
             Next
 
         End If
+        reader.Close()
         Return textPosicioImatge
 
     End Function
