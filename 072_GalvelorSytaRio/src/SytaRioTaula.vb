@@ -9,7 +9,7 @@ Public Class SytaRioTaula
 
     Private Shared docPdf As iTextSharp.text.Document
     Private Shared pdfMS As System.IO.MemoryStream
-    Private Shared Property BaseColor
+    Private Shared Property BaseColor As iTextSharp.text.BaseColor
 
     Private Shared CBpdf As iTextSharp.text.pdf.PdfContentByte
     Private Shared wtr As iTextSharp.text.pdf.PdfWriter
@@ -80,7 +80,7 @@ Public Class SytaRioTaula
         table.AddCell(cellHeader)
 
         ' Color de fondo para el resto del header
-        table.DefaultCell.BackgroundColor = BaseColor.LIGHT_GRAY
+        table.DefaultCell.BackgroundColor = BaseColor.LightGray
 
         'Rellenamos el interior del header
         For i As Integer = 0 To 0
@@ -98,7 +98,7 @@ Public Class SytaRioTaula
         ' Footer de la tabla
         ' ========================================================================
         cellFont = New Font()
-        cellFont.Color = BaseColor.DARK_GRAY
+        cellFont.Color = BaseColor.DarkGray
 
         Dim cellFooter = New PdfPCell(New Phrase("Peu de la taula.", cellFont))
         ' Expandimos el footer a 7 columnas
