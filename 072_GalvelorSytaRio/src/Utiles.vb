@@ -155,8 +155,10 @@ Public Class Utiles
                             searchBuffer(0) = buff
                             Dim Counter2 As Integer = 1
 
-                            While Counter2 < searchLength
-                                If buff = searchBuffer(Counter2) Then Exit While
+                            While Counter2 < searchLength AndAlso Counter + Counter2 < originalFileLength
+                                buff = binReader.ReadByte()
+                                searchBuffer(Counter2) = buff
+                                If buff <> searchTermsBytes(Counter2) Then Exit While
                                 Counter2 += 1
                             End While
 
@@ -165,6 +167,12 @@ Public Class Utiles
                                 ' We found the search term
                                 matchesFound += 1
                                 binWriter.Write(replaceTermsBytes)
+                                Counter += Counter2 - 1
+
+                            ElseIf Counter + Counter2 = originalFileLength Then
+
+                                ' The file ends inside a partial match, write out the bytes read
+                                binWriter.Write(searchBuffer, 0, Counter2)
                                 Counter += Counter2 - 1
 
                             Else
@@ -202,6 +210,7 @@ Public Class Utiles
             Dim r As PdfReader = New PdfReader(ranIn, Nothing)
 
             ObtenerNumeroPaginas = r.NumberOfPages
+            r.Close()
 
         Catch ex As Exception
             Throw
@@ -296,6 +305,7 @@ Public Class Utiles
                 pageproperty.SetFontAndSize(fBase, TamanoFuente)
                 pageproperty.ShowText(Text)
                 pageproperty.EndText()
+                pageproperty.RestoreState()
                 pageproperty.SaveState()
 
             End If
@@ -303,8 +313,8 @@ Public Class Utiles
             ' The image is painted after the text in the same layer, so where they overlap the
             ' logo covers the text.
             pageproperty.AddImage(img)
-            pageproperty.EndLayer()
             pageproperty.RestoreState()
+            pageproperty.EndLayer()
             pageproperty.Stroke()
 
             ' Close writes the stamped PDF into output and must come before ToArray. ToArray still
@@ -387,13 +397,14 @@ Public Class Utiles
                 pageproperty.SetFontAndSize(fBase, TamanoFuente)
                 pageproperty.ShowText(Text)
                 pageproperty.EndText()
+                pageproperty.RestoreState()
                 pageproperty.SaveState()
 
             End If
 
-            pageproperty.EndLayer()
-
             pageproperty.RestoreState()
+
+            pageproperty.EndLayer()
             pageproperty.Stroke()
 
             stamper.Close()
@@ -579,12 +590,13 @@ Public Class Utiles
             contenidoCapa.ShowText(Text)
 
             contenidoCapa.EndText()
+            contenidoCapa.RestoreState()
             contenidoCapa.SaveState()
 
             contenidoCapa.AddImage(logoSignatura)
 
-            contenidoCapa.EndLayer()
             contenidoCapa.RestoreState()
+            contenidoCapa.EndLayer()
             contenidoCapa.Stroke()
 
             stamper.Close()
@@ -737,7 +749,7 @@ Public Class Utiles
 
     ''' <summary>
     ''' PdfCopy copies pages only. Document-level entries of both inputs, such as embedded files and
-    ''' page labels, are not in the result. AfegirAdjuntsExtrets re-adds the files.
+    ''' page labels, are carried over only when their flags are set. AfegirAdjuntsExtrets re-adds the files.
     ''' </summary>
     Public Shared Function Concatenar(ByVal PdfPrincipal As Byte(), ByVal PdfAnexat As Byte(), ByVal mantenerEtiquetas As Boolean, ByVal tienenAdjuntos As Boolean) As Byte()
 
@@ -771,9 +783,27 @@ Public Class Utiles
 
         Next
 
+        If mantenerEtiquetas Then
+            pageLabels = New PdfPageLabels()
+            iPageLabels = 1
+            ObtenerEtiquetas(PdfPrincipal)
+            iPageLabels = readerDoc1.NumberOfPages + 1
+            ObtenerEtiquetas(PdfAnexat)
+            outputDocConcatenar.PageLabels = pageLabels
+        End If
+
         docConcatenar.Close()
 
         Concatenar = msConcatenar.ToArray()
+
+        If tienenAdjuntos Then
+            Dim listaAdjunts As New List(Of Estructuras.FicheroAdjunto)
+            ObtenerAdjuntos(PdfPrincipal)
+            CopiarAdjunts(listaAdjunts)
+            ObtenerAdjuntos(PdfAnexat)
+            CopiarAdjunts(listaAdjunts)
+            Concatenar = AfegirAdjuntsExtrets(msConcatenar.ToArray(), listaAdjunts)
+        End If
 
     End Function
     Public Shared Function ObtenerPaginaComoPDF(ByVal PdfByContent As Byte(), ByVal NumPag As Integer) As Byte()
@@ -885,7 +915,7 @@ Public Class Utiles
 
     Private Shared Sub FormatEncoding()
         Dim ruta As String = "C:\trabajo\lista.xml"
-        Dim campoField(IO.File.ReadAllBytes(ruta).Length) As Byte
+        Dim campoField(IO.File.ReadAllBytes(ruta).Length - 1) As Byte
 
         Dim fs As System.IO.FileStream = System.IO.File.Open(ruta, System.IO.FileMode.Open)
         Dim pdfByte As Byte()
@@ -1220,7 +1250,13 @@ Public Class Utiles
             End If
 
             Dim embeded_files_name_tree As PdfDictionary = names_dictionary.GetAsDict(PdfName.EMBEDDEDFILES)
+            If (embeded_files_name_tree Is Nothing) Then
+                Return listaAttachments
+            End If
             Dim filearray As PdfArray = embeded_files_name_tree.GetAsArray(PdfName.NAMES)
+            If (filearray Is Nothing) Then
+                Return listaAttachments
+            End If
 
             Dim descAdjunt As String = ""
             Dim pdfArr As PdfDictionary
