@@ -239,7 +239,11 @@ Public Class Utils
                 End If
             End If
 
-            imgItext = iTextSharp.text.Image.GetInstance(imatgeMemStr.ToArray)
+            Try
+                imgItext = iTextSharp.text.Image.GetInstance(imatgeMemStr.ToArray)
+            Catch ex As Exception
+                ' InsertarImatge decodes the bytes with System.Drawing when iText cannot.
+            End Try
 
 
             InsertarImatge(docPdf, CBPdf, imatgeMemStr, dimensionsPagina)
@@ -271,6 +275,7 @@ Public Class Utils
                 ' If iText cannot decode the bytes, they are decoded with System.Drawing and
                 ' converted.
                 Dim img As System.Drawing.Image
+                imatgeMemStr.Position = 0
                 img = System.Drawing.Image.FromStream(imatgeMemStr)
                 imgItext = ImatgeIText(img)
                 img.Dispose()
