@@ -297,7 +297,7 @@ Public Class ArbolDirectorios
 			' Only the first character of PathSeparator is checked. A label containing it would
 			' split the folder when paths are built from FullPath.
 			If ccEtiqueta.IndexOfAny(New Char() {CChar(Arbol.PathSeparator)}) = -1 Then
-				If (e.Label Is Nothing AndAlso TieneOtroHermanoIgual(e.Node, ccEtiqueta)) OrElse (e.Label IsNot Nothing AndAlso TieneHermanosIguales(e.Node, ccEtiqueta)) Then
+				If TieneHermanosIguales(e.Node, ccEtiqueta, If(e.Label Is Nothing, e.Node, Nothing)) Then
 					Mensaje.MostrarExclamacion(My.Resources.ErrorArbolDirNombreRepetido, ParentForm)
 					e.CancelEdit = True
 					e.Node.BeginEdit()
@@ -409,21 +409,12 @@ Public Class ArbolDirectorios
 	End Function
 
 	''' <summary>
-	''' The edited node is among the siblings checked. A label equal to its own current text,
-	''' ignoring case and outer spaces, therefore counts as repeated.
+	''' The edited node is among the siblings checked, unless it is given as ndExcluido. A label
+	''' equal to its own current text, ignoring case and outer spaces, otherwise counts as repeated.
 	''' </summary>
-	Private Shared Function TieneHermanosIguales(ByVal ndNodo As Nodo, ByVal ccTexto As String) As Boolean
+	Private Shared Function TieneHermanosIguales(ByVal ndNodo As Nodo, ByVal ccTexto As String, Optional ByVal ndExcluido As TreeNode = Nothing) As Boolean
 		For Each nd As Nodo In ndNodo.Parent.Nodes
-			If nd.Text.ToUpper.Trim = ccTexto.ToUpper.Trim Then
-				Return True
-			End If
-		Next
-		Return False
-	End Function
-
-	Private Shared Function TieneOtroHermanoIgual(ByVal ndNodo As TreeNode, ByVal ccTexto As String) As Boolean
-		For Each nd As TreeNode In ndNodo.Parent.Nodes
-			If nd IsNot ndNodo AndAlso nd.Text.ToUpper.Trim = ccTexto.ToUpper.Trim Then
+			If nd IsNot ndExcluido AndAlso nd.Text.ToUpper.Trim = ccTexto.ToUpper.Trim Then
 				Return True
 			End If
 		Next
