@@ -128,6 +128,7 @@ Public Class Guion
     Public Sub Ejecutar(Optional ByVal segundos As Integer = 180)
         Dim limite = Date.Now.AddSeconds(segundos)
         Dim sinVentanas = Date.MinValue
+        Dim esperas = 0
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim visibles = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
@@ -147,6 +148,12 @@ Public Class Guion
                                    If arriba.Modal Then arriba.DialogResult = If(TypeOf arriba Is Mensaje, DialogResult.No, DialogResult.Cancel) Else arriba.BeginInvoke(New MethodInvoker(AddressOf arriba.Close))
                                    Return
                                End If
+                               ' Un diálogo cerrado cuyo ShowDialog aún no ha vuelto (su bucle sigue en la pila): quien lo abrió no ha
+                               ' leído todavía su resultado. Se espera unos pasos del temporizador, no más, porque una ventana modal
+                               ' también puede ocultarse a propósito mientras abre otra.
+                               Dim bucles = New StackTrace().GetFrames().Count(Function(m) m.GetMethod().Name = "ShowDialog" AndAlso m.GetMethod().DeclaringType Is GetType(Form) AndAlso m.GetMethod().GetParameters().Length = 1)
+                               If bucles > visibles.Where(Function(x) x.Modal).Count() AndAlso esperas < 5 Then esperas += 1 : Return
+                               esperas = 0
                                If _pasos.Count = 0 OrElse arriba.GetType().Name <> _pasos.Peek().Key Then Return
                                Vistos.Add(arriba.GetType().Name & If(TypeOf arriba Is Mensaje, ": " & TextoMensaje(arriba), ""))
                                ' Fuera del Tick: en Mono el temporizador no vuelve a saltar mientras dura su Tick, y la
