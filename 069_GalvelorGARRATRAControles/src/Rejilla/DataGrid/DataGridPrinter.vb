@@ -398,7 +398,7 @@ Friend NotInheritable Class DataGridPrinter
     Private Sub ThePrintDocument_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles ThePrintDocument.BeginPrint
 
         Dim paginaHoriz As PaginaH
-        Dim ologueDialog As PrintDialog
+        Dim oPrintDialog As PrintDialog
         Dim oPageSetupDialog As New PageSetupDialog
         Dim listaFilas As New List(Of DataGridViewRow)
 
@@ -424,19 +424,19 @@ Friend NotInheritable Class DataGridPrinter
             oPageSetupDialog = Nothing
 
             'fijar que el número de copias
-            ologueDialog = New PrintDialog
-            ologueDialog.PrinterSettings = ThePrintDocument.PrinterSettings
+            oPrintDialog = New PrintDialog
+            oPrintDialog.PrinterSettings = ThePrintDocument.PrinterSettings
 
             'permitir imprimir filas (registros) seleccionadas
             If TheDataGrid.SelectedRows.Count > 1 Then
-                ologueDialog.AllowSelection = True
-                ologueDialog.PrinterSettings.PrintRange = PrintRange.Selection
+                oPrintDialog.AllowSelection = True
+                oPrintDialog.PrinterSettings.PrintRange = PrintRange.Selection
             Else
-                ologueDialog.AllowSelection = False
+                oPrintDialog.AllowSelection = False
             End If
 
             'mostrar menu de opciones de impresora
-            If ologueDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            If oPrintDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then
                 e.Cancel = Not e.Cancel
                 ThePreviewDialog.Close()
                 Exit Sub
@@ -444,9 +444,9 @@ Friend NotInheritable Class DataGridPrinter
 
             ' AllowSelection is reused to hold whether the user kept the Selection range. It is
             ' stored in bSoloSeleccion for later renderings.
-            ologueDialog.AllowSelection = ologueDialog.PrinterSettings.PrintRange = PrintRange.Selection
-            ThePrintDocument.PrinterSettings = ologueDialog.PrinterSettings
-            bSoloSeleccion = ologueDialog.AllowSelection
+            oPrintDialog.AllowSelection = oPrintDialog.PrinterSettings.PrintRange = PrintRange.Selection
+            ThePrintDocument.PrinterSettings = oPrintDialog.PrinterSettings
+            bSoloSeleccion = oPrintDialog.AllowSelection
 
             'Obtener dimensiones del papel
             With Me.ThePrintDocument.DefaultPageSettings
@@ -466,8 +466,8 @@ Friend NotInheritable Class DataGridPrinter
 
             End With
 
-            ologueDialog.Dispose()
-            ologueDialog = Nothing
+            oPrintDialog.Dispose()
+            oPrintDialog = Nothing
             bPaginasConfiguradas = True
         End If
 
