@@ -156,15 +156,15 @@ Partial Public Class TextoComboBox
             End If
 
         End Get
-        Set(ByVal Kit As System.Data.DataTable)
+        Set(ByVal tabla As System.Data.DataTable)
             ' The flag is set back to True afterwards, not to whatever it held before, so nested
             ' suppression does not survive this setter.
             Combo.EventoSelectedItemChangedHabilitado = False
-            If Kit IsNot Nothing Then
+            If tabla IsNot Nothing Then
                 ' A new DataView is wrapped around the table on every assignment, so Filtro and
                 ' Orden act on this view and not on the table's DefaultView. They start empty
                 ' again whenever a table is assigned.
-                Combo.DataSource = New DataView(Kit)
+                Combo.DataSource = New DataView(tabla)
             Else
                 Combo.DataSource = Nothing
             End If
