@@ -381,13 +381,13 @@ Partial Friend NotInheritable Class frmAgrupaciones
 
                 Dim col As IColumna = DirectCast(srcBox.Items(srcBox.SelectedIndex), IColumna)
 
-                Dim dderop As New DragDropItem(sender, col)
+                Dim itemArrastrado As New DragDropItem(sender, col)
                 ' Cleared before DoDragDrop so the next move after the drop does not start another
                 ' drag.
                 Me.pointDragDrop = Point.Empty
                 ' The dragged item is the selected row, not necessarily the row under the press
                 ' point.
-                srcBox.DoDragDrop(New DataObject(DragDropItem.Nombre(), dderop), DragDropEffects.Move)
+                srcBox.DoDragDrop(New DataObject(DragDropItem.Nombre(), itemArrastrado), DragDropEffects.Move)
 
             End If
         End If
@@ -412,10 +412,10 @@ Partial Friend NotInheritable Class frmAgrupaciones
 
         If e.Data.GetDataPresent(DragDropItem.Nombre()) Then
 
-            Dim dderop As DragDropItem = DirectCast(e.Data.GetData(DragDropItem.Nombre()), DragDropItem)
+            Dim itemArrastrado As DragDropItem = DirectCast(e.Data.GetData(DragDropItem.Nombre()), DragDropItem)
 
             ' A drop on the list the drag began in never moves the item.
-            If sender Is dderop.Sender Then   ' Referencias muy específicas.   
+            If sender Is itemArrastrado.Sender Then   ' Referencias muy específicas.   
 
                 If sender Is Me.listGrupo Then
                     'Para vigilar la elección del checkbox
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class frmAgrupaciones
 
                     'Si estoy simplemente reordenando no me complico
 
-                    If indice < Me.listGrupo.Items.Count AndAlso Me.listGrupo.Items(indice) Is dderop.Item Then
+                    If indice < Me.listGrupo.Items.Count AndAlso Me.listGrupo.Items(indice) Is itemArrastrado.Item Then
                         ' Dropping a row back onto itself acts like a click and toggles its
                         ' descending check.
                         Me.listGrupo.SetItemChecked(indice, Not Me.listGrupo.GetItemChecked(indice))
@@ -451,9 +451,9 @@ Partial Friend NotInheritable Class frmAgrupaciones
                     indice = DirectCast(sender, ListBox).Items.Count
                 End If
 
-                DirectCast(sender, ListBox).Items.Insert(indice, dderop.Item)
+                DirectCast(sender, ListBox).Items.Insert(indice, itemArrastrado.Item)
                 ' The item is inserted into the target before it is removed from the source list.
-                Util.EliminarDeListBox(dderop.Item, DirectCast(dderop.Sender, ListBox))
+                Util.EliminarDeListBox(itemArrastrado.Item, DirectCast(itemArrastrado.Sender, ListBox))
 
             End If
 
