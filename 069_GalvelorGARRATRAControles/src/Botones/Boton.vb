@@ -518,7 +518,7 @@ Namespace Botones
             End Set
         End Property
 #End Region
-        Friend ReadOnly Property b() As Button
+        Friend ReadOnly Property BotonInterno() As Button
             Get
                 Return btnBoton
             End Get

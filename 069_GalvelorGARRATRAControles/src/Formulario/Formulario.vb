@@ -70,11 +70,11 @@ Namespace Formulario
                 Return btnAcceptButton
             End Get
             Set(ByVal value As Boton)
-                ' The Boton is kept for the getter and value.b goes to the base property. Nothing
-                ' clears both.
+                ' The Boton is kept for the getter and value.BotonInterno goes to the base
+                ' property. Nothing clears both.
                 If Not value Is Nothing Then
                     btnAcceptButton = value
-                    MyBase.AcceptButton = value.b
+                    MyBase.AcceptButton = value.BotonInterno
                 Else
                     btnAcceptButton = Nothing
                     MyBase.AcceptButton = Nothing
@@ -90,7 +90,7 @@ Namespace Formulario
             Set(ByVal value As Boton)
                 If Not value Is Nothing Then
                     btnCancelButton = value
-                    MyBase.CancelButton = value.b
+                    MyBase.CancelButton = value.BotonInterno
                 Else
                     btnCancelButton = Nothing
                     MyBase.CancelButton = Nothing

@@ -2559,7 +2559,7 @@ Partial Public Class RejillaGrupo
             If ctl.Enabled = True AndAlso ctl.Visible = True _
                 AndAlso ctl.Dock = DockStyle.Right AndAlso TypeOf ctl Is Controles.Botones.Boton Then
                 Dim boton As Controles.Botones.Boton = ctl
-                Dim elem As New ToolStripMenuItem(boton.DameTextoBoton, boton.b.Image, _
+                Dim elem As New ToolStripMenuItem(boton.DameTextoBoton, boton.BotonInterno.Image, _
                             AddressOf ClickBotonMenuContextual)
                 ' The "tl" prefix plus the button name is how ClickBotonMenuContextual finds the
                 ' button again.
@@ -2578,7 +2578,7 @@ Partial Public Class RejillaGrupo
             If ctl.Enabled = True AndAlso ctl.Visible = True _
                 AndAlso ctl.Dock <> DockStyle.Right AndAlso TypeOf ctl Is Controles.Botones.Boton Then
                 Dim boton As Controles.Botones.Boton = ctl
-                Dim elem As New ToolStripMenuItem(boton.DameTextoBoton, boton.b.Image, _
+                Dim elem As New ToolStripMenuItem(boton.DameTextoBoton, boton.BotonInterno.Image, _
                             AddressOf ClickBotonMenuContextual)
                 elem.Name = "tl" & ctl.Name
                 e.MenuContextual.Items.Add(elem)
