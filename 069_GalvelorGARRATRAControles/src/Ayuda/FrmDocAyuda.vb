@@ -251,7 +251,7 @@ Namespace Ayuda
 					btnAutoGen.Dock = DockStyle.Right
 					pnlColumna.Controls.Add(btnAutoGen)
 					btnAutoGen.BringToFront()
-					AddHandler btnAutoGen.Click, AddressOf AutoGenClick4
+					AddHandler btnAutoGen.Click, AddressOf BuscarDescColumnaClick
 
 					' Only these two audit columns have a fixed Catalan template.
 					If c.Nombre = "USUARI_MODIFICACIO" Or c.Nombre = "DATA_MODIFICACIO" Then
@@ -262,7 +262,7 @@ Namespace Ayuda
 						btnAutoGen3.Dock = DockStyle.Right
 						pnlColumna.Controls.Add(btnAutoGen3)
 						btnAutoGen3.BringToFront()
-						AddHandler btnAutoGen3.Click, AddressOf AutoGenClick3
+						AddHandler btnAutoGen3.Click, AddressOf GenerarDescColumnaClick
 					End If
 
 
@@ -280,7 +280,7 @@ Namespace Ayuda
 
 		End Sub
 
-		Private Sub AutoGenClick4(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		Private Sub BuscarDescColumnaClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 			Try
 				Dim col As IColumna = CType(CType(sender, Button).Tag, IColumna)
@@ -296,7 +296,7 @@ Namespace Ayuda
 
 		End Sub
 
-		Private Sub AutoGenClick3(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		Private Sub GenerarDescColumnaClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 			Try
 				Dim col As IColumna = CType(CType(sender, Button).Tag, IColumna)
@@ -362,7 +362,7 @@ Namespace Ayuda
 						btnAutoGen.Dock = DockStyle.Right
 						pnlBoton.Controls.Add(btnAutoGen)
 						btnAutoGen.BringToFront()
-						AddHandler btnAutoGen.Click, AddressOf AutoGenClick
+						AddHandler btnAutoGen.Click, AddressOf GenerarDescBotonClick
 
 						Dim txtDesc As TextoCadena
 						txtDesc = Me.AgregarEditor(nodoDesc, "txtDescBoton" + bot.Name, "Descripción boton '" + bot.DameTextoBoton + "':")
@@ -381,7 +381,7 @@ Namespace Ayuda
 
 		End Sub
 
-		Private Sub AutoGenClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		Private Sub GenerarDescBotonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 			Dim bot As Boton = CType(CType(sender, Button).Tag, Boton)
 			Dim txtDesc As TextoCadena = CType(CType(Me.pnlContenido.Controls.Item("pnlBoton" + bot.Name), Panel).Controls("txtDescBoton" + bot.Name), TextoCadena)
 			txtDesc.Text = Me.GenerarDescBoto(bot.Name)
@@ -566,8 +566,8 @@ Namespace Ayuda
 				pnlControl.Dock = DockStyle.Top
 				pnlControl.Height = 50
 
-				' The Generar button needs a column name, because AutoGenClick2 finds the source
-				' text through it.
+				' The Generar button needs a column name, because GenerarDescControlClick finds the
+				' source text through it.
 				If Not TypeOf (txtBase) Is TextoLinkBox AndAlso txtBase.NombreColumna <> "" Then
 
 					Dim btnAutoGen As New Button
@@ -577,7 +577,7 @@ Namespace Ayuda
 					btnAutoGen.Dock = DockStyle.Right
 					pnlControl.Controls.Add(btnAutoGen)
 					btnAutoGen.BringToFront()
-					AddHandler btnAutoGen.Click, AddressOf AutoGenClick2
+					AddHandler btnAutoGen.Click, AddressOf GenerarDescControlClick
 
 				End If
 
@@ -722,7 +722,7 @@ Namespace Ayuda
 
 		End Sub
 
-		Private Sub AutoGenClick2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		Private Sub GenerarDescControlClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 			Try
 				Dim txt As TextoBase = CType(CType(sender, Button).Tag, TextoBase)
