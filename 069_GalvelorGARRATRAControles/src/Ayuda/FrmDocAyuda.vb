@@ -244,25 +244,25 @@ Namespace Ayuda
 					pnlColumna.Controls.Add(txtNomColActual)
 					txtNomColActual.BringToFront()
 
-					Dim btnAutoGen As New Button
-					btnAutoGen.Name = "btnBuscar" + c.Nombre
-					btnAutoGen.Text = "Buscar"
-					btnAutoGen.Tag = c
-					btnAutoGen.Dock = DockStyle.Right
-					pnlColumna.Controls.Add(btnAutoGen)
-					btnAutoGen.BringToFront()
-					AddHandler btnAutoGen.Click, AddressOf BuscarDescColumnaClick
+					Dim btnBuscar As New Button
+					btnBuscar.Name = "btnBuscar" + c.Nombre
+					btnBuscar.Text = "Buscar"
+					btnBuscar.Tag = c
+					btnBuscar.Dock = DockStyle.Right
+					pnlColumna.Controls.Add(btnBuscar)
+					btnBuscar.BringToFront()
+					AddHandler btnBuscar.Click, AddressOf BuscarDescColumnaClick
 
 					' Only these two audit columns have a fixed Catalan template.
 					If c.Nombre = "USUARI_MODIFICACIO" Or c.Nombre = "DATA_MODIFICACIO" Then
-						Dim btnAutoGen3 As New Button
-						btnAutoGen3.Name = "btnAutGen" + c.Nombre
-						btnAutoGen3.Text = "Generar"
-						btnAutoGen3.Tag = c
-						btnAutoGen3.Dock = DockStyle.Right
-						pnlColumna.Controls.Add(btnAutoGen3)
-						btnAutoGen3.BringToFront()
-						AddHandler btnAutoGen3.Click, AddressOf GenerarDescColumnaClick
+						Dim btnAutoGen As New Button
+						btnAutoGen.Name = "btnAutGen" + c.Nombre
+						btnAutoGen.Text = "Generar"
+						btnAutoGen.Tag = c
+						btnAutoGen.Dock = DockStyle.Right
+						pnlColumna.Controls.Add(btnAutoGen)
+						btnAutoGen.BringToFront()
+						AddHandler btnAutoGen.Click, AddressOf GenerarDescColumnaClick
 					End If
 
 
