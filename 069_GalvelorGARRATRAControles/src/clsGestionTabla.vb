@@ -253,8 +253,8 @@ Public Class clsGestionTabla
                 filaNueva.EndEdit()
             End If
 
-            For Each HG As IControlDatosHijo In controlesHijo
-                HG.GestionTabla.AgregarFilasHija(dsOriginal, dsCopia, filaHijo, filaNueva, AcceptChanges)
+            For Each controlHijo As IControlDatosHijo In controlesHijo
+                controlHijo.GestionTabla.AgregarFilasHija(dsOriginal, dsCopia, filaHijo, filaNueva, AcceptChanges)
             Next
 
         Next
@@ -319,8 +319,8 @@ Public Class clsGestionTabla
                 filaNueva.EndEdit()
             End If
 
-            For Each HG As IControlDatosHijo In controlesHijo
-                HG.GestionTabla.AgregarFilasHijaYPadres(dsOriginal, dsCopia, filaHijo, filaNueva, AcceptChanges)
+            For Each controlHijo As IControlDatosHijo In controlesHijo
+                controlHijo.GestionTabla.AgregarFilasHijaYPadres(dsOriginal, dsCopia, filaHijo, filaNueva, AcceptChanges)
             Next
 
         Next
@@ -366,9 +366,9 @@ Public Class clsGestionTabla
         Next
 
         If TypeOf iGT Is IPadreable Then
-            Dim HG As IControlDatosHijo
-            For Each HG In CType(iGT, IPadreable).DameControlesDatosHijos
-                HG.GestionTabla.ActualizarFilasHijaAddedModified(dsOriginal, dsCopia)
+            Dim controlHijo As IControlDatosHijo
+            For Each controlHijo In CType(iGT, IPadreable).DameControlesDatosHijos
+                controlHijo.GestionTabla.ActualizarFilasHijaAddedModified(dsOriginal, dsCopia)
             Next
         End If
 
@@ -382,9 +382,9 @@ Public Class clsGestionTabla
     Friend Sub ActualizarFilasHijaDeleted(ByVal dsOriginal As DataSet, ByVal dsCopia As DataSet)
 
         If TypeOf iGT Is IPadreable Then
-            Dim HG As IControlDatosHijo
-            For Each HG In CType(iGT, IPadreable).DameControlesDatosHijos
-                HG.GestionTabla.ActualizarFilasHijaDeleted(dsOriginal, dsCopia)
+            Dim controlHijo As IControlDatosHijo
+            For Each controlHijo In CType(iGT, IPadreable).DameControlesDatosHijos
+                controlHijo.GestionTabla.ActualizarFilasHijaDeleted(dsOriginal, dsCopia)
             Next
         End If
 
