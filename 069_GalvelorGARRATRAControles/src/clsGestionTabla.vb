@@ -103,14 +103,14 @@ Public Class clsGestionTabla
         ' Builds one equality per column of the main relation, joined with AND. Example: child
         ' columns IdPedido (Int32) and Serie (String) with parent values 12 and O'K give
         ' "IdPedido = 12 AND Serie = 'O''K'". FilaPadre must be set before calling.
-        Dim Linea1 As String = ""
+        Dim filtro As String = ""
         Dim relacion As DataRelation = Tabla.ParentRelations(DameRelacionPrincipal())
         Dim columnapk As Integer
         For columnapk = 0 To relacion.ChildColumns.Length - 1
-            If Linea1 <> "" Then
-                Linea1 = Linea1 & " AND "
+            If filtro <> "" Then
+                filtro = filtro & " AND "
             End If
-            Linea1 = Linea1 & relacion.ChildColumns(columnapk).ColumnName & " = "
+            filtro = filtro & relacion.ChildColumns(columnapk).ColumnName & " = "
 
             ' The type is taken from the child column, but the value comes from the parent
             ' column at the same index.
@@ -121,10 +121,10 @@ Public Class clsGestionTabla
                     Throw New Exception("No debe haber fechas en PK")
                 Case "Int32", "Int64", "Integer", "Long", "Short", "Double", "Single", "Decimal", _
                     "Int16", "Byte", "SByte", "UInt16", "UInt32", "UInt64"
-                    Linea1 = Linea1 & _
+                    filtro = filtro & _
                         Convert.ToString(FilaPadre.Item(relacion.ParentColumns(columnapk).ColumnName), System.Globalization.CultureInfo.InvariantCulture)
                 Case "String"
-                    Linea1 = Linea1 & _
+                    filtro = filtro & _
                         "'" & _
                         FilaPadre.Item(relacion.ParentColumns(columnapk).ColumnName).ToString.Replace("'", "''") & _
                         "'"
@@ -135,7 +135,7 @@ Public Class clsGestionTabla
             End Select
         Next
 
-        iGT.Filtro = Linea1
+        iGT.Filtro = filtro
     End Sub
 
     ''' <summary>
