@@ -354,14 +354,14 @@ Namespace Rejilla.Agrupaciones
 		End Sub
 
 		Friend Function DameWhereSeleccionadoAgrup(ByVal agrup As IColumna) As String
-			Dim nodoano As clsNodoArbol = CType(Me.SelectedNode, clsNodoArbol)
-			Do While nodoano IsNot Nothing
-				If nodoano.Agrupacion Is agrup Then
-					Return nodoano.Where
+			Dim nodoAncestro As clsNodoArbol = CType(Me.SelectedNode, clsNodoArbol)
+			Do While nodoAncestro IsNot Nothing
+				If nodoAncestro.Agrupacion Is agrup Then
+					Return nodoAncestro.Where
 				End If
-				nodoano = CType(nodoano.Parent, clsNodoArbol)
+				nodoAncestro = CType(nodoAncestro.Parent, clsNodoArbol)
 				' The root is excluded, so a grouping that is not on the selected path yields "".
-				If nodoano Is Me.Nodes(0) Then nodoano = Nothing
+				If nodoAncestro Is Me.Nodes(0) Then nodoAncestro = Nothing
 			Loop
 			Return ""
 		End Function
