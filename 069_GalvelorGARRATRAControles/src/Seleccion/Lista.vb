@@ -553,28 +553,28 @@ Namespace Seleccion
                 ' ListView.ListViewItem object 
                 ' If chosen column is beyond the subitems bounds,  
                 ' return empty string
-                Dim msg1 As String
+                Dim texto1 As String
                 ' Rows with fewer subitems than the column index sort as empty text.
                 If Item1.SubItems.Count <= mIndiceColumna Then
-                    msg1 = ""
+                    texto1 = ""
                 Else
-                    msg1 = Item1.SubItems(mIndiceColumna).Text
+                    texto1 = Item1.SubItems(mIndiceColumna).Text
                 End If
 
-                Dim msg2 As String
+                Dim texto2 As String
                 If Item2.SubItems.Count <= mIndiceColumna Then
-                    msg2 = ""
+                    texto2 = ""
                 Else
                     'otherwise, return corresponding string
-                    msg2 = Item2.SubItems(mIndiceColumna).Text
+                    texto2 = Item2.SubItems(mIndiceColumna).Text
                 End If
 
                 If mOrdenacion = SortOrder.Ascending Then
                     ' String.Compare uses the current culture, so numbers and dates sort as text,
                     ' e.g. "10" before "9".
-                    valor = String.Compare(msg1, msg2)
+                    valor = String.Compare(texto1, texto2)
                 Else
-                    valor = String.Compare(msg2, msg1)
+                    valor = String.Compare(texto2, texto1)
                 End If
                 Return valor
 
