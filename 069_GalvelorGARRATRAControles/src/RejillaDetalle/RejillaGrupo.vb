@@ -2456,7 +2456,7 @@ Partial Public Class RejillaGrupo
         ' The detail is only reloaded in Consulta, so moving in the grid never overwrites values
         ' being edited.
         If Me.ModoVisualizacion <> ModoDeVisualizacion.SoloRejilla AndAlso _
-            CType(Me.btnDetalle, ToolStripButton).Checked = True _
+            Me.btnDetalle.Checked = True _
             AndAlso Me.PanelDetalle.Estado = Estados.Consulta Then
             'cargamos los datos de la fila actual en el detalle
             Dim fila As DataRow = Me.Rejilla.FilaActual
