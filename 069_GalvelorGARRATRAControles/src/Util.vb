@@ -970,8 +970,7 @@ Public NotInheritable Class Util
         End If
 
         Dim posControl As Integer = l1 Mod 23
-        Dim digitoControl As String = Util.DigitsB(posControl)
-        Return digitoControl
+        Return Util.DigitsB(posControl)
     End Function
 
     ''' <summary>
@@ -1028,8 +1027,7 @@ Public NotInheritable Class Util
         End If
 
         Dim posControl As Integer = l1 Mod 23
-        Dim digitoControl As String = Util.DigitsB(posControl)
-        Return digitoControl
+        Return Util.DigitsB(posControl)
     End Function
 
 #End Region
