@@ -341,8 +341,7 @@ Friend NotInheritable Class DataGridPrinter
 
     Private Function AlturaTituloCabecera() As Single
         ' For a 10 pt title and a 9 pt header, the height is 10 + 10 + 9 + 10 = 39.
-        Dim result As Single = lblTitulo.Font.SizeInPoints + 10 + HeaderStyle.Font.SizeInPoints + 10
-        Return result
+        Return lblTitulo.Font.SizeInPoints + 10 + HeaderStyle.Font.SizeInPoints + 10
     End Function
 
 #Region "Utilidades de estilos de celdas"
