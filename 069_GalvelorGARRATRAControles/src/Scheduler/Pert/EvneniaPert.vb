@@ -254,14 +254,14 @@ Namespace Scheduler.Pert
 			If Me.Gestor Is Nothing Then
 				Return 0
 			Else
-				Return (Me.Gestor.MayorNivel + 1) * (EspacioAncho + 62)
+				Return (Me.Gestor.MayorNivel + 1) * (EspacioAncho + Item.KAnchoItem)
 			End If
 		End Function
 		Private Function DameAlturaTotal() As Integer
 			If Me.Gestor Is Nothing Then
 				Return 0
 			Else
-				Return Me.Gestor.MaxNumHermanos() * (EspacioAlt + 62)
+				Return Me.Gestor.MaxNumHermanos() * (EspacioAlt + Item.KAlturaItem)
 			End If
 		End Function
 		Private Sub ReformarContextMenu(ByVal itemSelec As Item)
