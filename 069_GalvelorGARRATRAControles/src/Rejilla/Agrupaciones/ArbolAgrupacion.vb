@@ -10,7 +10,7 @@ Namespace Rejilla.Agrupaciones
 		Inherits TreeView
 
 #Region " VARIABLES "
-		Private bNodeDragDrop As clsNodoArbol
+		Private mNodeDragDrop As clsNodoArbol
 		Private cursorBMPNode As System.Windows.Forms.Cursor
 		Private hIconCursor As IntPtr = IntPtr.Zero
 		Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
@@ -24,7 +24,7 @@ Namespace Rejilla.Agrupaciones
 
 			Me.AllowDrop = True
 			Me.MenuQuitar.Image = Util.DameIcono(Iconos.BotonEliminar).ToBitmap
-			Me.bNodeDragDrop = Nothing
+			Me.mNodeDragDrop = Nothing
 			Me.bCreandoArbol = False
 		End Sub
 #End Region
@@ -83,11 +83,11 @@ Namespace Rejilla.Agrupaciones
 					Dim n As TreeNode = Me.GetNodeAt(e.Location)
 					' The root ("all") cannot be dragged, reordered or removed.
 					If TypeOf n Is clsNodoArbol AndAlso n IsNot Me.Nodes(0) Then
-						Me.bNodeDragDrop = CType(n, clsNodoArbol)
-						Me.SelectedNode = Me.bNodeDragDrop
+						Me.mNodeDragDrop = CType(n, clsNodoArbol)
+						Me.SelectedNode = Me.mNodeDragDrop
 						If e.Button = Windows.Forms.MouseButtons.Right Then
-							Me.MenuAscendente.Checked = Not Me.bNodeDragDrop.Agrupacion.OrdenDescAgrupacion
-							Me.MenuDescendente.Checked = Me.bNodeDragDrop.Agrupacion.OrdenDescAgrupacion
+							Me.MenuAscendente.Checked = Not Me.mNodeDragDrop.Agrupacion.OrdenDescAgrupacion
+							Me.MenuDescendente.Checked = Me.mNodeDragDrop.Agrupacion.OrdenDescAgrupacion
 							Me.MenuContextual.Show(Me, e.Location)
 
 						ElseIf e.Button = Windows.Forms.MouseButtons.Left AndAlso Me.AllowDrop Then
@@ -124,12 +124,12 @@ Namespace Rejilla.Agrupaciones
 		Private Sub ArbolAgrupacion_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
 		Handles Me.MouseMove
 			Try
-				If Me.bNodeDragDrop IsNot Nothing Then
-					' DoDragDrop returns only when the drag ends. bNodeDragDrop therefore stays
+				If Me.mNodeDragDrop IsNot Nothing Then
+					' DoDragDrop returns only when the drag ends. mNodeDragDrop therefore stays
 					' set throughout the drag for DragOver, and is cleared afterwards so that the
 					' next move does not start a new drag.
-					Me.DoDragDrop(Me.bNodeDragDrop, DragDropEffects.Move)
-					Me.bNodeDragDrop = Nothing
+					Me.DoDragDrop(Me.mNodeDragDrop, DragDropEffects.Move)
+					Me.mNodeDragDrop = Nothing
 				End If
 			Catch exc As Exception
 				GestorMensajes.Mensaje.MostrarError(exc, Me)
@@ -144,7 +144,7 @@ Namespace Rejilla.Agrupaciones
 					If n IsNot Nothing AndAlso TypeOf n Is clsNodoArbol AndAlso n IsNot Me.Nodes(0) Then
 						' A drop on a node of the same level, or on the root, would change
 						' nothing, so it is refused.
-						If CType(n, clsNodoArbol).Agrupacion.NivelAgrupacion = Me.bNodeDragDrop.Agrupacion.NivelAgrupacion Then
+						If CType(n, clsNodoArbol).Agrupacion.NivelAgrupacion = Me.mNodeDragDrop.Agrupacion.NivelAgrupacion Then
 							e.Effect = DragDropEffects.None
 						Else
 							e.Effect = DragDropEffects.Move
