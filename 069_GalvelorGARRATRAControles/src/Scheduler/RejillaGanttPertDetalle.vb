@@ -31,14 +31,14 @@ Public Class RejillaGanttPertDetalle
 
     Private bSoloRejilla As Boolean
 
-    Private bTipoVision As EnumTipoVision
+    Private mTipoVision As EnumTipoVision
 
 
     Public Sub New()
         InitializeComponent()
 
         bSoloRejilla = False
-        bTipoVision = EnumTipoVision.VisionPert
+        mTipoVision = EnumTipoVision.VisionPert
         ' The grid's own title is hidden because lblTituloSuperior shows it in the title bar,
         ' using the grid's title font.
         lblTituloSuperior.Font = Rejilla.Propiedades.FuenteTextoTitulo
@@ -57,7 +57,7 @@ Public Class RejillaGanttPertDetalle
         AddHandler gestor.ItemSeleccionadoEvent, AddressOf gestorIts_ItemSeleccionadoEvent
 
         ' Goes through the TipoVision setter so that the Pert view becomes visible and its button
-        ' is highlighted. Assigning bTipoVision above does neither.
+        ' is highlighted. Assigning mTipoVision above does neither.
         btnPertt_Click(btnPert, New EventArgs())
     End Sub
 
@@ -299,12 +299,12 @@ Public Class RejillaGanttPertDetalle
 
     <System.ComponentModel.DefaultValue(GetType(EnumTipoVision), "VisionPert")> Public Property TipoVision() As EnumTipoVision
         Get
-            Return bTipoVision
+            Return mTipoVision
         End Get
         Set(ByVal nNuevoValor As EnumTipoVision)
             ' The setter always reapplies visibility and button colours, even when the value is
             ' unchanged.
-            bTipoVision = nNuevoValor
+            mTipoVision = nNuevoValor
             ActualizarBotones()
         End Set
     End Property
@@ -313,8 +313,8 @@ Public Class RejillaGanttPertDetalle
 
         ' In the grid view both diagrams are hidden, which uncovers the grid that they fill over
         ' in pnRejilla.
-        EvneniaPert1.Visible = (bTipoVision = EnumTipoVision.VisionPert) AndAlso Not bSoloRejilla
-        EvneniaGantt1.Visible = (bTipoVision = EnumTipoVision.VisionGantt) AndAlso Not bSoloRejilla
+        EvneniaPert1.Visible = (mTipoVision = EnumTipoVision.VisionPert) AndAlso Not bSoloRejilla
+        EvneniaGantt1.Visible = (mTipoVision = EnumTipoVision.VisionGantt) AndAlso Not bSoloRejilla
 
 
         Select Case TipoVision
