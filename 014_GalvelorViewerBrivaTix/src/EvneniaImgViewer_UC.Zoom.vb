@@ -61,35 +61,35 @@ Partial Public Class EvneniaImgViewer_UC
         End If
     End Sub
     Private Sub FitWindowImg()
-        Dim Tempest As Double
+        Dim factorZoom As Double
         Dim TmpDistance As Point
         Try
-            Tempest = 1.0
+            factorZoom = 1.0
             If pbImage.Height > pnImage.Height - 10 Then
                 ' Both branches reduce to (pnImage.Height - 10) / _Zrect.Height, so the dragged
                 ' window's height fills the panel less a 10-pixel margin. For example, a 510-pixel
                 ' panel and a 100-pixel window give a factor of 5. A zero _Zrect.Height makes the
                 ' factor infinite, and the CInt below then throws OverflowException.
-                Tempest = CType((pbImage.Height / (pnImage.Height - 10)), Double)
-                Tempest = pbImage.Height / (_Zrect.Height * Tempest)
+                factorZoom = CType((pbImage.Height / (pnImage.Height - 10)), Double)
+                factorZoom = pbImage.Height / (_Zrect.Height * factorZoom)
             Else
-                Tempest = CType(((pnImage.Height - 10) / pbImage.Height), Double)
-                Tempest = pbImage.Height / (_Zrect.Height / Tempest)
+                factorZoom = CType(((pnImage.Height - 10) / pbImage.Height), Double)
+                factorZoom = pbImage.Height / (_Zrect.Height / factorZoom)
             End If
             ' Above 14000 pixels of width the factor is softened to its square root. A 2000-pixel
             ' picture with factor 9 would reach 18000, so it grows by 3 to 6000 instead.
-            If CInt(pbImage.Width * Tempest) > 14000 Then
-                Tempest = Math.Sqrt(Tempest)
+            If CInt(pbImage.Width * factorZoom) > 14000 Then
+                factorZoom = Math.Sqrt(factorZoom)
             End If
             ' Past ten primary-screen widths (19200 on a 1920-pixel screen) the picture keeps its
             ' size and only the scroll position is set.
-            If (System.Windows.Forms.Screen.PrimaryScreen.Bounds.Size.Width * 10) < CInt(pbImage.Width * Tempest) Then
+            If (System.Windows.Forms.Screen.PrimaryScreen.Bounds.Size.Width * 10) < CInt(pbImage.Width * factorZoom) Then
                 pnImage.AutoScrollPosition = New System.Drawing.Point(1 * _xMovement, 1 * _yMovement)
                 pbImage.SizeMode = PictureBoxSizeMode.Zoom
                 pbImage.Refresh()
             Else
-                pbImage.Width = CInt(pbImage.Width * Tempest)
-                pbImage.Height = CInt(pbImage.Height * Tempest)
+                pbImage.Width = CInt(pbImage.Width * factorZoom)
+                pbImage.Height = CInt(pbImage.Height * factorZoom)
                 pbImage.SizeMode = PictureBoxSizeMode.Zoom
                 ' These are the same four drag directions as in ArreglarCoordenadasZrect.
                 ' _DragStart is moved to the window's top-left corner and then multiplied by the
@@ -102,14 +102,14 @@ Partial Public Class EvneniaImgViewer_UC
                     _DragStart.Y += TmpDistance.Y
                     _Zrect.Y = _DragStart.Y
                     _Zrect.X = _DragStart.X
-                    _DragStart.X = CInt((_DragStart.X * Tempest))
-                    _DragStart.Y = CInt((_DragStart.Y * Tempest))
+                    _DragStart.X = CInt((_DragStart.X * factorZoom))
+                    _DragStart.Y = CInt((_DragStart.Y * factorZoom))
                     pnImage.AutoScrollPosition = New System.Drawing.Point(1 * _DragStart.X, 1 * _DragStart.Y)
                     pbImage.Refresh()
                     SavePosition()
                 ElseIf _DragStart.X < _DragEnded.X AndAlso _DragStart.Y < _DragEnded.Y Then
-                    _DragStart.X = CInt((_DragStart.X * Tempest))
-                    _DragStart.Y = CInt((_DragStart.Y * Tempest))
+                    _DragStart.X = CInt((_DragStart.X * factorZoom))
+                    _DragStart.Y = CInt((_DragStart.Y * factorZoom))
                     pnImage.AutoScrollPosition = New System.Drawing.Point(1 * _DragStart.X, 1 * _DragStart.Y)
                     pbImage.Refresh()
                     SavePosition()
@@ -120,8 +120,8 @@ Partial Public Class EvneniaImgViewer_UC
                     _DragStart.X -= TmpDistance.X
                     _Zrect.Y = _DragStart.Y
                     _Zrect.X = _DragStart.X
-                    _DragStart.X = CInt((_DragStart.X * Tempest))
-                    _DragStart.Y = CInt((_DragStart.Y * Tempest))
+                    _DragStart.X = CInt((_DragStart.X * factorZoom))
+                    _DragStart.Y = CInt((_DragStart.Y * factorZoom))
                     pnImage.AutoScrollPosition = New System.Drawing.Point(1 * _DragStart.X, 1 * _DragStart.Y)
                     pbImage.Refresh()
                     SavePosition()
@@ -132,8 +132,8 @@ Partial Public Class EvneniaImgViewer_UC
                     _DragStart.X -= TmpDistance.X
                     _Zrect.Y = _DragStart.Y
                     _Zrect.X = _DragStart.X
-                    _DragStart.X = CInt((_DragStart.X * Tempest))
-                    _DragStart.Y = CInt((_DragStart.Y * Tempest))
+                    _DragStart.X = CInt((_DragStart.X * factorZoom))
+                    _DragStart.Y = CInt((_DragStart.Y * factorZoom))
                     pnImage.AutoScrollPosition = New System.Drawing.Point(1 * _DragStart.X, 1 * _DragStart.Y)
                     pbImage.Refresh()
                     SavePosition()
