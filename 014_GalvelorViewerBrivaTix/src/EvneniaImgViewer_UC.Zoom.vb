@@ -70,10 +70,10 @@ Partial Public Class EvneniaImgViewer_UC
                 ' window's height fills the panel less a 10-pixel margin. For example, a 510-pixel
                 ' panel and a 100-pixel window give a factor of 5. A zero _Zrect.Height makes the
                 ' factor infinite, and the CInt below then throws OverflowException.
-                factorZoom = CType((pbImage.Height / (pnImage.Height - 10)), Double)
+                factorZoom = pbImage.Height / (pnImage.Height - 10)
                 factorZoom = pbImage.Height / (_Zrect.Height * factorZoom)
             Else
-                factorZoom = CType(((pnImage.Height - 10) / pbImage.Height), Double)
+                factorZoom = (pnImage.Height - 10) / pbImage.Height
                 factorZoom = pbImage.Height / (_Zrect.Height / factorZoom)
             End If
             ' Above 14000 pixels of width the factor is softened to its square root. A 2000-pixel
