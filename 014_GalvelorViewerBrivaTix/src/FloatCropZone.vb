@@ -364,7 +364,7 @@ Partial Public Class FloatCropZone
     ''' again with the new ones. The style follows estado: a plain outline before FourPoints, an
     ''' outline with guide grid after.
     ''' </summary>
-    Public Sub Dibuixa_Borra_Rectangle(ByRef a1() As Point, Optional ByRef g As Graphics = Nothing)
+    Public Sub Dibuixa_Borra_Rectangle(ByRef punts() As Point, Optional ByRef g As Graphics = Nothing)
         Try
 
             ''ahir: cada vegada que es veu la imatge, el cursos passiau fora de la imatge el pictureBOX
@@ -379,11 +379,11 @@ Partial Public Class FloatCropZone
             End If
             Select Case estado
                 Case StateFloatCrop.Empty
-                    Dibuixa_Borra_RectangleSenseGraella(a1, g)
+                    Dibuixa_Borra_RectangleSenseGraella(punts, g)
                 Case StateFloatCrop.TwoPoints
-                    Dibuixa_Borra_RectangleSenseGraella(a1, g)
+                    Dibuixa_Borra_RectangleSenseGraella(punts, g)
                 Case StateFloatCrop.FourPoints
-                    Dibuixa_Borra_RectangleGraella(a1, g)
+                    Dibuixa_Borra_RectangleGraella(punts, g)
             End Select
 
 
@@ -437,28 +437,28 @@ Partial Public Class FloatCropZone
     ''' Draws the outline only. Graphics offers no XOR line mode and gdi32 is not there under Mono,
     ''' so LiniaXOR draws each edge with managed calls.
     ''' </summary>
-    Private Sub Dibuixa_Borra_RectangleSenseGraella(ByRef a1() As Point, ByRef m_oDrawingSurface As Graphics)
-        ' When a1(2) is empty, only the p1→p2 segment is drawn, which is the first drag stage.
-        LiniaXOR(m_oDrawingSurface, a1(0), a1(1), Color.Lime, 2)
-        If Not a1(2).IsEmpty Then 'cal que tinguin punts
-            LiniaXOR(m_oDrawingSurface, a1(1), a1(2), Color.Lime, 2)
-            LiniaXOR(m_oDrawingSurface, a1(2), a1(3), Color.Lime, 2)
-            LiniaXOR(m_oDrawingSurface, a1(3), a1(0), Color.Lime, 2)
+    Private Sub Dibuixa_Borra_RectangleSenseGraella(ByRef punts() As Point, ByRef m_oDrawingSurface As Graphics)
+        ' When punts(2) is empty, only the p1→p2 segment is drawn, which is the first drag stage.
+        LiniaXOR(m_oDrawingSurface, punts(0), punts(1), Color.Lime, 2)
+        If Not punts(2).IsEmpty Then 'cal que tinguin punts
+            LiniaXOR(m_oDrawingSurface, punts(1), punts(2), Color.Lime, 2)
+            LiniaXOR(m_oDrawingSurface, punts(2), punts(3), Color.Lime, 2)
+            LiniaXOR(m_oDrawingSurface, punts(3), punts(0), Color.Lime, 2)
         End If
     End Sub
 
     ''' <summary>
     ''' The grid is one line joining the midpoints of p1→p2 and p4→p3, plus two lines parallel
     ''' to p1→p2 at one and two thirds of the way to p4. It reads the fields p1, p2 and p4, not
-    ''' a1, so the fields must describe the same corners as a1 for the XOR grid to cancel on
+    ''' punts, so the fields must describe the same corners as punts for the XOR grid to cancel on
     ''' erase. Example: p1=(0,0), p2=(90,0), p4=(0,60) gives (45,0)-(45,60), (0,20)-(90,20) and
     ''' (0,40)-(90,40).
     ''' </summary>
-    Private Sub Dibuixa_Borra_RectangleGraella(ByRef a1() As Point, ByRef m_oDrawingSurface As Graphics)
+    Private Sub Dibuixa_Borra_RectangleGraella(ByRef punts() As Point, ByRef m_oDrawingSurface As Graphics)
         Dim a3 As Point
         Dim a1b() As Point
 
-        Dibuixa_Borra_RectangleSenseGraella(a1, m_oDrawingSurface)
+        Dibuixa_Borra_RectangleSenseGraella(punts, m_oDrawingSurface)
 
         ReDim a1b(5)
 
@@ -513,32 +513,32 @@ Partial Public Class FloatCropZone
     ''' lines again reverses them, which is why this method and BorrarRectangleDibuixat2 share
     ''' the same body.
     ''' </summary>
-    Private Sub DibuixaRectangle2(ByRef a2() As Point)
+    Private Sub DibuixaRectangle2(ByRef punts() As Point)
         Dim a3, a4 As Point
-        a3 = _pbImage.PointToScreen(a2(0))
-        a4 = _pbImage.PointToScreen(a2(1))
+        a3 = _pbImage.PointToScreen(punts(0))
+        a4 = _pbImage.PointToScreen(punts(1))
         ControlPaint.DrawReversibleLine(a3, a4, Color.Red)
-        If Not a2(2).IsEmpty Then
-            a3 = _pbImage.PointToScreen(a2(2))
+        If Not punts(2).IsEmpty Then
+            a3 = _pbImage.PointToScreen(punts(2))
             ControlPaint.DrawReversibleLine(a4, a3, Color.Orange)
-            a4 = _pbImage.PointToScreen(a2(3))
+            a4 = _pbImage.PointToScreen(punts(3))
             ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
-            a3 = _pbImage.PointToScreen(a2(0))
+            a3 = _pbImage.PointToScreen(punts(0))
             ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
         End If
     End Sub
 
-    Private Sub BorrarRectangleDibuixat2(ByRef a1() As Point)
+    Private Sub BorrarRectangleDibuixat2(ByRef punts() As Point)
         Dim a3, a4 As Point
-        a3 = _pbImage.PointToScreen(a1(0))
-        a4 = _pbImage.PointToScreen(a1(1))
+        a3 = _pbImage.PointToScreen(punts(0))
+        a4 = _pbImage.PointToScreen(punts(1))
         ControlPaint.DrawReversibleLine(a3, a4, Color.Red)
-        If Not a1(2).IsEmpty Then
-            a3 = _pbImage.PointToScreen(a1(2))
+        If Not punts(2).IsEmpty Then
+            a3 = _pbImage.PointToScreen(punts(2))
             ControlPaint.DrawReversibleLine(a4, a3, Color.Orange)
-            a4 = _pbImage.PointToScreen(a1(3))
+            a4 = _pbImage.PointToScreen(punts(3))
             ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
-            a3 = _pbImage.PointToScreen(a1(0))
+            a3 = _pbImage.PointToScreen(punts(0))
             ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
         End If
     End Sub
