@@ -390,40 +390,40 @@ Partial Public Class FloatCropZone
             ' bExcluirArea is set back to False at the end of every call. A caller that wants
             ' only the outline must set it True right before each call.
             If Not bExcluirArea Then
-                Dim a2 As Color
-                Dim c, d As Region
-                Dim a4() As Point
-                a4 = getPunts()
+                Dim colorFosc As Color
+                Dim regioFora, regioCrop As Region
+                Dim cantonades() As Point
+                cantonades = getPunts()
                 ' Dimming needs a full quadrilateral. With only the first edge there is no
                 ' area to exclude.
-                If Not a4(2).IsEmpty OrElse Not a4(3).IsEmpty Then
-                    Dim l2 As Long
-                    Dim a3 As System.Drawing.Drawing2D.GraphicsPath
+                If Not cantonades(2).IsEmpty OrElse Not cantonades(3).IsEmpty Then
+                    Dim i As Long
+                    Dim contorn As System.Drawing.Drawing2D.GraphicsPath
                     Dim temporal(3) As Point
                     Dim tipus(3) As Byte
-                    temporal(0) = a4(0)
-                    temporal(1) = a4(1)
-                    temporal(2) = a4(2)
-                    temporal(3) = a4(3)
+                    temporal(0) = cantonades(0)
+                    temporal(1) = cantonades(1)
+                    temporal(2) = cantonades(2)
+                    temporal(3) = cantonades(3)
                     Dim bounds As New Rectangle(0, 0, _pbImage.Width, _pbImage.Height)
                     g.DrawRectangle(Pens.Black, bounds)
-                    c = New Region(bounds)
+                    regioFora = New Region(bounds)
 
                     ' Type 1 marks each point as a line point, so the path follows the four
                     ' edges.
-                    For l2 = 0 To 3
-                        tipus(l2) = 1
+                    For i = 0 To 3
+                        tipus(i) = 1
                     Next
-                    a3 = New System.Drawing.Drawing2D.GraphicsPath(temporal, tipus)
+                    contorn = New System.Drawing.Drawing2D.GraphicsPath(temporal, tipus)
 
 
-                    d = New Region(a3)
-                    c.Exclude(d)
+                    regioCrop = New Region(contorn)
+                    regioFora.Exclude(regioCrop)
                     ' The dimming is a plain alpha fill (80 of 255) over the box outside the
                     ' quadrilateral, not an XOR, so a second call does not remove it.
-                    a2 = Color.FromArgb(80, Color.Black)
-                    Dim br As New SolidBrush(a2)
-                    g.FillRegion(br, c)
+                    colorFosc = Color.FromArgb(80, Color.Black)
+                    Dim br As New SolidBrush(colorFosc)
+                    g.FillRegion(br, regioFora)
                 End If
             End If
             bExcluirArea = False
