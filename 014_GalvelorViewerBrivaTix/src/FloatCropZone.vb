@@ -455,41 +455,41 @@ Partial Public Class FloatCropZone
     ''' (0,40)-(90,40).
     ''' </summary>
     Private Sub Dibuixa_Borra_RectangleGraella(ByRef punts() As Point, ByRef m_oDrawingSurface As Graphics)
-        Dim a3 As Point
-        Dim a1b() As Point
+        Dim desplacament As Point
+        Dim puntsGraella() As Point
 
         Dibuixa_Borra_RectangleSenseGraella(punts, m_oDrawingSurface)
 
-        ReDim a1b(5)
+        ReDim puntsGraella(5)
 
-        a3.X = (p2.X - p1.X) / 2
-        a3.Y = (p2.Y - p1.Y) / 2
+        desplacament.X = (p2.X - p1.X) / 2
+        desplacament.Y = (p2.Y - p1.Y) / 2
 
-        a1b(0).X = p1.X + a3.X
-        a1b(0).Y = p1.Y + a3.Y
+        puntsGraella(0).X = p1.X + desplacament.X
+        puntsGraella(0).Y = p1.Y + desplacament.Y
 
-        a1b(1).X = p4.X + a3.X
-        a1b(1).Y = p4.Y + a3.Y
+        puntsGraella(1).X = p4.X + desplacament.X
+        puntsGraella(1).Y = p4.Y + desplacament.Y
 
-        a3.X = (p4.X - p1.X) / 3
-        a3.Y = (p4.Y - p1.Y) / 3
+        desplacament.X = (p4.X - p1.X) / 3
+        desplacament.Y = (p4.Y - p1.Y) / 3
 
-        a1b(2).X = p1.X + a3.X
-        a1b(2).Y = p1.Y + a3.Y
+        puntsGraella(2).X = p1.X + desplacament.X
+        puntsGraella(2).Y = p1.Y + desplacament.Y
 
-        a1b(3).X = p2.X + a3.X
-        a1b(3).Y = p2.Y + a3.Y
+        puntsGraella(3).X = p2.X + desplacament.X
+        puntsGraella(3).Y = p2.Y + desplacament.Y
 
-        a1b(4).X = p1.X + a3.X * 2
-        a1b(4).Y = p1.Y + a3.Y * 2
+        puntsGraella(4).X = p1.X + desplacament.X * 2
+        puntsGraella(4).Y = p1.Y + desplacament.Y * 2
 
 
-        a1b(5).X = p2.X + a3.X * 2
-        a1b(5).Y = p2.Y + a3.Y * 2
+        puntsGraella(5).X = p2.X + desplacament.X * 2
+        puntsGraella(5).Y = p2.Y + desplacament.Y * 2
 
-        LiniaXOR(m_oDrawingSurface, a1b(0), a1b(1), Color.Blue, 1)
-        LiniaXOR(m_oDrawingSurface, a1b(2), a1b(3), Color.Blue, 1)
-        LiniaXOR(m_oDrawingSurface, a1b(4), a1b(5), Color.Blue, 1)
+        LiniaXOR(m_oDrawingSurface, puntsGraella(0), puntsGraella(1), Color.Blue, 1)
+        LiniaXOR(m_oDrawingSurface, puntsGraella(2), puntsGraella(3), Color.Blue, 1)
+        LiniaXOR(m_oDrawingSurface, puntsGraella(4), puntsGraella(5), Color.Blue, 1)
     End Sub
 
     ''' <summary>
