@@ -514,32 +514,32 @@ Partial Public Class FloatCropZone
     ''' the same body.
     ''' </summary>
     Private Sub DibuixaRectangle2(ByRef punts() As Point)
-        Dim a3, a4 As Point
-        a3 = _pbImage.PointToScreen(punts(0))
-        a4 = _pbImage.PointToScreen(punts(1))
-        ControlPaint.DrawReversibleLine(a3, a4, Color.Red)
+        Dim extremA, extremB As Point
+        extremA = _pbImage.PointToScreen(punts(0))
+        extremB = _pbImage.PointToScreen(punts(1))
+        ControlPaint.DrawReversibleLine(extremA, extremB, Color.Red)
         If Not punts(2).IsEmpty Then
-            a3 = _pbImage.PointToScreen(punts(2))
-            ControlPaint.DrawReversibleLine(a4, a3, Color.Orange)
-            a4 = _pbImage.PointToScreen(punts(3))
-            ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
-            a3 = _pbImage.PointToScreen(punts(0))
-            ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
+            extremA = _pbImage.PointToScreen(punts(2))
+            ControlPaint.DrawReversibleLine(extremB, extremA, Color.Orange)
+            extremB = _pbImage.PointToScreen(punts(3))
+            ControlPaint.DrawReversibleLine(extremA, extremB, Color.Black)
+            extremA = _pbImage.PointToScreen(punts(0))
+            ControlPaint.DrawReversibleLine(extremA, extremB, Color.Black)
         End If
     End Sub
 
     Private Sub BorrarRectangleDibuixat2(ByRef punts() As Point)
-        Dim a3, a4 As Point
-        a3 = _pbImage.PointToScreen(punts(0))
-        a4 = _pbImage.PointToScreen(punts(1))
-        ControlPaint.DrawReversibleLine(a3, a4, Color.Red)
+        Dim extremA, extremB As Point
+        extremA = _pbImage.PointToScreen(punts(0))
+        extremB = _pbImage.PointToScreen(punts(1))
+        ControlPaint.DrawReversibleLine(extremA, extremB, Color.Red)
         If Not punts(2).IsEmpty Then
-            a3 = _pbImage.PointToScreen(punts(2))
-            ControlPaint.DrawReversibleLine(a4, a3, Color.Orange)
-            a4 = _pbImage.PointToScreen(punts(3))
-            ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
-            a3 = _pbImage.PointToScreen(punts(0))
-            ControlPaint.DrawReversibleLine(a3, a4, Color.Black)
+            extremA = _pbImage.PointToScreen(punts(2))
+            ControlPaint.DrawReversibleLine(extremB, extremA, Color.Orange)
+            extremB = _pbImage.PointToScreen(punts(3))
+            ControlPaint.DrawReversibleLine(extremA, extremB, Color.Black)
+            extremA = _pbImage.PointToScreen(punts(0))
+            ControlPaint.DrawReversibleLine(extremA, extremB, Color.Black)
         End If
     End Sub
 
