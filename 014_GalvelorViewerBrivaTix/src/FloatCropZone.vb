@@ -202,14 +202,14 @@ Partial Public Class FloatCropZone
     ''' </summary>
     Private Sub ordenaPunts()
         Dim punt As Point
-        Dim a3, minim, sentit As Integer
+        Dim i, minim, sentit As Integer
         Dim ps(3) As Point
         ps = getPunts()
         minim = 0
-        For a3 = 1 To 3
+        For i = 1 To 3
             ' Strict less-than keeps the lowest index among corners that share the top Y.
-            If ps(a3).Y < ps(minim).Y Then
-                minim = a3
+            If ps(i).Y < ps(minim).Y Then
+                minim = i
             End If
         Next
 
