@@ -802,11 +802,11 @@ Partial Public Class FloatCropZone
         Dim p1_p2 As Point
         p1_p2.X = p2.X - p1.X
         p1_p2.Y = p2.Y - p1.Y
-        Dim raro As Point
-        raro.X = -p1_p2.Y
-        raro.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p1.X) * raro.X + (posMouse.Y - p1.Y) * raro.Y) ^ 2 / (raro.X * raro.X + raro.Y * raro.Y))
-        l2 = Math.Sqrt(CDbl(raro.X * raro.X + raro.Y * raro.Y))
+        Dim perpendicular As Point
+        perpendicular.X = -p1_p2.Y
+        perpendicular.Y = p1_p2.X
+        a12 = Math.Sqrt(((posMouse.X - p1.X) * perpendicular.X + (posMouse.Y - p1.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p1.X - posMouse.X
         vect.Y = p1.Y - posMouse.Y
         l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
@@ -843,10 +843,10 @@ Partial Public Class FloatCropZone
         End If
         p1_p2.X = p3.X - p2.X
         p1_p2.Y = p3.Y - p2.Y
-        raro.X = -p1_p2.Y
-        raro.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p2.X) * raro.X + (posMouse.Y - p2.Y) * raro.Y) ^ 2 / (raro.X * raro.X + raro.Y * raro.Y))
-        l2 = Math.Sqrt(CDbl(raro.X * raro.X + raro.Y * raro.Y))
+        perpendicular.X = -p1_p2.Y
+        perpendicular.Y = p1_p2.X
+        a12 = Math.Sqrt(((posMouse.X - p2.X) * perpendicular.X + (posMouse.Y - p2.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p2.X - posMouse.X
         vect.Y = p2.Y - posMouse.Y
         l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
@@ -879,10 +879,10 @@ Partial Public Class FloatCropZone
         End If
         p1_p2.X = p4.X - p3.X
         p1_p2.Y = p4.Y - p3.Y
-        raro.X = -p1_p2.Y
-        raro.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p3.X) * raro.X + (posMouse.Y - p3.Y) * raro.Y) ^ 2 / (raro.X * raro.X + raro.Y * raro.Y))
-        l2 = Math.Sqrt(CDbl(raro.X * raro.X + raro.Y * raro.Y))
+        perpendicular.X = -p1_p2.Y
+        perpendicular.Y = p1_p2.X
+        a12 = Math.Sqrt(((posMouse.X - p3.X) * perpendicular.X + (posMouse.Y - p3.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p3.X - posMouse.X
         vect.Y = p3.Y - posMouse.Y
         l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
@@ -919,10 +919,10 @@ Partial Public Class FloatCropZone
         'Una ultima linea
         p1_p2.X = p1.X - p4.X
         p1_p2.Y = p1.Y - p4.Y
-        raro.X = -p1_p2.Y
-        raro.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p4.X) * raro.X + (posMouse.Y - p4.Y) * raro.Y) ^ 2 / (raro.X * raro.X + raro.Y * raro.Y))
-        l2 = Math.Sqrt(CDbl(raro.X * raro.X + raro.Y * raro.Y))
+        perpendicular.X = -p1_p2.Y
+        perpendicular.Y = p1_p2.X
+        a12 = Math.Sqrt(((posMouse.X - p4.X) * perpendicular.X + (posMouse.Y - p4.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p4.X - posMouse.X
         vect.Y = p4.Y - posMouse.Y
         l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
