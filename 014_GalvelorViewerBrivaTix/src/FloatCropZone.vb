@@ -790,7 +790,7 @@ Partial Public Class FloatCropZone
     Private Function aQuinaPartDelRectEstic(ByRef posMouse As Point) As zonaDelRectangleCrop
         Dim vect As Point
         Dim bn As Integer
-        Dim a12 As Double
+        Dim distRecta As Double
         Dim precissio As Integer = 5
 
         Dim centreApunt As Point
@@ -805,7 +805,7 @@ Partial Public Class FloatCropZone
         Dim perpendicular As Point
         perpendicular.X = -p1_p2.Y
         perpendicular.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p1.X) * perpendicular.X + (posMouse.Y - p1.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        distRecta = Math.Sqrt(((posMouse.X - p1.X) * perpendicular.X + (posMouse.Y - p1.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p1.X - posMouse.X
         vect.Y = p1.Y - posMouse.Y
@@ -815,7 +815,7 @@ Partial Public Class FloatCropZone
             vect.Y = p2.Y - posMouse.Y
             l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
             If l1 < l2 Then
-                If a12 < precissio Then
+                If distRecta < precissio Then
                     If cropRedimensionable Then
                         Return zonaDelRectangleCrop.Adalt
                     Else
@@ -845,7 +845,7 @@ Partial Public Class FloatCropZone
         p1_p2.Y = p3.Y - p2.Y
         perpendicular.X = -p1_p2.Y
         perpendicular.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p2.X) * perpendicular.X + (posMouse.Y - p2.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        distRecta = Math.Sqrt(((posMouse.X - p2.X) * perpendicular.X + (posMouse.Y - p2.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p2.X - posMouse.X
         vect.Y = p2.Y - posMouse.Y
@@ -855,7 +855,7 @@ Partial Public Class FloatCropZone
             vect.Y = p3.Y - posMouse.Y
             l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
             If l1 < l2 Then
-                If a12 < precissio Then
+                If distRecta < precissio Then
                     If cropRedimensionable Then
                         Return zonaDelRectangleCrop.Dreta
                     Else
@@ -881,7 +881,7 @@ Partial Public Class FloatCropZone
         p1_p2.Y = p4.Y - p3.Y
         perpendicular.X = -p1_p2.Y
         perpendicular.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p3.X) * perpendicular.X + (posMouse.Y - p3.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        distRecta = Math.Sqrt(((posMouse.X - p3.X) * perpendicular.X + (posMouse.Y - p3.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p3.X - posMouse.X
         vect.Y = p3.Y - posMouse.Y
@@ -891,7 +891,7 @@ Partial Public Class FloatCropZone
             vect.Y = p4.Y - posMouse.Y
             l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
             If l1 < l2 Then
-                If a12 < precissio Then
+                If distRecta < precissio Then
                     If cropRedimensionable Then
                         Return zonaDelRectangleCrop.Abaix
                     Else
@@ -921,7 +921,7 @@ Partial Public Class FloatCropZone
         p1_p2.Y = p1.Y - p4.Y
         perpendicular.X = -p1_p2.Y
         perpendicular.Y = p1_p2.X
-        a12 = Math.Sqrt(((posMouse.X - p4.X) * perpendicular.X + (posMouse.Y - p4.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
+        distRecta = Math.Sqrt(((posMouse.X - p4.X) * perpendicular.X + (posMouse.Y - p4.Y) * perpendicular.Y) ^ 2 / (perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         l2 = Math.Sqrt(CDbl(perpendicular.X * perpendicular.X + perpendicular.Y * perpendicular.Y))
         vect.X = p4.X - posMouse.X
         vect.Y = p4.Y - posMouse.Y
@@ -931,7 +931,7 @@ Partial Public Class FloatCropZone
             vect.Y = p1.Y - posMouse.Y
             l1 = Math.Sqrt(CDbl(vect.X * vect.X + vect.Y * vect.Y))
             If l1 < l2 Then
-                If a12 < precissio Then
+                If distRecta < precissio Then
                     If cropRedimensionable Then
                         Return zonaDelRectangleCrop.Esquerre
                     Else
