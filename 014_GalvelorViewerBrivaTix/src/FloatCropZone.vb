@@ -789,7 +789,7 @@ Partial Public Class FloatCropZone
     ''' </summary>
     Private Function aQuinaPartDelRectEstic(ByRef posMouse As Point) As zonaDelRectangleCrop
         Dim vect As Point
-        Dim bn As Integer
+        Dim signe As Integer
         Dim distRecta As Double
         Dim precissio As Integer = 5
 
@@ -826,19 +826,19 @@ Partial Public Class FloatCropZone
             End If
         End If
 
-        bn = 1
+        signe = 1
         ' Each test compares Y with the edge's line at the same X. The two flips cancel when
         ' the mouse and the centre are on the same side.
         If posMouse.Y > (p1.Y + p1_p2.Y * (posMouse.X - p1.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
         If centreApunt.Y > (p1.Y + p1_p2.Y * (centreApunt.X - p1.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
 
         'Si no hem trobat que està aprop d'algun costat del rectangle,
         ' mirem si està dins de la area
-        If bn = -1 Then
+        If signe = -1 Then
             Return zonaDelRectangleCrop.Fora
         End If
         p1_p2.X = p3.X - p2.X
@@ -864,17 +864,17 @@ Partial Public Class FloatCropZone
                 End If
             End If
         End If
-        bn = 1
+        signe = 1
         If posMouse.Y > (p2.Y + p1_p2.Y * (posMouse.X - p2.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
         If centreApunt.Y > (p2.Y + p1_p2.Y * (centreApunt.X - p2.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
 
         'Si no hem trobat que està aprop d'algun costat del rectangle,
         ' mirem si està dins de la area
-        If bn = -1 Then
+        If signe = -1 Then
             Return zonaDelRectangleCrop.Fora
         End If
         p1_p2.X = p4.X - p3.X
@@ -902,17 +902,17 @@ Partial Public Class FloatCropZone
         End If
 
 
-        bn = 1
+        signe = 1
         If posMouse.Y > (p3.Y + p1_p2.Y * (posMouse.X - p3.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
         If centreApunt.Y > (p3.Y + p1_p2.Y * (centreApunt.X - p3.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
 
         'Si no hem trobat que està aprop d'algun costat del rectangle,
         ' mirem si està dins de la area
-        If bn = -1 Then
+        If signe = -1 Then
             Return zonaDelRectangleCrop.Fora
         End If
 
@@ -942,17 +942,17 @@ Partial Public Class FloatCropZone
         End If
 
 
-        bn = 1
+        signe = 1
         If posMouse.Y > (p4.Y + p1_p2.Y * (posMouse.X - p4.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
         If centreApunt.Y > (p4.Y + p1_p2.Y * (centreApunt.X - p4.X) / p1_p2.X) Then
-            bn = bn * -1
+            signe = signe * -1
         End If
 
         'Si no hem trobat que està aprop d'algun costat del rectangle,
         ' mirem si està dins de la area
-        If bn = -1 Then
+        If signe = -1 Then
             Return zonaDelRectangleCrop.Fora
         End If
         Return zonaDelRectangleCrop.Dins
