@@ -679,14 +679,14 @@ Partial Public Class FloatCropZone
                     Case zonaDelRectangleCrop.Dreta, zonaDelRectangleCrop.Esquerre
                         Dim pa1, pa2 As PointF
                         Dim dist1, dist2, dist3 As Double
-                        Dim raro As PointF
+                        Dim ptmp As PointF
                         ' Swapping p2 and p4 lets generatePoint3 measure from the p1→p4 edge.
                         ' The swap is undone before the early exits below. Here dist2 holds
                         ' the current length and dist1 the requested one, the reverse of the
                         ' case above.
-                        raro = p4
+                        ptmp = p4
                         p4 = p2
-                        p2 = raro
+                        p2 = ptmp
                         pa2.X = p3.X - p2.X
                         pa2.Y = p3.Y - p2.Y
                         dist2 = Math.Sqrt(pa2.X * pa2.X + pa2.Y * pa2.Y)
@@ -697,9 +697,9 @@ Partial Public Class FloatCropZone
                         pa1.X = pa1.X - p3.X
                         pa1.Y = pa1.Y - p3.Y
                         dist3 = Math.Sqrt(pa1.X * pa1.X + pa1.Y * pa1.Y)
-                        raro = p4
+                        ptmp = p4
                         p4 = p2
-                        p2 = raro
+                        p2 = ptmp
                         ' A mouse outside 0.._MaxWidth leaves the width unchanged for this
                         ' event.
                         If dragCurrent.X < 0 Then
