@@ -131,7 +131,7 @@ Partial Public Class FloatCropZone
         Dim p3 As Point
         Dim p1_p2 As Point
         Dim factor As Integer = 1
-        Dim carAvantPerq As Double
+        Dim percentatge As Double
         Dim p1_p3 As Point
         p1_p2.X = p2.X - p1.X
         p1_p2.Y = p2.Y - p1.Y
@@ -164,10 +164,10 @@ Partial Public Class FloatCropZone
         '2nd: calcula la distancia entre P1-P2
         l2 = Math.Sqrt(CDbl(p1_p3.X * p1_p3.X + p1_p3.Y * p1_p3.Y))
         'conseguim un percentatge
-        carAvantPerq = l1 / l2 * factor
+        percentatge = l1 / l2 * factor
         'Apliquem el percentatge 
-        p3.X = p2.X + p1_p3.X * carAvantPerq
-        p3.Y = p2.Y + p1_p3.Y * carAvantPerq
+        p3.X = p2.X + p1_p3.X * percentatge
+        p3.Y = p2.Y + p1_p3.Y * percentatge
         Return p3
     End Function
 
