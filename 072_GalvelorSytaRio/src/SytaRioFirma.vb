@@ -872,11 +872,11 @@ Public Class SytaRioFirma
                         Dim Dq As Org.BouncyCastle.Math.BigInteger = New Org.BouncyCastle.Math.BigInteger(1, rsap.DQ)
                         Dim InverseQ As Org.BouncyCastle.Math.BigInteger = New Org.BouncyCastle.Math.BigInteger(1, rsap.InverseQ)
 
-                        Dim porivate As Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters
+                        Dim clauPrivada As Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters
 
-                        porivate = New Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters(Modulus, PubExp, PrivExp, P, Q, Dp, Dq, InverseQ)
+                        clauPrivada = New Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters(Modulus, PubExp, PrivExp, P, Q, Dp, Dq, InverseQ)
 
-                        _akp = porivate
+                        _akp = clauPrivada
 
                     End If
 
@@ -922,11 +922,11 @@ Public Class SytaRioFirma
                 Dim Dq As Org.BouncyCastle.Math.BigInteger = New Org.BouncyCastle.Math.BigInteger(1, rsap.DQ)
                 Dim InverseQ As Org.BouncyCastle.Math.BigInteger = New Org.BouncyCastle.Math.BigInteger(1, rsap.InverseQ)
 
-                Dim porivate As Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters
+                Dim clauPrivada As Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters
 
-                porivate = New Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters(Modulus, PubExp, PrivExp, P, Q, Dp, Dq, InverseQ)
+                clauPrivada = New Org.BouncyCastle.Crypto.Parameters.RsaPrivateCrtKeyParameters(Modulus, PubExp, PrivExp, P, Q, Dp, Dq, InverseQ)
 
-                _akp = porivate
+                _akp = clauPrivada
 
 
             Catch ex As System.Security.Cryptography.CryptographicException
