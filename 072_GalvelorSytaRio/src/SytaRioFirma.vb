@@ -679,7 +679,7 @@ Public Class SytaRioFirma
             Dim rsaKey As New RSACryptoServiceProvider
             Dim aliasname As String
 
-            Dim pbe As Org.BouncyCastle.X509.X509Certificate
+            Dim certBC As Org.BouncyCastle.X509.X509Certificate
             Dim chain() As X509CertificateEntry
 
             Dim tot As X509CertificateEntry
@@ -721,11 +721,11 @@ Public Class SytaRioFirma
             Dim certP As Org.BouncyCastle.X509.X509CertificateParser
 
             certP = New Org.BouncyCastle.X509.X509CertificateParser
-            pbe = certP.ReadCertificate(certificate.GetRawCertData)
+            certBC = certP.ReadCertificate(certificate.GetRawCertData)
 
             'añadimos el cert público al chain
             ReDim Preserve _chain(0)
-            _chain(0) = pbe
+            _chain(0) = certBC
 
 
             pkcs12Store = New Pkcs12StoreBuilder().Build()
@@ -736,7 +736,7 @@ Public Class SytaRioFirma
             pkcs12Store.GetCertificate("IdClauPublica")
             aliasname = String.Empty
 
-            tot = New X509CertificateEntry(pbe)
+            tot = New X509CertificateEntry(certBC)
             pkcs12Store.SetCertificateEntry(aliasname, tot)
             pkcs12Store.SetCertificateEntry(rsaKey.CspKeyContainerInfo.UniqueKeyContainerName, tot)
 
@@ -764,7 +764,7 @@ Public Class SytaRioFirma
 
         Private Sub Processa2(ByVal IdClauPublica As String)
 
-            Dim pbe As Org.BouncyCastle.X509.X509Certificate
+            Dim certBC As Org.BouncyCastle.X509.X509Certificate
 
             Dim store As X509Store
             Dim certs As X509Certificate2Collection
@@ -789,12 +789,12 @@ Public Class SytaRioFirma
             For Each certificat In certs
                 If certificat.Subject = IdClauPublica Then
                     mbyte = certificat.GetRawCertData()
-                    pbe = certP.ReadCertificate(mbyte)
-                    listcerts.Add(pbe)
+                    certBC = certP.ReadCertificate(mbyte)
+                    listcerts.Add(certBC)
 
                     'añadimos el cert público al chain
                     ReDim Preserve _chain(0)
-                    _chain(0) = pbe
+                    _chain(0) = certBC
 
                 End If
 
@@ -851,12 +851,12 @@ Public Class SytaRioFirma
                         ' recuperamos el certificado correcto de la store
                         _certBytes = myCert.GetRawCertData()
 
-                        Dim cold As Org.BouncyCastle.X509.X509Certificate
-                        cold = certP.ReadCertificate(_certBytes)
+                        Dim certBC As Org.BouncyCastle.X509.X509Certificate
+                        certBC = certP.ReadCertificate(_certBytes)
 
                         'añadimos el cert público al chain
                         ReDim Preserve _chain(0)
-                        _chain(0) = cold
+                        _chain(0) = certBC
 
                         Dim rsa As New RSACryptoServiceProvider
 
@@ -901,12 +901,12 @@ Public Class SytaRioFirma
 
                 _certBytes = certificat.GetRawCertData()
 
-                Dim cold As Org.BouncyCastle.X509.X509Certificate
-                cold = certP.ReadCertificate(_certBytes)
+                Dim certBC As Org.BouncyCastle.X509.X509Certificate
+                certBC = certP.ReadCertificate(_certBytes)
 
                 'añadimos el cert público al chain
                 ReDim Preserve _chain(0)
-                _chain(0) = cold
+                _chain(0) = certBC
 
                 Dim rsa As New RSACryptoServiceProvider
 
