@@ -838,13 +838,13 @@ Public Class SytaRioFirma
                 certP = New Org.BouncyCastle.X509.X509CertificateParser
                 Dim encontrado As Boolean = False
                 Dim i As Integer = 0
-                Dim ed As IEnumerator
+                Dim enumerator As IEnumerator
                 KeyStor.Open()
 
-                ed = KeyStor.Certificates.GetEnumerator()
-                While ed.MoveNext And Not encontrado
+                enumerator = KeyStor.Certificates.GetEnumerator()
+                While enumerator.MoveNext And Not encontrado
 
-                    myCert = CType(ed.Current, Microsoft.Web.Services.Security.X509.X509Certificate)
+                    myCert = CType(enumerator.Current, Microsoft.Web.Services.Security.X509.X509Certificate)
 
                     If myCert.Issuer = IdClauPublica Then
                         encontrado = True
@@ -949,13 +949,13 @@ Public Class SytaRioFirma
                 certP = New Org.BouncyCastle.X509.X509CertificateParser
 
                 Dim i As Integer = 0
-                Dim ed As IEnumerator
+                Dim enumerator As IEnumerator
                 KeyStor.Open()
 
-                ed = KeyStor.Certificates.GetEnumerator()
-                While ed.MoveNext And Not encontrado
+                enumerator = KeyStor.Certificates.GetEnumerator()
+                While enumerator.MoveNext And Not encontrado
 
-                    myCert = CType(ed.Current, Microsoft.Web.Services.Security.X509.X509Certificate)
+                    myCert = CType(enumerator.Current, Microsoft.Web.Services.Security.X509.X509Certificate)
 
                     If myCert.Subject = IdClauPublica Then
                         encontrado = True
