@@ -143,7 +143,7 @@ Partial Public Class SytaRioLee
         Dim lngImageNumber As Integer = 0
         Dim xrefCounter As Integer = 0
         Dim LaImatge As Object
-        Dim dobjYLuz(0) As Double
+        Dim alts(0) As Double
         Dim dobjXAmp(0) As Double
         Dim lobjK(0) As Integer
         Dim obI(0) As Boolean
@@ -197,8 +197,8 @@ Partial Public Class SytaRioLee
                             dobjXAmp(lngImageNumber) = xref.ToString
                         End If
                         If pName.ToString = "/Height" Then
-                            ReDim Preserve dobjYLuz(lngImageNumber)
-                            dobjYLuz(lngImageNumber) = xref.ToString
+                            ReDim Preserve alts(lngImageNumber)
+                            alts(lngImageNumber) = xref.ToString
                         End If
                         If pName.ToString = "/BitsPerComponent" Then
                             ReDim Preserve obI(lngImageNumber)
@@ -257,7 +257,7 @@ Partial Public Class SytaRioLee
                     If obI(lngImageNumber) = True AndAlso tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.TIF Then
                         ReDim Preserve lobjK(lngImageNumber)
                         lobjK(lngImageNumber) = bytes.Length
-                        Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(dobjXAmp(lngImageNumber), dobjYLuz(lngImageNumber), lobjK(lngImageNumber), 0, 0)
+                        Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(dobjXAmp(lngImageNumber), alts(lngImageNumber), lobjK(lngImageNumber), 0, 0)
                         mst.Write(tifheader, 0, tifheader.Length)
                         imagenNueva.Extension = TipoExtensionImagen.eTipoExtension.TIF
                     Else
