@@ -144,7 +144,7 @@ Partial Public Class SytaRioLee
         Dim xrefCounter As Integer = 0
         Dim LaImatge As Object
         Dim alts(0) As Double
-        Dim dobjXAmp(0) As Double
+        Dim amples(0) As Double
         Dim lobjK(0) As Integer
         Dim obI(0) As Boolean
         Dim borrC As Double
@@ -193,8 +193,8 @@ Partial Public Class SytaRioLee
                             ' The Width, Height and bit-depth arrays are parallel and indexed by
                             ' image number. Each starts with one slot and grows with ReDim
                             ' Preserve as keys are met.
-                            ReDim Preserve dobjXAmp(lngImageNumber)
-                            dobjXAmp(lngImageNumber) = xref.ToString
+                            ReDim Preserve amples(lngImageNumber)
+                            amples(lngImageNumber) = xref.ToString
                         End If
                         If pName.ToString = "/Height" Then
                             ReDim Preserve alts(lngImageNumber)
@@ -257,7 +257,7 @@ Partial Public Class SytaRioLee
                     If obI(lngImageNumber) = True AndAlso tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.TIF Then
                         ReDim Preserve lobjK(lngImageNumber)
                         lobjK(lngImageNumber) = bytes.Length
-                        Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(dobjXAmp(lngImageNumber), alts(lngImageNumber), lobjK(lngImageNumber), 0, 0)
+                        Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(amples(lngImageNumber), alts(lngImageNumber), lobjK(lngImageNumber), 0, 0)
                         mst.Write(tifheader, 0, tifheader.Length)
                         imagenNueva.Extension = TipoExtensionImagen.eTipoExtension.TIF
                     Else
