@@ -145,7 +145,7 @@ Partial Public Class SytaRioLee
         Dim LaImatge As Object
         Dim alts(0) As Double
         Dim amples(0) As Double
-        Dim lobjK(0) As Integer
+        Dim longitudsDades(0) As Integer
         Dim obI(0) As Boolean
         Dim borrC As Double
         Dim lobjStreams As Integer()
@@ -255,9 +255,9 @@ Partial Public Class SytaRioLee
                     ' written ahead of the data. For example, 2480 x 3508 with 50000 bytes of data
                     ' gives a header describing those values, then the 50000 bytes.
                     If obI(lngImageNumber) = True AndAlso tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.TIF Then
-                        ReDim Preserve lobjK(lngImageNumber)
-                        lobjK(lngImageNumber) = bytes.Length
-                        Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(amples(lngImageNumber), alts(lngImageNumber), lobjK(lngImageNumber), 0, 0)
+                        ReDim Preserve longitudsDades(lngImageNumber)
+                        longitudsDades(lngImageNumber) = bytes.Length
+                        Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(amples(lngImageNumber), alts(lngImageNumber), longitudsDades(lngImageNumber), 0, 0)
                         mst.Write(tifheader, 0, tifheader.Length)
                         imagenNueva.Extension = TipoExtensionImagen.eTipoExtension.TIF
                     Else
