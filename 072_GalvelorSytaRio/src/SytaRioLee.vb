@@ -146,7 +146,7 @@ Partial Public Class SytaRioLee
         Dim alts(0) As Double
         Dim amples(0) As Double
         Dim longitudsDades(0) As Integer
-        Dim obI(0) As Boolean
+        Dim esUnBit(0) As Boolean
         Dim borrC As Double
         Dim lobjStreams As Integer()
         Dim strmImage As PdfStream() = New PdfStream(0) {}
@@ -201,11 +201,11 @@ Partial Public Class SytaRioLee
                             alts(lngImageNumber) = xref.ToString
                         End If
                         If pName.ToString = "/BitsPerComponent" Then
-                            ReDim Preserve obI(lngImageNumber)
+                            ReDim Preserve esUnBit(lngImageNumber)
                             If CDbl(xref.ToString) = 1 Then
-                                obI(lngImageNumber) = True
+                                esUnBit(lngImageNumber) = True
                             Else
-                                obI(lngImageNumber) = False
+                                esUnBit(lngImageNumber) = False
                             End If
                         End If
 
@@ -249,12 +249,12 @@ Partial Public Class SytaRioLee
                     End If
 
                     Dim imagenNueva As New ImagenLeida
-                    ReDim Preserve obI(lngImageNumber)
+                    ReDim Preserve esUnBit(lngImageNumber)
                     ' The TIFF branch needs a BitsPerComponent of 1 and CCITT fax data.
                     ' The G4 header is built from this image's Width, Height and data length and
                     ' written ahead of the data. For example, 2480 x 3508 with 50000 bytes of data
                     ' gives a header describing those values, then the 50000 bytes.
-                    If obI(lngImageNumber) = True AndAlso tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.TIF Then
+                    If esUnBit(lngImageNumber) = True AndAlso tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.TIF Then
                         ReDim Preserve longitudsDades(lngImageNumber)
                         longitudsDades(lngImageNumber) = bytes.Length
                         Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(amples(lngImageNumber), alts(lngImageNumber), longitudsDades(lngImageNumber), 0, 0)
