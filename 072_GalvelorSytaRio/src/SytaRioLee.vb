@@ -397,10 +397,10 @@ Partial Public Class SytaRioLee
                 ' The font size defaults to the rectangle height and is replaced by the size
                 ' parsed from the DS style when that size is above 0.
                 det.FuenteTamano = rec.Height
-                Dim fuerteheight As Integer = traducirALturaFont(fuente)
-                If fuerteheight > 0 Then
-                    det.FuenteTamano = fuerteheight
-                    rec.Height = fuerteheight
+                Dim alturaFuente As Integer = traducirALturaFont(fuente)
+                If alturaFuente > 0 Then
+                    det.FuenteTamano = alturaFuente
+                    rec.Height = alturaFuente
                 End If
                 det.Rect = rec
                 ' Annotations without /Contents keep the default Text of TextoPosicion.
