@@ -660,7 +660,7 @@ Public Class SytaRioCrea
                             tamanoFuente = 1
                         End If
 
-                        Dim pdfox As Document
+                        Dim docAux As Document
                         Dim Impressio As System.IO.MemoryStream
                         Dim buff() As Byte
                         Dim wrtr As PdfWriter
@@ -670,7 +670,7 @@ Public Class SytaRioCrea
 
                         ' A separate throwaway document supplies a template that measures the
                         ' string width with kerning. Nothing is drawn on the real page here.
-                        pdfox = New Document
+                        docAux = New Document
 
                         Impressio = New System.IO.MemoryStream
                         Dim buffAux(0) As Byte
@@ -678,8 +678,8 @@ Public Class SytaRioCrea
                         buff = buffAux
                         Impressio.Write(buff, 0, buff.Length)
                         Impressio.SetLength(0)
-                        wrtr = PdfWriter.GetInstance(pdfox, Impressio)
-                        pdfox.Open()
+                        wrtr = PdfWriter.GetInstance(docAux, Impressio)
+                        docAux.Open()
 
                         cbaux = wrtr.DirectContent
                         tp1 = cbaux.CreateTemplate(puntPdf.Width, puntPdf.Height)
