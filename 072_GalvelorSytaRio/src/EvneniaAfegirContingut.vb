@@ -369,17 +369,17 @@ Public Class SytaRioCrea
 
     Private Function TamanoFuenteDisminuir(ByVal fuente As BaseFont, ByVal AlturaFont As Int32, ByVal tamanoFuente As Int32, ByVal AlturaRect As Int32) As Int32
 
-        Dim icom As Int32 = 0
+        Dim intentos As Int32 = 0
 
         Try
             ' The size drops one point per pass, with at most 75 passes, until the measured height
             ' fits the box.
-            While ((AlturaFont > AlturaRect) AndAlso (icom < 75))
+            While ((AlturaFont > AlturaRect) AndAlso (intentos < 75))
                 tamanoFuente -= 1
                 ' "QWTqgjp" has tall capitals and descenders, so ascent minus descent covers the
                 ' full line height.
                 AlturaFont = fuente.GetAscentPoint("QWTqgjp", tamanoFuente) - fuente.GetDescentPoint("QWTqgjp", tamanoFuente)
-                icom += 1
+                intentos += 1
             End While
             If tamanoFuente = 0 Then
                 tamanoFuente = 1
@@ -394,15 +394,15 @@ Public Class SytaRioCrea
 
     Private Function TamanoFuenteAumentar(ByVal fuente As BaseFont, ByVal AlturaFont As Int32, ByVal tamanoFuente As Int32, ByVal AlturaRect As Int32) As Int32
 
-        Dim icom As Int32 = 0
+        Dim intentos As Int32 = 0
 
         Try
             ' The loop stops at the first size whose height reaches the box, so the result can
             ' overshoot the box by one step.
-            While ((AlturaFont < AlturaRect) AndAlso (icom < 75))
+            While ((AlturaFont < AlturaRect) AndAlso (intentos < 75))
                 tamanoFuente += 1
                 AlturaFont = fuente.GetAscentPoint("QWTqgjp", tamanoFuente) - fuente.GetDescentPoint("QWTqgjp", tamanoFuente)
-                icom += 1
+                intentos += 1
             End While
             If tamanoFuente = 0 Then
                 tamanoFuente = 1
