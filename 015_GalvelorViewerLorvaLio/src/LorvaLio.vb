@@ -42,9 +42,7 @@ Public Class LorvaLio
     Private Sub DescarregaImatge()
         TlTip.SetToolTip(Visor, "")
         Dim t As System.Drawing.Image
-        Dim tm As System.Drawing.Image
-        tm = Me.Visor.Image
-        t = tm
+        t = Me.Visor.Image
         If t Is Nothing = False Then
             t.Dispose()
         End If
