@@ -191,20 +191,20 @@ namespace Galvelor.GARRATRA.Zip
 
                     using (MemoryStream outStream = new MemoryStream())
                     {
-                        using (ZipOutputStream zipic = new ZipOutputStream(outStream))
+                        using (ZipOutputStream zipOutStream = new ZipOutputStream(outStream))
                         {
-                            zipic.SetLevel(nivelComp); // 0-9, 9 being the highest level of compression
-                            zipic.UseZip64 = UseZip64.Off;
+                            zipOutStream.SetLevel(nivelComp); // 0-9, 9 being the highest level of compression
+                            zipOutStream.UseZip64 = UseZip64.Off;
 
                             ZipEntry entrada;
                             entrada = new ZipEntry(ZipEntry.CleanName(nombre));
                             entrada.DateTime = DateTime.Now;
                             entrada.Size = mswriter.Length;
-                            zipic.PutNextEntry(entrada);
-                            zipic.Write(mswriter.GetBuffer(), 0, (int)mswriter.Length);
-                            zipic.CloseEntry();
-                            zipic.Finish();
-                            zipic.Flush();
+                            zipOutStream.PutNextEntry(entrada);
+                            zipOutStream.Write(mswriter.GetBuffer(), 0, (int)mswriter.Length);
+                            zipOutStream.CloseEntry();
+                            zipOutStream.Finish();
+                            zipOutStream.Flush();
 
                             strRetorno = Convert.ToBase64String(outStream.GetBuffer(), 0, (int)outStream.Length);
                         }
