@@ -125,10 +125,10 @@ namespace Galvelor.GARRATRA.Zip {
         throw new Exception(error);
       }
 
-      ZipInputStream zipStrea = new ZipInputStream(System.IO.File.OpenRead(zip));
+      ZipInputStream zipInStream = new ZipInputStream(System.IO.File.OpenRead(zip));
 
       ZipEntry theEntry;
-      while( (theEntry = zipStrea.GetNextEntry()) != null ) {
+      while( (theEntry = zipInStream.GetNextEntry()) != null ) {
         if( theEntry.Name == dirZip[indice].Name ) {
           //-- Pasamos a bytes todo el fichero
           MemoryStream mems = new MemoryStream();
@@ -138,7 +138,7 @@ namespace Galvelor.GARRATRA.Zip {
 
           while( true ) {
             if( theEntry.Size != 0 ) {
-              bytes = zipStrea.Read(data, 0, data.Length);
+              bytes = zipInStream.Read(data, 0, data.Length);
             }
             if( bytes <= 0 ) {
               break;
@@ -156,8 +156,8 @@ namespace Galvelor.GARRATRA.Zip {
         }
       }
 
-      zipStrea.Close();
-      zipStrea.Dispose();
+      zipInStream.Close();
+      zipInStream.Dispose();
 
       return ret;
     }
@@ -182,7 +182,7 @@ namespace Galvelor.GARRATRA.Zip {
       }
 
       try {
-        ZipInputStream zipStrea = new ZipInputStream(File.OpenRead(zip));
+        ZipInputStream zipInStream = new ZipInputStream(File.OpenRead(zip));
 
         //-- Para crear subdirectorios si el Zip viene con path
         if( !rutaDestino.EndsWith(@"\") ) {
@@ -190,7 +190,7 @@ namespace Galvelor.GARRATRA.Zip {
         }
 
         ZipEntry theEntry;
-        while( (theEntry = zipStrea.GetNextEntry()) != null ) {
+        while( (theEntry = zipInStream.GetNextEntry()) != null ) {
           if( theEntry.Name == dirZip[indice].Name ) {
             string directoryName = rutaDestino + Path.GetDirectoryName(theEntry.Name);
 
@@ -211,7 +211,7 @@ namespace Galvelor.GARRATRA.Zip {
 
             while( true ) {
               if( theEntry.Size != 0 ) {
-                size = zipStrea.Read(data, 0, data.Length);
+                size = zipInStream.Read(data, 0, data.Length);
               }
               if( size <= 0 ) {
                 break;
@@ -227,8 +227,8 @@ namespace Galvelor.GARRATRA.Zip {
           }
         }
 
-        zipStrea.Close();
-        zipStrea.Dispose();
+        zipInStream.Close();
+        zipInStream.Dispose();
       } catch( Exception ex ) {
         error = ex.ToString();
         return false;
@@ -257,10 +257,10 @@ namespace Galvelor.GARRATRA.Zip {
       }
 
       try {
-        ZipInputStream zipStrea = new ZipInputStream(File.OpenRead(zip));
+        ZipInputStream zipInStream = new ZipInputStream(File.OpenRead(zip));
 
         ZipEntry theEntry;
-        while( (theEntry = zipStrea.GetNextEntry()) != null ) {
+        while( (theEntry = zipInStream.GetNextEntry()) != null ) {
           if( theEntry.Name == dirZip[indice].Name ) {
             FileInfo fi = new FileInfo(ficheroSalida);
 
@@ -271,7 +271,7 @@ namespace Galvelor.GARRATRA.Zip {
 
             while( true ) {
               if( theEntry.Size != 0 ) {
-                size = zipStrea.Read(data, 0, data.Length);
+                size = zipInStream.Read(data, 0, data.Length);
               }
               if( size <= 0 ) {
                 break;
@@ -287,8 +287,8 @@ namespace Galvelor.GARRATRA.Zip {
           }
         }
 
-        zipStrea.Close();
-        zipStrea.Dispose();
+        zipInStream.Close();
+        zipInStream.Dispose();
       } catch( Exception ex ) {
         error = ex.ToString();
         return false;
