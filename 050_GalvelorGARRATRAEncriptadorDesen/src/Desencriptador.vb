@@ -478,7 +478,7 @@ Public Class Desencriptador
             Throw New Exception("El sistema no puede hallar el archivo de clave privada.")
         End If
 
-        Dim asciiEncoding As New System.Text.UTF8Encoding(False)
+        Dim codificacionUtf8 As New System.Text.UTF8Encoding(False)
         Dim arBytesArchivoOrigen() As Byte = Convert.FromBase64String(strOrigen)
 
         Dim sinClaveValida As Boolean = True
@@ -532,7 +532,7 @@ Public Class Desencriptador
                     'Grabar el archivo si se ha desencriptado con este certificado
                     If Desencriptado AndAlso CMSDec.ContentInfo.Content.Length > 0 Then
                         'Grabarlo en el archivo destino
-                        des = asciiEncoding.GetString(CMSDec.ContentInfo.Content)
+                        des = codificacionUtf8.GetString(CMSDec.ContentInfo.Content)
                         sinClaveValida = False
                         Exit For
                     End If

@@ -74,8 +74,8 @@ Public Class Encriptador
         End If
         Dim dataBase64 As String
 
-        Dim asciiEncoding As New System.Text.UTF8Encoding(False)
-        Dim ContentInfo1 = New ContentInfo(asciiEncoding.GetBytes(strOrigen))
+        Dim codificacionUtf8 As New System.Text.UTF8Encoding(False)
+        Dim ContentInfo1 = New ContentInfo(codificacionUtf8.GetBytes(strOrigen))
         Dim AlgorithmIdentifier1 = New AlgorithmIdentifier()
         Dim EnvelopedCms1 = New EnvelopedCms(ContentInfo1, AlgorithmIdentifier1)
         Dim X509Cert = New X509Certificate2(strArchivoClavePublica)
