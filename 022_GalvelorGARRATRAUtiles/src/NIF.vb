@@ -126,8 +126,8 @@ Public Class NIF
                 ' digitos(8) was read before this replacement, so a trailing X, Y or Z is still
                 ' compared as a letter.
                 s = identificador.Replace("X", "0").Replace("Y", "1").Replace("Z", "2")
-                Dim n7 As Integer = CType(s.Substring(0, 8), Integer)
-                If digitos(8) = DigitsB.Substring(n7 Mod 23, 1) Then
+                Dim n8 As Integer = CType(s.Substring(0, 8), Integer)
+                If digitos(8) = DigitsB.Substring(n8 Mod 23, 1) Then
                     Return 3
                 Else
                     Return -3
