@@ -239,18 +239,18 @@ namespace Galvelor.GARRATRA.Tiff
                 TIFFTag Tag_StripByteCounts;
                 if (readdata.Length == 1)
                 {
-                    Tag_StripOffsets = new TIFFTag(273, readdata[0], TIFFTag.DataType.Long, 1, "StripOffsets", "Offsets of Strips");
-                    Tag_StripByteCounts = new TIFFTag(279, StripByteCounts[0], TIFFTag.DataType.Long, 1, "StripByteCounts", "Byte Counts of Strips");
+                    Tag_StripOffsets = new TIFFTag(TIFFTag.CodeValue.StripOffsets, readdata[0], TIFFTag.DataType.Long, 1, "StripOffsets", "Offsets of Strips");
+                    Tag_StripByteCounts = new TIFFTag(TIFFTag.CodeValue.StripByteCounts, StripByteCounts[0], TIFFTag.DataType.Long, 1, "StripByteCounts", "Byte Counts of Strips");
                 }
                 else
                 {
-                    Tag_StripOffsets = new TIFFTag(273, readdata, TIFFTag.DataType.Long, readdata.Length, "StripOffsets", "Offsets of Strips");
-                    Tag_StripByteCounts = new TIFFTag(279, StripByteCounts, TIFFTag.DataType.Long, StripByteCounts.Length, "StripByteCounts", "Byte Counts of Strips");
+                    Tag_StripOffsets = new TIFFTag(TIFFTag.CodeValue.StripOffsets, readdata, TIFFTag.DataType.Long, readdata.Length, "StripOffsets", "Offsets of Strips");
+                    Tag_StripByteCounts = new TIFFTag(TIFFTag.CodeValue.StripByteCounts, StripByteCounts, TIFFTag.DataType.Long, StripByteCounts.Length, "StripByteCounts", "Byte Counts of Strips");
                 }
                 if (tpage.PageTIFFInfo.TagExists("StripOffsets"))
-                    tpage.PageTIFFInfo.RemoveTag(273);
+                    tpage.PageTIFFInfo.RemoveTag(TIFFTag.CodeValue.StripOffsets);
                 if (tpage.PageTIFFInfo.TagExists("StripByteCounts"))
-                    tpage.PageTIFFInfo.RemoveTag(279);
+                    tpage.PageTIFFInfo.RemoveTag(TIFFTag.CodeValue.StripByteCounts);
 
                 tpage.PageTIFFInfo.AddTag(Tag_StripOffsets);
                 tpage.PageTIFFInfo.AddTag(Tag_StripByteCounts);
@@ -273,11 +273,11 @@ namespace Galvelor.GARRATRA.Tiff
                 }
                 if (StripOffsets.Length == 1)
                 {
-                    tpage.PageTIFFInfo.GetTag(273).TagData = StripOffsets[0];
+                    tpage.PageTIFFInfo.GetTag(TIFFTag.CodeValue.StripOffsets).TagData = StripOffsets[0];
                 }
                 else
                 {
-                    tpage.PageTIFFInfo.GetTag(273).TagData = StripOffsets;
+                    tpage.PageTIFFInfo.GetTag(TIFFTag.CodeValue.StripOffsets).TagData = StripOffsets;
                 }
             }
 
@@ -315,13 +315,13 @@ namespace Galvelor.GARRATRA.Tiff
                 }
                 if (StripOffsets.Length == 1)
                 {
-                    Tag_StripOffsets = new TIFFTag(273, StripOffsets[0], TIFFTag.DataType.Long, 1, "StripOffsets", "Offsets of Strips");
-                    Tag_StripByteCounts = new TIFFTag(279, StripByteCounts[0], TIFFTag.DataType.Long, 1, "StripByteCounts", "Byte Counts of Strips");
+                    Tag_StripOffsets = new TIFFTag(TIFFTag.CodeValue.StripOffsets, StripOffsets[0], TIFFTag.DataType.Long, 1, "StripOffsets", "Offsets of Strips");
+                    Tag_StripByteCounts = new TIFFTag(TIFFTag.CodeValue.StripByteCounts, StripByteCounts[0], TIFFTag.DataType.Long, 1, "StripByteCounts", "Byte Counts of Strips");
                 }
                 else
                 {
-                    Tag_StripOffsets = new TIFFTag(273, StripOffsets, TIFFTag.DataType.Long, StripOffsets.Length, "StripOffsets", "Offsets of Strips");
-                    Tag_StripByteCounts = new TIFFTag(279, StripByteCounts, TIFFTag.DataType.Long, StripByteCounts.Length, "StripByteCounts", "Byte Counts of Strips");
+                    Tag_StripOffsets = new TIFFTag(TIFFTag.CodeValue.StripOffsets, StripOffsets, TIFFTag.DataType.Long, StripOffsets.Length, "StripOffsets", "Offsets of Strips");
+                    Tag_StripByteCounts = new TIFFTag(TIFFTag.CodeValue.StripByteCounts, StripByteCounts, TIFFTag.DataType.Long, StripByteCounts.Length, "StripByteCounts", "Byte Counts of Strips");
                 }
                 tpage.PageTIFFInfo.AddTag(Tag_StripOffsets);
                 tpage.PageTIFFInfo.AddTag(Tag_StripByteCounts);
@@ -332,15 +332,15 @@ namespace Galvelor.GARRATRA.Tiff
         {
             foreach (TIFFPage tpage in tiffdoc)
             {
-                if (tpage.ImageCount == 1 && tpage.PageTIFFInfo.TagExists(513))
+                if (tpage.ImageCount == 1 && tpage.PageTIFFInfo.TagExists(TIFFTag.CodeValue.JPEGIFOffset))
                 {
-                    tpage.PageTIFFInfo.GetTag(513).TagData = tpage.PageTIFFInfo.GetTag(273).TagData;
-                    tpage.PageTIFFInfo.GetTag(514).TagData = tpage.PageTIFFInfo.GetTag(279).TagData;
+                    tpage.PageTIFFInfo.GetTag(TIFFTag.CodeValue.JPEGIFOffset).TagData = tpage.PageTIFFInfo.GetTag(TIFFTag.CodeValue.StripOffsets).TagData;
+                    tpage.PageTIFFInfo.GetTag(TIFFTag.CodeValue.JPEGIFByteCount).TagData = tpage.PageTIFFInfo.GetTag(TIFFTag.CodeValue.StripByteCounts).TagData;
                 }
                 else
                 {
-                    tpage.PageTIFFInfo.RemoveTag(513);
-                    tpage.PageTIFFInfo.RemoveTag(514);
+                    tpage.PageTIFFInfo.RemoveTag(TIFFTag.CodeValue.JPEGIFOffset);
+                    tpage.PageTIFFInfo.RemoveTag(TIFFTag.CodeValue.JPEGIFByteCount);
                 }
             }
         }
