@@ -18,9 +18,7 @@ Public Class EFct
         ' If EJER is absent, the function returns 0 marked VariableNotFound instead of
         ' throwing.
         If varMap.ExistVar("EJER") Then
-            ' The cast needs EJER to implement IMathExprItemEvaluator. Otherwise CType throws
-            ' InvalidCastException.
-            Return New ValorCampExpr(CType(varMap.GetVar("EJER"), IMathExprItemEvaluator).evaluate(varMap))
+            Return New ValorCampExpr(varMap.GetVar("EJER").evaluate(varMap))
         Else
 
             Dim res As New ValorCampExpr(CDec(0))

@@ -58,7 +58,7 @@ Public Class InformeAuditoriaObligatorioFct
         '	límites que se señalan para el activo, la cifra de negocios y el personal medio (10% más o menos)?
 
         '	las cantidades respectivas deben ser: 2,850 millones para el Activo, 5,700 millones para la cifra de negocios y 50 para el personal medio."
-        If CInt(CType(varMap.GetVar("EJER"), IMathExprItemEvaluator).evaluate(varMap).Valor) >= 2008 Then
+        If CInt(varMap.GetVar("EJER").evaluate(varMap).Valor) >= 2008 Then
             limit_activo = 2850000
             limit_cifra_negocios = 5700000
             limit_personal = 50

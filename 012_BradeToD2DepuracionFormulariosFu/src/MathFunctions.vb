@@ -33,7 +33,7 @@ Public Class TipoCuestionarioActualFct
         '  buscamos el tipo de cuestionario que se está rellenando actualmente (tabla T9002 de la BBDD)
         '   hay que buscarlo en la tabla T9002, 
         '   es el valor de la variable "ID_SUBTIPOCUEST"
-        Dim sId_Tipo_Cuest As String = DirectCast(varMap.GetVar("ID_SUBTIPOCUEST"), Galvelor.AlviLia.Expresions.IMathExprItemEvaluator).evaluate(varMap, 0, Nothing).ValStr
+        Dim sId_Tipo_Cuest As String = varMap.GetVar("ID_SUBTIPOCUEST").evaluate(varMap, 0, Nothing).ValStr
         ' Any code not listed here leaves the empty string set above as the result.
         Select Case sId_Tipo_Cuest
             Case "N" : result.ValStr = "Normal"
@@ -114,14 +114,14 @@ Public Class TipoCuestionarioMinimoFct
         ' names hold the arguments below. The factor stays 1 unless a flag is non-zero, and a
         ' non-zero C9002 scales the money arguments by 1000.
         If pVar IsNot Nothing _
-        AndAlso DirectCast(pVar, Galvelor.AlviLia.Expresions.IMathExprItemEvaluator).evaluate(varMap, 0, Nothing).Valor <> 0 Then    '  "SI"
+        AndAlso pVar.evaluate(varMap, 0, Nothing).Valor <> 0 Then    '  "SI"
             factor = 1000
         End If
         ' This flag is checked after C9002, so when both are set the factor of 1,000,000 wins.
         ' For example, an argument of 12 becomes 12,000,000.
         pVar = varMap.GetVar("C9003")
         If pVar IsNot Nothing _
-        AndAlso DirectCast(pVar, Galvelor.AlviLia.Expresions.IMathExprItemEvaluator).evaluate(varMap, 0, Nothing).Valor <> 0 Then    '  "SI"
+        AndAlso pVar.evaluate(varMap, 0, Nothing).Valor <> 0 Then    '  "SI"
             factor = 1000000
         End If
         ' Only the four money arguments are scaled, and the staff averages in arguments 4 and
@@ -134,7 +134,7 @@ Public Class TipoCuestionarioMinimoFct
         C9005 = pArg(4).Valor                        '   Personal medio empresa actual
         C9006 = pArg(5).Valor                        '   Personal medio empresa ejercicio anterior
 
-        Dim ejercicio As Integer = Convert.ToInt32(DirectCast(varMap.GetVar("EJER"), Galvelor.AlviLia.Expresions.IMathExprItemEvaluator).evaluate(varMap, 0, Nothing).Valor)
+        Dim ejercicio As Integer = Convert.ToInt32(varMap.GetVar("EJER").evaluate(varMap, 0, Nothing).Valor)
 
 
         '
