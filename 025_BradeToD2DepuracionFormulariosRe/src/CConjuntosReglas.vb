@@ -543,7 +543,7 @@ Public MustInherit Class ExpresionEvaluable
     ''' <summary>
     ''' Starts at -1, the same value Evaluar returns for a failed evaluation.
     ''' </summary>
-    Private iResultadoTest As eRESULTADO_EVALUACION = CType(-1, eRESULTADO_EVALUACION)
+    Private iResultadoTest As eRESULTADO_EVALUACION = eRESULTADO_EVALUACION.NO_EVALUABLE
     Private iValor As IValorCampExpr
     Private iValorIzq As IValorCampExpr
     Private iValorDer As IValorCampExpr
@@ -710,14 +710,14 @@ Public MustInherit Class ExpresionEvaluable
 
         If bExpresionDefinida Then
             iResultadoTest = evaluador.Evaluar(fv, iValor)
-            If iResultadoTest = CType(-1, eRESULTADO_EVALUACION) Then
+            If iResultadoTest = eRESULTADO_EVALUACION.NO_EVALUABLE Then
                 sMotivoNoEvaluación = CEvalExpr.EEvalException2Str(iValor.Exception)
             Else
                 iValorDer = evaluador.ValorCampExprParteDerecha()
                 iValorIzq = evaluador.ValorCampExprParteIzquierda()
             End If
         Else
-            iResultadoTest = CType(-2, eRESULTADO_EVALUACION)
+            iResultadoTest = eRESULTADO_EVALUACION.NO_COMPILADA
         End If
         Return iResultadoTest
     End Function
