@@ -887,7 +887,7 @@ Public Class ReglasGlob
              As ConjuntosWorkflow
 
         If wkfCuestionarios.ContainsKey(idCuest) Then
-            Return CType(wkfCuestionarios.Item(idCuest), ConjuntosWorkflow)
+            Return wkfCuestionarios.Item(idCuest)
         Else
             Return Nothing
         End If
