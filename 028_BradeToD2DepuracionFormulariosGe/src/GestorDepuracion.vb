@@ -248,7 +248,7 @@ Public Class GestorDepuracion
         Dim dsInstCuest As DSTInstCuestD2 = Me.vFormulsGlob.DameDsCuestionariosModificables(idCuest.COD_ID_EMPRESA)
 
         'Primero vaciamos la tabla de los resultados de los conjuntos
-        Dim btbl As New List(Of DSTInstCuestD2.CDROM_RESULTADO_CONJUNTOSRow)
+        Dim filasABorrar As New List(Of DSTInstCuestD2.CDROM_RESULTADO_CONJUNTOSRow)
         ' Previous set results for this questionnaire are gathered first and deleted afterwards,
         ' because deleting while iterating Rows would change the collection being enumerated. Rows
         ' that are already deleted are skipped because reading their fields throws.
@@ -260,11 +260,11 @@ Public Class GestorDepuracion
                      fila.COD_PLAN_CONTABLE = idCuest.COD_PLAN_CONTABLE AndAlso
                      fila.COD_EJERCICIO = idCuest.COD_EJERCICIO_METADATOS AndAlso
                      fila.COD_TRIMESTRE = idCuest.COD_TRIMESTRE) Then
-                    btbl.Add(fila)
+                    filasABorrar.Add(fila)
                 End If
             End If
         Next
-        For Each fila As DSTInstCuestD2.CDROM_RESULTADO_CONJUNTOSRow In btbl
+        For Each fila As DSTInstCuestD2.CDROM_RESULTADO_CONJUNTOSRow In filasABorrar
             fila.Delete()
         Next
 
