@@ -36,7 +36,7 @@ Dim bOk As Boolean
 Dim subTipo As BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos
 Dim infoD2 As New BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia.InfoClavesD2
 Dim importLoc As New Importador(instanciaXBRL)
-Dim xx As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
+Dim datosTipoCuestionario As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
 
 ' The metadata folder depends on the metadata year. A version subfolder replaces it
 ' only when that subfolder exists, and otherwise the base folder is used silently.
@@ -51,7 +51,7 @@ Dim rutaFichCuestionarios As String = rutaMetadatos & "\TiposCuestionario.xml"
 Try
 ' XmlException is caught separately so that a malformed file is reported as a
 ' format error. Any other exception is passed on through its own message only.
-xx = importLoc.CargaInfoInstancia(rutaFichCuestionarios, rutaMetadatos)
+datosTipoCuestionario = importLoc.CargaInfoInstancia(rutaFichCuestionarios, rutaMetadatos)
 
 Catch exc As XmlException
 descripcionError = "El formato del fichero XBRL no es correcto:" & vbNewLine & exc.Message
@@ -63,11 +63,11 @@ End Try
 
 ' An empty type code means the taxonomy was not recognised. This check comes before
 ' the euro check, so such a document always reports the taxonomy error.
-If xx.CodiTipus = String.Empty Then
+If datosTipoCuestionario.CodiTipus = String.Empty Then
 descripcionError = "No es posible importar el documento XBRL especificado, ya sea porque la taxonomía no es de las admitidas (PGC2007) o porque el documento no tiene el formato adecuado"
 Return False
 
-ElseIf Not xx.HiHaUnitatsEuros Then
+ElseIf Not datosTipoCuestionario.HiHaUnitatsEuros Then
 descripcionError = "No se puede importar un documento XBRL en que las unidades monetarias no sean euros"
 Return False
 
@@ -77,7 +77,7 @@ Dim infoCuest As New BradeTo.D2.Depuracion.Interfaz.InfoCuest
 
 ' The plain code and its "+M" variant give the same subtype here. The memoria flag is
 ' set separately below from the keys and the year.
-Select Case xx.SubtipusQuestionari
+Select Case datosTipoCuestionario.SubtipusQuestionari
 Case Is = CABREVIADO, CABREVIADO_MEMORIA : subTipo = BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos.Abreviado
 Case Is = CNORMAL, CNORMAL_MEMORIA : subTipo = BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos.Normal
 Case Is = CPYMES, CPYMES_MEMORIA : subTipo = BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos.Pymes
@@ -121,7 +121,7 @@ Dim valor As String = String.Empty
 ' exception it raises is not caught in this method.
 importLoc.ObtenerCampoValor("C11021".Substring(1), valor)
 If valor = String.Empty Then
-ejercicio = xx.ExerciciFinal
+ejercicio = datosTipoCuestionario.ExerciciFinal
 Else
 ejercicio = CInt(valor)
 End If
@@ -156,7 +156,7 @@ End Function
         Dim subTipo As BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos
         Dim infoD2 As New BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia.InfoClavesD2
         Dim importLoc As New Importador(instanciaXBRL)
-        Dim xx As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
+        Dim datosTipoCuestionario As Cyrania.CDRom.XBRL.Negocio.DadesTipusQuestionari
 
         Dim rutaMetadatos As String = BradeTo.D2.Utiles.Ficheros.DameRutaMetadatos(ejercicioMetaInfo) & "\"
         If versionMetadatos <> String.Empty Then
@@ -168,7 +168,7 @@ End Function
         Dim rutaFichCuestionarios As String = rutaMetadatos & "\TiposCuestionario.xml"
 
         Try
-            xx = importLoc.CargaInfoInstancia(rutaFichCuestionarios, rutaMetadatos)
+            datosTipoCuestionario = importLoc.CargaInfoInstancia(rutaFichCuestionarios, rutaMetadatos)
 
         Catch exc As XmlException
             descripcionError = "El formato del fichero XBRL no es correcto:" & vbNewLine & exc.Message
@@ -178,11 +178,11 @@ End Function
             Return False
         End Try
 
-        If xx.CodiTipus = String.Empty Then
+        If datosTipoCuestionario.CodiTipus = String.Empty Then
             descripcionError = "No es posible importar el documento XBRL especificado, ya sea porque la taxonomía no es de las admitidas (PGC2007) o porque el documento no tiene el formato adecuado"
             Return False
 
-        ElseIf Not xx.HiHaUnitatsEuros Then
+        ElseIf Not datosTipoCuestionario.HiHaUnitatsEuros Then
             descripcionError = "No se puede importar un documento XBRL en que las unidades monetarias no sean euros"
             Return False
 
@@ -190,7 +190,7 @@ End Function
 
         Dim infoCuest As New BradeTo.D2.Depuracion.Interfaz.InfoCuest
 
-        Select Case xx.SubtipusQuestionari
+        Select Case datosTipoCuestionario.SubtipusQuestionari
             Case Is = CABREVIADO, CABREVIADO_MEMORIA : subTipo = BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos.Abreviado
             Case Is = CNORMAL, CNORMAL_MEMORIA : subTipo = BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos.Normal
             Case Is = CPYMES, CPYMES_MEMORIA : subTipo = BradeTo.D2.Comunes.DataSets.SubtipoCuest.Subtipos.Pymes
@@ -232,7 +232,7 @@ End Function
 
         importLoc.ObtenerCampoValor("C11021".Substring(1), valor)
 
-        If valor = String.Empty Then ejercicio = xx.ExerciciFinal Else ejercicio = CInt(valor)
+        If valor = String.Empty Then ejercicio = datosTipoCuestionario.ExerciciFinal Else ejercicio = CInt(valor)
 
         importLoc.ObtenerCampoValor("C1010".Substring(1), infoD2.CIF)
         importLoc.ObtenerCampoValor("C1020".Substring(1), infoD2.RazonSocial)
