@@ -293,8 +293,7 @@ End Function
 
 
         Dim exportador As New Exportador
-        Dim valRta As XmlDocument = exportador.ExportarClavesCuestionario(nuevoInfoCuest, listaClaves, fechaInicioAnterior, fechaCierreAnterior, fechaInicioActual, fechaCierreActual)
-        Return valRta
+        Return exportador.ExportarClavesCuestionario(nuevoInfoCuest, listaClaves, fechaInicioAnterior, fechaCierreAnterior, fechaInicioActual, fechaCierreActual)
 
     End Function
     ''' <summary>
