@@ -424,8 +424,7 @@ Public Class ClavesD2Persistencia
       End If
     End If
 
-    Dim xmlResultado As XmlDocument = GenerarXML(nuevoInfoDepo, True, False)
-    Return xmlResultado
+    Return GenerarXML(nuevoInfoDepo, True, False)
   End Function
 
   ' En las cuentas anuales normalizadas, devuelve prioridad al normalizado cuando no hay cambios o solo en alguno de los inmediatos anteriores
