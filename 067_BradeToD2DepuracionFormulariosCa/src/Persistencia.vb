@@ -60,7 +60,7 @@ Friend Class Persistencia
       dr.COD_EJERCICIO = idCuest.COD_EJERCICIO_METADATOS
       dr.COD_TRIMESTRE = idCuest.COD_TRIMESTRE
       ' Each key read from the XML becomes one row, with its value kept as the original string.
-      dr.COD_CLAVE = codigoClave.ToString()
+      dr.COD_CLAVE = codigoClave
       dr.VALOR = Valor
 
       dsDep.CDROM_INST_CLAVES.AddCDROM_INST_CLAVESRow(dr)
