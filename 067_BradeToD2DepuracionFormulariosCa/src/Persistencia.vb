@@ -102,12 +102,12 @@ Friend Class Persistencia
 
     ' With plan 1, type "A", subtype "N" and year 10, this gives "PC1, A/N, 10". The quarter is
     ' appended only when its text is not empty.
-    Dim sb As String = "PC" & idFormul.PlanContable & ", "
-    sb &= idFormul.Tipo & "/" & idFormul.SubTipo & ", "
-    sb &= idFormul.Ejercicio
-    If idFormul.Trimestre <> String.Empty Then sb &= ", " & idFormul.Trimestre
+    Dim descripcion As String = "PC" & idFormul.PlanContable & ", "
+    descripcion &= idFormul.Tipo & "/" & idFormul.SubTipo & ", "
+    descripcion &= idFormul.Ejercicio
+    If idFormul.Trimestre <> String.Empty Then descripcion &= ", " & idFormul.Trimestre
 
-    idFormul.Descripcion = sb
+    idFormul.Descripcion = descripcion
 
     Return idFormul
   End Function
