@@ -465,14 +465,14 @@ Module InterpretaPArametros
         For Each argumento As String In params
             ' The colon is part of the prefix, so "/ZIP" does not match a longer switch name such
             ' as "/ZIPX:".
-            Dim pathDepositoParamInicio As String = "/" & Parametro.ToUpper & ":"
+            Dim prefijoParametro As String = "/" & Parametro.ToUpper & ":"
             ' The comparison uppercases the argument, but the value is cut from the original
             ' argument, so paths and names keep their letter case.
-            If argumento.ToUpper.StartsWith(pathDepositoParamInicio) Then
+            If argumento.ToUpper.StartsWith(prefijoParametro) Then
                 ' For example, "/dirtrabajo:C:\Datos" gives the prefix "/DIRTRABAJO:" of length
                 ' 12, and the returned value is "C:\Datos". Colons after the first one stay in the
                 ' value.
-                pathDepositoParam = argumento.Substring(pathDepositoParamInicio.Length, argumento.Length - pathDepositoParamInicio.Length)
+                pathDepositoParam = argumento.Substring(prefijoParametro.Length, argumento.Length - prefijoParametro.Length)
                 Return pathDepositoParam
             End If
         Next
