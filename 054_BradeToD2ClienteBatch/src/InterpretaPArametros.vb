@@ -460,8 +460,6 @@ Module InterpretaPArametros
     ''' absent switch returns "" and never Nothing, so callers can compare with String.Empty.
     ''' </summary>
     Private Function DameValorParametro(params As String(), Parametro As String) As String
-        Dim pathDepositoParam As String
-
         For Each argumento As String In params
             ' The colon is part of the prefix, so "/ZIP" does not match a longer switch name such
             ' as "/ZIPX:".
@@ -472,8 +470,7 @@ Module InterpretaPArametros
                 ' For example, "/dirtrabajo:C:\Datos" gives the prefix "/DIRTRABAJO:" of length
                 ' 12, and the returned value is "C:\Datos". Colons after the first one stay in the
                 ' value.
-                pathDepositoParam = argumento.Substring(prefijoParametro.Length, argumento.Length - prefijoParametro.Length)
-                Return pathDepositoParam
+                Return argumento.Substring(prefijoParametro.Length, argumento.Length - prefijoParametro.Length)
             End If
         Next
 
