@@ -491,7 +491,7 @@ Public Module ModMain
         If Globales.DatosAplicacion.VerificarActualizaciones Then
             Try
                 If ExisteNuevaVersion() Then
-                    RegistraError(ficheroErrores, 110, "Existe una nueva versión del D2 en la página Web del Gremio Ejemplo. https://descargas.example/d2versiones/" & "Instalar_D2_XXXX.exe".Replace("XXXX", Constantes.EjercicioAplicacion.ToString))
+                    RegistraError(ficheroErrores, 110, "Existe una nueva versión del D2 en la página Web del Gremio Ejemplo. https://descargas.example/d2versiones/" & Constantes.NombreSetup.Replace("XXXX", Constantes.EjercicioAplicacion.ToString))
                     FinProceso(2)
                 End If
             Catch ex As Exception
