@@ -14,7 +14,7 @@ Public Class clsImportacion
     Function ImportarZIP(ficheroZIP As String, nombreDep As String, descripcion As String, TrataXBRL As Boolean, dirTrabajo As String, esBatch As Boolean) As Boolean
 
         Dim listaClavesNoCargadas As New List(Of BradeTo.D2.GestorXBRL.stClaveNoImportada)
-        Dim listaClavesNoCargadas2 As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
+        Dim listaClavesNoCargadasEnFV As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
 
         Dim nombrefichero As String
 
@@ -199,7 +199,7 @@ Public Class clsImportacion
 
                 DepositoCreado = GestorDepositos.DameDeposito(direcDep)
 
-                DepositoCreado.CargarFormulValor(False, listaClavesNoCargadas2)
+                DepositoCreado.CargarFormulValor(False, listaClavesNoCargadasEnFV)
                 DepositoCreado.Descripcion = descripcion
 
                 Dim fv As Galvelor.alviLia.FormulValor = DepositoCreado.DameFormulValor
@@ -255,7 +255,7 @@ Public Class clsImportacion
                     End If
                 Next
 
-                TratarCNAE(DepositoCreado, listaClavesNoCargadas2, esBatch)
+                TratarCNAE(DepositoCreado, listaClavesNoCargadasEnFV, esBatch)
                 If Constantes.EjercicioAplicacion = 2018 AndAlso DepositoCreado("C8080831") <> "1" Then
                     DepositoCreado("C8080831") = ClaveLetras.DameValorSR(fv, False)
                 End If
@@ -276,7 +276,7 @@ Public Class clsImportacion
                 End If
 
                 VolcarClaves(listaClavesNoCargadas)
-                VolcarClaves(listaClavesNoCargadas2)
+                VolcarClaves(listaClavesNoCargadasEnFV)
 
                 Return True
             End If
@@ -296,7 +296,7 @@ Public Class clsImportacion
 
         Dim TrataXBRL As Boolean = True
         Dim listaClavesNoCargadas As New List(Of BradeTo.D2.GestorXBRL.stClaveNoImportada)
-        Dim listaClavesNoCargadas2 As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
+        Dim listaClavesNoCargadasEnFV As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
 
         Dim nombrefichero As String
 
@@ -413,10 +413,10 @@ Public Class clsImportacion
 
                 ImportarClavesEjercicioAnterior(xmlOriYAnt, True)
 
-                TratarCNAE(Globales.DepositoActual, listaClavesNoCargadas2, False)
+                TratarCNAE(Globales.DepositoActual, listaClavesNoCargadasEnFV, False)
 
                 VolcarClaves(listaClavesNoCargadas)
-                VolcarClaves(listaClavesNoCargadas2)
+                VolcarClaves(listaClavesNoCargadasEnFV)
 
                 Return True
             End If
@@ -516,7 +516,7 @@ Public Class clsImportacion
     Function ImportarXML(fichero As String, nombreDep As String, descripcion As String) As Boolean
 
         Dim listaClavesNoCargadas As New List(Of BradeTo.D2.GestorXBRL.stClaveNoImportada)
-        Dim listaClavesNoCargadas2 As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
+        Dim listaClavesNoCargadasEnFV As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
 
         Dim direcDep As String
         Dim xbrl As Xml.XmlDocument
@@ -602,10 +602,10 @@ Public Class clsImportacion
 
                 DepositoCreado = GestorDepositos.DameDeposito(direcDep)
 
-                DepositoCreado.CargarFormulValor(False, listaClavesNoCargadas2)
+                DepositoCreado.CargarFormulValor(False, listaClavesNoCargadasEnFV)
                 DepositoCreado.Descripcion = descripcion
 
-                TratarCNAE(DepositoCreado, listaClavesNoCargadas2, False)
+                TratarCNAE(DepositoCreado, listaClavesNoCargadasEnFV, False)
 
                 'Control que nos guarda el tipo de ejercicio
                 'En el caso de 2017 dejaba de cumplimentarse el tipo de ejercicio en la cabecera. Le damos el valor por defecto '1'
@@ -630,7 +630,7 @@ Public Class clsImportacion
 
                 DepositoCreado.GuardarSoloClaves()
 
-                VolcarClaves(listaClavesNoCargadas2)
+                VolcarClaves(listaClavesNoCargadasEnFV)
                 VolcarClaves(listaClavesNoCargadas)
                 Return True
             End If
@@ -642,7 +642,7 @@ Public Class clsImportacion
     Function ImportarXML_AñoAnterior(fichero As String) As Boolean
 
         Dim listaClavesNoCargadas As New List(Of BradeTo.D2.GestorXBRL.stClaveNoImportada)
-        Dim listaClavesNoCargadas2 As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
+        Dim listaClavesNoCargadasEnFV As New List(Of Depuracion.Formularios.Cache.ClaveNoImportadaEnFV)
 
         Dim xbrl As Xml.XmlDocument
         Dim mensa As String
@@ -694,9 +694,9 @@ Public Class clsImportacion
             Else
                 ImportarClavesEjercicioAnterior(xbrl, True)
 
-                TratarCNAE(Globales.DepositoActual, listaClavesNoCargadas2, False)
+                TratarCNAE(Globales.DepositoActual, listaClavesNoCargadasEnFV, False)
 
-                VolcarClaves(listaClavesNoCargadas2)
+                VolcarClaves(listaClavesNoCargadasEnFV)
                 VolcarClaves(listaClavesNoCargadas)
                 Return True
             End If
