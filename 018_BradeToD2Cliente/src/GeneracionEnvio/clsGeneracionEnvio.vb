@@ -300,8 +300,7 @@ Public Class clsGeneracionEnvio
                                          referencia, rutaZIP, pathPDF, municipio, direccion, codPostal.ToString, CInt(Val(registro.PadLeft(5, "0"c).Substring(0, 2))),
                                          esSubsanacion, ejerEntrada, numEntrada)
         Dim nombreZipRetorno As String = ""
-        Dim resultado As Boolean = clsXmlCORPMEeDoc.FirmarEnviarDeposito(xmlEntrada, xmlSalida, mensaje, pathPDFAcuse, nombreZipRetorno)
-        Return resultado
+        Return clsXmlCORPMEeDoc.FirmarEnviarDeposito(xmlEntrada, xmlSalida, mensaje, pathPDFAcuse, nombreZipRetorno)
     End Function
 
     ''' <summary>
