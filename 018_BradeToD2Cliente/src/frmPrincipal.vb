@@ -866,12 +866,12 @@ Public Class frmPrincipal
         End If
 
 
-        Dim fi2 As New System.IO.FileInfo(DepositoActual.PathTrabajo() + "Presentacion\Huella.txt")
+        Dim fiHuella As New System.IO.FileInfo(DepositoActual.PathTrabajo() + "Presentacion\Huella.txt")
 
-        If fi2.Exists Then
-            Dim fi3 As New System.IO.FileInfo(DepositoActual.PathTrabajo() + "Presentacion\DEPOSITO.XML.previo")
+        If fiHuella.Exists Then
+            Dim fiDepositoPrevio As New System.IO.FileInfo(DepositoActual.PathTrabajo() + "Presentacion\DEPOSITO.XML.previo")
 
-            If fi3.Exists Then
+            If fiDepositoPrevio.Exists Then
                 Return True
             End If
 
@@ -886,15 +886,15 @@ Public Class frmPrincipal
     ''' pass the huella first and the date second.
     ''' </summary>
     Public Sub OntenerDatosHuella(ByRef Huella As String, ByRef FechaHuella As String)
-        Dim fi2 As New System.IO.FileInfo(DepositoActual.PathTrabajo() + "Presentacion\Huella.txt")
+        Dim fiHuella As New System.IO.FileInfo(DepositoActual.PathTrabajo() + "Presentacion\Huella.txt")
 
-        If fi2.Exists Then
+        If fiHuella.Exists Then
 
 
-            Dim oSR = fi2.OpenText()
+            Dim oSR = fiHuella.OpenText()
             Huella = oSR.ReadLine()
             oSR.Close()
-            FechaHuella = fi2.CreationTime.ToString()
+            FechaHuella = fiHuella.CreationTime.ToString()
 
         Else
             Huella = "<no existe fichero Huella.txt>"
