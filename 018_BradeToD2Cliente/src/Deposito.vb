@@ -1562,17 +1562,17 @@ Public Class Deposito
     Private Sub CalculaClaveCodigoPostalInstancia()
         Dim codPostal As String = Me.Clave("C8081205")
         If codPostal IsNot Nothing Then
-            ' Only a value with a dot is rewritten. Example: "8001.0" gives pr "8001", which is
+            ' Only a value with a dot is rewritten. Example: "8001.0" gives parteEntera "8001", which is
             ' kept and padded to "08001". "801.25" gives "80125", cut to five characters if
             ' longer.
-            Dim break As Integer = codPostal.IndexOf("."c)
-            If break <> -1 Then
-                Dim pr As String = codPostal.Substring(0, break)
-                Dim accion As String = codPostal.Substring(break + 1)
-                If pr.Length >= 4 Then
-                    codPostal = pr
+            Dim posPunto As Integer = codPostal.IndexOf("."c)
+            If posPunto <> -1 Then
+                Dim parteEntera As String = codPostal.Substring(0, posPunto)
+                Dim parteDecimal As String = codPostal.Substring(posPunto + 1)
+                If parteEntera.Length >= 4 Then
+                    codPostal = parteEntera
                 Else
-                    codPostal = pr & accion
+                    codPostal = parteEntera & parteDecimal
                     If codPostal.Length > 5 Then
                         codPostal = codPostal.Substring(0, 5)
                     End If
