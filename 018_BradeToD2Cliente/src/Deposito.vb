@@ -298,18 +298,18 @@ Public Class Deposito
 
     Public Function CargarFormulValor(ByVal Vacio As Boolean, ByRef ClavesNoCargadas As List(Of ClaveNoImportadaEnFV)) As FormulValor
         Dim Claves As System.Xml.XmlDocument
-        Dim ficher As String
+        Dim ficheroClaves As String
         Dim resultado As FormulValor
 
         Claves = New System.Xml.XmlDocument
         ' With Vacio an empty document is loaded, so no saved keys are read. Otherwise a missing
         ' keys file throws.
         If Not Vacio Then
-            ficher = Utiles.PathTrabajo.DameFicheroClaves(Me.IdInstCuest.COD_ID_EMPRESA)
-            If System.IO.File.Exists(ficher) Then
-                Claves.Load(ficher)
+            ficheroClaves = Utiles.PathTrabajo.DameFicheroClaves(Me.IdInstCuest.COD_ID_EMPRESA)
+            If System.IO.File.Exists(ficheroClaves) Then
+                Claves.Load(ficheroClaves)
             Else
-                Throw New Exception("El fichero " & ficher & " no existe.")
+                Throw New Exception("El fichero " & ficheroClaves & " no existe.")
             End If
         End If
 
