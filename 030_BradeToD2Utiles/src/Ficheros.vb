@@ -72,8 +72,8 @@ Public Class Ficheros
         For Each rutaCuestReg As String In Directory.GetDirectories(rutaMetadatos)
             Dim cuestReg As String = Path.GetFileName(rutaCuestReg)
             For Each fichero As String In Directory.GetFiles(rutaCuestReg, "*.alvilia")
-                Dim nombreSinExt = Path.GetFileName(fichero)
-                If nombreSinExt.ToUpper.StartsWith("CLAVES_CBB") Then
+                Dim nombreFichero = Path.GetFileName(fichero)
+                If nombreFichero.ToUpper.StartsWith("CLAVES_CBB") Then
                     Dim ejercicio As Integer
                     If Integer.TryParse(cuestReg.Substring(cuestReg.Length - 4), ejercicio) Then 'Comprueba que sea el hecho de un ejercicio
                         If ejercicio > ejercicioCBB Then
