@@ -97,9 +97,9 @@ Public Class PathTrabajo
             End If
         Next
         If Not existe Then
-            Dim nodoWin As Xml.XmlNode = xmlDoc.CreateNode(Xml.XmlNodeType.Element, "Directorio", "")
-            nodoWin.InnerText = path
-            nodoDirectorios.PrependChild(nodoWin)
+            Dim nodoDirectorio As Xml.XmlNode = xmlDoc.CreateNode(Xml.XmlNodeType.Element, "Directorio", "")
+            nodoDirectorio.InnerText = path
+            nodoDirectorios.PrependChild(nodoDirectorio)
         End If
 
         _listaDirectoriosTrabajo = Nothing
