@@ -804,12 +804,12 @@ Public Class frmPrincipal
 
 
         ' 5. Descomprimir previo a memoria
-        Dim mem As IO.FileStream = New IO.FileStream(sFicheroZip, IO.FileMode.Open, IO.FileAccess.Read)
+        Dim streamZip As IO.FileStream = New IO.FileStream(sFicheroZip, IO.FileMode.Open, IO.FileAccess.Read)
         Dim dicContenidoFicheroCifradoPrevio As Dictionary(Of String, Byte())
         Try
-            dicContenidoFicheroCifradoPrevio = Comprimir.DescomprimirEnMemoria(mem)
+            dicContenidoFicheroCifradoPrevio = Comprimir.DescomprimirEnMemoria(streamZip)
         Finally
-            mem.Close()
+            streamZip.Close()
         End Try
 
 
