@@ -5,12 +5,9 @@ Public Class Comprimir
     
     Public Shared Function XML_Zip_B64(ByVal xml As System.Xml.XmlDocument) As String
 
-        Dim sDataB64 As String
-
         ' Compression level 9, with a single entry named "CODIGO2D.XML". The result comes back as
         ' Base64 text.
-        sDataB64 = Galvelor.GARRATRA.Zip.MemoryZip.ComprimeXml(xml, "CODIGO2D.XML", 9)
-        Return sDataB64
+        Return Galvelor.GARRATRA.Zip.MemoryZip.ComprimeXml(xml, "CODIGO2D.XML", 9)
 
     End Function
 
