@@ -192,10 +192,10 @@ Public Class ControlVersiones
         Dim root As XmlNode
         root = xml.SelectSingleNode("//body")
 
-        Dim versionLocal As String
+        Dim versionWeb As String
         ' This defaults to the installed version, so with no matching entry the result equals
         ' the current version and no update is reported.
-        versionLocal = My.Application.Info.Version.ToString
+        versionWeb = My.Application.Info.Version.ToString
 
         Dim obligatoriedad As Boolean
         obligatoriedad = False
@@ -212,7 +212,7 @@ Public Class ControlVersiones
                 Dim aOpcion() As String = linea.Split("=")
 
                 If aOpcion(0) = aplicacion Then
-                    versionLocal = aOpcion(1)
+                    versionWeb = aOpcion(1)
                 End If
             End If
         Next
@@ -258,7 +258,7 @@ Public Class ControlVersiones
             Next
         End If
 
-        Return New clsVersion(aplicacion, versionLocal, obligatoriedad, comentarios)
+        Return New clsVersion(aplicacion, versionWeb, obligatoriedad, comentarios)
 
     End Function
 
