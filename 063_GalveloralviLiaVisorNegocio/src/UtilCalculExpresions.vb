@@ -101,7 +101,7 @@ Public Class UtilCalculExpresions
                             sb.Append(item.val.Valor.ToString(format, nfi))
                         End If
                     Else
-                        Dim condExacta As IMathExprItemEvaluator = CType(item.pEval, IMathExprItemEvaluator)
+                        Dim condExacta As IMathExprItemEvaluator = item.pEval
 
                         ' Binary items whose symbol contains + - * / or = get a space on each
                         ' side. One-argument items stay attached to their operand.
