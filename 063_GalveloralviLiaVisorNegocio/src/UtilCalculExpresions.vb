@@ -101,17 +101,17 @@ Public Class UtilCalculExpresions
                             sb.Append(item.val.Valor.ToString(format, nfi))
                         End If
                     Else
-                        Dim condExacta As IMathExprItemEvaluator = item.pEval
+                        Dim avaluadorItem As IMathExprItemEvaluator = item.pEval
 
                         ' Binary items whose symbol contains + - * / or = get a space on each
                         ' side. One-argument items stay attached to their operand.
-                        If condExacta.getSymbol().IndexOfAny(valorsOperadorsAmbEspai) >= 0 AndAlso item.nbArgs > 1 Then
+                        If avaluadorItem.getSymbol().IndexOfAny(valorsOperadorsAmbEspai) >= 0 AndAlso item.nbArgs > 1 Then
 
                             sb.Append(" ")
-                            sb.Append(condExacta.getSymbol())
+                            sb.Append(avaluadorItem.getSymbol())
                             sb.Append(" ")
                         Else
-                            sb.Append(condExacta.getSymbol())
+                            sb.Append(avaluadorItem.getSymbol())
                         End If
                     End If
 
