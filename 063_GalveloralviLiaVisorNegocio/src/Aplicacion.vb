@@ -321,8 +321,8 @@ Public Class Aplicacion
         ' Any pending edit in the active field viewer is validated before quitting. The validation
         ' result is not used.
         If Not ActiveVisorCamp Is Nothing Then
-            Dim res As Boolean = False
-            ActiveVisorCamp.EditorCamp.ValidarValor(False, res)
+            Dim cancel As Boolean = False
+            ActiveVisorCamp.EditorCamp.ValidarValor(False, cancel)
         End If
         RaiseEvent OnQuit(source, e)
         ' The collections are cleared only after OnQuit, so quit handlers still see the open
