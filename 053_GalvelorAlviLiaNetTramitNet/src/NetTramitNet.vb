@@ -714,7 +714,7 @@ Public Class NetTramitNet
             Dim val As String = String.Empty
             ' This starts as True, so with no subscriber, or a handler that leaves it alone,
             ' FerCanviCamp is set to True.
-            Dim b As Boolean = True
+            Dim cambiarDeCampo As Boolean = True
             ' Caso que hayamos hecho "Enter" en un campo de texto enlongado: El codi i el valor son los de el campo entero transformado sin salto de linea
             If (Not _aplicacio.ActiveVisorCamp Is Nothing) _
             AndAlso (Not _aplicacio.ActiveVisorCamp.EditorCamp Is Nothing) _
@@ -731,8 +731,8 @@ Public Class NetTramitNet
             End If
             ' The event is raised even when no field is active, and then the code and value
             ' are empty strings.
-            RaiseEvent CampoCambiadoFin(key, val, b)
-            _aplicacio.FerCanviCamp = b
+            RaiseEvent CampoCambiadoFin(key, val, cambiarDeCampo)
+            _aplicacio.FerCanviCamp = cambiarDeCampo
 
         End If
     End Sub
