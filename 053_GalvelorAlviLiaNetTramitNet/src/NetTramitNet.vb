@@ -339,8 +339,8 @@ Public Class NetTramitNet
     ''' </summary>
     Public Function GuardaValorCampoActivo(ByVal validar As Boolean) As Boolean
         If _aplicacio.ActiveVisorCamp IsNot Nothing Then
-            Dim b As Boolean = False
-            Return _aplicacio.ActiveVisorCamp.EditorCamp.ValidarValor(validar, b)
+            Dim cancel As Boolean = False
+            Return _aplicacio.ActiveVisorCamp.EditorCamp.ValidarValor(validar, cancel)
         End If
 
         Return True
@@ -358,8 +358,8 @@ Public Class NetTramitNet
                 If _aplicacio.ActiveVisorCamp IsNot Nothing AndAlso
                    _aplicacio.ActiveVisorCamp.EditorCamp.Camp.Codi = _aplicacio.ActiveCamp.Codi Then
 
-                    Dim b As Boolean = False
-                    _aplicacio.ActiveVisorCamp.EditorCamp.ValidarValor(False, b)
+                    Dim cancel As Boolean = False
+                    _aplicacio.ActiveVisorCamp.EditorCamp.ValidarValor(False, cancel)
                 End If
 
                 _aplicacio.ActiveCamp.Visible = False
