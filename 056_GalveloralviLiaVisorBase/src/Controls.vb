@@ -615,9 +615,9 @@ Public MustInherit Class SelectableCollectionBase : Inherits CollectionBase
 
                 ' The most recently added item always becomes current, so in multi-select mode
                 ' the current item is the last one added.
-                _Selected = CType(e.Item, ItemBase)
+                _Selected = e.Item
 
-                NotifySelectionChanged(CType(e.Item, ItemBase))
+                NotifySelectionChanged(e.Item)
 
             End With
 
