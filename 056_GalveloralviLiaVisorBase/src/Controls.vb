@@ -717,12 +717,9 @@ Public Class SelectedItemCollection : Inherits CollectionBase
 
     End Sub
 
-    ''' <summary>
-    ''' Reads cast the stored entry to ItemBase.
-    ''' </summary>
     Default Public Shadows Property Item(ByVal index As Integer) As ItemBase
         Get
-            Return CType(MyBase.Item(index), ItemBase)
+            Return MyBase.Item(index)
         End Get
 
         Set(ByVal value As ItemBase)
