@@ -291,9 +291,7 @@ Public Class ControlEdicioTexte
         Dim rectLoc As Rectangle = scn.Bounds
         Dim realLoc As Point = MyClass.PointToScreen(location)
 
-        Dim newLoc As Point = New Point(realLoc.X - rectLoc.X, realLoc.Y - rectLoc.Y)
-
-        Return newLoc
+        Return New Point(realLoc.X - rectLoc.X, realLoc.Y - rectLoc.Y)
 
     End Function
 
