@@ -85,25 +85,25 @@ Partial Public Class ControlEdicioLlistaJerarquica
     ''' </summary>
     Private Sub OmplirArbre(ByVal valorsLlista() As String)
 
-        Dim any_parts() As String
-        Dim s_any, s_nivell, s_node_pare As String
+        Dim parts_entrada() As String
+        Dim s_codi, s_nivell, s_node_pare As String
         Dim i_nivell As Integer
         Dim arrNivells() As String
 
-        ' s_any és el codi 
+        ' s_codi és el codi 
 
         ' mostrem la descripció del camp
         Dim t_camp As TreeNode = Me.treeLlista.Nodes.Add(Me.m_camp.Descripcio)
 
-        For Each any0 As String In valorsLlista
+        For Each entrada As String In valorsLlista
 
-            any_parts = any0.Split("-")
+            parts_entrada = entrada.Split("-")
 
             ' obtenim el codi
-            s_any = any_parts(0).Trim
+            s_codi = parts_entrada(0).Trim
 
             ' obtenim els trams
-            arrNivells = any_parts(1).Split("|")
+            arrNivells = parts_entrada(1).Split("|")
             ' iniciem el node pare com a buit
             i_nivell = 1
             s_node_pare = String.Empty
@@ -113,7 +113,7 @@ Partial Public Class ControlEdicioLlistaJerarquica
                 ' obtenim el nom del node
                 s_nivell = nivell.Trim
                 ' inserta node
-                Me.InsertaNodeArbre(s_nivell, s_node_pare, i_nivell, s_any)
+                Me.InsertaNodeArbre(s_nivell, s_node_pare, i_nivell, s_codi)
 
                 ' assignem el node pare
                 s_node_pare = s_nivell
