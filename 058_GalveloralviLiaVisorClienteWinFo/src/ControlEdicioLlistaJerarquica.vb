@@ -140,28 +140,28 @@ Partial Public Class ControlEdicioLlistaJerarquica
                                  ByVal nivell As Integer, ByVal codi As String)
 
         ' inserta el node amb nom nomNode i amb pare l'anterior
-        Dim node_actual, node_pare As TreeNode
+        Dim node_pare, node_fill As TreeNode
 
-        node_actual = Nothing
+        node_pare = Nothing
         ' verificem si es la primera inserció
         If nomNodePare = String.Empty Then
-            node_actual = Me.treeLlista.Nodes(0)
+            node_pare = Me.treeLlista.Nodes(0)
         Else    ' fem la cerca
-            BuscarNode(nomNodePare, nivell - 1, Me.treeLlista.Nodes, node_actual)
+            BuscarNode(nomNodePare, nivell - 1, Me.treeLlista.Nodes, node_pare)
         End If
 
         ' verifiquem si el node ja existeix
-        For Each node_pare In node_actual.Nodes
-            If node_pare.Text = nomNode AndAlso node_pare.Level = nivell Then
+        For Each node_fill In node_pare.Nodes
+            If node_fill.Text = nomNode AndAlso node_fill.Level = nivell Then
                 ' no el tornem a inserir
                 Exit Sub
             End If
         Next
 
         ' si arribem aquí insertem el node
-        node_pare = node_actual.Nodes.Add(nomNode)
+        node_fill = node_pare.Nodes.Add(nomNode)
         ' insertem com a tag el codi
-        node_pare.Tag = codi
+        node_fill.Tag = codi
 
     End Sub
 
