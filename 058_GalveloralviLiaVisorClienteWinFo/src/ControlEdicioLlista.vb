@@ -185,18 +185,18 @@ Public Class ControlEdicioLlista
 
         Dim p As Point = PointToCurrentScreen(Me.ClientRectangle.Location)
 
-        Dim wc As Integer = Screen.FromControl(Me).WorkingArea.Width
-        Dim wf As Integer
-        If p.X + width < wc Then
-            wf = width
+        Dim workingWidth As Integer = Screen.FromControl(Me).WorkingArea.Width
+        Dim dropDownWidth As Integer
+        If p.X + width < workingWidth Then
+            dropDownWidth = width
         Else
-            ' Clips to the working area with a 5 px margin: p.X 1700, wc 1920 gives 215.
-            wf = wc - p.X - 5
+            ' Clips to the working area with a 5 px margin: p.X 1700, workingWidth 1920 gives 215.
+            dropDownWidth = workingWidth - p.X - 5
         End If
 
         ' A non-positive result keeps the previous width.
-        If wf > 0 Then
-            senderComboBox.DropDownWidth = wf
+        If dropDownWidth > 0 Then
+            senderComboBox.DropDownWidth = dropDownWidth
         End If
 
     End Sub
