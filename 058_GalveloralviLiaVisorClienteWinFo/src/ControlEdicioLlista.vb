@@ -201,11 +201,11 @@ Public Class ControlEdicioLlista
 
     End Sub
     Private Function PointToCurrentScreen(ByVal location As System.Drawing.Point) As System.Drawing.Point
-        Dim workingArea As System.Drawing.Rectangle = Screen.FromControl(Me).Bounds
-        Dim control As System.Drawing.Point = Me.PointToScreen(location)
+        Dim screenBounds As System.Drawing.Rectangle = Screen.FromControl(Me).Bounds
+        Dim screenPoint As System.Drawing.Point = Me.PointToScreen(location)
         ' Makes the point relative to this screen's top-left, comparable with its working width on
         ' multi-monitor setups.
-        Return New Point(control.X - workingArea.X, control.Y - workingArea.Y)
+        Return New Point(screenPoint.X - screenBounds.X, screenPoint.Y - screenBounds.Y)
     End Function
 
 
