@@ -866,41 +866,41 @@ Public Class MenuVisorStandard
     ''' </summary>
     Private Sub CanviarBotonsEdicio()
         If _aplicacio.Modificable Then
-            Dim item1 As MenuItem = _menuEdicio.Items.FindByTag(Me.EdicioToolStripMenuItem)
-            item1.Visible = True
-            item1.NotifyChange("Visible")
-            Dim item2 As MenuItem = _menuEdicio.Items.FindByTag(Me.TallarToolStripMenuItem)
-            item2.Enabled = True
-            item2.NotifyChange("Enabled")
-            Dim item3 As MenuItem = _menuEdicio.Items.FindByTag(Me.CopiarToolStripMenuItem)
-            item3.Enabled = True
-            item3.NotifyChange("Enabled")
-            Dim item4 As MenuItem = _menuEdicio.Items.FindByTag(Me.EnganxarToolStripMenuItem)
-            item4.Enabled = True
-            item4.NotifyChange("Enabled")
+            Dim itemEdicio As MenuItem = _menuEdicio.Items.FindByTag(Me.EdicioToolStripMenuItem)
+            itemEdicio.Visible = True
+            itemEdicio.NotifyChange("Visible")
+            Dim itemTallar As MenuItem = _menuEdicio.Items.FindByTag(Me.TallarToolStripMenuItem)
+            itemTallar.Enabled = True
+            itemTallar.NotifyChange("Enabled")
+            Dim itemCopiar As MenuItem = _menuEdicio.Items.FindByTag(Me.CopiarToolStripMenuItem)
+            itemCopiar.Enabled = True
+            itemCopiar.NotifyChange("Enabled")
+            Dim itemEnganxar As MenuItem = _menuEdicio.Items.FindByTag(Me.EnganxarToolStripMenuItem)
+            itemEnganxar.Enabled = True
+            itemEnganxar.NotifyChange("Enabled")
 
-            Dim item5 As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarCampsBuitsToolStripMenuItem)
-            item5.Visible = True
-            item5.NotifyChange("Visible")
-            Dim item6 As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarValorsIncorrectesToolStripMenuItem)
-            item6.Visible = True
-            item6.NotifyChange("Visible")
-            Dim item7 As MenuItem = _menuAjuda.Items.FindByTag(Me.AjudaCampsToolStripMenuItem)
-            item7.Visible = True
-            item7.NotifyChange("Visible")
+            Dim itemMarcarCampsBuits As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarCampsBuitsToolStripMenuItem)
+            itemMarcarCampsBuits.Visible = True
+            itemMarcarCampsBuits.NotifyChange("Visible")
+            Dim itemMarcarValorsIncorrectes As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarValorsIncorrectesToolStripMenuItem)
+            itemMarcarValorsIncorrectes.Visible = True
+            itemMarcarValorsIncorrectes.NotifyChange("Visible")
+            Dim itemAjudaCamps As MenuItem = _menuAjuda.Items.FindByTag(Me.AjudaCampsToolStripMenuItem)
+            itemAjudaCamps.Visible = True
+            itemAjudaCamps.NotifyChange("Visible")
         Else
-            Dim item1 As MenuItem = _menuEdicio.Items.FindByTag(Me.EdicioToolStripMenuItem)
-            item1.Visible = False
-            item1.NotifyChange("Visible")
-            Dim item5 As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarCampsBuitsToolStripMenuItem)
-            item5.Visible = False
-            item5.NotifyChange("Visible")
-            Dim item6 As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarValorsIncorrectesToolStripMenuItem)
-            item6.Visible = False
-            item6.NotifyChange("Visible")
-            Dim item7 As MenuItem = _menuAjuda.Items.FindByTag(Me.AjudaCampsToolStripMenuItem)
-            item7.Visible = False
-            item7.NotifyChange("Visible")
+            Dim itemEdicio As MenuItem = _menuEdicio.Items.FindByTag(Me.EdicioToolStripMenuItem)
+            itemEdicio.Visible = False
+            itemEdicio.NotifyChange("Visible")
+            Dim itemMarcarCampsBuits As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarCampsBuitsToolStripMenuItem)
+            itemMarcarCampsBuits.Visible = False
+            itemMarcarCampsBuits.NotifyChange("Visible")
+            Dim itemMarcarValorsIncorrectes As MenuItem = _menuAjuda.Items.FindByTag(Me.MarcarValorsIncorrectesToolStripMenuItem)
+            itemMarcarValorsIncorrectes.Visible = False
+            itemMarcarValorsIncorrectes.NotifyChange("Visible")
+            Dim itemAjudaCamps As MenuItem = _menuAjuda.Items.FindByTag(Me.AjudaCampsToolStripMenuItem)
+            itemAjudaCamps.Visible = False
+            itemAjudaCamps.NotifyChange("Visible")
         End If
     End Sub
 
