@@ -610,46 +610,46 @@ Public Class ToolBarVisorStandard
         If habilitar Then
             ' Items are looked up by the same keys passed to Create in ConstrueixToolBarNegoci. A
             ' key changed in one place only makes this lookup miss.
-            Dim be1 As ToolBarItem = _standardToolBar.Items(BOTO_IMPRIMIR)
-            be1.Enabled = True
-            be1.NotifyChange("Enabled")
-            Dim be2 As ToolBarItem = _standardToolBar.Items(BOTO_VISTA_PREVIA)
-            be2.Enabled = True
-            be2.NotifyChange("Enabled")
-            Dim be20 As ToolBarItem = _standardToolBar.Items(SEPARADOR_1)
-            be20.Enabled = True
+            Dim itemImprimir As ToolBarItem = _standardToolBar.Items(BOTO_IMPRIMIR)
+            itemImprimir.Enabled = True
+            itemImprimir.NotifyChange("Enabled")
+            Dim itemVistaPrevia As ToolBarItem = _standardToolBar.Items(BOTO_VISTA_PREVIA)
+            itemVistaPrevia.Enabled = True
+            itemVistaPrevia.NotifyChange("Enabled")
+            Dim itemSeparador1 As ToolBarItem = _standardToolBar.Items(SEPARADOR_1)
+            itemSeparador1.Enabled = True
             ' This separator is shown only together with cut, copy and paste, which all depend on
             ' Modificable.
-            be20.Visible = _aplicacio.Modificable
-            be20.NotifyChange("Visible")
-            Dim be3 As ToolBarItem = _standardToolBar.Items(BOTO_TALLAR)
-            be3.Enabled = True
-            be3.Visible = _aplicacio.Modificable
+            itemSeparador1.Visible = _aplicacio.Modificable
+            itemSeparador1.NotifyChange("Visible")
+            Dim itemTallar As ToolBarItem = _standardToolBar.Items(BOTO_TALLAR)
+            itemTallar.Enabled = True
+            itemTallar.Visible = _aplicacio.Modificable
             ' The "Visible" notify also carries the Enabled set above, since toolbar_OnChange
             ' copies every property.
-            be3.NotifyChange("Visible")
-            Dim be4 As ToolBarItem = _standardToolBar.Items(BOTO_COPIAR)
-            be4.Enabled = True
-            be4.Visible = _aplicacio.Modificable
-            be4.NotifyChange("Visible")
-            Dim be5 As ToolBarItem = _standardToolBar.Items(BOTO_ENGANXAR)
-            be5.Enabled = True
-            be5.Visible = _aplicacio.Modificable
-            be5.NotifyChange("Visible")
+            itemTallar.NotifyChange("Visible")
+            Dim itemCopiar As ToolBarItem = _standardToolBar.Items(BOTO_COPIAR)
+            itemCopiar.Enabled = True
+            itemCopiar.Visible = _aplicacio.Modificable
+            itemCopiar.NotifyChange("Visible")
+            Dim itemEnganxar As ToolBarItem = _standardToolBar.Items(BOTO_ENGANXAR)
+            itemEnganxar.Enabled = True
+            itemEnganxar.Visible = _aplicacio.Modificable
+            itemEnganxar.NotifyChange("Visible")
 
 
-            Dim be70 As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_ACOSTAR)
-            be70.Enabled = True
-            be70.NotifyChange("Enabled")
-            Dim be8 As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_ALLUNYAR)
-            be8.Enabled = True
-            be8.NotifyChange("Enabled")
-            Dim be9 As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_AMPLADA)
-            be9.Enabled = True
-            be9.NotifyChange("Enabled")
-            Dim be10 As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_ALCADA)
-            be10.Enabled = True
-            be10.NotifyChange("Enabled")
+            Dim itemApropar As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_ACOSTAR)
+            itemApropar.Enabled = True
+            itemApropar.NotifyChange("Enabled")
+            Dim itemAllunyar As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_ALLUNYAR)
+            itemAllunyar.Enabled = True
+            itemAllunyar.NotifyChange("Enabled")
+            Dim itemAjustarAmplada As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_AMPLADA)
+            itemAjustarAmplada.Enabled = True
+            itemAjustarAmplada.NotifyChange("Enabled")
+            Dim itemAjustarAlcada As ToolBarItem = _standardToolBar.Items(BOTO_ZOOM_ALCADA)
+            itemAjustarAlcada.Enabled = True
+            itemAjustarAlcada.NotifyChange("Enabled")
 
             ' Uses the application's active page. When it is Nothing the page buttons keep their
             ' previous state.
