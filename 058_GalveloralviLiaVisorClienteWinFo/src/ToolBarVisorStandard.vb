@@ -136,30 +136,28 @@ Public Class ToolBarVisorStandard
         '
         'btnImprimir
         '
-        Dim b As ToolStripButton = btnImprimir
-        b.Name = "btnImprimir"
-        b.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnImprimir.Name = "btnImprimir"
+        btnImprimir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         ' Magenta pixels in the button images are drawn transparent.
-        b.ImageTransparentColor = System.Drawing.Color.Magenta
-        b.Size = New System.Drawing.Size(23, 22)
-        b.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b.Image = My.Resources.Imprimir
-        b.Text = My.Resources.Strings.ToolBarVisorStandard_btnImprimir_Text
-        b.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnImprimir_ToolTip
+        btnImprimir.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnImprimir.Size = New System.Drawing.Size(23, 22)
+        btnImprimir.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnImprimir.Image = My.Resources.Imprimir
+        btnImprimir.Text = My.Resources.Strings.ToolBarVisorStandard_btnImprimir_Text
+        btnImprimir.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnImprimir_ToolTip
 
         Items.Add(btnImprimir)
         '
         'btnImprimirVistaPrevia
         '
-        Dim b2 As ToolStripButton = btnImprimirVistaPrevia
-        b2.Name = "btnImprimirVistaPrevia"
-        b2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b2.ImageTransparentColor = System.Drawing.Color.Magenta
-        b2.Size = New System.Drawing.Size(23, 22)
-        b2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b2.Image = My.Resources.ImprimirVistaPrevia
-        b2.Text = My.Resources.Strings.ToolBarVisorStandard_btnImprimirVistaPrevia_Text
-        b2.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnImprimirVistaPrevia_TolTip
+        btnImprimirVistaPrevia.Name = "btnImprimirVistaPrevia"
+        btnImprimirVistaPrevia.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnImprimirVistaPrevia.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnImprimirVistaPrevia.Size = New System.Drawing.Size(23, 22)
+        btnImprimirVistaPrevia.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnImprimirVistaPrevia.Image = My.Resources.ImprimirVistaPrevia
+        btnImprimirVistaPrevia.Text = My.Resources.Strings.ToolBarVisorStandard_btnImprimirVistaPrevia_Text
+        btnImprimirVistaPrevia.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnImprimirVistaPrevia_TolTip
         Items.Add(btnImprimirVistaPrevia)
         '
         'ToolStripSeparator1
@@ -171,43 +169,40 @@ Public Class ToolBarVisorStandard
         '
         'btnTallar
         '
-        Dim b3 As ToolStripButton = btnTallar
-        b3.Name = "btnTallar"
-        b3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b3.ImageTransparentColor = System.Drawing.Color.Magenta
-        b3.Size = New System.Drawing.Size(23, 22)
-        b3.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b3.Image = My.Resources.Tallar
-        b3.Text = My.Resources.Strings.ToolBarVisorStandard_btnTallar_Text
-        b3.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnTallar_ToolTip
+        btnTallar.Name = "btnTallar"
+        btnTallar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnTallar.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnTallar.Size = New System.Drawing.Size(23, 22)
+        btnTallar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnTallar.Image = My.Resources.Tallar
+        btnTallar.Text = My.Resources.Strings.ToolBarVisorStandard_btnTallar_Text
+        btnTallar.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnTallar_ToolTip
 
         Items.Add(btnTallar)
         '
         'btnCopiar
         '
-        Dim b4 As ToolStripButton = btnCopiar
-        b4.Name = "btnCopiar"
-        b4.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b4.ImageTransparentColor = System.Drawing.Color.Magenta
-        b4.Size = New System.Drawing.Size(23, 22)
-        b4.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b4.Image = My.Resources.Copiar
-        b4.Text = My.Resources.Strings.ToolBarVisorStandard_btnCopiar_Text
-        b4.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnCopiar_ToolTip
+        btnCopiar.Name = "btnCopiar"
+        btnCopiar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnCopiar.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnCopiar.Size = New System.Drawing.Size(23, 22)
+        btnCopiar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnCopiar.Image = My.Resources.Copiar
+        btnCopiar.Text = My.Resources.Strings.ToolBarVisorStandard_btnCopiar_Text
+        btnCopiar.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnCopiar_ToolTip
 
         Items.Add(btnCopiar)
         '
         'btnEnganxar
         '
-        Dim b5 As ToolStripButton = btnEnganxar
-        b5.Name = "btnEnganxar"
-        b5.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b5.ImageTransparentColor = System.Drawing.Color.Magenta
-        b5.Size = New System.Drawing.Size(23, 22)
-        b5.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b5.Image = My.Resources.Enganxar
-        b5.Text = My.Resources.Strings.ToolBarVisorStandard_btnEnganxar_Text
-        b5.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnEnganxar_ToolTip
+        btnEnganxar.Name = "btnEnganxar"
+        btnEnganxar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnEnganxar.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnEnganxar.Size = New System.Drawing.Size(23, 22)
+        btnEnganxar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnEnganxar.Image = My.Resources.Enganxar
+        btnEnganxar.Text = My.Resources.Strings.ToolBarVisorStandard_btnEnganxar_Text
+        btnEnganxar.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnEnganxar_ToolTip
 
         Items.Add(btnEnganxar)
 
@@ -221,57 +216,53 @@ Public Class ToolBarVisorStandard
         '
         'btnApropar
         '
-        Dim b7 As ToolStripButton = btnApropar
-        b7.Name = "btnApropar"
-        b7.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b7.ImageTransparentColor = System.Drawing.Color.Magenta
-        b7.Size = New System.Drawing.Size(23, 22)
-        b7.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b7.Image = My.Resources.Apropar
-        b7.Text = My.Resources.Strings.ToolBarVisorStandard_btnApropar_Text
-        b7.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnApropar_ToolTip
+        btnApropar.Name = "btnApropar"
+        btnApropar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnApropar.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnApropar.Size = New System.Drawing.Size(23, 22)
+        btnApropar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnApropar.Image = My.Resources.Apropar
+        btnApropar.Text = My.Resources.Strings.ToolBarVisorStandard_btnApropar_Text
+        btnApropar.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnApropar_ToolTip
 
         Items.Add(btnApropar)
         '
         'btnAllunyar
         '
-        Dim b8 As ToolStripButton = btnAllunyar
-        b8.Name = "btnAllunyar"
-        b8.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b8.ImageTransparentColor = System.Drawing.Color.Magenta
-        b8.Size = New System.Drawing.Size(23, 22)
-        b8.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b8.Image = My.Resources.Allunyar
-        b8.Text = My.Resources.Strings.ToolBarVisorStandard_btnAllunyar_Text
-        b8.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAllunyar_ToolTip
+        btnAllunyar.Name = "btnAllunyar"
+        btnAllunyar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnAllunyar.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnAllunyar.Size = New System.Drawing.Size(23, 22)
+        btnAllunyar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnAllunyar.Image = My.Resources.Allunyar
+        btnAllunyar.Text = My.Resources.Strings.ToolBarVisorStandard_btnAllunyar_Text
+        btnAllunyar.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAllunyar_ToolTip
 
         Items.Add(btnAllunyar)
         '
         'btnAjustarAmplada
         '
-        Dim b9 As ToolStripButton = btnAjustarAmplada
-        b9.Name = "btnAjustarAmplada"
-        b9.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b9.ImageTransparentColor = System.Drawing.Color.Magenta
-        b9.Size = New System.Drawing.Size(23, 22)
-        b9.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b9.Image = My.Resources.AjustarAmplada
-        b9.Text = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAmplada_Text
-        b9.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAmplada_ToolTip
+        btnAjustarAmplada.Name = "btnAjustarAmplada"
+        btnAjustarAmplada.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnAjustarAmplada.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnAjustarAmplada.Size = New System.Drawing.Size(23, 22)
+        btnAjustarAmplada.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnAjustarAmplada.Image = My.Resources.AjustarAmplada
+        btnAjustarAmplada.Text = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAmplada_Text
+        btnAjustarAmplada.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAmplada_ToolTip
 
         Items.Add(btnAjustarAmplada)
         '
         'btnAjustarAlcada
         '
-        Dim b10 As ToolStripButton = btnAjustarAlcada
-        b10.Name = "btnAjustarAlcada"
-        b10.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b10.ImageTransparentColor = System.Drawing.Color.Magenta
-        b10.Size = New System.Drawing.Size(23, 22)
-        b10.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b10.Image = My.Resources.AjustarAlcada
-        b10.Text = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAlcada_Text
-        b10.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAlcada_ToolTip
+        btnAjustarAlcada.Name = "btnAjustarAlcada"
+        btnAjustarAlcada.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnAjustarAlcada.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnAjustarAlcada.Size = New System.Drawing.Size(23, 22)
+        btnAjustarAlcada.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnAjustarAlcada.Image = My.Resources.AjustarAlcada
+        btnAjustarAlcada.Text = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAlcada_Text
+        btnAjustarAlcada.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAjustarAlcada_ToolTip
 
         Items.Add(btnAjustarAlcada)
         '
@@ -283,116 +274,107 @@ Public Class ToolBarVisorStandard
         '
         'btnPagPrimera
         '
-        Dim b11 As ToolStripButton = btnPagPrimera
-        b11.Name = "btnPagPrimera"
-        b11.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b11.ImageTransparentColor = System.Drawing.Color.Magenta
-        b11.Size = New System.Drawing.Size(23, 22)
-        b11.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b11.Image = My.Resources.PagPrimera
-        b11.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagPrimera_Text
-        b11.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagPrimera_ToolTip
+        btnPagPrimera.Name = "btnPagPrimera"
+        btnPagPrimera.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnPagPrimera.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnPagPrimera.Size = New System.Drawing.Size(23, 22)
+        btnPagPrimera.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnPagPrimera.Image = My.Resources.PagPrimera
+        btnPagPrimera.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagPrimera_Text
+        btnPagPrimera.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagPrimera_ToolTip
 
         Items.Add(btnPagPrimera)
         '
         'btnPagAnterior
         '
-        Dim b12 As ToolStripButton = btnPagAnterior
-        b12.Name = "btnPagAnterior"
-        b12.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b12.ImageTransparentColor = System.Drawing.Color.Magenta
-        b12.Size = New System.Drawing.Size(23, 22)
-        b12.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b12.Image = My.Resources.PagAnterior
-        b12.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagAnterior_Text
-        b12.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagAnterior_ToolTip
+        btnPagAnterior.Name = "btnPagAnterior"
+        btnPagAnterior.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnPagAnterior.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnPagAnterior.Size = New System.Drawing.Size(23, 22)
+        btnPagAnterior.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnPagAnterior.Image = My.Resources.PagAnterior
+        btnPagAnterior.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagAnterior_Text
+        btnPagAnterior.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagAnterior_ToolTip
 
         Items.Add(btnPagAnterior)
         '
         'btnPagSeguent
         '
-        Dim b13 As ToolStripButton = btnPagSeguent
-        b13.Name = "btnPagSeguent"
-        b13.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b13.ImageTransparentColor = System.Drawing.Color.Magenta
-        b13.Size = New System.Drawing.Size(23, 22)
-        b13.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b13.Image = My.Resources.PagSeguent
-        b13.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagSeguent_Text
-        b13.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagSeguent_ToolTip
+        btnPagSeguent.Name = "btnPagSeguent"
+        btnPagSeguent.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnPagSeguent.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnPagSeguent.Size = New System.Drawing.Size(23, 22)
+        btnPagSeguent.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnPagSeguent.Image = My.Resources.PagSeguent
+        btnPagSeguent.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagSeguent_Text
+        btnPagSeguent.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagSeguent_ToolTip
 
         Items.Add(btnPagSeguent)
         '
         'btnPagUltima
         '
-        Dim b14 As ToolStripButton = btnPagUltima
-        b14.Name = "btnPagUltima"
-        b14.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b14.ImageTransparentColor = System.Drawing.Color.Magenta
-        b14.Size = New System.Drawing.Size(23, 22)
-        b14.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b14.Image = My.Resources.PagUltima
-        b14.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagUltima_Text
-        b14.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagUltima_ToolTip
+        btnPagUltima.Name = "btnPagUltima"
+        btnPagUltima.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnPagUltima.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnPagUltima.Size = New System.Drawing.Size(23, 22)
+        btnPagUltima.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnPagUltima.Image = My.Resources.PagUltima
+        btnPagUltima.Text = My.Resources.Strings.ToolBarVisorStandard_btnPagUltima_Text
+        btnPagUltima.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnPagUltima_ToolTip
 
         Items.Add(btnPagUltima)
 
-        Dim p1 As ToolStripButton = btnCaluladora
-        p1.Name = "btnCalculadora"
-        p1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        p1.ImageTransparentColor = System.Drawing.Color.Magenta
-        p1.Size = New System.Drawing.Size(23, 22)
-        p1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        p1.Image = My.Resources.Calculadora
-        p1.Text = My.Resources.Strings.ToolBarVisorStandard_btnCalculadora_Text
-        p1.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnCalculadora_ToolTip
+        btnCaluladora.Name = "btnCalculadora"
+        btnCaluladora.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnCaluladora.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnCaluladora.Size = New System.Drawing.Size(23, 22)
+        btnCaluladora.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnCaluladora.Image = My.Resources.Calculadora
+        btnCaluladora.Text = My.Resources.Strings.ToolBarVisorStandard_btnCalculadora_Text
+        btnCaluladora.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnCalculadora_ToolTip
         ' The calculator starts hidden. CanviarBotoCalculadora decides its visibility once a form
         ' is selected.
-        p1.Visible = False
+        btnCaluladora.Visible = False
         Items.Add(btnCaluladora)
 
-        Dim p12 As ToolStripButton = btnDecNumDecimals
-        p12.Name = "btnDecNumDecimals"
-        p12.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        p12.ImageTransparentColor = System.Drawing.Color.Magenta
-        p12.Size = New System.Drawing.Size(23, 22)
-        p12.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        p12.Image = My.Resources.DecNumDecimals
-        p12.Text = My.Resources.Strings.ToolBarVisorStandard_btnDecNumDecimals_Text
-        p12.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnDecNumDecimals_ToolTip
+        btnDecNumDecimals.Name = "btnDecNumDecimals"
+        btnDecNumDecimals.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnDecNumDecimals.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnDecNumDecimals.Size = New System.Drawing.Size(23, 22)
+        btnDecNumDecimals.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnDecNumDecimals.Image = My.Resources.DecNumDecimals
+        btnDecNumDecimals.Text = My.Resources.Strings.ToolBarVisorStandard_btnDecNumDecimals_Text
+        btnDecNumDecimals.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnDecNumDecimals_ToolTip
 
         Items.Add(btnDecNumDecimals)
 
-        Dim p13 As ToolStripLabel = lblNumDecimals
-        p13.Name = "lblNumDecimals"
-        p13.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        p13.Size = New System.Drawing.Size(23, 22)
+        lblNumDecimals.Name = "lblNumDecimals"
+        lblNumDecimals.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        lblNumDecimals.Size = New System.Drawing.Size(23, 22)
         ' Placeholder until CanviarBotonsNumDecimals writes the count.
-        p13.Text = "--"
+        lblNumDecimals.Text = "--"
 
         Items.Add(lblNumDecimals)
 
-        Dim p122 As ToolStripButton = btnIncNumDecimals
-        p122.Name = "btnIncNumDecimals"
-        p122.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        p122.ImageTransparentColor = System.Drawing.Color.Magenta
-        p122.Size = New System.Drawing.Size(23, 22)
-        p122.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        p122.Image = My.Resources.IncNumDecimals
-        p122.Text = My.Resources.Strings.ToolBarVisorStandard_btnIncNumDecimals_Text
-        p122.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnIncNumDecimals_ToolTip
+        btnIncNumDecimals.Name = "btnIncNumDecimals"
+        btnIncNumDecimals.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnIncNumDecimals.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnIncNumDecimals.Size = New System.Drawing.Size(23, 22)
+        btnIncNumDecimals.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnIncNumDecimals.Image = My.Resources.IncNumDecimals
+        btnIncNumDecimals.Text = My.Resources.Strings.ToolBarVisorStandard_btnIncNumDecimals_Text
+        btnIncNumDecimals.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnIncNumDecimals_ToolTip
 
         Items.Add(btnIncNumDecimals)
 
-        Dim p14 As ToolStripButton = btnEliminarDecimals
-        p14.Name = "btnEliminarDecimals"
-        p14.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        p14.ImageTransparentColor = System.Drawing.Color.Magenta
-        p14.Size = New System.Drawing.Size(23, 22)
-        p14.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        p14.Image = My.Resources.EliminarDecimals
-        p14.Text = My.Resources.Strings.ToolBarVisorStandard_btnEliminarDecimals_ToolTip
-        p14.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnEliminarDecimals_ToolTip
+        btnEliminarDecimals.Name = "btnEliminarDecimals"
+        btnEliminarDecimals.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnEliminarDecimals.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnEliminarDecimals.Size = New System.Drawing.Size(23, 22)
+        btnEliminarDecimals.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnEliminarDecimals.Image = My.Resources.EliminarDecimals
+        btnEliminarDecimals.Text = My.Resources.Strings.ToolBarVisorStandard_btnEliminarDecimals_ToolTip
+        btnEliminarDecimals.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnEliminarDecimals_ToolTip
 
         Items.Add(btnEliminarDecimals)
 
@@ -405,46 +387,43 @@ Public Class ToolBarVisorStandard
         '
         'btnArbre
         '
-        Dim b15 As ToolStripButton = btnArbre
-        b15.Name = "btnArbre"
-        b15.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b15.ImageTransparentColor = System.Drawing.Color.Magenta
-        b15.Size = New System.Drawing.Size(23, 22)
-        b15.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b15.Image = My.Resources.Arbre
-        b15.Text = My.Resources.Strings.ToolBarVisorStandard_btnArbreMostrar_Text
-        b15.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnArbreMostrar_ToolTip
+        btnArbre.Name = "btnArbre"
+        btnArbre.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnArbre.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnArbre.Size = New System.Drawing.Size(23, 22)
+        btnArbre.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnArbre.Image = My.Resources.Arbre
+        btnArbre.Text = My.Resources.Strings.ToolBarVisorStandard_btnArbreMostrar_Text
+        btnArbre.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnArbreMostrar_ToolTip
 
         Items.Add(btnArbre)
         '
         'btnDividirHoritzontal
         '
-        Dim b16 As ToolStripButton = btnDividirHoritzontal
-        b16.Name = "btnDividirHoritzontal"
-        b16.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b16.ImageTransparentColor = System.Drawing.Color.Magenta
-        b16.Size = New System.Drawing.Size(23, 22)
-        b16.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnDividirHoritzontal.Name = "btnDividirHoritzontal"
+        btnDividirHoritzontal.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnDividirHoritzontal.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnDividirHoritzontal.Size = New System.Drawing.Size(23, 22)
+        btnDividirHoritzontal.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         ' Split buttons start disabled. CanviarBotonsDividir enables them once viewers exist.
-        b16.Enabled = False
-        b16.Image = My.Resources.DividirHoritzontal
-        b16.Text = My.Resources.Strings.ToolBarVisorStandard_btnDividirHoritzontal_Text
-        b16.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnDividirHoritzontal_ToolTip
+        btnDividirHoritzontal.Enabled = False
+        btnDividirHoritzontal.Image = My.Resources.DividirHoritzontal
+        btnDividirHoritzontal.Text = My.Resources.Strings.ToolBarVisorStandard_btnDividirHoritzontal_Text
+        btnDividirHoritzontal.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnDividirHoritzontal_ToolTip
 
         Items.Add(btnDividirHoritzontal)
         '
         'btnDividirVertical
         '
-        Dim b17 As ToolStripButton = btnDividirVertical
-        b17.Name = "btnDividirVertical"
-        b17.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b17.ImageTransparentColor = System.Drawing.Color.Magenta
-        b17.Size = New System.Drawing.Size(23, 22)
-        b17.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b17.Enabled = False
-        b17.Image = My.Resources.DividirVertical
-        b17.Text = My.Resources.Strings.ToolBarVisorStandard_btnDividirVertical_Text
-        b17.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnDividirVertical_ToolTip
+        btnDividirVertical.Name = "btnDividirVertical"
+        btnDividirVertical.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnDividirVertical.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnDividirVertical.Size = New System.Drawing.Size(23, 22)
+        btnDividirVertical.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnDividirVertical.Enabled = False
+        btnDividirVertical.Image = My.Resources.DividirVertical
+        btnDividirVertical.Text = My.Resources.Strings.ToolBarVisorStandard_btnDividirVertical_Text
+        btnDividirVertical.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnDividirVertical_ToolTip
 
         Items.Add(btnDividirVertical)
 
@@ -457,53 +436,49 @@ Public Class ToolBarVisorStandard
         '
         'btnMarcarCampsBuits
         '
-        Dim b18 As ToolStripButton = btnMarcarCampsBuits
-        b18.Name = "btnMarcarCampsBuits"
-        b18.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b18.ImageTransparentColor = System.Drawing.Color.Magenta
-        b18.Size = New System.Drawing.Size(23, 22)
-        b18.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b18.Image = My.Resources.MarcarCampsBuits
-        b18.Text = My.Resources.Strings.ToolBarVisorStandard_btnMarcarCampsBuits_Text
-        b18.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnMarcarCampsBuits_ToolTip
+        btnMarcarCampsBuits.Name = "btnMarcarCampsBuits"
+        btnMarcarCampsBuits.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnMarcarCampsBuits.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnMarcarCampsBuits.Size = New System.Drawing.Size(23, 22)
+        btnMarcarCampsBuits.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnMarcarCampsBuits.Image = My.Resources.MarcarCampsBuits
+        btnMarcarCampsBuits.Text = My.Resources.Strings.ToolBarVisorStandard_btnMarcarCampsBuits_Text
+        btnMarcarCampsBuits.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnMarcarCampsBuits_ToolTip
 
         Items.Add(btnMarcarCampsBuits)
         '
         'btnMarcarValorsIncorrectes
         '
-        Dim b19 As ToolStripButton = btnMarcarValorsIncorrectes
-        b19.Name = "btnMarcarValorsIncorrectes"
-        b19.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b19.ImageTransparentColor = System.Drawing.Color.Magenta
-        b19.Size = New System.Drawing.Size(23, 22)
-        b19.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b19.Image = My.Resources.MarcarValorsIncorrectes
-        b19.Text = My.Resources.Strings.ToolBarVisorStandard_btnMarcarValorsIncorrectes_Text
-        b19.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnMarcarValorsIncorrectes_ToolTip
+        btnMarcarValorsIncorrectes.Name = "btnMarcarValorsIncorrectes"
+        btnMarcarValorsIncorrectes.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnMarcarValorsIncorrectes.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnMarcarValorsIncorrectes.Size = New System.Drawing.Size(23, 22)
+        btnMarcarValorsIncorrectes.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnMarcarValorsIncorrectes.Image = My.Resources.MarcarValorsIncorrectes
+        btnMarcarValorsIncorrectes.Text = My.Resources.Strings.ToolBarVisorStandard_btnMarcarValorsIncorrectes_Text
+        btnMarcarValorsIncorrectes.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnMarcarValorsIncorrectes_ToolTip
 
         Items.Add(btnMarcarValorsIncorrectes)
 
-        Dim b20 As ToolStripButton = btnToolTips
-        b20.Name = "btnToolTips"
-        b20.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b20.ImageTransparentColor = System.Drawing.Color.Magenta
-        b20.Size = New System.Drawing.Size(23, 22)
-        b20.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b20.Image = My.Resources.Tooltips
-        b20.Text = My.Resources.Strings.ToolBarVisorStandard_btnToolTips_Text
-        b20.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btToolTips_ToolTip
+        btnToolTips.Name = "btnToolTips"
+        btnToolTips.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnToolTips.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnToolTips.Size = New System.Drawing.Size(23, 22)
+        btnToolTips.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnToolTips.Image = My.Resources.Tooltips
+        btnToolTips.Text = My.Resources.Strings.ToolBarVisorStandard_btnToolTips_Text
+        btnToolTips.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btToolTips_ToolTip
 
         Items.Add(btnToolTips)
 
-        Dim b21 As ToolStripButton = btnAjudaEpigraf
-        b21.Name = "btnAjudaEpigraf"
-        b21.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-        b21.ImageTransparentColor = System.Drawing.Color.Magenta
-        b21.Size = New System.Drawing.Size(23, 22)
-        b21.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-        b21.Image = My.Resources.Ajuda
-        b21.Text = My.Resources.Strings.ToolBarVisorStandard_btnAjudaEpigraf_Text
-        b21.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAjudaEpigraf_ToolTip
+        btnAjudaEpigraf.Name = "btnAjudaEpigraf"
+        btnAjudaEpigraf.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+        btnAjudaEpigraf.ImageTransparentColor = System.Drawing.Color.Magenta
+        btnAjudaEpigraf.Size = New System.Drawing.Size(23, 22)
+        btnAjudaEpigraf.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        btnAjudaEpigraf.Image = My.Resources.Ajuda
+        btnAjudaEpigraf.Text = My.Resources.Strings.ToolBarVisorStandard_btnAjudaEpigraf_Text
+        btnAjudaEpigraf.ToolTipText = My.Resources.Strings.ToolBarVisorStandard_btnAjudaEpigraf_ToolTip
 
         Items.Add(btnAjudaEpigraf)
     End Sub
