@@ -693,7 +693,6 @@ Public Class ToolBarVisorStandard
     ''' </summary>
     Private Sub CanviarBotonsArbreEpigrafs(ByVal arbre As ArbreEpigrafs)
         Dim I As ToolBarItem = _standardToolBar.Items(BOTO_ARBRE)
-        Dim m As ToolStripButton = CType(I.Tag, ToolStripButton)
         I.Enabled = True
         I.Selected = arbre.Visible
         I.NotifyChange("Selected")
@@ -752,9 +751,7 @@ Public Class ToolBarVisorStandard
     ''' </summary>
     Private Sub CanviarBotonsDividir()
         Dim i1 As ToolBarItem = _standardToolBar.Items.FindByTag(btnDividirHoritzontal)
-        Dim m1 As ToolStripButton = CType(i1.Tag, ToolStripButton)
         Dim i2 As ToolBarItem = _standardToolBar.Items.FindByTag(btnDividirVertical)
-        Dim m2 As ToolStripButton = CType(i2.Tag, ToolStripButton)
 
         If _aplicacio.VisorsPagines.Count = 0 Then
             i1.Enabled = False
