@@ -750,25 +750,25 @@ Public Class ToolBarVisorStandard
     ''' disabled, and their checked state is left as it was.
     ''' </summary>
     Private Sub CanviarBotonsDividir()
-        Dim i1 As ToolBarItem = _standardToolBar.Items.FindByTag(btnDividirHoritzontal)
-        Dim i2 As ToolBarItem = _standardToolBar.Items.FindByTag(btnDividirVertical)
+        Dim itemH As ToolBarItem = _standardToolBar.Items.FindByTag(btnDividirHoritzontal)
+        Dim itemV As ToolBarItem = _standardToolBar.Items.FindByTag(btnDividirVertical)
 
         If _aplicacio.VisorsPagines.Count = 0 Then
-            i1.Enabled = False
-            i2.Enabled = False
+            itemH.Enabled = False
+            itemV.Enabled = False
         Else
-            i1.Enabled = True
-            i2.Enabled = True
+            itemH.Enabled = True
+            itemV.Enabled = True
             ' A split direction is checked only when more than one viewer exists and the
             ' orientation matches. Example: 2 viewers with vertical orientation check only the
             ' vertical button; 1 viewer checks neither.
-            i1.Selected = _aplicacio.VisorsPagines.Count > 1 AndAlso _aplicacio.Propietats.OrientacioSplit = Aplicacion.eOrientacioSplit.Horizontal
-            i2.Selected = _aplicacio.VisorsPagines.Count > 1 AndAlso _aplicacio.Propietats.OrientacioSplit = Aplicacion.eOrientacioSplit.Vertical
+            itemH.Selected = _aplicacio.VisorsPagines.Count > 1 AndAlso _aplicacio.Propietats.OrientacioSplit = Aplicacion.eOrientacioSplit.Horizontal
+            itemV.Selected = _aplicacio.VisorsPagines.Count > 1 AndAlso _aplicacio.Propietats.OrientacioSplit = Aplicacion.eOrientacioSplit.Vertical
         End If
         ' Notifying "Enabled" also pushes Selected to the controls, since toolbar_OnChange copies
         ' every property.
-        i1.NotifyChange("Enabled")
-        i2.NotifyChange("Enabled")
+        itemH.NotifyChange("Enabled")
+        itemV.NotifyChange("Enabled")
     End Sub
 
     ''' <summary>
