@@ -704,17 +704,17 @@ Public Class ToolBarVisorStandard
     ''' and with 2 both are.
     ''' </summary>
     Private Sub CanviarBotonsNumDecimals()
-        Dim decremndDecimals As ToolBarItem = _standardToolBar.Items(BOTO_DECNUMDECIMALS)
-        decremndDecimals.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
-        decremndDecimals.NotifyChange("Visible")
-        decremndDecimals.Enabled = _aplicacio.Propietats.NumDecimalsVisu > 0
-        decremndDecimals.NotifyChange("Enabled")
+        Dim decrementDecimals As ToolBarItem = _standardToolBar.Items(BOTO_DECNUMDECIMALS)
+        decrementDecimals.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
+        decrementDecimals.NotifyChange("Visible")
+        decrementDecimals.Enabled = _aplicacio.Propietats.NumDecimalsVisu > 0
+        decrementDecimals.NotifyChange("Enabled")
 
-        Dim incrmentDecimals As ToolBarItem = _standardToolBar.Items(BOTO_INCNUMDECIMALS)
-        incrmentDecimals.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
-        incrmentDecimals.NotifyChange("Visible")
-        incrmentDecimals.Enabled = _aplicacio.Propietats.NumDecimalsVisu < 5
-        incrmentDecimals.NotifyChange("Enabled")
+        Dim incrementDecimals As ToolBarItem = _standardToolBar.Items(BOTO_INCNUMDECIMALS)
+        incrementDecimals.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
+        incrementDecimals.NotifyChange("Visible")
+        incrementDecimals.Enabled = _aplicacio.Propietats.NumDecimalsVisu < 5
+        incrementDecimals.NotifyChange("Enabled")
 
         Dim lblDecimal As ToolBarItem = _standardToolBar.Items(LABEL_NUMDECIMALS)
         lblDecimal.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
