@@ -87,7 +87,6 @@ Public Class ObjectesPagina
         ByVal incloureMarcaAigua As Boolean) As Boolean
 
         Dim bProcesOk As Boolean
-        Dim obj As ObjecteGrafic
 
         ' A False return covers both a repeat of the current page and a missing page. In both
         ' cases the existing list is left untouched, so False means nothing was regenerated,
@@ -135,27 +134,19 @@ Public Class ObjectesPagina
 
                 ' Marca aigua
                 If bPintarMarcaAigua AndAlso _paginaActual.StreamMarcaAigua IsNot Nothing AndAlso incloureMarcaAigua Then
-                    Dim imgf As ImatgeFons
-                    imgf = New ImatgeFons(_paginaActual, True)
-                    obj = imgf
-                    _llistaObjectesGrafics.Add(obj)
+                    _llistaObjectesGrafics.Add(New ImatgeFons(_paginaActual, True))
                 End If
 
                 ' Fons del document
                 If _paginaActual.StreamFons IsNot Nothing Then
-                    Dim imgf As ImatgeFons
-                    imgf = New ImatgeFons(_paginaActual, False)
-                    obj = imgf
-                    _llistaObjectesGrafics.Add(obj)
+                    _llistaObjectesGrafics.Add(New ImatgeFons(_paginaActual, False))
                 End If
 
                 ' Items (zones de camps) de la pàgina actual; si cal
                 If incloureCamps Then
                     ' One CampGrafic is created per field, in the order of the page's Camps.
                     For Each campItem As Camp In _paginaActual.Camps
-                        Dim campG As New CampGrafic(_aplicacio, campItem)
-                        obj = campG
-                        _llistaObjectesGrafics.Add(obj)
+                        _llistaObjectesGrafics.Add(New CampGrafic(_aplicacio, campItem))
                     Next
                 End If
 
