@@ -799,7 +799,7 @@ Public Class MenuVisorStandard
 
         item = _menuQuestionari.Items.FindByTag(Me.IncrementarDecimalsToolStripMenuItem)
         item.Visible = _aplicacio.Propietats.MostrarIncDecDecimals
-        item.Enabled = _aplicacio.Propietats.NumDecimalsVisu < 5
+        item.Enabled = _aplicacio.Propietats.NumDecimalsVisu < AccionsVisor.NUM_MAX_DECIMALS_VISU
         item.NotifyChange("Enabled")
 
     End Sub

@@ -713,7 +713,7 @@ Public Class ToolBarVisorStandard
         Dim incrementDecimals As ToolBarItem = _standardToolBar.Items(BOTO_INCNUMDECIMALS)
         incrementDecimals.Visible = _aplicacio.Propietats.MostrarIncDecDecimals AndAlso _aplicacio.Modificable
         incrementDecimals.NotifyChange("Visible")
-        incrementDecimals.Enabled = _aplicacio.Propietats.NumDecimalsVisu < 5
+        incrementDecimals.Enabled = _aplicacio.Propietats.NumDecimalsVisu < AccionsVisor.NUM_MAX_DECIMALS_VISU
         incrementDecimals.NotifyChange("Enabled")
 
         Dim lblDecimal As ToolBarItem = _standardToolBar.Items(LABEL_NUMDECIMALS)
