@@ -65,8 +65,8 @@ Private Sub Formularis_OnItemCollectionRemove(ByVal collection As CollectionBase
     Dim visPagina As VisorPagina = Me._aplicacio.ActiveVisorPagina
     If visPagina IsNot Nothing Then
       If visPagina.Pagina IsNot pagina Then
-        Dim panellLiniaT As SplitterPanel = Me.TrobaControlPerVisorPagina(visPagina)
-        Dim supPag As SuperficiePagina = Me.TrobaSupPaginaPerControl(panellLiniaT, visPagina)
+        Dim panell As SplitterPanel = Me.TrobaControlPerVisorPagina(visPagina)
+        Dim supPag As SuperficiePagina = Me.TrobaSupPaginaPerControl(panell, visPagina)
         Call supPag.GuardaEstat()
         Call Me.CanviaPaginaVisorPagina(visPagina, pagina)
         Call supPag.VisualitzaPagina(pagina)
