@@ -597,10 +597,10 @@ namespace Bradeto.IURE.ClienteBatch
             // Generar envío
             clsGeneracionEnvio clsEnvio = new clsGeneracionEnvio(frmD.Formulario, frmD.ControlDepuracion);
         
-            String hcsv = "";
+            String ficheroPDFEnvio = "";
             Proceso.enumResultado resultado;
             // Ultima generación de envío
-            resultado = clsEnvio.GenerarEnvio(dirSalida, ficheroPDF_Certificado, adjuntarHuella, true, ref hcsv);
+            resultado = clsEnvio.GenerarEnvio(dirSalida, ficheroPDF_Certificado, adjuntarHuella, true, ref ficheroPDFEnvio);
 
             // Result values not listed here are treated as success, and processing continues.
             switch (resultado)
