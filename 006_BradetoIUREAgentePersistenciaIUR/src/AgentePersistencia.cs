@@ -74,11 +74,11 @@ namespace Bradeto.IURE.AgentePersistenciaIURE {
 				var everyone = new SecurityIdentifier(WellKnownSidType.WorldSid, null).
 					Translate(typeof(NTAccount)) as NTAccount;
 				FileSecurity fileSecurity = File.GetAccessControl(filename);
-				FileSystemAccessRule readAccess = new FileSystemAccessRule(everyone.ToString(),
+				FileSystemAccessRule fullControlAccess = new FileSystemAccessRule(everyone.ToString(),
 					FileSystemRights.FullControl, AccessControlType.Allow);
 				// The rule is added after Save because the file must exist first, and an earlier
 				// failure skips it.
-				fileSecurity.AddAccessRule(readAccess);
+				fileSecurity.AddAccessRule(fullControlAccess);
 				File.SetAccessControl(filename, fileSecurity);
 			} catch (Exception) {
 			}
