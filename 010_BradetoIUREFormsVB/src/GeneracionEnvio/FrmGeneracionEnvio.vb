@@ -88,8 +88,7 @@ Public Class FrmGeneracionEnvio
             ElseIf pnlPantallas.Controls(0) Is UsrInfoFinalizado1 Then
                 'Abrir documento generado
                 Dim Ruta As String
-                Ruta = CType(UsrCarpetaDestino1.txtFicheroDestino,
-                             Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text
+                Ruta = UsrCarpetaDestino1.txtFicheroDestino.Text
 
                 ' Without the trailing separator the file name would be glued to the folder name,
                 ' e.g. "C:\Envios" plus "a.pdf" would give "C:\Enviosa.pdf".
@@ -162,8 +161,7 @@ Public Class FrmGeneracionEnvio
                 If Not UsrInfoInicial1.Telematica OrElse Not UsrInfoInicialBis1.TelematicaCompleta Then
                     'Abrir documento generado
                     Dim ruta As String
-                    ruta = CType(UsrCarpetaDestino1.txtFicheroDestino,
-                                 Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text
+                    ruta = UsrCarpetaDestino1.txtFicheroDestino.Text
 
                     If Not ruta.EndsWith("\") Then ruta &= "\"
 
@@ -258,7 +256,7 @@ Public Class FrmGeneracionEnvio
             Ruta = FormularioActual.RutaDirectorioPresentacion
         Else
             'Generar instancia digital
-            Ruta = CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text
+            Ruta = UsrCarpetaDestino1.txtFicheroDestino.Text
         End If
         ' La carpeta de presentación no existe hasta la primera huella.
         Directory.CreateDirectory(Ruta)
@@ -346,7 +344,7 @@ Public Class FrmGeneracionEnvio
                 If String.IsNullOrEmpty(UsrFicheroPDF1.Fichero) Then
                     'Generar instancia digital
                     clsGeneracionEnvio.GenerarEnvio(
-                       CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text, UsrFicheroPDF1.Fichero, False, False, ficheroPDFEnvio)
+                       UsrCarpetaDestino1.txtFicheroDestino.Text, UsrFicheroPDF1.Fichero, False, False, ficheroPDFEnvio)
                 Else 'SI LLEVA PDF
                     ' Order matters. A PDF with the fingerprint barcode goes as is, and a signed
                     ' PDF without it needs confirmation. Any other PDF gets the three-way
@@ -354,13 +352,13 @@ Public Class FrmGeneracionEnvio
                     If PDFCodigoBarras.HuellaEnPDF(UsrFicheroPDF1.Fichero) Then
 
                         clsGeneracionEnvio.GenerarEnvio(
-                            CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text, UsrFicheroPDF1.Fichero, False, False, ficheroPDFEnvio)
+                            UsrCarpetaDestino1.txtFicheroDestino.Text, UsrFicheroPDF1.Fichero, False, False, ficheroPDFEnvio)
                     ElseIf PDFCodigoBarras.PdfFirmado(UsrFicheroPDF1.Fichero) Then
                         If Mensaje.MostrarPregunta(
                             "El certificado de aprobación de formulario que desea adjuntar no incluye la huella digital en código de barras (EAN128), ¿Desea continuar?",
                              "Atención", Mensaje.Respuesta.Si, False, Me) = Mensaje.Respuesta.Si Then
                             clsGeneracionEnvio.GenerarEnvio(
-                                CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text,
+                                UsrCarpetaDestino1.txtFicheroDestino.Text,
                                 UsrFicheroPDF1.Fichero, False, False, ficheroPDFEnvio)
                         Else
                             Mensaje.MostrarExclamacion("Se cancela el proceso de envío", Me)
@@ -379,11 +377,11 @@ Public Class FrmGeneracionEnvio
                             ' wizard.
                             Case Mensaje.Respuesta.Si
                                 clsGeneracionEnvio.GenerarEnvio(
-                                    CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text,
+                                    UsrCarpetaDestino1.txtFicheroDestino.Text,
                                     UsrFicheroPDF1.Fichero, True, False, ficheroPDFEnvio)
                             Case Mensaje.Respuesta.No
                                 clsGeneracionEnvio.GenerarEnvio(
-                                    CType(UsrCarpetaDestino1.txtFicheroDestino, Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text,
+                                    UsrCarpetaDestino1.txtFicheroDestino.Text,
                                     UsrFicheroPDF1.Fichero, False, False, ficheroPDFEnvio)
                             Case Else
                                 Mensaje.MostrarExclamacion("Se cancela el proceso de envío", Me)
@@ -417,8 +415,7 @@ Public Class FrmGeneracionEnvio
             lblTitulo.Text = "Generación huella digital"
 
             'poner el directorio de la huella por defecto
-            CType(UsrCarpetaDestino1.txtFicheroDestino,
-                  Galvelor.GARRATRA.Controles.TextBoxes.TextoCadena).Text = FormularioActual.RutaDirectorioPresentacion
+            UsrCarpetaDestino1.txtFicheroDestino.Text = FormularioActual.RutaDirectorioPresentacion
 
             UsrInfoFinal1.Mostrar(True, True)
 
