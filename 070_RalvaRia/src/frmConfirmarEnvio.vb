@@ -16,7 +16,7 @@ Friend Class frmConfirmarEnvio
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        _TT.AutoPopDelay = 30000
+        _TT.AutoPopDelay = kMilisegundosDuracionToolTip
     End Sub
 
     Private Sub frmConfirmarEnvio_Load(sender As Object, e As EventArgs) Handles MyBase.Load

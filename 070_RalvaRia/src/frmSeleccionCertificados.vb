@@ -50,7 +50,7 @@ Friend Class frmSeleccionCertificados
         InitializeComponent()
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
-        _TT.AutoPopDelay = 30000
+        _TT.AutoPopDelay = kMilisegundosDuracionToolTip
     End Sub
 
     Private Sub CargarHandlers()
