@@ -103,7 +103,7 @@ Partial Class frmProgreso
                 ' Example: 1 of 3 gives 33.33, so 33; 2 of 3 gives 66.67, so 67. ValorMaximo is
                 ' never zero here, because TieneValorMaximo is only set by
                 ' IniciarProcesoConValorMaximo, which replaces values of 0 or less.
-                Dim tpc As Integer = 100 * (Me._Proceso.ValorActual / Me._Proceso.ValorMaximo)
+                Dim tpc As Integer = kMaximoProgress * (Me._Proceso.ValorActual / Me._Proceso.ValorMaximo)
                 If tpc > kMaximoProgress Then tpc = kMaximoProgress
                 ' A negative tpc throws on this assignment. The Try catches it, and the bar keeps
                 ' its previous value.
