@@ -16,8 +16,7 @@ namespace Bradeto.IURE.Utiles
         /// <returns>string con el valor codificado en BASE64</returns>
         public static string XML_Zip_B64(XmlDocument xml)
         {
-            string data = Galvelor.GARRATRA.Zip.MemoryZip.ComprimeXml(xml, "CODIGO2D.XML", 9);
-            return data;
+            return Galvelor.GARRATRA.Zip.MemoryZip.ComprimeXml(xml, "CODIGO2D.XML", 9);
         }
 
         /// <summary>
