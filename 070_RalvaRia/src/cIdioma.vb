@@ -786,8 +786,7 @@ Friend Class cIdioma
                 Dim CodigoNodo As String = xmlNodo("Codigo").InnerText
 
                 If CodigoNodo = Codigo Then
-                    Dim DescripcionNodo As String = xmlNodo("Descripcion").InnerText
-                    Return DescripcionNodo
+                    Return xmlNodo("Descripcion").InnerText
                 End If
             Next
         Catch
