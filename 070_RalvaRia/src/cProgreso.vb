@@ -46,8 +46,7 @@ Friend Class cProgreso
 
     Public Property ProcesoCancelado As Boolean
         Get
-            Dim tmp As Boolean = _procesocancelado
-            Return tmp
+            Return _procesocancelado
         End Get
         Set(ByVal value As Boolean)
             _procesocancelado = value
