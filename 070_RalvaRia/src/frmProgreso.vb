@@ -165,8 +165,7 @@ Partial Class frmProgreso
     End Sub
     Public Property ProcesoCancelado As Boolean
         Get
-            Dim Cancelado As Boolean = Me._Proceso.Cancelado
-            Return Cancelado
+            Return Me._Proceso.Cancelado
         End Get
         Set(ByVal Value As Boolean)
             Me._Proceso.Cancelado = Value
