@@ -32,7 +32,7 @@ namespace Bradeto.IURE.Utiles
                 string msgError = "";
                 System.IO.MemoryStream myStream = new System.IO.MemoryStream(contenido);
 
-                if (ValidacionFicheros.ArchivoValido(nombre, (System.IO.Stream)myStream, ref msgError))
+                if (ValidacionFicheros.ArchivoValido(nombre, myStream, ref msgError))
                 {
                     System.IO.FileStream fs = new System.IO.FileStream(System.IO.Path.Combine(carpetaDestino, nombre), System.IO.FileMode.CreateNew, System.IO.FileAccess.Write);
                     fs.Write(contenido, 0, contenido.Length);
