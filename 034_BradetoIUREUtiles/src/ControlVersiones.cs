@@ -135,9 +135,9 @@ namespace Bradeto.IURE.Utiles
             xml.LoadXml(str);
             XmlNode body = xml.SelectSingleNode("//body");
             System.Collections.Generic.Dictionary<string, string> dicVersiones = new System.Collections.Generic.Dictionary<string, string>();
-            foreach (XmlNode aux in body.ChildNodes)
+            foreach (XmlNode nodo in body.ChildNodes)
             {
-                string line = aux.InnerText;
+                string line = nodo.InnerText;
                 if (line.Contains("="))
                 {
                     string[] dato = line.Split(Convert.ToChar("="));
