@@ -366,7 +366,7 @@ namespace Bradeto.IURE.Entidades
             }
             catch (Exception)
             {
-                mError = new Error(202, Errores.Descripciones[202]);
+                mError = new Error((int)Errores.enumErrores.XMLFormatoIncorrecto, Errores.Descripciones[(int)Errores.enumErrores.XMLFormatoIncorrecto]);
                 return false;
             }
         }
@@ -448,7 +448,7 @@ namespace Bradeto.IURE.Entidades
                         catch (Exception)
                         {
                             ms.Close();
-                            mError = new Error(202, Errores.Descripciones[202]);
+                            mError = new Error((int)Errores.enumErrores.XMLFormatoIncorrecto, Errores.Descripciones[(int)Errores.enumErrores.XMLFormatoIncorrecto]);
                             return false;
                         }
                         eEncontrado = true;
@@ -458,7 +458,7 @@ namespace Bradeto.IURE.Entidades
 
                 if (!eEncontrado)
                 {
-                    mError = new Error(201, Errores.Descripciones[201]);
+                    mError = new Error((int)Errores.enumErrores.ZipFormatoIncorrecto, Errores.Descripciones[(int)Errores.enumErrores.ZipFormatoIncorrecto]);
                     return false;
                 }
 
@@ -498,7 +498,7 @@ namespace Bradeto.IURE.Entidades
             }
             catch (Exception ex)
             {
-                mError = new Error(201, "Error al importar el ZIP " + ex.Message);
+                mError = new Error((int)Errores.enumErrores.ZipFormatoIncorrecto, "Error al importar el ZIP " + ex.Message);
                 //si ha habido error en la carga del zip se elimina el directorio en que se estaba realizando la operación
                 if (Directory.Exists(RutaDirectorio))
                 { Directory.Delete(RutaDirectorio, true); }
@@ -1056,7 +1056,7 @@ namespace Bradeto.IURE.Entidades
                     }
                     else
                     {
-                        mListaWarnings.Add(new Warning(102, "El fichero '" + clave + "' no es un archivo esperado. No se va a importar."));
+                        mListaWarnings.Add(new Warning((int)Errores.enumErrores.ImportacionFichero, "El fichero '" + clave + "' no es un archivo esperado. No se va a importar."));
                     }
                 }
             }
@@ -1088,20 +1088,20 @@ namespace Bradeto.IURE.Entidades
                         // a name that falls outside only adds a warning.
                         string nuevoNombre = Path.Combine(RutaOtrosDocumentos(), DameClave(clave) + Path.GetExtension(fichero) + ".tmp");
                         if (!EstaDentroDeDirectorio(RutaOtrosDocumentos(), nuevoNombre))
-                        { this.ListaWarnings.Add(new Warning(104, "El fichero '" + DameClave(clave) + "' no tiene un nombre válido.")); }
+                        { this.ListaWarnings.Add(new Warning((int)Errores.enumErrores.OtrosDocumentos, "El fichero '" + DameClave(clave) + "' no tiene un nombre válido.")); }
                         else if (!File.Exists(nuevoNombre))
                         { File.Move(fichero, nuevoNombre); }
                         else
-                        { this.ListaWarnings.Add(new Warning(104, "El fichero '" + DameClave(clave) + "' está repetido.")); }
+                        { this.ListaWarnings.Add(new Warning((int)Errores.enumErrores.OtrosDocumentos, "El fichero '" + DameClave(clave) + "' está repetido.")); }
                     }
                     else
                     {
-                        this.ListaWarnings.Add(new Warning(104, "El fichero '" + nombreBase + "' no tiene rellena la correspondiente clave con el nombre."));
+                        this.ListaWarnings.Add(new Warning((int)Errores.enumErrores.OtrosDocumentos, "El fichero '" + nombreBase + "' no tiene rellena la correspondiente clave con el nombre."));
                     }
                 }
                 else
                 {
-                    this.ListaWarnings.Add(new Warning(104, "El fichero '" + nombreBase + "' no tiene el formato esperado."));
+                    this.ListaWarnings.Add(new Warning((int)Errores.enumErrores.OtrosDocumentos, "El fichero '" + nombreBase + "' no tiene el formato esperado."));
                 }
             }
 
