@@ -23,7 +23,7 @@ namespace Bradeto.IURE.Utiles
         {
             if (!RutaDentroDeCarpeta(carpetaDestino, System.IO.Path.Combine(carpetaDestino, nombre)))
             {
-                listaWarnings.Add(new Warning(102, "El fichero '" + nombre + "' no tiene un nombre válido. No se va a importar."));
+                listaWarnings.Add(new Warning((int)Dominios.Errores.enumErrores.ImportacionFichero, "El fichero '" + nombre + "' no tiene un nombre válido. No se va a importar."));
                 return;
             }
 
@@ -40,7 +40,7 @@ namespace Bradeto.IURE.Utiles
                 }
                 else
                 {
-                    listaWarnings.Add(new Warning(102, msgError + " No se va a importar."));
+                    listaWarnings.Add(new Warning((int)Dominios.Errores.enumErrores.ImportacionFichero, msgError + " No se va a importar."));
                 }
 
                 myStream.Close();
@@ -48,7 +48,7 @@ namespace Bradeto.IURE.Utiles
             }
             else
             {
-                listaWarnings.Add(new Warning(102, "El fichero '" + nombre + "' no es un tipo de archivo válido. No se va a importar."));
+                listaWarnings.Add(new Warning((int)Dominios.Errores.enumErrores.ImportacionFichero, "El fichero '" + nombre + "' no es un tipo de archivo válido. No se va a importar."));
             }
         }
 
