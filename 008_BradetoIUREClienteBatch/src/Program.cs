@@ -272,12 +272,12 @@ namespace Bradeto.IURE.ClienteBatch
                     // warning 111 instead of stopping the load.
                     if (ExisteNuevaVersion())
                     {
-                        f.ListaWarnings.Add(new Warning(110, Errores.Descripciones[110]));
+                        f.ListaWarnings.Add(new Warning((int)Errores.enumErrores.NuevaVersion, Errores.Descripciones[(int)Errores.enumErrores.NuevaVersion]));
                     }
                 }
                 catch (Exception)
                 {
-                    f.ListaWarnings.Add(new Warning(111, Errores.Descripciones[111]));
+                    f.ListaWarnings.Add(new Warning((int)Errores.enumErrores.NoPosibleVerificarNuevaVersion, Errores.Descripciones[(int)Errores.enumErrores.NoPosibleVerificarNuevaVersion]));
                 }
 
             }
