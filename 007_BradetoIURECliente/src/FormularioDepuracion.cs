@@ -330,22 +330,22 @@ namespace Bradeto.IURE.Cliente
             {
                 foreach (string ClaveFallo in lista1)
                 {
-                    ListaErrores.Add(new Error(206, ClaveFallo));
+                    ListaErrores.Add(new Error((int)Errores.enumErrores.ReglasObligatorias, ClaveFallo));
                 }
                 foreach (string ClaveFallo in lista2)
                 {
-                    ListaWarnings.Add(new Warning(101, ClaveFallo));
+                    ListaWarnings.Add(new Warning((int)Errores.enumErrores.ReglasRecomendadas, ClaveFallo));
                 }
             }
             else
             {
                 if (lista1.Count > 0)
                 {
-                    ListaErrores.Add(new Error(206, "El formulario incumple " + lista1.Count + " validaciones obligatorias."));
+                    ListaErrores.Add(new Error((int)Errores.enumErrores.ReglasObligatorias, "El formulario incumple " + lista1.Count + " validaciones obligatorias."));
                 }
                 if (lista2.Count > 0)
                 {
-                    ListaWarnings.Add(new Warning(101, "El formulario incumple " + lista2.Count + " validaciones recomendadas."));
+                    ListaWarnings.Add(new Warning((int)Errores.enumErrores.ReglasRecomendadas, "El formulario incumple " + lista2.Count + " validaciones recomendadas."));
                 }
             }
 
