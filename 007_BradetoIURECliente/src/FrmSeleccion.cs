@@ -148,7 +148,7 @@ namespace Bradeto.IURE.Cliente
             }
             catch (Exception)
             {
-                Mensaje.MostrarExclamacion(Dominios.Errores.Descripciones[111], Resources.Atencion, this);
+                Mensaje.MostrarExclamacion(Dominios.Errores.Descripciones[(int)Dominios.Errores.enumErrores.NoPosibleVerificarNuevaVersion], Resources.Atencion, this);
                 return;
             }
             finally
@@ -160,7 +160,7 @@ namespace Bradeto.IURE.Cliente
             if (ControlVersiones.EsUltimaVersion(versionLocal, ultima.Version))
                 Mensaje.MostrarInformacion("Dispone de la última versión del IURE (" + versionLocal + ").", frmSeleccionRes.VerificarActualizacion, this);
             else
-                Mensaje.MostrarExclamacion(Dominios.Errores.Descripciones[110] + Environment.NewLine + "Versión " + ultima.Version +
+                Mensaje.MostrarExclamacion(Dominios.Errores.Descripciones[(int)Dominios.Errores.enumErrores.NuevaVersion] + Environment.NewLine + "Versión " + ultima.Version +
                     (ultima.Obligatoria ? " (obligatoria)" : "") + ". " + ultima.Comentarios, frmSeleccionRes.VerificarActualizacion, this);
         }
 
