@@ -137,7 +137,7 @@ Public Class clsGeneracionEnvio
                     SWFileHue.Close()
                 End If
             Catch u As Exception
-                ListaWarnings.Add(New Warning(106, Dominios.Errores.Descripciones(106)))
+                ListaWarnings.Add(New Warning(Dominios.Errores.enumErrores.PDFHUellaDigital, Dominios.Errores.Descripciones(Dominios.Errores.enumErrores.PDFHUellaDigital)))
             End Try
         End If
 
