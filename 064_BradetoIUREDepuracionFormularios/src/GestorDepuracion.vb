@@ -421,14 +421,14 @@ Public Class GestorDepuracion
         Dim reglaRel As ReglaRelacion
         Dim resultadoRel As eRESULTADO_EVALUACION
         Dim resultadoEnum As Dominios.ResultadoTest.enumResultadoTest
-        Dim escondido As Boolean
+        Dim noEliminada As Boolean
         Dim bEsRegla As Boolean = cjt.datos.bEsDeReglas
 
         For Each reglaRel In cjt
             resultadoRel = reglaRel.ResultadoEvaluacion
-            escondido = True
+            noEliminada = True
             ' VERDADERO means the rule was broken for both kinds of set. FALSO counts as broken
-            ' for rule sets but as met for relation sets. ELIMINADA leaves escondido False, so no
+            ' for rule sets but as met for relation sets. ELIMINADA leaves noEliminada False, so no
             ' row is written for it.
             Select Case resultadoRel
                 Case eRESULTADO_EVALUACION.VERDADERO
@@ -453,11 +453,11 @@ Public Class GestorDepuracion
                     resultadoEnum = Dominios.ResultadoTest.enumResultadoTest.NO_EVALUADO
 
                 Case eRESULTADO_EVALUACION.ELIMINADA
-                    escondido = False
+                    noEliminada = False
 
             End Select
 
-            If (escondido) Then
+            If (noEliminada) Then
                 ' With guardarCumplidas every evaluated rule is stored. Otherwise rule sets store
                 ' only NO_EVALUADO results, and relation sets store everything except INCUMPLIDO.
                 If (guardarCumplidas) OrElse _
