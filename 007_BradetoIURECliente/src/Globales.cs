@@ -22,7 +22,7 @@ namespace Bradeto.IURE.Cliente
                 {
                     value.PrepararDepuracion(FormPrincipal.Depuracion, value.Modificable);
 
-                    //BUG 30183
+                    // Las carpetas TMP, con las que se trabaja, parten de los documentos guardados.
                     value.Formulario.CopiaDocsDefinitivoATmp();
                 }
             }
