@@ -78,7 +78,7 @@ namespace Bradeto.IURE.Cliente
             {
                 Globales.GuardarDatosAplicacion();
             }
-            catch (Exception ex){ // BUG 16316
+            catch (Exception ex){
                 //Si falla, no ponemos nada en DatosAplicacion --> Mensaje de atencio que puede que se tengan que configurar de nou
                 MessageBox.Show(ex.Message);
             }
