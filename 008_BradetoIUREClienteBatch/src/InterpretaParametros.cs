@@ -131,11 +131,11 @@ namespace Bradeto.IURE.ClienteBatch
                 Program.FinProceso(2);
             }
 
-            String p = DameValorParametro(args, "FORZARENVIO");
+            String valorForzarEnvio = DameValorParametro(args, "FORZARENVIO");
             forzarEnvio = false;
             // Only "SI" in any letter case turns forcing on. Any other value, or a missing
             // parameter, leaves it false.
-            if (p.ToUpper() == "SI") forzarEnvio = true;
+            if (valorForzarEnvio.ToUpper() == "SI") forzarEnvio = true;
 
             pathDirTrabajo = DameValorParametro(args, "DIRTRABAJO");
             if (pathDirTrabajo == String.Empty)
