@@ -230,10 +230,10 @@ namespace Bradeto.IURE.ClienteBatch
                 Program.FinProceso(2);
             }
 
-            String ah = DameValorParametro(args, "ADJUNTARHUELLA");
+            String valorAdjuntarHuella = DameValorParametro(args, "ADJUNTARHUELLA");
             // The fingerprint is attached by default. Only "NO" in any letter case turns it off.
             adjuntarHuella = true;
-            if (ah.ToUpper() == "NO") adjuntarHuella = false;
+            if (valorAdjuntarHuella.ToUpper() == "NO") adjuntarHuella = false;
         }
 
 
