@@ -320,32 +320,32 @@ namespace Bradeto.IURE.Cliente
 
             EjecutarTest();
 
-            List<string> lista1 = ObligatoriasIncumplidas();
-            List<string> lista2 = RecomendadasIncumplidas();
+            List<string> incumplidasObligatorias = ObligatoriasIncumplidas();
+            List<string> incumplidasRecomendadas = RecomendadasIncumplidas();
 
             // In batch mode each failing key becomes its own entry (206 for mandatory, 101 for
             // recommended). Interactive mode adds at most one summary entry per list, giving only
             // the count.
             if (EsBatch)
             {
-                foreach (string ClaveFallo in lista1)
+                foreach (string ClaveFallo in incumplidasObligatorias)
                 {
                     ListaErrores.Add(new Error((int)Errores.enumErrores.ReglasObligatorias, ClaveFallo));
                 }
-                foreach (string ClaveFallo in lista2)
+                foreach (string ClaveFallo in incumplidasRecomendadas)
                 {
                     ListaWarnings.Add(new Warning((int)Errores.enumErrores.ReglasRecomendadas, ClaveFallo));
                 }
             }
             else
             {
-                if (lista1.Count > 0)
+                if (incumplidasObligatorias.Count > 0)
                 {
-                    ListaErrores.Add(new Error((int)Errores.enumErrores.ReglasObligatorias, "El formulario incumple " + lista1.Count + " validaciones obligatorias."));
+                    ListaErrores.Add(new Error((int)Errores.enumErrores.ReglasObligatorias, "El formulario incumple " + incumplidasObligatorias.Count + " validaciones obligatorias."));
                 }
-                if (lista2.Count > 0)
+                if (incumplidasRecomendadas.Count > 0)
                 {
-                    ListaWarnings.Add(new Warning((int)Errores.enumErrores.ReglasRecomendadas, "El formulario incumple " + lista2.Count + " validaciones recomendadas."));
+                    ListaWarnings.Add(new Warning((int)Errores.enumErrores.ReglasRecomendadas, "El formulario incumple " + incumplidasRecomendadas.Count + " validaciones recomendadas."));
                 }
             }
 
