@@ -268,17 +268,17 @@ Public Class clsGeneracionEnvio
 
         Dim clave_Firma_Huella As Boolean = ficheroPDF_Certificado <> String.Empty
 
-        Dim listaImagenes2 As List(Of stImagenMemoria)
+        Dim listaImagenes As List(Of stImagenMemoria)
 
         If clave_Firma_Huella Then
             ' Renders at 300 dpi with the bottom-margin special pages; if that yields no pages,
             ' the plain rendering is used instead.
-            listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.MARGINAL_INFERIOR)
-            If listaImagenes2.Count = 0 Then
-                listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
+            listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.MARGINAL_INFERIOR)
+            If listaImagenes.Count = 0 Then
+                listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
             End If
         Else
-            listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
+            listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
         End If
 
         Dim textoHuella As String = String.Empty
@@ -305,7 +305,7 @@ Public Class clsGeneracionEnvio
 
         If clave_Firma_Huella Then
             If incluirHuella Then
-                ConvertirAPDF(listaImagenes2, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, paginaFirma)
+                ConvertirAPDF(listaImagenes, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, paginaFirma)
                 Dim btsHuella As Byte() = File.ReadAllBytes(RutaDestinoImagenes & fichpdf)
                 Dim btsCertificado As Byte() = File.ReadAllBytes(ficheroPDF_Certificado)
                 Dim pdfEnvio As Byte() = Galvelor.SytaRio.Utiles.Concatenar(btsHuella, btsCertificado, False, False)
@@ -319,7 +319,7 @@ Public Class clsGeneracionEnvio
                 File.Copy(ficheroPDF_Certificado, RutaDestinoImagenes & fichpdf, True)
             End If
         Else
-            ConvertirAPDF(listaImagenes2, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, paginaFirma)
+            ConvertirAPDF(listaImagenes, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, paginaFirma)
         End If
     End Sub
 
@@ -356,43 +356,43 @@ Public Class clsGeneracionEnvio
         PrintAdapter.EspacioSeparacionTexto = NetTramitPrint.eEspacioSeparacionTexto.SEPARACION_PX1
 
         If Not RutaDestinoImagenes.EndsWith(Path.DirectorySeparatorChar) Then RutaDestinoImagenes &= Path.DirectorySeparatorChar
-        Dim listaImagenes2 As List(Of stImagenMemoria)
+        Dim listaImagenes As List(Of stImagenMemoria)
 
         Dim textoHuella As String = String.Empty
         Dim rectHuella As Rectangle
         ExtraerDatosHuella(formulario, textoHuella, rectHuella)
 
         'Rasterizarización del formulario con las huellas
-        listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.MARGINAL_INFERIOR)
-        If listaImagenes2.Count = 0 Then
-            listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
+        listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.MARGINAL_INFERIOR)
+        If listaImagenes.Count = 0 Then
+            listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
         End If
 
         Dim fichpdf As String = FormularioActual.NombreFicheroHuellaCertificadoPDFPrevio
-        ConvertirAPDF(listaImagenes2, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, 0)
+        ConvertirAPDF(listaImagenes, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, 0)
 
-        listaImagenes2.Clear()
+        listaImagenes.Clear()
 
-        listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
+        listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
         fichpdf = FormularioActual.NombreFicheroInstanciaHuellaPDFPrevio
-        ConvertirAPDF(listaImagenes2, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, 3)
+        ConvertirAPDF(listaImagenes, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, 3)
 
-        listaImagenes2.Clear()
+        listaImagenes.Clear()
 
-        listaImagenes2 = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
+        listaImagenes = PrintAdapter.ExportarCuestionarioMemTiffAmpliado(False, 300, NetTramitPrint.ePrintPaginasEspeciales.SIN_PAGINAS_ESPECIALES)
         ' Walks backwards so RemoveAt does not shift the next unchecked page into the current
         ' index.
-        For i = listaImagenes2.Count - 1 To 0 Step -1
+        For i = listaImagenes.Count - 1 To 0 Step -1
             Dim textoDIR3 As String = "PG59"
-            If listaImagenes2(i).nombre = textoDIR3 Then
-                listaImagenes2.RemoveAt(i)
+            If listaImagenes(i).nombre = textoDIR3 Then
+                listaImagenes.RemoveAt(i)
             End If
         Next
 
         ' The third PDF is the plain rendering without any page named PG59, stamped on its first
         ' page.
         fichpdf = FormularioActual.NombreFicheroHuellaPDF
-        ConvertirAPDF(listaImagenes2, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, 0)
+        ConvertirAPDF(listaImagenes, RutaDestinoImagenes & fichpdf, textoHuella, rectHuella, 0)
 
     End Sub
 
