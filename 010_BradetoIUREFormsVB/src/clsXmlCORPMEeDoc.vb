@@ -84,15 +84,15 @@ Public Class clsXmlCORPMEeDoc
         Dim doc As New Xml.Linq.XDocument(New Xml.Linq.XDeclaration("1.0", "UTF-8", "yes"), New Xml.Linq.XElement("CORPME-eDoc", New Xml.Linq.XAttribute("Codigo_Registro", CodRegistro), datosPrivados, documentos))
 
         'Indentamos el XML (añadir saltos de línea y tabuladores)
-        Dim doc2 As New Xml.XmlDocument
+        Dim documentoXml As New Xml.XmlDocument
         Using xmlReader As Xml.XmlReader = doc.CreateReader
-            doc2.Load(xmlReader)
+            documentoXml.Load(xmlReader)
         End Using
-        Dim xmlDec As Xml.XmlDeclaration = doc2.CreateXmlDeclaration("1.0", "UTF-8", Nothing)
-        Dim root As Xml.XmlElement = doc2.DocumentElement
-        doc2.InsertBefore(xmlDec, root)
+        Dim xmlDec As Xml.XmlDeclaration = documentoXml.CreateXmlDeclaration("1.0", "UTF-8", Nothing)
+        Dim root As Xml.XmlElement = documentoXml.DocumentElement
+        documentoXml.InsertBefore(xmlDec, root)
         ' Overwrites any existing file at PathXmlEntrada.
-        doc2.Save(PathXmlEntrada)
+        documentoXml.Save(PathXmlEntrada)
 
     End Sub
 
