@@ -397,9 +397,9 @@ Public Class FrmEnvioWizard
             Catch ex As Exception
             End Try
 
-            Dim iTiposocie As Integer = 0
-            ' If the text does not parse, TryParse leaves iTiposocie at 0.
-            Integer.TryParse(Me.FormularioActual.DameClave("C1025"), iTiposocie)
+            Dim iCodProvincia As Integer = 0
+            ' If the text does not parse, TryParse leaves iCodProvincia at 0.
+            Integer.TryParse(Me.FormularioActual.DameClave("C1025"), iCodProvincia)
             Dim RegimenLegalValore As String = Me.FormularioActual.DameClave("C8081001")
             ' PadLeft example: "12" becomes "00012". A value of five or more characters is left as
             ' it is.
@@ -422,7 +422,7 @@ Public Class FrmEnvioWizard
                                                        Me.strReferencia, Me.PathZip, pathPdfTele,
                                                        Me.FormularioActual.DameClave("C1023"),
                                                        Me.FormularioActual.DameClave("C1022"),
-                                                       Me.FormularioActual.DameClave("C1024"), iTiposocie,
+                                                       Me.FormularioActual.DameClave("C1024"), iCodProvincia,
                                                        esSubsanacion,
                                                        ejerEntrada, numeroEntrada)
 
