@@ -599,12 +599,12 @@ Friend Class cTramite
             For Each Identificacion_Presentante As ceDocIdentificacionPresentante In _Lista_Identificacion_Presentante
                 ' The lookup goes through MGeneral.Tramite, not this instance. It sees the lists
                 ' assigned just above only when this object is MGeneral.Tramite.
-                Dim xdf As Integer = DameIndiceDatosFacturacionPorCodAccesoNif(Identificacion_Presentante.COD_ACCESONIF)
-                If xdf > -1 Then
+                Dim indiceFacturacion As Integer = DameIndiceDatosFacturacionPorCodAccesoNif(Identificacion_Presentante.COD_ACCESONIF)
+                If indiceFacturacion > -1 Then
                     ' The objects are new on every load, so descriptions are not appended twice
                     ' across reloads.
-                    Identificacion_Presentante.Descripcion &= " / " & Lista_Datos_Facturacion(xdf).Descripcion
-                    Identificacion_Presentante.DescripcionDetallada &= MGeneral.Idioma.ObtenerMensaje(cIdioma.enumMensajes.Destinatario) & ": " & Lista_Datos_Facturacion(xdf).Descripcion
+                    Identificacion_Presentante.Descripcion &= " / " & Lista_Datos_Facturacion(indiceFacturacion).Descripcion
+                    Identificacion_Presentante.DescripcionDetallada &= MGeneral.Idioma.ObtenerMensaje(cIdioma.enumMensajes.Destinatario) & ": " & Lista_Datos_Facturacion(indiceFacturacion).Descripcion
                 End If
             Next Identificacion_Presentante
             Return True
