@@ -91,7 +91,7 @@ Friend Class cZipUtil : Implements IDisposable
         ' bytes.
         Dim data(2048 * 512) As Byte
         Dim bytesRead As Integer
-        Dim blnCancelado2 As Boolean = False
+        Dim blnCancelado As Boolean = False
 
         Try
             CadError = String.Empty
@@ -148,7 +148,7 @@ Friend Class cZipUtil : Implements IDisposable
                                 ' A False return from ActualizarProgreso means the user
                                 ' cancelled.
                                 If Not vProgreso.ActualizarProgreso(Idioma.ObtenerMensaje(cIdioma.enumMensajes.DescomprimiendoZIP), bytesRead) Then
-                                    blnCancelado2 = True
+                                    blnCancelado = True
                                     Exit Do
                                 End If
                             End If
@@ -156,7 +156,7 @@ Friend Class cZipUtil : Implements IDisposable
                     End Using
                     ' The entry's date is copied to the output only after a full extraction.
                     ' CreaZip stores the source file's date there.
-                    If Not blnCancelado2 Then
+                    If Not blnCancelado Then
                         Dim fic As New IO.FileInfo(PathFicheroSalida)
                         fic.LastWriteTime = objEntrada.DateTime
                     End If
@@ -166,7 +166,7 @@ Friend Class cZipUtil : Implements IDisposable
                 vProgreso.FinalizarProceso()
             End If
             ' The partial output is deleted here, after the Using block has closed the file.
-            If blnCancelado2 Then
+            If blnCancelado Then
                 Ficheros.FicheroBorra(PathFicheroSalida)
                 Return eCodigoRetorno.CanceladoPorElUsuario
             Else
