@@ -138,7 +138,7 @@ namespace Galvelor.AlviLia
             catch (Exception)
             {
             }
-            if (str.Equals("alviLia binario"))
+            if (str.Equals(identificaBinari))
             {
                 try
                 {
@@ -198,7 +198,7 @@ namespace Galvelor.AlviLia
             catch (Exception)
             {
             }
-            if (str2.Equals("alviLia binario"))
+            if (str2.Equals(identificaBinari))
             {
                 try
                 {
@@ -743,7 +743,7 @@ namespace Galvelor.AlviLia
         {
             MemoryStream input = new MemoryStream();
             BinaryWriter info = new BinaryWriter(input);
-            info.Write("alviLia binario");
+            info.Write(identificaBinari);
             this.GetObjectData(info);
             input.Position = 0L;
             BZip2.Compress(input, os, 9);
@@ -755,7 +755,7 @@ namespace Galvelor.AlviLia
         {
             MemoryStream input = new MemoryStream();
             BinaryWriter info = new BinaryWriter(input);
-            info.Write("alviLia binario");
+            info.Write(identificaBinari);
             this.GetObjectData(info);
             input.Position = 0L;
             string str = BZip2.Compress(input, 9);
