@@ -272,8 +272,8 @@ namespace Galvelor.AlviLia
                         row["EXISTE_COMPARAR"] = "NO";
                         if (0.0M != expr.Valor)
                         {
-                            row["ABS_DIFERENCIA"] = Math.Abs((decimal)(0.0M - expr.Valor));
-                            row["DIFERENCIA"] = (decimal)(0.0M - expr.Valor);
+                            row["ABS_DIFERENCIA"] = Math.Abs(0.0M - expr.Valor);
+                            row["DIFERENCIA"] = 0.0M - expr.Valor;
                         }
                         table.Rows.Add(row);
                     }
@@ -293,8 +293,8 @@ namespace Galvelor.AlviLia
                         row["VALOR_COMPARAR"] = expr2.ValStr;
                         if (expr2.Valor != expr.Valor)
                         {
-                            row["ABS_DIFERENCIA"] = Math.Abs((decimal)(expr2.Valor - expr.Valor));
-                            row["DIFERENCIA"] = (decimal)(expr2.Valor - expr.Valor);
+                            row["ABS_DIFERENCIA"] = Math.Abs(expr2.Valor - expr.Valor);
+                            row["DIFERENCIA"] = expr2.Valor - expr.Valor;
                         }
                         row["EXISTE_ACTUAL"] = "SI";
                         row["EXISTE_COMPARAR"] = "SI";
@@ -682,7 +682,7 @@ namespace Galvelor.AlviLia
             {
                 string str = enumerator.Current.ToString();
                 IValorCampExpr camp = this.GetCamp(str);
-                IValorCampExpr expr2 = (IValorCampExpr)fvOrig.GetCamp(str);
+                IValorCampExpr expr2 = fvOrig.GetCamp(str);
                 if ((expr2 != null) && (camp != null))
                 {
                     if (oper == IFormulValor.EOperacions.Suma)
