@@ -543,7 +543,6 @@ namespace Galvelor.AlviLia
                                 {
                                     row[nomComentari] = expr.OperacionsComentari;
                                 }
-                                new StringBuilder();
                                 string str = this.OperacionsDesglos2String(expr.OperacionsDesglos);
                                 if (!str.Equals(row[nomOperacions].ToString()))
                                 {
