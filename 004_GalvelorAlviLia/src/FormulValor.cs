@@ -118,7 +118,7 @@ namespace Galvelor.AlviLia
 
         public static FormulValor DeSerialize(Stream istm)
         {
-            string str = string.Empty;
+            string identificador = string.Empty;
             MemoryStream descomp = new MemoryStream();
             try
             {
@@ -133,20 +133,20 @@ namespace Galvelor.AlviLia
             BinaryReader info = new BinaryReader(descomp);
             try
             {
-                str = info.ReadString();
+                identificador = info.ReadString();
             }
             catch (Exception)
             {
             }
-            if (str.Equals(identificaBinari))
+            if (identificador.Equals(identificaBinari))
             {
                 try
                 {
                     return new FormulValor(info);
                 }
-                catch (Exception exception2)
+                catch (Exception exception)
                 {
-                    throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception2);
+                    throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception);
                 }
                 finally
                 {
@@ -161,9 +161,9 @@ namespace Galvelor.AlviLia
             {
                 return (FormulValor)formatter.Deserialize(descomp);
             }
-            catch (Exception exception3)
+            catch (Exception exception)
             {
-                throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception3);
+                throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception);
             }
             finally
             {
@@ -174,7 +174,7 @@ namespace Galvelor.AlviLia
 
         public static FormulValor DeSerialize(string str)
         {
-            string str2 = string.Empty;
+            string identificador = string.Empty;
             MemoryStream descomp = new MemoryStream();
             if ((str == null) || (str.Length == 0))
             {
@@ -193,20 +193,20 @@ namespace Galvelor.AlviLia
             BinaryReader info = new BinaryReader(descomp);
             try
             {
-                str2 = info.ReadString();
+                identificador = info.ReadString();
             }
             catch (Exception)
             {
             }
-            if (str2.Equals(identificaBinari))
+            if (identificador.Equals(identificaBinari))
             {
                 try
                 {
                     return new FormulValor(info);
                 }
-                catch (Exception exception2)
+                catch (Exception exception)
                 {
-                    throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception2);
+                    throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception);
                 }
                 finally
                 {
@@ -221,9 +221,9 @@ namespace Galvelor.AlviLia
             {
                 return (FormulValor)formatter.Deserialize(descomp);
             }
-            catch (Exception exception3)
+            catch (Exception exception)
             {
-                throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception3);
+                throw new Exception("No ha sido posible des-serializar la definición de formulario.", exception);
             }
             finally
             {
