@@ -253,8 +253,8 @@ namespace Galvelor.AlviLia
                 IValorCampExpr expr = enumerator.Value as IValorCampExpr;
                 if (comparaTemp || !expr.Temporal)
                 {
-                    IValorCampExpr expr2 = fvComp.GetCamp(expr.Nom);
-                    if (expr2 == null)
+                    IValorCampExpr exprComp = fvComp.GetCamp(expr.Nom);
+                    if (exprComp == null)
                     {
                         row = table.NewRow();
                         row["COD_CLAVE"] = expr.Nom;
@@ -277,7 +277,7 @@ namespace Galvelor.AlviLia
                         }
                         table.Rows.Add(row);
                     }
-                    else if (!expr2.ValStr.Equals(expr.ValStr))
+                    else if (!exprComp.ValStr.Equals(expr.ValStr))
                     {
                         row = table.NewRow();
                         row["COD_CLAVE"] = expr.Nom;
@@ -290,11 +290,11 @@ namespace Galvelor.AlviLia
                         }
                         row["DESC_CLAVE"] = expr.Descripcion;
                         row["VALOR_ACTUAL"] = expr.ValStr;
-                        row["VALOR_COMPARAR"] = expr2.ValStr;
-                        if (expr2.Valor != expr.Valor)
+                        row["VALOR_COMPARAR"] = exprComp.ValStr;
+                        if (exprComp.Valor != expr.Valor)
                         {
-                            row["ABS_DIFERENCIA"] = Math.Abs(expr2.Valor - expr.Valor);
-                            row["DIFERENCIA"] = expr2.Valor - expr.Valor;
+                            row["ABS_DIFERENCIA"] = Math.Abs(exprComp.Valor - expr.Valor);
+                            row["DIFERENCIA"] = exprComp.Valor - expr.Valor;
                         }
                         row["EXISTE_ACTUAL"] = "SI";
                         row["EXISTE_COMPARAR"] = "SI";
@@ -305,25 +305,25 @@ namespace Galvelor.AlviLia
             enumerator = fvComp.GetEnumerator();
             while (enumerator.MoveNext())
             {
-                IValorCampExpr expr2 = enumerator.Value as IValorCampExpr;
-                if ((comparaTemp || !expr2.Temporal) && !this.ExistVar(expr2.Nom))
+                IValorCampExpr exprComp = enumerator.Value as IValorCampExpr;
+                if ((comparaTemp || !exprComp.Temporal) && !this.ExistVar(exprComp.Nom))
                 {
                     DataRow row = table.NewRow();
-                    row["COD_CLAVE"] = expr2.Nom;
+                    row["COD_CLAVE"] = exprComp.Nom;
                     try
                     {
-                        row["COD_CLAVE_ENTERO"] = Convert.ToDecimal(expr2.Nom.Substring(1), Formatejadors.nfibd);
+                        row["COD_CLAVE_ENTERO"] = Convert.ToDecimal(exprComp.Nom.Substring(1), Formatejadors.nfibd);
                     }
                     catch (Exception)
                     {
                     }
-                    row["DESC_CLAVE"] = expr2.Descripcion;
+                    row["DESC_CLAVE"] = exprComp.Descripcion;
                     row["VALOR_ACTUAL"] = string.Empty;
-                    row["VALOR_COMPARAR"] = expr2.ValStr;
-                    if (expr2.Valor != 0.0M)
+                    row["VALOR_COMPARAR"] = exprComp.ValStr;
+                    if (exprComp.Valor != 0.0M)
                     {
-                        row["ABS_DIFERENCIA"] = Math.Abs(expr2.Valor);
-                        row["DIFERENCIA"] = expr2.Valor;
+                        row["ABS_DIFERENCIA"] = Math.Abs(exprComp.Valor);
+                        row["DIFERENCIA"] = exprComp.Valor;
                     }
                     row["EXISTE_ACTUAL"] = "NO";
                     row["EXISTE_COMPARAR"] = "SI";
