@@ -612,11 +612,11 @@ namespace Galvelor.AlviLia
         public int Importa(IFormulValor origen, System.Collections.IDictionaryEnumerator diccio)
         {
             int num = 0;
-            bool flag = true;
+            bool diccioDonat = true;
             if (diccio == null)
             {
                 diccio = origen.GetEnumerator();
-                flag = false;
+                diccioDonat = false;
             }
             diccio.Reset();
             while (diccio.MoveNext())
@@ -624,12 +624,12 @@ namespace Galvelor.AlviLia
                 IValorCampExpr camp = origen.GetCamp(diccio.Key.ToString());
                 if (camp != null)
                 {
-                    IValorCampExpr expr2;
-                    string key = flag ? diccio.Value.ToString() : diccio.Key.ToString();
-                    expr2 = this.GetCamp(key);
-                    if (expr2 != null)
+                    IValorCampExpr desti;
+                    string key = diccioDonat ? diccio.Value.ToString() : diccio.Key.ToString();
+                    desti = this.GetCamp(key);
+                    if (desti != null)
                     {
-                        expr2.ValStr = camp.ValStr;
+                        desti.ValStr = camp.ValStr;
                         num++;
                     }
                 }
