@@ -641,16 +641,16 @@ namespace Galvelor.AlviLia
         {
             IEnumerator enumerator = dtt.Rows.GetEnumerator();
             System.Data.DataRow current;
-            string str;
-            string str2;
+            string codOrigen;
+            string codDesti;
             Dictionary<string, string> diccio = new Dictionary<string, string>();
             enumerator.Reset();
             while (enumerator.MoveNext())
             {
                 current = enumerator.Current as System.Data.DataRow;
-                str = prefix + current[nomCodOrigen].ToString();
-                str2 = prefix + current[nomCodDesti].ToString();
-                diccio.Add(str, str2);
+                codOrigen = prefix + current[nomCodOrigen].ToString();
+                codDesti = prefix + current[nomCodDesti].ToString();
+                diccio.Add(codOrigen, codDesti);
             }
             return this.Importa(origen, diccio.GetEnumerator());
         }
