@@ -679,22 +679,22 @@ namespace Galvelor.AlviLia
             IEnumerator enumerator = camps.GetEnumerator();
             while (enumerator.MoveNext())
             {
-                string str = enumerator.Current.ToString();
-                IValorCampExpr camp = this.GetCamp(str);
-                IValorCampExpr expr2 = fvOrig.GetCamp(str);
-                if ((expr2 != null) && (camp != null))
+                string nom = enumerator.Current.ToString();
+                IValorCampExpr camp = this.GetCamp(nom);
+                IValorCampExpr campOrig = fvOrig.GetCamp(nom);
+                if ((campOrig != null) && (camp != null))
                 {
                     if (oper == IFormulValor.EOperacions.Suma)
                     {
-                        if ((expr2.VCTipus == EVCTipus.VCT_NUMERICO) && (camp.VCTipus == EVCTipus.VCT_NUMERICO))
+                        if ((campOrig.VCTipus == EVCTipus.VCT_NUMERICO) && (camp.VCTipus == EVCTipus.VCT_NUMERICO))
                         {
-                            camp.Valor += expr2.Valor;
+                            camp.Valor += campOrig.Valor;
                             num++;
                         }
                     }
-                    else if ((oper == IFormulValor.EOperacions.Resta) && ((expr2.VCTipus == EVCTipus.VCT_NUMERICO) && (camp.VCTipus == EVCTipus.VCT_NUMERICO)))
+                    else if ((oper == IFormulValor.EOperacions.Resta) && ((campOrig.VCTipus == EVCTipus.VCT_NUMERICO) && (camp.VCTipus == EVCTipus.VCT_NUMERICO)))
                     {
-                        camp.Valor -= expr2.Valor;
+                        camp.Valor -= campOrig.Valor;
                         num++;
                     }
                 }
