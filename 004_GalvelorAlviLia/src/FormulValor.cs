@@ -826,8 +826,8 @@ namespace Galvelor.AlviLia
                     varId = "C" + current[nomCodicamp].ToString();
                     if (this.ExistVar(varId))
                     {
-                        string str3 = current[nomVcamp] as string;
-                        this.GetCamp(varId).ValStr = str3;
+                        string valStr = current[nomVcamp] as string;
+                        this.GetCamp(varId).ValStr = valStr;
                     }
                 }
                 enumerator = datas.Tables[nomTaulaOperacions].Rows.GetEnumerator();
@@ -838,11 +838,11 @@ namespace Galvelor.AlviLia
                     varId = "C" + current[nomCodicamp].ToString();
                     if (this.ExistVar(varId))
                     {
-                        string str4 = current[nomComentari] as string;
-                        string str5 = current[nomOperacions] as string;
+                        string comentari = current[nomComentari] as string;
+                        string operacions = current[nomOperacions] as string;
                         IValorCampExpr camp = this.GetCamp(varId);
-                        camp.OperacionsComentari = str4;
-                        List<string> list = this.String2OperacionsDesglos(str5);
+                        camp.OperacionsComentari = comentari;
+                        List<string> list = this.String2OperacionsDesglos(operacions);
                         camp.OperacionsDesglos = list;
                     }
                 }
