@@ -543,10 +543,10 @@ namespace Galvelor.AlviLia
                                 {
                                     row[nomComentari] = expr.OperacionsComentari;
                                 }
-                                string str = this.OperacionsDesglos2String(expr.OperacionsDesglos);
-                                if (!str.Equals(row[nomOperacions].ToString()))
+                                string operacions = this.OperacionsDesglos2String(expr.OperacionsDesglos);
+                                if (!operacions.Equals(row[nomOperacions].ToString()))
                                 {
-                                    row[nomOperacions] = str;
+                                    row[nomOperacions] = operacions;
                                 }
                                 continue;
                             }
@@ -572,8 +572,8 @@ namespace Galvelor.AlviLia
                             }
                             row[nomCodiCamp] = expr.Nom.Substring(1);
                             row[nomComentari] = expr.OperacionsComentari;
-                            string str2 = this.OperacionsDesglos2String(expr.OperacionsDesglos);
-                            row[nomOperacions] = str2;
+                            string operacions = this.OperacionsDesglos2String(expr.OperacionsDesglos);
+                            row[nomOperacions] = operacions;
                             dt.Rows.Add(row);
                         }
                     }
