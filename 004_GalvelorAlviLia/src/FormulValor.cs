@@ -453,10 +453,10 @@ namespace Galvelor.AlviLia
                         dictionary.Add(key, row);
                     }
                 }
-                IDictionaryEnumerator enumerator2 = this.campsValor.GetEnumerator();
-                while (enumerator2.MoveNext())
+                IDictionaryEnumerator enumCamps = this.campsValor.GetEnumerator();
+                while (enumCamps.MoveNext())
                 {
-                    IValorCampExpr expr = (IValorCampExpr)enumerator2.Value;
+                    IValorCampExpr expr = (IValorCampExpr)enumCamps.Value;
                     if (expr.Temporal)
                         continue;
 
@@ -527,10 +527,10 @@ namespace Galvelor.AlviLia
                         dictionary.Add(key, row);
                     }
                 }
-                IDictionaryEnumerator enumerator2 = this.campsValor.GetEnumerator();
-                while (enumerator2.MoveNext())
+                IDictionaryEnumerator enumCamps = this.campsValor.GetEnumerator();
+                while (enumCamps.MoveNext())
                 {
-                    IValorCampExpr expr = enumerator2.Value as IValorCampExpr;
+                    IValorCampExpr expr = enumCamps.Value as IValorCampExpr;
                     if (!expr.Temporal)
                     {
                         System.Data.DataRow row;
