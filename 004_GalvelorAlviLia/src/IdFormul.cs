@@ -28,11 +28,11 @@ namespace Galvelor.AlviLia
             public string minRang;
             public string maxRang;
 
-            public InfoCamps(int l, string maxR, string minR)
+            public InfoCamps(int l, string minR, string maxR)
             {
                 longi = l;
-                minRang = maxR;
-                maxRang = minR;
+                minRang = minR;
+                maxRang = maxR;
             }
         }
 
