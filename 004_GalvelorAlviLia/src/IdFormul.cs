@@ -266,8 +266,7 @@ namespace Galvelor.AlviLia
                 string[] cns = className.Split(',');
                 object[] arguments = new object[1];
                 arguments[0] = info;
-                IIdFormul rs = (IIdFormul)Activator.CreateInstance(Type.GetType(cns[0] + "," + cns[1]), arguments);
-                return rs;
+                return (IIdFormul)Activator.CreateInstance(Type.GetType(cns[0] + "," + cns[1]), arguments);
             }
             catch (System.Exception)
             {
