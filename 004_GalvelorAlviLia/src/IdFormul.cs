@@ -335,8 +335,7 @@ namespace Galvelor.AlviLia
         public virtual bool Equals(IdFormul idForm)
         {
             if (idForm == null) return false;
-            IdFormul iFormul = (IdFormul)idForm;
-            return IdFormul.Equals(this, iFormul);
+            return IdFormul.Equals(this, idForm);
         }
 
         /// <summary>
