@@ -165,10 +165,9 @@ namespace Galvelor.alviLia.Imgs
             {
                 stm.Position = 0;
                 var svgDocument = SvgDocument.Open<SvgDocument>(stm);
-                SvgDocument svgImg = svgDocument;
-                svgImg.Width = new SvgUnit(SvgUnitType.Pixel, tamany.Width);
-                svgImg.Height = new SvgUnit(SvgUnitType.Pixel, tamany.Height);
-                img = svgImg.Draw();
+                svgDocument.Width = new SvgUnit(SvgUnitType.Pixel, tamany.Width);
+                svgDocument.Height = new SvgUnit(SvgUnitType.Pixel, tamany.Height);
+                img = svgDocument.Draw();
             }
             else
             {
