@@ -333,7 +333,7 @@ Public Class clsDesgloseExpresiones
     ''' the original text.
     ''' </summary>
     Private Function StringCompilar(ByVal str As String) As System.Text.StringBuilder
-        Dim tt As Token, nps As Integer = 0, npe As Integer = 0, compena As Boolean = False
+        Dim tt As Token, nps As Integer = 0, npe As Integer = 0, dentroFuncion As Boolean = False
 
         Dim ss As New System.Text.StringBuilder(precomp.Expressio)
 
@@ -344,7 +344,7 @@ Public Class clsDesgloseExpresiones
         ' Cambiar los trozos de funciones de desglose a dummys que se puedan compilar.
         For i As Integer = 0 To precomp.TokenCount() - 1
             tt = precomp.GetToken(i)
-            If compena Then ' Si estamos dentro de un trozo interno de una función ...
+            If dentroFuncion Then ' Si estamos dentro de un trozo interno de una función ...
                 ' Nested parentheses are counted so that the blanking stops at the parenthesis
                 ' that closes the call itself.
                 If tt.tipus = Token.EtipusToken.tt_PARENTESIS_O Then nps += 1
@@ -355,7 +355,7 @@ Public Class clsDesgloseExpresiones
                     For j As Integer = npe To tt.pos
                         ss(j) = " "c ' Cerrar la palabra de la función que se analiza, sea o no la del desglose.
                     Next
-                    compena = False ' la función ha acabado.
+                    dentroFuncion = False ' la función ha acabado.
                 End If
             Else
                 If FuncionesDesglose.Contains(tt.token) Then ' Si es una de las funciones ...
@@ -370,7 +370,7 @@ Public Class clsDesgloseExpresiones
                         ' Any other breakdown call is reduced to a single "0", and the rest of
                         ' it is blanked below. For example, "C(x+1)" becomes "0     ".
                         ss(tt.pos) = "0"c ' Transformar todo lo menos en ceros.
-                        compena = True
+                        dentroFuncion = True
                         npe = tt.pos + 1
                     End If
                 End If
@@ -379,7 +379,7 @@ Public Class clsDesgloseExpresiones
 
         ' If the expression ends inside an unclosed call, everything after its leading "0" is
         ' blanked.
-        If compena Then
+        If dentroFuncion Then
             For j As Integer = npe To ss.Length - 1
                 ss(j) = " "c ' Cerrar la palabra de la expresión incompleta que queda.
             Next
