@@ -389,21 +389,21 @@ Public Class clsDesgloseExpresiones
     End Function
 
     Public Function StringDesglose(ByVal str As String) As String
-        Dim compeos As Boolean = False
+        Dim enEspacios As Boolean = False
         Dim ss As System.Text.StringBuilder = StringCompilar(str)
         ' Runs of spaces collapse to one space. Scanning backwards means removing a character
         ' never shifts the positions still to be visited. For example, "0      +(x)" becomes
         ' "0 +(x)".
         For i As Integer = ss.Length - 1 To 0 Step -1
-            If compeos Then
+            If enEspacios Then
                 If ss(i) = " "c Then
                     ss.Remove(i, 1)
                 Else
-                    compeos = False
+                    enEspacios = False
                 End If
             Else
                 If ss(i) = " "c Then
-                    compeos = True
+                    enEspacios = True
                 End If
             End If
         Next
