@@ -299,30 +299,30 @@ namespace Galvelor.AlviLia.MiroRen
 
         public void SerializeBinary(System.IO.Stream os)
         {
-            MemoryStream ms2 = new MemoryStream();
+            MemoryStream memStream = new MemoryStream();
 
-            BinaryWriter binaryWriter2nd = new BinaryWriter(ms2);
+            BinaryWriter binaryWriter = new BinaryWriter(memStream);
             
-            binaryWriter2nd.Write(identificaBinari);
-            this.GetObjectData(binaryWriter2nd);
-            ms2.Position = 0;
-            Galvelor.GARRATRA.Zip.BZip2.Compress(ms2, os, 9);
-            binaryWriter2nd.Close();
-            ms2.Dispose();
+            binaryWriter.Write(identificaBinari);
+            this.GetObjectData(binaryWriter);
+            memStream.Position = 0;
+            Galvelor.GARRATRA.Zip.BZip2.Compress(memStream, os, 9);
+            binaryWriter.Close();
+            memStream.Dispose();
         }
 
         public string SerializeBinary()
         {
-            MemoryStream ms2 = new MemoryStream();
+            MemoryStream memStream = new MemoryStream();
 
-            BinaryWriter binaryWriter2nd = new BinaryWriter(ms2);
+            BinaryWriter binaryWriter = new BinaryWriter(memStream);
 
-            binaryWriter2nd.Write(identificaBinari);
-            this.GetObjectData(binaryWriter2nd);
-            ms2.Position = 0;
-            string resultado = Galvelor.GARRATRA.Zip.BZip2.Compress(ms2, 9);
-            binaryWriter2nd.Close();
-            ms2.Dispose();
+            binaryWriter.Write(identificaBinari);
+            this.GetObjectData(binaryWriter);
+            memStream.Position = 0;
+            string resultado = Galvelor.GARRATRA.Zip.BZip2.Compress(memStream, 9);
+            binaryWriter.Close();
+            memStream.Dispose();
             return resultado;
         }
 
@@ -332,22 +332,22 @@ namespace Galvelor.AlviLia.MiroRen
             Formul curr;
             String idBin = String.Empty;
 
-            MemoryStream ms2 = new MemoryStream();
+            MemoryStream memStream = new MemoryStream();
 
             try
             {
-                Galvelor.GARRATRA.Zip.BZip2.Decompress(ism, ms2);
+                Galvelor.GARRATRA.Zip.BZip2.Decompress(ism, memStream);
             }
             catch (Exception ex)
             {
-                ms2.Close();
+                memStream.Close();
                 throw new Exception("No ha sido posible descomprimir la definición de formulario.", ex);
             }
-            ms2.Position = 0;
-            BinaryReader binaryReader2nd = new BinaryReader(ms2);
+            memStream.Position = 0;
+            BinaryReader binaryReader = new BinaryReader(memStream);
             try
             {
-                idBin = binaryReader2nd.ReadString();
+                idBin = binaryReader.ReadString();
             }
             catch (Exception)
             {
@@ -357,7 +357,7 @@ namespace Galvelor.AlviLia.MiroRen
             {
                 try
                 {
-                    curr = new Formul(binaryReader2nd);
+                    curr = new Formul(binaryReader);
                 }
                 catch (Exception ex)
                 {
@@ -365,18 +365,18 @@ namespace Galvelor.AlviLia.MiroRen
                 }
                 finally
                 {
-                    binaryReader2nd.Close();
-                    ms2.Dispose();
+                    binaryReader.Close();
+                    memStream.Dispose();
                 }
             }
             else
             {
-                ms2.Position = 0;
+                memStream.Position = 0;
                 BinaryFormatter binaryFormatter = new BinaryFormatter();
                 binaryFormatter.Binder = new DefinicioFormulariBinder();
                 try
                 {
-                    curr = (Formul)binaryFormatter.Deserialize(ms2);
+                    curr = (Formul)binaryFormatter.Deserialize(memStream);
                 }
                 catch (Exception ex)
                 {
@@ -384,8 +384,8 @@ namespace Galvelor.AlviLia.MiroRen
                 }
                 finally
                 {
-                    binaryReader2nd.Close();
-                    ms2.Dispose();
+                    binaryReader.Close();
+                    memStream.Dispose();
                 }
                 
             }
@@ -405,7 +405,7 @@ namespace Galvelor.AlviLia.MiroRen
             Formul curr;
             String idBin = String.Empty;
 
-            MemoryStream ms2 = new MemoryStream();
+            MemoryStream memStream = new MemoryStream();
 
             if (str == null || str.Length == 0)
             {
@@ -414,18 +414,18 @@ namespace Galvelor.AlviLia.MiroRen
 
             try
             {
-                Galvelor.GARRATRA.Zip.BZip2.Decompress(str, ms2);
+                Galvelor.GARRATRA.Zip.BZip2.Decompress(str, memStream);
             }
             catch (Exception ex)
             {
-                ms2.Close();
+                memStream.Close();
                 throw new Exception("No ha sido posible descomprimir la definición de formulario.", ex);
             }
-            ms2.Position = 0;
-            BinaryReader binaryReader2nd = new BinaryReader(ms2);
+            memStream.Position = 0;
+            BinaryReader binaryReader = new BinaryReader(memStream);
             try
             {
-                idBin = binaryReader2nd.ReadString();
+                idBin = binaryReader.ReadString();
             }
             catch (Exception)
             {
@@ -435,7 +435,7 @@ namespace Galvelor.AlviLia.MiroRen
             {
                 try
                 {
-                    curr = new Formul(binaryReader2nd);
+                    curr = new Formul(binaryReader);
                 }
                 catch (Exception ex)
                 {
@@ -443,18 +443,18 @@ namespace Galvelor.AlviLia.MiroRen
                 }
                 finally
                 {
-                    binaryReader2nd.Close();
-                    ms2.Dispose();
+                    binaryReader.Close();
+                    memStream.Dispose();
                 }
             }
             else
             {
-                ms2.Position = 0;
+                memStream.Position = 0;
                 BinaryFormatter binaryFormatter = new BinaryFormatter();
                 binaryFormatter.Binder = new DefinicioFormulariBinder();
                 try
                 {
-                    curr = (Formul)binaryFormatter.Deserialize(ms2);
+                    curr = (Formul)binaryFormatter.Deserialize(memStream);
                 }
                 catch (Exception ex)
                 {
@@ -462,8 +462,8 @@ namespace Galvelor.AlviLia.MiroRen
                 }
                 finally
                 {
-                    binaryReader2nd.Close();
-                    ms2.Dispose();
+                    binaryReader.Close();
+                    memStream.Dispose();
                 }
             }
 
