@@ -1338,7 +1338,7 @@ namespace Galvelor.AlviLia.MiroRen {
       info.Write(nomCamp);
       info.Write(nHashCamps);
       info.Write(nomVisual);
-      info.Write( (int) posVisual.Count);
+      info.Write( posVisual.Count);
       for( int i = 0; i < posVisual.Count; i++) {
         info.Write( GetPos( i ).X );
         info.Write( GetPos( i ).Y );
