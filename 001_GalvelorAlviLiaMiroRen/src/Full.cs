@@ -848,7 +848,7 @@ namespace Galvelor.AlviLia.MiroRen
             Visual v;
             Rectangle rectIni;
             int dist = distMin;
-            int dist1;
+            int distVisual;
             int min = -1;
 
             v = this.GetVisual(ctIni);
@@ -861,10 +861,10 @@ namespace Galvelor.AlviLia.MiroRen
                 {
                     v = this.GetVisual(k);
                     if (modificables && !v.ModificableEdicio) continue;
-                    dist1 = v.Proxim(rectIni, (int)direccio);
-                    if (dist1 < dist)
+                    distVisual = v.Proxim(rectIni, (int)direccio);
+                    if (distVisual < dist)
                     {
-                        dist = dist1;
+                        dist = distVisual;
                         min = k;
                     }
                 }
