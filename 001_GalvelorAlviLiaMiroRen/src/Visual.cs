@@ -848,14 +848,14 @@ namespace Galvelor.AlviLia.MiroRen {
     }
     #region Funcions que retornen un ordre
     public void Reescala( double factor ) {
-      Rectangle tmpVal;
+      Rectangle rec;
       for( int i = 0; i < posVisual.Count; i++ ) {
-        tmpVal = this.GetPos(i);
-        tmpVal.X = ( (int) ( ( (double) ( tmpVal.X ) ) * factor ) );
-        tmpVal.Y = ( (int) ( ( (double) ( tmpVal.Y ) ) * factor ) );
-        tmpVal.Height = ( (int) ( ( (double) ( tmpVal.Height ) ) * factor ) );
-        tmpVal.Width = ((int) ( ( (double) ( tmpVal.Width ) ) * factor ) );
-        this.SetPos(i, tmpVal);
+        rec = this.GetPos(i);
+        rec.X = ( (int) ( ( (double) ( rec.X ) ) * factor ) );
+        rec.Y = ( (int) ( ( (double) ( rec.Y ) ) * factor ) );
+        rec.Height = ( (int) ( ( (double) ( rec.Height ) ) * factor ) );
+        rec.Width = ((int) ( ( (double) ( rec.Width ) ) * factor ) );
+        this.SetPos(i, rec);
       }
     }
     #endregion
