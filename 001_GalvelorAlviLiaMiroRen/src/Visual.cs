@@ -437,22 +437,22 @@ namespace Galvelor.AlviLia.MiroRen {
     }
 
     private void SetMacroVisual(string nom, string valor) {
-      string tmp;
+      string substituit;
       if(string.IsNullOrEmpty(descNoMacro) ) {
-        tmp = desc.Replace(nom, valor);
-        if( tmp != DescVisual ) {
+        substituit = desc.Replace(nom, valor);
+        if( substituit != DescVisual ) {
           descNoMacro = desc;
-          desc = tmp;
+          desc = substituit;
         }
       } else {
           desc = desc.Replace(nom, valor);
       }
 
       if(string.IsNullOrEmpty(ajudaNoMacro) ) {
-        tmp = ajuda.Replace(nom, valor);
-        if( tmp != AjudaVisual ) {
+        substituit = ajuda.Replace(nom, valor);
+        if( substituit != AjudaVisual ) {
           ajudaNoMacro = ajuda;
-          ajuda = tmp;
+          ajuda = substituit;
         }
       } else {
           ajuda = ajuda.Replace(nom, valor);
@@ -464,22 +464,22 @@ namespace Galvelor.AlviLia.MiroRen {
         ajudaCampNoMacro = string.Empty;        
         return;
       }
-      string tmp;
+      string substituit;
       if(string.IsNullOrEmpty(descCampNoMacro) ) {
-        tmp = DescCamp.Replace(nom, valor);
-        if( tmp != DescCamp ) {
+        substituit = DescCamp.Replace(nom, valor);
+        if( substituit != DescCamp ) {
           descCampNoMacro = DescCamp;
-          camp.Desc = tmp;
+          camp.Desc = substituit;
         }
       } else {
         camp.Desc = camp.Desc.Replace(nom, valor);
       }
 
       if(string.IsNullOrEmpty(ajudaCampNoMacro) ) {
-        tmp = AjudaCamp.Replace(nom, valor);
-        if( tmp != AjudaCamp ) {
+        substituit = AjudaCamp.Replace(nom, valor);
+        if( substituit != AjudaCamp ) {
           ajudaCampNoMacro = AjudaCamp;
-          camp.Ajuda = tmp;
+          camp.Ajuda = substituit;
         }
       } else {
         camp.Ajuda = camp.Ajuda.Replace(nom, valor);
