@@ -241,9 +241,9 @@ namespace Galvelor.AlviLia.MiroRen
                 excepcioEvaluacio = IValorCampExpr.EEvalException.EVALUATION_EXCEPTION;
                 return false;
             }
-            IValorCampExpr tmp = expr.evaluate(varMap);
-			excepcioEvaluacio = tmp.Exception;
-            return tmp.Valor != Decimal.Zero;
+            IValorCampExpr resultat = expr.evaluate(varMap);
+			excepcioEvaluacio = resultat.Exception;
+            return resultat.Valor != Decimal.Zero;
 		}
 		
 	}
