@@ -58,7 +58,7 @@ internal class ArrayCamps : ISerializable
 	public void GetObjectData(SerializationInfo info, StreamingContext context)
 	{
 		info.AssemblyName = "Galvelor.AlviLia.MiroRen";
-		info.AddValue("verSerial", 1);
+		info.AddValue("verSerial", verSerial);
 		info.AddValue("numFv", Count);
 		for (int i = 0; i < this.idsFormulValor.Count; i++)
 		{
@@ -89,7 +89,7 @@ internal class ArrayCamps : ISerializable
 
 	public void GetObjectData(BinaryWriter info)
 	{
-		info.Write(1);
+		info.Write(verSerial);
 		info.Write(Count);
 		for (int i = 0; i < idsFormulValor.Count; i++)
 		{
