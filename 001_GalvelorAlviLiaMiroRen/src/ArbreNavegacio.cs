@@ -66,7 +66,7 @@ public class ArbreNavegacio : ISerializable
 	public virtual void GetObjectData(SerializationInfo info, StreamingContext context)
 	{
 		info.AssemblyName = "Galvelor.AlviLia.MiroRen";
-		info.AddValue("vSerial", 2);
+		info.AddValue("vSerial", verSerial);
 		info.AddValue("nodesArbre", nodes);
 		info.AddValue("fitxerAjut", fitxerAjut);
 	}
@@ -93,7 +93,7 @@ public class ArbreNavegacio : ISerializable
 
 	public virtual void GetObjectData(BinaryWriter info)
 	{
-		info.Write(2);
+		info.Write(verSerial);
 		info.Write(nodes.Count);
 		foreach (NodArbreNavegacio node in nodes)
 		{
