@@ -74,7 +74,7 @@ public class NodArbreNavegacio : ISerializable
 	public virtual void GetObjectData(SerializationInfo info, StreamingContext context)
 	{
 		info.AssemblyName = "Galvelor.AlviLia.MiroRen";
-		info.AddValue("vSerial", 2);
+		info.AddValue("vSerial", verSerial);
 		info.AddValue("codiNode", codiNode);
 		info.AddValue("codiNodepare", codiNodepare);
 		info.AddValue("etiqueta", etiqueta);
@@ -113,7 +113,7 @@ public class NodArbreNavegacio : ISerializable
 
 	public void GetObjectData(BinaryWriter info)
 	{
-		info.Write(2);
+		info.Write(verSerial);
 		info.Write(codiNode);
 		info.Write(codiNodepare);
 		info.Write(etiqueta);
