@@ -148,7 +148,7 @@ namespace Galvelor.AlviLia.MiroRen
 		public virtual void GetObjectData(SerializationInfo info, StreamingContext context)
 		{
 			info.AssemblyName = "Galvelor.AlviLia.MiroRen";
-			info.AddValue("verSerial", 2);
+			info.AddValue("verSerial", verSerial);
 			info.AddValue("nomForm", nomForm);
 			info.AddValue("Desc", descForm);
 			info.AddValue("verFis", verFis++);
