@@ -239,7 +239,7 @@ namespace Galvelor.AlviLia.MiroRen {
       }
       set {
         if( ExisteValor )
-          if( Tipus_Edit == 2 ) {  // Llista
+          if( Tipus_Edit == DefineConstants.C_LIST ) {  // Llista
             navFletxes=false;
             return;
           }
@@ -362,24 +362,24 @@ namespace Galvelor.AlviLia.MiroRen {
       get {
         switch (tipusControl) {
           case (TipusControlEnum.e_TC_BOTO):
-            return 3;
+            return DefineConstants.C_BOTO;
 
           case (TipusControlEnum.e_TC_CHECK):
-            return 4;
+            return DefineConstants.C_CHECK;
 
           case (TipusControlEnum.e_TC_SCROLL):
-            return 5;
+            return DefineConstants.C_SCROLL;
         }
 
         if( camp == null)
-          return 0;
+          return DefineConstants.C_EDIT;
 
         if( DiccioCount == 0 || LlistaInactiva)
-          return( 0 );       
+          return( DefineConstants.C_EDIT );       
 
         if( camp.EsLlista() )
-          return( 2 );
-        return  (1);
+          return( DefineConstants.C_LIST );
+        return  (DefineConstants.C_COMBO);
       }
       
     }
