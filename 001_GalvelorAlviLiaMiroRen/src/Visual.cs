@@ -573,9 +573,9 @@ namespace Galvelor.AlviLia.MiroRen {
       if( camp == null )
         return( Camp.EFormatError.e_VCF_CAMPNOEXIST );
       if ( DiccioCount == 0) {
-        if( caseCar == 1 )
+        if( caseCar == DefineConstants.MAJUS )
           vstr = vstr.ToUpper(); // Majuscules
-        if( caseCar == 2 )
+        if( caseCar == DefineConstants.MINUS )
           vstr = vstr.ToLower();  // Minuscules
       }
       if( DiccioCount > 0 && !ComboEdit ) {
