@@ -77,7 +77,7 @@ namespace Galvelor.AlviLia.MiroRen
             DiccioIdx(idx).Clear();
             for (int i = 0; i < acs.Count; i++)
             {
-                trobats += AddStringDiccio(acs[i].ToString(), duplicats, idx);
+                trobats += AddStringDiccio(acs[i], duplicats, idx);
             }
 
             return trobats;
@@ -259,7 +259,7 @@ namespace Galvelor.AlviLia.MiroRen
 
             for (int i = 0; i < acs.Count; i++)
             {
-                trobats += AddStringDiccio(acs[i].ToString(), duplicats, DiccioActual);
+                trobats += AddStringDiccio(acs[i], duplicats, DiccioActual);
             }
 
             return trobats;
