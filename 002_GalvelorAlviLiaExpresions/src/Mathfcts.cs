@@ -768,10 +768,10 @@ namespace Galvelor.AlviLia.Expresions
 
         public override IValorCampExpr evaluate(IVariableMap varMap, int nbArgs, IValorCampExpr[] pArg)
         {
-            IResFunctionMap varMap2 = varMap.ResMap;
+            IResFunctionMap resMap = varMap.ResMap;
             IValorCampExpr lReturnValue = new ValorCampExpr(pArg[1]);
-            string nIndex = varMap2.getIndexValor("Valor", String.Empty, 1, pArg);
-            varMap2.set_ResFunc(nIndex, lReturnValue);
+            string nIndex = resMap.getIndexValor("Valor", String.Empty, 1, pArg);
+            resMap.set_ResFunc(nIndex, lReturnValue);
             return lReturnValue;
         }
     }
@@ -802,11 +802,11 @@ namespace Galvelor.AlviLia.Expresions
 
         public override IValorCampExpr evaluate(IVariableMap varMap, int nbArgs, IValorCampExpr[] pArg)
         {
-            IResFunctionMap varMap2 = varMap.ResMap;
-            string index = varMap2.getIndexValor("Valor", String.Empty, 1, pArg);
-            if (varMap2.ExistResFunc(index))
+            IResFunctionMap resMap = varMap.ResMap;
+            string index = resMap.getIndexValor("Valor", String.Empty, 1, pArg);
+            if (resMap.ExistResFunc(index))
             {
-                return varMap2.get_ResFunc(index);
+                return resMap.get_ResFunc(index);
             }
             else
             {
@@ -855,15 +855,15 @@ namespace Galvelor.AlviLia.Expresions
 
         public override IValorCampExpr evaluate(IVariableMap varMap, int nbArgs, IValorCampExpr[] pArg)
         {
-            IResFunctionMap varMap2 = varMap.ResMap;
+            IResFunctionMap resMap = varMap.ResMap;
 
             IValorCampExpr lReturnValue = new ValorCampExpr(pArg[0]);
-            string nIndex = varMap2.getIndexString(getSymbol(), "PorcentajeCuadre", null);
-            varMap2.set_ResFunc(nIndex, lReturnValue);
+            string nIndex = resMap.getIndexString(getSymbol(), "PorcentajeCuadre", null);
+            resMap.set_ResFunc(nIndex, lReturnValue);
 
             lReturnValue = new ValorCampExpr(pArg[1]);
-            nIndex = varMap2.getIndexString(getSymbol(), "ValorCuadre", null);
-            varMap2.set_ResFunc(nIndex, lReturnValue);
+            nIndex = resMap.getIndexString(getSymbol(), "ValorCuadre", null);
+            resMap.set_ResFunc(nIndex, lReturnValue);
 
             return lReturnValue;
         }
