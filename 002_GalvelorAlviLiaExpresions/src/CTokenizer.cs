@@ -35,7 +35,7 @@ namespace Galvelor.AlviLia.Expresions
 
 		public Token GetToken(int pos) {
 			if(pos < TokenCount())
-				return (Token) tokens[pos];
+				return tokens[pos];
 			else
 				return new Token("", expr.Length, Token.EtipusToken.tt_FINAL, true);
 		}
