@@ -259,7 +259,7 @@ namespace Galvelor.AlviLia.Expresions
 			String p, varName, tokenToSplit;
 			foreach(String prefix in prefixes)
 			{
-				p = prefix as String;
+				p = prefix;
 				for(i=0; i < tokens.Count; ++i)
 				{
 					tokenToSplit = tokens.get_Token(i).token;
