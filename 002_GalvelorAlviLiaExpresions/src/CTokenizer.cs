@@ -282,11 +282,11 @@ namespace Galvelor.AlviLia.Expresions
 
 		private void Tokenize3()
 		{
-			Token.EtipusToken tipusDesconegut = Token.EtipusToken.tt_FUNCIO_EXTERNA;
+			Token.EtipusToken tipusFuncio = Token.EtipusToken.tt_FUNCIO_EXTERNA;
 
 			for(int i=0; i < tokens.Count; i++) {
 				if(tokens.get_Token(i).tipus ==  Token.EtipusToken.tt_NODEF && fuMap.ExistFunc(tokens.get_Token(i).token)) {
-					tokens.get_Token(i).tipus =  tipusDesconegut;
+					tokens.get_Token(i).tipus =  tipusFuncio;
 					if(String.Equals(tokens.get_Token(i).token, "si") || String.Equals(tokens.get_Token(i).token, "if")) {
 						Token par = new Token("(",tokens.get_Token(i).pos + 1, Token.EtipusToken.tt_PARENTESIS_O, true);
 						tokens.Insert(i+1, par);
