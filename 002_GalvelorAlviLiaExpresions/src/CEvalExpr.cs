@@ -399,9 +399,9 @@ namespace Galvelor.AlviLia.Expresions
             }
             tokenizer.Expressio = m_expression;
             tokenizer.Tokenize(fuMap, opMap, varMap, prefixes);
-            for (int m_tokIndex = 0; m_tokIndex < tokenizer.TokenCount(); m_tokIndex++)
+            for (int tokIndex = 0; tokIndex < tokenizer.TokenCount(); tokIndex++)
             {
-                token = tokenizer.GetToken(m_tokIndex);
+                token = tokenizer.GetToken(tokIndex);
                 if (token.tipus == Token.EtipusToken.tt_FUNCIO_EXTERNA || token.tipus == Token.EtipusToken.tt_FUNCIO_VARIABLE
                     || token.tipus == Token.EtipusToken.tt_VARIABLE)
                 {
