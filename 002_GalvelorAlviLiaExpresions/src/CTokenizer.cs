@@ -49,9 +49,9 @@ namespace Galvelor.AlviLia.Expresions
 
 			BucleTokenize(0);
 			BucleTokenize(1);
-			Tokenize2();
-			Tokenize25();
-			Tokenize3();
+			SeparaOperadors();
+			SeparaPrefixos();
+			MarcaFuncions();
 			BucleTokenize(4);
 			BucleTokenize(5);
 		}
@@ -61,7 +61,7 @@ namespace Galvelor.AlviLia.Expresions
 			opMap = om;
 			BucleTokenize(0);
 			BucleTokenize(1);
-			Tokenize2();
+			SeparaOperadors();
 		} 
 
 		private void BucleTokenize(int funcio)
@@ -80,16 +80,16 @@ namespace Galvelor.AlviLia.Expresions
 					}
 					switch(funcio) {
 						case 0:
-							Tokenize0(tokensOld.get_Token(i), tokens);
+							SeparaCadenesIComentaris(tokensOld.get_Token(i), tokens);
 							break;
 						case 1:
-							Tokenize1(tokensOld.get_Token(i), tokens);
+							SeparaDelimitadors(tokensOld.get_Token(i), tokens);
 							break;
 						case 4:
-							Tokenize4(tokensOld.get_Token(i), tseguent, tokens);
+							MarcaParaulesClau(tokensOld.get_Token(i), tseguent, tokens);
 							break;
 						case 5:
-							Tokenize5(tokensOld.get_Token(i), tokens);
+							MarcaVariablesIConstants(tokensOld.get_Token(i), tokens);
 							break;
 					}
 				}
@@ -98,7 +98,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
 		}
 
-		private static void Tokenize0(Token tactual, TokenArrayList tksList)
+		private static void SeparaCadenesIComentaris(Token tactual, TokenArrayList tksList)
 		{
 			char c;
 			bool compoStr=false;
@@ -150,7 +150,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
 		}
 
-		private static void Tokenize1(Token tactual, TokenArrayList tksList)
+		private static void SeparaDelimitadors(Token tactual, TokenArrayList tksList)
 		{
 			Token t;
 			int posicio = tactual.pos;
@@ -219,7 +219,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
 		}
 
-		private void Tokenize2()
+		private void SeparaOperadors()
 		{
 			int i, j;
 			String w;
@@ -252,7 +252,7 @@ namespace Galvelor.AlviLia.Expresions
 			return true;
 		}
 
-		private void Tokenize25()
+		private void SeparaPrefixos()
 		{
 			if(prefixes == null) return;
 			int i, pos;
@@ -280,7 +280,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
 		}
 
-		private void Tokenize3()
+		private void MarcaFuncions()
 		{
 			Token.EtipusToken tipusFuncio = Token.EtipusToken.tt_FUNCIO_EXTERNA;
 
@@ -295,7 +295,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
 		}
 
-		private static void Tokenize4(Token tactual, Token tseguent, TokenArrayList tksList)
+		private static void MarcaParaulesClau(Token tactual, Token tseguent, TokenArrayList tksList)
 		{
 			if((String.Equals(tactual.token, "entonces")) || String.Equals(tactual.token, "then")) {
 				tactual.tipus = Token.EtipusToken.tt_SEPARADOR;
@@ -317,7 +317,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
 		}
 
-		private void Tokenize5(Token tactual, TokenArrayList tokensList)
+		private void MarcaVariablesIConstants(Token tactual, TokenArrayList tokensList)
 		{
 			if(varMap != null && varMap.ExistVar(tactual.token))
 				tactual.tipus = Token.EtipusToken.tt_VARIABLE;
