@@ -126,11 +126,11 @@ namespace Galvelor.AlviLia.Expresions
 
         public static CEvalExpr DeSerialize(System.IO.Stream ism, IVariableMap varMap, IFunctionMap fuMap, IOperatorMap opMap)
         {
-            CEvalExpr aux = Serialitzador.DeSerialize(ism) as CEvalExpr;
+            CEvalExpr expressio = Serialitzador.DeSerialize(ism) as CEvalExpr;
 
-            aux.Completa_Stack(varMap, fuMap, opMap);
+            expressio.Completa_Stack(varMap, fuMap, opMap);
 
-            return aux;
+            return expressio;
         }
 
         public virtual string Serialize()
@@ -140,11 +140,11 @@ namespace Galvelor.AlviLia.Expresions
 
         public static CEvalExpr DeSerialize(string str, IVariableMap varMap, IFunctionMap fuMap, IOperatorMap opMap)
         {
-            CEvalExpr aux = Serialitzador.DeSerialize(str) as CEvalExpr;
+            CEvalExpr expressio = Serialitzador.DeSerialize(str) as CEvalExpr;
 
-            aux.Completa_Stack(varMap, fuMap, opMap);
+            expressio.Completa_Stack(varMap, fuMap, opMap);
 
-            return aux;
+            return expressio;
         }
 
         #endregion
