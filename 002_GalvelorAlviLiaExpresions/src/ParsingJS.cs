@@ -250,10 +250,10 @@ namespace Galvelor.AlviLia.Expresions
 					if(aPartirSegonParFunc)
 						sb.Append("() => "); //S'ha d'evaluar sobre demanda
 				}
-                int idxPare = sItem.pFillsNode[i];
-                if (idxPare >= 0)
+                int idxFill = sItem.pFillsNode[i];
+                if (idxFill >= 0)
                 {
-                    ItemInfoStack2JS(infoStack, idxPare, sb);
+                    ItemInfoStack2JS(infoStack, idxFill, sb);
                 }
                 else
                 {
