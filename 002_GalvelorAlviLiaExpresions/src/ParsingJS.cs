@@ -104,7 +104,7 @@ namespace Galvelor.AlviLia.Expresions
 
         private void TraduirOperador(ItemInfoStack infoStack, SItemInfo sItem, IMathExprItemEvaluator pEval, StringBuilder sb)
         {
-			bool parsNomesPrimer = false, parsNomesPrimer2 = false;
+			bool parsNomesPrimer = false, ambClausQuadre = false;
             if(pEval is AssignationOp)
             {
                 sb.Append("assig");
@@ -165,7 +165,7 @@ namespace Galvelor.AlviLia.Expresions
             }else if(pEval is QuadraOp)
             {
                 sb.Append("quad");
-				parsNomesPrimer2 = true;
+				ambClausQuadre = true;
 			}else
             {
 				String nomOp;
@@ -177,7 +177,7 @@ namespace Galvelor.AlviLia.Expresions
 			}
             sb.Append("(");
             TraduirParsOpFunc(infoStack, sItem, parsNomesPrimer, sb);
-            if (parsNomesPrimer2)
+            if (ambClausQuadre)
                 ObtenirClausSigneQuadre(infoStack, sItem, sb); 
             sb.Append(")");
         }
