@@ -113,8 +113,8 @@ namespace Galvelor.AlviLia.Expresions
 
 			try
 			{
-				DateTime @today = new DateTime((int)pArg[2].Valor, (int)pArg[1].Valor, (int)pArg[0].Valor);
-				iRes.Data = @today;
+				DateTime fecha = new DateTime((int)pArg[2].Valor, (int)pArg[1].Valor, (int)pArg[0].Valor);
+				iRes.Data = fecha;
 			}
 			catch (Exception)
 			{
