@@ -120,7 +120,7 @@ namespace Galvelor.AlviLia.Expresions
 
         public string symbolAt(int i)
         {
-            return ordre[i] as string;
+            return ordre[i];
         }
 
         public bool inserta(IMathOperator op)
