@@ -16,7 +16,7 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 			{
 				if (node.Attributes[attribute] != null) 
 				{
-					val = node.Attributes[attribute].Value.ToString();
+					val = node.Attributes[attribute].Value;
 				}
 				else 
 				{
