@@ -55,7 +55,7 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 		public functionMap DaMapaFunciones()
 		{
 			int i = 0;
-			IMathFunction[] v = null;
+			IMathFunction[] funciones = null;
 			string sSubtipoFun = null;
 
 			try
@@ -80,13 +80,13 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 						{
 							object obj = null;
 							obj = Activator.CreateInstance(tipos[i]);
-							Array.Resize(ref v, j + 1);
-							v[j] = (IMathFunction)obj;
+							Array.Resize(ref funciones, j + 1);
+							funciones[j] = (IMathFunction)obj;
 							j++;
 						}
 					}
 				}
-				return new functionMap(v);
+				return new functionMap(funciones);
 			}
 			catch
 			{
@@ -96,7 +96,7 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 		public operatorMap DaMapaOperadores()
 		{
 			int i = 0;
-			IMathOperator[] v = null;
+			IMathOperator[] operadores = null;
 			string sSubtipoOp = null;
 
 			try
@@ -121,13 +121,13 @@ namespace Galvelor.AlviLia.AlviLiaConfig
 						{
 							object obj = null;
 							obj = Activator.CreateInstance(tipos[i]);
-							Array.Resize(ref v, j + 1);
-							v[j] = (IMathOperator)obj;
+							Array.Resize(ref operadores, j + 1);
+							operadores[j] = (IMathOperator)obj;
 							j++;
 						}
 					}
 				}
-				return new operatorMap(v);
+				return new operatorMap(operadores);
 			}
 			catch
 			{
