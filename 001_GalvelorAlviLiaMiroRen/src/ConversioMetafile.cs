@@ -17,8 +17,7 @@ namespace Galvelor.AlviLia.MiroRen
                     return null;
 
                 stm.Position = 0;
-                var met = new Metafile(stm);
-                return met;
+                return new Metafile(stm);
             }
             catch (Exception)
             {
