@@ -123,38 +123,38 @@ namespace BradeTo.GrafosTR.InfoTR2Img
             Graph graph = new Graph();
 
             //Añadir nodos
-            Node nodoFuente;
-            Node nodoDestino;
+            Node nodoParticipada;
+            Node nodoParticipante;
             foreach (var participacion in infoTR.Participaciones)
             {
-                //Nodo fuente
-                nodoFuente = graph.NodeMap[participacion.SociedadParticipada.GetGUID()] as Node;
-                if (nodoFuente == null)
+                //Nodo participada
+                nodoParticipada = graph.NodeMap[participacion.SociedadParticipada.GetGUID()] as Node;
+                if (nodoParticipada == null)
                 {
-                    nodoFuente = graph.AddNode(participacion.SociedadParticipada.GetGUID());
+                    nodoParticipada = graph.AddNode(participacion.SociedadParticipada.GetGUID());
                 }
                 if (participacion.SociedadParticipada.EsParticipadaPrincipal)
                 {
-                    FormateaNodoDeclarada(nodoFuente, participacion.SociedadParticipada);
+                    FormateaNodoDeclarada(nodoParticipada, participacion.SociedadParticipada);
                 }
                 else
                 {
-                    FormateaNodoParticipada(nodoFuente, participacion.SociedadParticipada);
+                    FormateaNodoParticipada(nodoParticipada, participacion.SociedadParticipada);
                 }
 
-                //Nodo destino
-                nodoDestino = graph.NodeMap[participacion.SociedadParticipante.GetGUID()] as Node;
-                if (nodoDestino == null)
+                //Nodo participante
+                nodoParticipante = graph.NodeMap[participacion.SociedadParticipante.GetGUID()] as Node;
+                if (nodoParticipante == null)
                 {
-                    nodoDestino = graph.AddNode(participacion.SociedadParticipante.GetGUID());
+                    nodoParticipante = graph.AddNode(participacion.SociedadParticipante.GetGUID());
                 }
                 if (participacion.SociedadParticipante.EsParticipantePrincipal || participacion.SociedadParticipante.EsAsimilado)
                 {
-                    FormateaNodoTR(nodoDestino, participacion.SociedadParticipante);
+                    FormateaNodoTR(nodoParticipante, participacion.SociedadParticipante);
                 }
                 else
                 {
-                    FormateaNodoParticipante(nodoDestino, participacion.SociedadParticipante);
+                    FormateaNodoParticipante(nodoParticipante, participacion.SociedadParticipante);
                 }
             }
 
