@@ -76,10 +76,10 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             pdf.Apartados.Add(apartadoCampos);
 
             // añadimos el grafo
-            float humbral = 10;
-            float humbralParticipadaExterior = 300;
-            var bmpGraphTB = GraphGen.GetBmpTB(infoTR, humbral, humbralParticipadaExterior);
-            var bmpGraphLR = GraphGen.GetBmpLR(infoTR, humbral, humbralParticipadaExterior);
+            float tamañoFuente = 10;
+            float dpi = 300;
+            var bmpGraphTB = GraphGen.GetBmpTB(infoTR, tamañoFuente, dpi);
+            var bmpGraphLR = GraphGen.GetBmpLR(infoTR, tamañoFuente, dpi);
             ApartadoGrafo ApartadoGrafo = new ApartadoGrafo("Grafo", bmpGraphTB, bmpGraphLR, 670, false);
             pdf.Apartados.Add(ApartadoGrafo);
         }
