@@ -443,9 +443,9 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             {
                 System.Drawing.Image imgM = System.Drawing.Image.FromStream(ms);
                 img = Image.GetInstance(imagen);
-                size = new Rectangle(img.Width / imgM.HorizontalResolution * 72, (float)img.Height / imgM.VerticalResolution * 72);
+                size = new Rectangle(img.Width / imgM.HorizontalResolution * 72, img.Height / imgM.VerticalResolution * 72);
                 DocPdf.SetPageSize(size);
-                img.ScaleToFit((float)img.Width / imgM.HorizontalResolution * 72, (float)img.Height / imgM.VerticalResolution * 72);
+                img.ScaleToFit(img.Width / imgM.HorizontalResolution * 72, img.Height / imgM.VerticalResolution * 72);
                 img.SetAbsolutePosition(0, 0);
                 //Siempre nueva pï¿½gina cuando se escribe la imagen del TR
                 DocPdf.NewPage();
