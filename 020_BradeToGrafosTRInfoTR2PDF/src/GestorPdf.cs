@@ -17,8 +17,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
         {
             DocumentoPDF pdf = new DocumentoPDF();
             LlenaContenido(pdf, infoTR);
-            byte[] pdfBytes = pdf.GeneraPDF(null, false);
-            return pdfBytes;
+            return pdf.GeneraPDF(null, false);
         }
 
         private void LlenaContenido(DocumentoPDF pdf, InfoTR infoTR)
