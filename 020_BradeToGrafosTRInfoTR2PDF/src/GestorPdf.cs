@@ -54,7 +54,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             {
                 apartado.AgregaLineaTexto("La información declarada es correcta, no se han detectado defectos.");
             }            
-            pdf.Apartados.Add(apartado as Apartado);
+            pdf.Apartados.Add(apartado);
 
             float ancho = 10;
             float altoRoot = 300;
@@ -65,7 +65,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             Bitmap imgLeftRight = GraphGen.GetBmpLR(infoTR, ancho, altoRoot, incluyeNodosVacios);
 
             ApartadoGrafo grafo = new ApartadoGrafo("Grafo", imgTopBottom, imgLeftRight, 670f, false);
-            pdf.Apartados.Add(grafo as Apartado);
+            pdf.Apartados.Add(grafo);
         }
 
         private void AñadeErrores(DocumentoPDF pdf, InfoTR infoTR) 
@@ -74,7 +74,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             foreach ( String error in infoTR.Errores ) {
                 apartado.AgregaLineaTexto($"- {error}.");
             }
-            pdf.Apartados.Add(apartado as Apartado);
+            pdf.Apartados.Add(apartado);
         }
 
         private void AñadePaginasTR(DocumentoPDF pdf, InfoTR infoTR)
@@ -84,7 +84,7 @@ namespace BradeTo.GrafosTR.InfoTR2PDF
             foreach(byte[] paginaTR in infoTR.PaginasTR ) 
             {
                 ApartadoImagen paginaImagen = new ApartadoImagen(paginaTR, false);
-                pdf.Apartados.Add(paginaImagen as Apartado);
+                pdf.Apartados.Add(paginaImagen);
             }
         }
     }
