@@ -276,17 +276,17 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
                 EsParticipantePrincipal = true
             };
 
-            if (listaClaves.TryGetValue(claveDenominacion, out string valor3) && valor3 != null)
+            if (listaClaves.TryGetValue(claveDenominacion, out string valorDenominacion) && valorDenominacion != null)
             {
-                sociedad.Denominacion = valor3;
+                sociedad.Denominacion = valorDenominacion;
             }
-            if (listaClaves.TryGetValue(claveDoc, out string valor5) && valor5 != null)
+            if (listaClaves.TryGetValue(claveDoc, out string valorDocumento) && valorDocumento != null)
             {
-                sociedad.Documento = valor5;
+                sociedad.Documento = valorDocumento;
             }
-            if (listaClaves.TryGetValue(claveLEI, out string valor8) && valor8 != null)
+            if (listaClaves.TryGetValue(claveLEI, out string valorLEI) && valorLEI != null)
             {
-                sociedad.DatosRegistralesLEI = valor8;
+                sociedad.DatosRegistralesLEI = valorLEI;
             }
 
             return sociedad;
