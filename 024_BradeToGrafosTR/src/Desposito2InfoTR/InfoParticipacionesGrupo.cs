@@ -294,10 +294,10 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
 
         private Dictionary<string, string> ObtenerClavesPersonaFisicaCapital(Sociedad participante, List<string> listaClavesFilaTitularReal)
         {
-            string clavePais = listaClavesFilaTitularReal[0];
-            string claveTipoDependencia = listaClavesFilaTitularReal[1];
-            string clavePersonaFisica = listaClavesFilaTitularReal[2];
-            string claveNombre = listaClavesFilaTitularReal[3];
+            string claveDenominacion = listaClavesFilaTitularReal[0];
+            string clavePaisExpedicion = listaClavesFilaTitularReal[1];
+            string claveTipoDocumento = listaClavesFilaTitularReal[2];
+            string claveDocumento = listaClavesFilaTitularReal[3];
             string claveFechaNacimiento = listaClavesFilaTitularReal[4];
             string claveNacionalidad = listaClavesFilaTitularReal[5];
             string claveResidencia = listaClavesFilaTitularReal[6];
@@ -306,10 +306,10 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
 
             Dictionary<string, string> listaClaves = new Dictionary<string, string>
             {
-                [clavePais] = participante.Denominacion ?? "",
-                [claveTipoDependencia] = participante.PaisExpedicion ?? "",
-                [clavePersonaFisica] = participante.TipoDocumento ?? "",
-                [claveNombre] = participante.Documento ?? "",
+                [claveDenominacion] = participante.Denominacion ?? "",
+                [clavePaisExpedicion] = participante.PaisExpedicion ?? "",
+                [claveTipoDocumento] = participante.TipoDocumento ?? "",
+                [claveDocumento] = participante.Documento ?? "",
                 [claveFechaNacimiento] = participante.FechaNacimiento?.ToString("dd.MM.yyyy") ?? "",
                 [claveNacionalidad] = participante.Nacionalidad ?? "",
                 [claveResidencia] = participante.Residencia ?? ""
