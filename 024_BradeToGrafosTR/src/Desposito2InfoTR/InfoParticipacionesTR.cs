@@ -331,8 +331,8 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
             string claveFilaFechaNacimiento = listaClavesFilaTitularReal[4];
             string claveFilaNacionalidad = listaClavesFilaTitularReal[5];
             string claveFilaResidencia = listaClavesFilaTitularReal[6];
-            string claveFilaporcentaje1 = listaClavesFilaTitularReal[7];
-            string claveFilaporcentaje2 = listaClavesFilaTitularReal[8];
+            string claveFilaPorcentajeDirecto = listaClavesFilaTitularReal[7];
+            string claveFilaPorcentajeIndirecto = listaClavesFilaTitularReal[8];
             if (!listaClavesDeposito.ContainsKey(claveFilaDenominacion) &&
                 !listaClavesDeposito.ContainsKey(claveFilaPais) &&
                 !listaClavesDeposito.ContainsKey(claveFilaTipoDocumento) &&
@@ -340,8 +340,8 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
                 !listaClavesDeposito.ContainsKey(claveFilaFechaNacimiento) &&
                 !listaClavesDeposito.ContainsKey(claveFilaNacionalidad) &&
                 !listaClavesDeposito.ContainsKey(claveFilaResidencia) &&
-                !listaClavesDeposito.ContainsKey(claveFilaporcentaje1) &&
-                !listaClavesDeposito.ContainsKey(claveFilaporcentaje2))
+                !listaClavesDeposito.ContainsKey(claveFilaPorcentajeDirecto) &&
+                !listaClavesDeposito.ContainsKey(claveFilaPorcentajeIndirecto))
             {
                 return null;
             }
@@ -524,8 +524,8 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
             string claveFilaFechaNacimiento = listaClavesFilaTitularReal[4];
             string claveFilaNacionalidad = listaClavesFilaTitularReal[5];
             string claveFilaResidencia = listaClavesFilaTitularReal[6];
-            string claveFilaPorcentaje1 = listaClavesFilaTitularReal[7];
-            string claveFilaPorcentaje2 = listaClavesFilaTitularReal[8];
+            string claveFilaPorcentajeDirecto = listaClavesFilaTitularReal[7];
+            string claveFilaPorcentajeIndirecto = listaClavesFilaTitularReal[8];
             Dictionary<string, string> listaClavesFilaPersona = new Dictionary<string, string>()
             {
                 [claveFilaDenominacion] = tr.Denominacion!=null ? tr.Denominacion : "",
@@ -541,24 +541,24 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
                 if (esCapital)
                 {
                     if (participacionDeclarada.CapitalPorcentajeParticipacionDirecta != null)
-                        listaClavesFilaPersona[claveFilaPorcentaje1] = participacionDeclarada.CapitalPorcentajeParticipacionDirecta == 0 ? "" : participacionDeclarada.CapitalPorcentajeParticipacionDirecta.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
+                        listaClavesFilaPersona[claveFilaPorcentajeDirecto] = participacionDeclarada.CapitalPorcentajeParticipacionDirecta == 0 ? "" : participacionDeclarada.CapitalPorcentajeParticipacionDirecta.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
                     else
-                        listaClavesFilaPersona[claveFilaPorcentaje1] = ""; 
+                        listaClavesFilaPersona[claveFilaPorcentajeDirecto] = ""; 
                     if (participacionDeclarada.CapitalPorcentajeParticipacionIndirectaDeclarado != null)
-                        listaClavesFilaPersona[claveFilaPorcentaje2] = participacionDeclarada.CapitalPorcentajeParticipacionIndirectaDeclarado == 0 ? "" : participacionDeclarada.CapitalPorcentajeParticipacionIndirectaDeclarado.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
+                        listaClavesFilaPersona[claveFilaPorcentajeIndirecto] = participacionDeclarada.CapitalPorcentajeParticipacionIndirectaDeclarado == 0 ? "" : participacionDeclarada.CapitalPorcentajeParticipacionIndirectaDeclarado.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
                     else
-                        listaClavesFilaPersona[claveFilaPorcentaje2] = ""; 
+                        listaClavesFilaPersona[claveFilaPorcentajeIndirecto] = ""; 
                 }
                 else
                 {
                     if (participacionDeclarada.DerechoDeVotoOCapitalPorcentajeParticipacionDirecta != null)
-                        listaClavesFilaPersona[claveFilaPorcentaje1] = participacionDeclarada.DerechoDeVotoOCapitalPorcentajeParticipacionDirecta == 0 ? "" : participacionDeclarada.DerechoDeVotoOCapitalPorcentajeParticipacionDirecta.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
+                        listaClavesFilaPersona[claveFilaPorcentajeDirecto] = participacionDeclarada.DerechoDeVotoOCapitalPorcentajeParticipacionDirecta == 0 ? "" : participacionDeclarada.DerechoDeVotoOCapitalPorcentajeParticipacionDirecta.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
                     else
-                        listaClavesFilaPersona[claveFilaPorcentaje1] = "";
+                        listaClavesFilaPersona[claveFilaPorcentajeDirecto] = "";
                     if (participacionDeclarada.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado != null)
-                        listaClavesFilaPersona[claveFilaPorcentaje2] = participacionDeclarada.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado == 0 ? "" : participacionDeclarada.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
+                        listaClavesFilaPersona[claveFilaPorcentajeIndirecto] = participacionDeclarada.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado == 0 ? "" : participacionDeclarada.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado.Value.ToString("F2", System.Globalization.CultureInfo.InvariantCulture);
                     else
-                        listaClavesFilaPersona[claveFilaPorcentaje2] = ""; 
+                        listaClavesFilaPersona[claveFilaPorcentajeIndirecto] = ""; 
                 }
             }
             return listaClavesFilaPersona;
@@ -796,11 +796,11 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
                     participacionTitularReal = participacionExistente;
                 else
                     participacionTitularReal = titularReal.GetOrAddParticipada(ParticipadaPrincipal);
-                string claveFilaPorcentajeParticipacion1 = listaClavesFilaTitularReal[7];
-                listaClavesDeposito.TryGetValue(claveFilaPorcentajeParticipacion1, out string claveValorPorcentajeParticipacion1);
-                if (!string.IsNullOrEmpty(claveValorPorcentajeParticipacion1))
+                string claveFilaPorcentajeParticipacionDirecta = listaClavesFilaTitularReal[7];
+                listaClavesDeposito.TryGetValue(claveFilaPorcentajeParticipacionDirecta, out string claveValorPorcentajeParticipacionDirecta);
+                if (!string.IsNullOrEmpty(claveValorPorcentajeParticipacionDirecta))
                 {
-                    double porcentaje = Utiles.Cadena2double(claveValorPorcentajeParticipacion1);
+                    double porcentaje = Utiles.Cadena2double(claveValorPorcentajeParticipacionDirecta);
                     if (porcentaje != 0)
                     {
                         if (esCapital)
@@ -810,8 +810,8 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
                     }
                     
                 }
-                string claveFilaPorcentajeParticipacion2 = listaClavesFilaTitularReal[8];
-                listaClavesDeposito.TryGetValue(claveFilaPorcentajeParticipacion2, out string claveValorPorcentajeIndirectoDeclarado);
+                string claveFilaPorcentajeParticipacionIndirecta = listaClavesFilaTitularReal[8];
+                listaClavesDeposito.TryGetValue(claveFilaPorcentajeParticipacionIndirecta, out string claveValorPorcentajeIndirectoDeclarado);
                 if (!string.IsNullOrEmpty(claveValorPorcentajeIndirectoDeclarado))
                 {
                     double porcentaje = Utiles.Cadena2double(claveValorPorcentajeIndirectoDeclarado);
