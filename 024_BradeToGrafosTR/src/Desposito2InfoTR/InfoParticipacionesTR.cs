@@ -179,9 +179,9 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
             }
             if (listaClavesDeposito.TryGetValue(claveFilaFechaNacimiento, out claveValor) && claveValor!=null)
             {
-                DateTime aux;
-                if (DateTime.TryParse(claveValor, out aux))
-                    titularReal.FechaNacimiento = aux;
+                DateTime fechaNacimiento;
+                if (DateTime.TryParse(claveValor, out fechaNacimiento))
+                    titularReal.FechaNacimiento = fechaNacimiento;
             }
             if (listaClavesDeposito.TryGetValue(claveFilaNacionalidad, out claveValor) && claveValor!=null)
             {
@@ -376,9 +376,9 @@ namespace BradeTo.GrafosTR.Desposito2InfoTR
                
                 if (claveValor!=null)
                 {
-                    DateTime aux;
-                    if (DateTime.TryParse(claveValor, out aux))
-                        titularReal.FechaNacimiento = aux;
+                    DateTime fechaNacimiento;
+                    if (DateTime.TryParse(claveValor, out fechaNacimiento))
+                        titularReal.FechaNacimiento = fechaNacimiento;
                 }
                    
             }
