@@ -331,9 +331,7 @@ Public Class Utiles
             End If
 
             Dim XMLDoc As XmlDocument = LeeDepositoXML(ficheroXML)
-            Dim infoClaves As InfoClavesD2 = ConsultarXML(XMLDoc, conClaves, False, False, False, False, False)
-
-            Return infoClaves
+            Return ConsultarXML(XMLDoc, conClaves, False, False, False, False, False)
 
         Catch ex As Exception
             Throw New System.Exception("Error tratando el fichero", ex)
@@ -350,8 +348,7 @@ Public Class Utiles
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Shared Function DameInfoClaves(XMLDoc As XmlDocument, conClaves As Boolean) As InfoClavesD2
-        Dim infoClaves As InfoClavesD2 = ConsultarXML(XMLDoc, conClaves, False, False, False, False, False)
-        Return infoClaves
+        Return ConsultarXML(XMLDoc, conClaves, False, False, False, False, False)
     End Function
 
 
