@@ -601,15 +601,15 @@ Public Class Agente
 
         'Para SPP, si la clave C8080831 está a 1 (activado SPP), se rasteriza la página de Separación de Responsabilidades
         Dim fvC8080831 As IValorCampExpr
-        Dim CheckLisbStr As Boolean = False
+        Dim RasterizaPaginasSR As Boolean = False
         ' A missing C8080831 field or any value other than "1" leaves PG65 out.
         fvC8080831 = fv.GetCamp("C8080831")
         If fvC8080831 IsNot Nothing AndAlso fvC8080831.ValStr = "1" Then
-            CheckLisbStr = True
+            RasterizaPaginasSR = True
         End If
 
         RasterizaFormulario(formulario, RutaDestinoImagenes, resolucionDPI,
-                            imagenes, RasterizaPaginasAutocartera, RasterizaPaginasTR, CheckLisbStr)
+                            imagenes, RasterizaPaginasAutocartera, RasterizaPaginasTR, RasterizaPaginasSR)
 
         '#921 - Rasterizamos las páginas de memoria normalizada solo en estos casos:
         Select Case idInstCuest.COD_SUBTIPO_CUESTIONARIO
