@@ -47,9 +47,7 @@ namespace BradeTo.GrafosTR.LectorDepositos
 			{
 				InfoClavesD2 InfoClaves;
 				InfoClaves = BradeTo.D2.Comunes.DataSets.ClavesD2Persistencia.ConsultarXML(xmlDoc, true, false, false, false, false, false);
-				XmlDocument result = new XmlDocument();
-				result = AnonimizaContenidoTRDeXmlD2(InfoClaves, out mensajeError);
-				return result;
+				return AnonimizaContenidoTRDeXmlD2(InfoClaves, out mensajeError);
 			}
 			else
 			{
