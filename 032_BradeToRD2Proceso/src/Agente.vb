@@ -556,7 +556,7 @@ Public Class Agente
 
         'Si el depósito no hay documento .dc.pdf de TITULARREAL.
         'Ocurre cuando en el INFO faltan: COD_FICHERO='IDI' and COD_SUBFICHERO='02' and COD_TIPO_CALIFICACION='TV' and VERS_CALIFICACION_MAYOR = 4
-        'Mantis #1305 - de 'IDI' and COD_SUBFICHERO='03' and COD_TIPO_CALIFICACION='TV' and VERS_CALIFICACION_MAYOR = 4 (es un IDI/03/TV/4)
+        'o de 'IDI' and COD_SUBFICHERO='03' and COD_TIPO_CALIFICACION='TV' and VERS_CALIFICACION_MAYOR = 4 (es un IDI/03/TV/4)
         '... entonces hay que rasterizar PG61 igualmente para el C5030C se verá si está firmado para que pase Compromisos CCAA 
         RasterizaPaginasTR = False
         ' PG61 is written when a TITULARREAL entry exists. Otherwise it is written for a 2017
@@ -586,7 +586,7 @@ Public Class Agente
             Utiles.GeneraZIP_Flei(RutaDepositoZip, RutaDestinoImagenes, ZipSinSR)
 
             'Si existe el fichero de versión lo lo incluimos en el zip
-            '#1191 Gestión claves meses reales en SR - información a registres
+            'Gestión claves meses reales en SR - información a registres
             If idInstCuest.COD_EJERCICIO_DEPOSITO >= 2019 Then
                 ' The version file is produced only for filings from 2019 onward. It is named
                 ' after the zip file without its extension.
@@ -596,7 +596,7 @@ Public Class Agente
             ' Without Registres, PG61 is never written, whatever the rules above decided.
             RasterizaPaginasTR = False
         End If
-        '#1191 Gestión claves meses reales en SR
+        'Gestión claves meses reales en SR
         RellenaNuevasClavesSR(idInstCuest)
 
         'Para SPP, si la clave C8080831 está a 1 (activado SPP), se rasteriza la página de Separación de Responsabilidades
@@ -611,7 +611,7 @@ Public Class Agente
         RasterizaFormulario(formulario, RutaDestinoImagenes, resolucionDPI,
                             imagenes, RasterizaPaginasAutocartera, RasterizaPaginasTR, RasterizaPaginasSR)
 
-        '#921 - Rasterizamos las páginas de memoria normalizada solo en estos casos:
+        'Rasterizamos las páginas de memoria normalizada solo en estos casos:
         Select Case idInstCuest.COD_SUBTIPO_CUESTIONARIO
             ' Standard-notes pages are added only for the SINGULAR and ABREVIADO subtypes, and
             ' only when MEMORIA_NORMALIZADA is set.
@@ -685,7 +685,7 @@ Public Class Agente
         End If
 
         'Se calcula si hay que rasterizar PG65
-        '#1191 Gestión claves meses reales en SR
+        'Gestión claves meses reales en SR
         RellenaNuevasClavesSR(idInstCuest)
 
         Return RasterizaPaginasFormulario(formulario, resolucionDPI, Paginas)
@@ -718,7 +718,7 @@ Public Class Agente
         End If
 
         'Se calcula si hay que rasterizar PG65
-        '#1191 Gestión claves meses reales en SR
+        'Gestión claves meses reales en SR
         RellenaNuevasClavesSR(idInstCuest)
 
         Return RasterizaPaginasFormulario(formulario, resolucionDPI, Paginas)
@@ -785,7 +785,7 @@ Public Class Agente
         If codClave.StartsWith("C") Then
             codClave = codClave.Substring(1)
         End If
-        '#1200 AÑADIMOS FILTRO COD_SUBTIPO_CUESTIONARIO
+        'La búsqueda filtra también por COD_SUBTIPO_CUESTIONARIO
         row = ds.CDROM_INST_CLAVES.FindByCOD_ID_EMPRESACOD_TIPO_CUESTIONARIOCOD_SUBTIPO_CUESTIONARIOCOD_PLAN_CONTABLECOD_EJERCICIOCOD_TRIMESTRECOD_CLAVE(IdInstCuest.COD_ID_EMPRESA, _
                                                                                                                               IdInstCuest.COD_TIPO_CUESTIONARIO, _
                                                                                                                               IdInstCuest.COD_SUBTIPO_CUESTIONARIO, _
@@ -824,7 +824,7 @@ Public Class Agente
         For Each stIm As Galvelor.alviLia.Visor.Negocio.stImagenMemoria In ListaImagenesMemoria
             ' Images with an empty name are skipped and never written.
             If stIm.nombre <> "" Then
-                '#653 Rasteriza la PG61 (TR) se hayan aportado los documentos o no.
+                'Rasteriza la PG61 (TR) se hayan aportado los documentos o no.
                 'Se rasterizarán las páginas 27, 61 y 65 según los indicadores recibidos
                 'Rasterizamos la PG27
                 If RasterizaPaginasAutocartera Then
@@ -1005,7 +1005,7 @@ Public Class Agente
         ' rest.
         Dim jsonClaveVersion As String = Utiles.CalculaClaveVersion(fv, ClaveVersion)
 
-        '#1191 Gestión claves meses reales en SR: maneja la generación de claves C8080832
+        'Gestión claves meses reales en SR: maneja la generación de claves C8080832
         If Constantes.EjercicioAplicacion = 2019 Then
             If idInstCuest.COD_SUBTIPO_CUESTIONARIO <> SubtipoCuest.NombreCorto(SubtipoCuest.Subtipos.SEPARACION_RESPONSABILIDADES) Then
                 If Not ExisteClaveEnXML("C8080832", mFormulsGlob, idInstCuest) Then
@@ -1026,7 +1026,7 @@ Public Class Agente
         End If
     End Sub
     ''' <summary>
-    ''' 4.2.8 Mantis298: Aportación de nuevo valor para el HASH del depósito
+    ''' Aportación de nuevo valor para el HASH del depósito
     ''' Calcula el valor hash del primer fichero del zip cuyo nombre empieza por ESEF
     ''' </summary>
     ''' <param name="RutaDepositoZip">Ruta del Zip del depósito</param>
