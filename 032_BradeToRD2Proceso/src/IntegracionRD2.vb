@@ -311,7 +311,7 @@ Public Class MemoriaNormal
         ' The translation is fixed to plan 2007 and type "CBB", matching the values used in
         ' CargaCuestionarioEnCache.
         Dim resultado As Boolean = Traductor.ObtenerD2_ConReplicables(XmlDoc, ejercicioMetadatos, subDirectorioVersion, 2007, "CBB", XBRLMemoria, XBRLReplicables, msgError, Nothing)
-        '#360 Podemos controlar el caso en el que llamamos con año de Metadatos = 2015 y el origen es un D2 con año de Metadatos menor o igual a 2014 y el XBRL Traducido. Las taxonomias son diferentes, sobre todo, el PGC es incompatible
+        'Podemos controlar el caso en el que llamamos con año de Metadatos = 2015 y el origen es un D2 con año de Metadatos menor o igual a 2014 y el XBRL Traducido. Las taxonomias son diferentes, sobre todo, el PGC es incompatible
         If ejercicioMetadatos >= 2010 AndAlso ejercicioMetadatos < 2016 Then
             'Comprobamos si el ejercicio de Metadatos es D2 o no. Al comprobarlo por el ejercicio deposito de D2 directamente, nos cubrimos si un usuario importa en 2015 un PYME de D2 de 2014, con plan contable y llame a la traduccion con un ejercicio de 2015. Se traduce a 2014.
             Dim clavesD2 As ClavesD2Persistencia.InfoClavesD2 = ClavesD2Persistencia.ConsultarXML(XBRLMemoria, True)
@@ -326,7 +326,6 @@ Public Class MemoriaNormal
                 End If
             End If
         End If
-        'Fin #360.
         If resultado = False Then
             Throw New Exception("Error al leer el fichero XBRL. " & msgError)
         End If
