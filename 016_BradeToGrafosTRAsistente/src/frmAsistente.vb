@@ -243,21 +243,21 @@ Public Class frmAsistente
     ''' </summary>
     Private Sub CompararParticipacionesIntroducidasCalculadas()
         ' Recorre las personas físicas y marca las que tienen el porcentaje indirecto introducido igual al calculado
-        For Each EsPersonaFisica In _infoTR.PersonasFisicas
-            Dim valorIntroducido = EsPersonaFisica.PorcentajeParticipacionIndirectaCapital(_infoTR.ParticipadaPrincipal)
+        For Each personaFisica In _infoTR.PersonasFisicas
+            Dim valorIntroducido = personaFisica.PorcentajeParticipacionIndirectaCapital(_infoTR.ParticipadaPrincipal)
             ' First requires every natural person to appear among the participants of
             ' ParticipadaPrincipal; otherwise it throws.
-            Dim valorCalculado = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is EsPersonaFisica).CapitalPorcentajeParticipacionIndirectaCalculado
+            Dim valorCalculado = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is personaFisica).CapitalPorcentajeParticipacionIndirectaCalculado
             valorCalculado = If(valorCalculado, 0.0) ' Trata los valores nulos como si fueran 0.
             If valorIntroducido.Equals(valorCalculado) Then
-                EsPersonaFisica.ParticipacionIndirectaCapitalIntroducidaIgualCalculada = True
+                personaFisica.ParticipacionIndirectaCapitalIntroducidaIgualCalculada = True
             End If
 
-            valorIntroducido = EsPersonaFisica.PorcentajeParticipacionIndirectaVoto(_infoTR.ParticipadaPrincipal)
-            valorCalculado = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is EsPersonaFisica).DerechoDeVotoPorcentajeParticipacionIndirectaCalculado
+            valorIntroducido = personaFisica.PorcentajeParticipacionIndirectaVoto(_infoTR.ParticipadaPrincipal)
+            valorCalculado = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is personaFisica).DerechoDeVotoPorcentajeParticipacionIndirectaCalculado
             valorCalculado = If(valorCalculado, 0.0)
             If valorIntroducido.Value.Equals(valorCalculado.Value) Then
-                EsPersonaFisica.ParticipacionIndirectaVotoIntroducidaIgualCalculada = True
+                personaFisica.ParticipacionIndirectaVotoIntroducidaIgualCalculada = True
             End If
         Next
     End Sub
@@ -441,15 +441,15 @@ Public Class frmAsistente
 
         ' Validación de querer volcar o no en el cuestionario las participaciones por un valor inferior o igual al 25%
         Dim valores25 As New List(Of String)
-        For Each EsPersonaFisica In _infoTR.PersonasFisicas
-            Dim EmpresaPrincipal = EsPersonaFisica.Participadas.FirstOrDefault(Function(p) p.SociedadParticipada.EsParticipadaPrincipal)
-            If EmpresaPrincipal Is Nothing Then Continue For
+        For Each personaFisica In _infoTR.PersonasFisicas
+            Dim participacionPrincipal = personaFisica.Participadas.FirstOrDefault(Function(p) p.SociedadParticipada.EsParticipadaPrincipal)
+            If participacionPrincipal Is Nothing Then Continue For
             'Verifica si alguna de las participaciones directas es inferior o igual al 25%
-            If EmpresaPrincipal.TieneParticipacionCapital AndAlso EmpresaPrincipal.CapitalTotalPorcentajeParticipacionDirecta <= 25 Then
-                valores25.Add(String.Format("{0}: Participación total en el capital <= 25%", EsPersonaFisica.Documento))
+            If participacionPrincipal.TieneParticipacionCapital AndAlso participacionPrincipal.CapitalTotalPorcentajeParticipacionDirecta <= 25 Then
+                valores25.Add(String.Format("{0}: Participación total en el capital <= 25%", personaFisica.Documento))
             End If
-            If EmpresaPrincipal.TieneParticipacionVoto AndAlso EmpresaPrincipal.DerechoDeVotoTotalPorcentajeParticipacionDirecta <= 25 Then
-                valores25.Add(String.Format("{0}: Participación total por derechos de voto <=25%", EsPersonaFisica.Documento))
+            If participacionPrincipal.TieneParticipacionVoto AndAlso participacionPrincipal.DerechoDeVotoTotalPorcentajeParticipacionDirecta <= 25 Then
+                valores25.Add(String.Format("{0}: Participación total por derechos de voto <=25%", personaFisica.Documento))
             End If
         Next
         If valores25.Count > 0 Then
@@ -465,8 +465,8 @@ Public Class frmAsistente
 
         'Ajuste de errores en participaciones indirectas por distinto tratamiento de decimales.
         valores25.Clear()
-        For Each EmpresaPersonaFisica In _infoTR.PersonasFisicas
-            Dim proveedorTR = EmpresaPersonaFisica.Participadas.FirstOrDefault(Function(p) p.SociedadParticipada.EsParticipadaPrincipal)
+        For Each personaFisica In _infoTR.PersonasFisicas
+            Dim proveedorTR = personaFisica.Participadas.FirstOrDefault(Function(p) p.SociedadParticipada.EsParticipadaPrincipal)
             If proveedorTR Is Nothing Then Continue For
 
             ' A missing declared value counts as 0.0, so a person with no declared indirect
@@ -474,7 +474,7 @@ Public Class frmAsistente
             Dim valoresIntroducidosCapital As Double? = If(proveedorTR IsNot Nothing AndAlso proveedorTR.CapitalPorcentajeParticipacionIndirectaDeclarado.HasValue,
                 proveedorTR.CapitalPorcentajeParticipacionIndirectaDeclarado,
                 0.0)
-            Dim valorCalculadoCapital = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is EmpresaPersonaFisica).CapitalPorcentajeParticipacionIndirectaCalculado
+            Dim valorCalculadoCapital = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is personaFisica).CapitalPorcentajeParticipacionIndirectaCalculado
             valorCalculadoCapital = If(valorCalculadoCapital, 0.0)
             ' The calculated value is rounded to 2 decimals before comparing and storing. For
             ' example, 33.3333 is stored as 33.33. A declared 33.33 then matches and is left
@@ -482,8 +482,8 @@ Public Class frmAsistente
             valorCalculadoCapital = Math.Round(valorCalculadoCapital.Value, 2)
             If valoresIntroducidosCapital.Value <> valorCalculadoCapital.Value Then
                 'El valor del proveedor contiene un error en tratamiento de decimales
-                If Not (EmpresaPersonaFisica.ParticipacionIndirectaCapitalIntroducidaIgualCalculada) Then 'Si se ha validado ya no se marca.
-                    valores25.Add(String.Format("{0}: La participación indirecta en capital introducida ({1}) no coincide con la calculada ({2}).", EmpresaPersonaFisica.Documento, valoresIntroducidosCapital, valorCalculadoCapital))
+                If Not (personaFisica.ParticipacionIndirectaCapitalIntroducidaIgualCalculada) Then 'Si se ha validado ya no se marca.
+                    valores25.Add(String.Format("{0}: La participación indirecta en capital introducida ({1}) no coincide con la calculada ({2}).", personaFisica.Documento, valoresIntroducidosCapital, valorCalculadoCapital))
                 End If
                 ' The value is overwritten whether or not the mismatch was reported, so after
                 ' acceptance the declared value always equals the rounded calculated value.
@@ -493,7 +493,7 @@ Public Class frmAsistente
             Dim valoresIntroducidosVoto As Double? = If(proveedorTR IsNot Nothing AndAlso proveedorTR.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado.HasValue,
                 proveedorTR.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado,
                 0.0)
-            Dim valorCalculadoVoto = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is EmpresaPersonaFisica).DerechoDeVotoPorcentajeParticipacionIndirectaCalculado
+            Dim valorCalculadoVoto = _infoTR.ParticipadaPrincipal.Participantes.First(Function(x) x.SociedadParticipante Is personaFisica).DerechoDeVotoPorcentajeParticipacionIndirectaCalculado
             valorCalculadoVoto = If(valorCalculadoVoto, 0.0)
             valorCalculadoVoto = Math.Round(valorCalculadoVoto.Value, 2)
             ' The voting rights check mirrors the capital check. It is reported only when a voting
@@ -501,8 +501,8 @@ Public Class frmAsistente
             If valoresIntroducidosVoto.Value <> valorCalculadoVoto.Value Then
                 'El valor del proveedor contiene un error en tratamiento de decimales
                 If (Not proveedorTR.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado Is Nothing) AndAlso
-                Not (EmpresaPersonaFisica.ParticipacionIndirectaVotoIntroducidaIgualCalculada) Then 'Si se ha validado ya no se marca.
-                    valores25.Add(String.Format("{0}: La participación indirecta por derechos de voto introducida ({1}) no coincide con la calculada ({2}).", EmpresaPersonaFisica.Documento, valoresIntroducidosVoto, valorCalculadoVoto))
+                Not (personaFisica.ParticipacionIndirectaVotoIntroducidaIgualCalculada) Then 'Si se ha validado ya no se marca.
+                    valores25.Add(String.Format("{0}: La participación indirecta por derechos de voto introducida ({1}) no coincide con la calculada ({2}).", personaFisica.Documento, valoresIntroducidosVoto, valorCalculadoVoto))
                 End If
                 proveedorTR.DerechoDeVotoPorcentajeParticipacionIndirectaDeclarado = valorCalculadoVoto
             End If
