@@ -760,15 +760,15 @@ Imports BradeTo.GrafosTR
         Dim NetTramitPrint As New Galvelor.AlviLia.NetTramitPrint.NetTramitPrint
 
         NetTramitPrint.Open(formulario)
-        Dim Paginas_ As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria)
+        Dim ListaImagenesMemoria As List(Of Galvelor.alviLia.Visor.Negocio.stImagenMemoria)
         Try
             NetTramitPrint.EspacioSeparacionTexto = Galvelor.AlviLia.NetTramitPrint.NetTramitPrint.eEspacioSeparacionTexto.Separacion
-            Paginas_ = NetTramitPrint.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
+            ListaImagenesMemoria = NetTramitPrint.ExportarCuestionarioMemTiffAmpliado(False, resolucionDPI)
         Finally
             NetTramitPrint.Close()
         End Try
         Dim imagenes As Dictionary(Of String, Byte()) = New Dictionary(Of String, Byte())
-        For Each pag As Galvelor.alviLia.Visor.Negocio.stImagenMemoria In Paginas_
+        For Each pag As Galvelor.alviLia.Visor.Negocio.stImagenMemoria In ListaImagenesMemoria
             Dim vNomFich As String = pag.nombre
             ' Page names are uppercased before lookup, so the requested list must hold
             ' uppercase names. All pages are rendered and only then filtered.
