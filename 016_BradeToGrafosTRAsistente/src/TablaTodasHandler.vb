@@ -173,7 +173,7 @@ Public Class TablaTodasHandler
                 'si hay datos cargamos en el grid
                 For iColumn As Integer = 0 To _info.Empresas.Count - 1
                     Dim c As Sociedad = CType(_grid.Columns(iColumn).Tag, Sociedad)
-                    Dim p As Participacion = account.Participadas.FirstOrDefault(Function(pKvp) pKvp.SociedadParticipada.Documento = c.Documento)
+                    Dim p As Participacion = account.Participadas.FirstOrDefault(Function(pa) pa.SociedadParticipada.Documento = c.Documento)
 
                     Dim valorParticipacion As Double = 0
 
