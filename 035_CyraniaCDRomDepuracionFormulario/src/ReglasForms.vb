@@ -18,7 +18,7 @@ Public MustInherit Class ExpresionEvaluable
     ''' <summary>
     ''' -1 is the same value Evaluar reports for a failed evaluation.
     ''' </summary>
-    Private iResultadoTest As Galvelor.AlviLia.CompiladorExpresiones.eRESULTADO_EVALUACION = CType(-1, eRESULTADO_EVALUACION)
+    Private iResultadoTest As Galvelor.AlviLia.CompiladorExpresiones.eRESULTADO_EVALUACION = eRESULTADO_EVALUACION.NO_EVALUABLE
     Private iValor, iValorIzq, iValorDer As Galvelor.AlviLia.IValorCampExpr
 
     Private bExpresionDefinida As Boolean = False
@@ -212,7 +212,7 @@ Public MustInherit Class ExpresionEvaluable
 
             ' -1 means evaluation failed. The reason is read from the exception on the returned
             ' value, and the side values stay Nothing.
-            If Me.iResultadoTest = CType(-1, eRESULTADO_EVALUACION) Then
+            If Me.iResultadoTest = eRESULTADO_EVALUACION.NO_EVALUABLE Then
                 Me.sMotivoNoEvaluación = CEvalExpr.EEvalException2Str(Me.iValor.Exception)
             Else
                 Me.iValorDer = Me.evaluador.ValorCampExprParteDerecha
@@ -221,7 +221,7 @@ Public MustInherit Class ExpresionEvaluable
         Else
             ' -2 marks an expression that never compiled, which keeps it apart from a failed
             ' evaluation.
-            Me.iResultadoTest = CType(-2, eRESULTADO_EVALUACION)
+            Me.iResultadoTest = eRESULTADO_EVALUACION.NO_COMPILADA
         End If
 
         Return Me.iResultadoTest
