@@ -236,7 +236,7 @@ Public MustInherit Class ExpresionEvaluable
         Dim sCad As String
 
         If iVal IsNot Nothing Then
-            If iVal.VCTipus <> 3 Then
+            If iVal.VCTipus <> Galvelor.AlviLia.EVCTipus.eNUMERIC Then
                 sCad = """" & iVal.ValStr & """"
             Else
                 sCad = Cyrania.CDRom.Comunes.Importes.Importes.Importe2StringVisualizacion(iVal.Valor, numDecimalesMax)
