@@ -171,7 +171,7 @@ Public MustInherit Class ExpresionEvaluable
             dependencies = Me.evaluador.DependenciasSinCompilar(Me.fv)    'Can i put the formulvalue globally (static)
             dependencies = dependencies.GetTipus("VAR")
 
-            e = CType(dependencies, IEnumerable).GetEnumerator
+            e = dependencies.GetEnumerator
 
             Do While e.MoveNext
                 dep = CType(e.Current, IDependencia)
