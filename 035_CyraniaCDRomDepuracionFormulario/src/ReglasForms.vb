@@ -137,7 +137,7 @@ Public MustInherit Class ExpresionEvaluable
     Public Sub CompletarDependenciasVarsExpresion(Optional ByVal calcularDepsIzqDer As Boolean = False)
         Dim dependencies As IDependencies
         Dim dep As IDependencia
-        Dim e, e2 As IEnumerator
+        Dim e As IEnumerator
 
 
         'CUIDADO: Esto que prosigue es sólo para que un elemento de la colección
