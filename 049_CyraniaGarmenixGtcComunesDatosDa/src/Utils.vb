@@ -190,24 +190,24 @@ Public NotInheritable Class Utils
      ''' valores de la FK directamente en la clave primaria.</remarks>
      Public Shared Function ObtenerValorOriginal(ByVal fila As DataRow, ByVal columna As DataColumn) As Object
         Dim tabla As DataTable
-        Dim kk As DataRow
+        Dim filaCoincidente As DataRow
         Dim tablaBorrados As DataTable
         tabla = fila.Table
         tablaBorrados = tabla.GetChanges(DataRowState.Deleted)
         If tablaBorrados Is Nothing Then _
            Return Nothing
         For Each filaBorrada As DataRow In tablaBorrados.Rows
-           kk = filaBorrada
+           filaCoincidente = filaBorrada
            For Each columnaKey As DataColumn In tabla.PrimaryKey
               Dim nombreColumnaKey As String
               nombreColumnaKey = columnaKey.ColumnName
               If fila(nombreColumnaKey, If(fila.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Default)) <> filaBorrada(nombreColumnaKey, DataRowVersion.Original) Then
-                 kk = Nothing
+                 filaCoincidente = Nothing
                  Exit For
               End If
            Next
-           If Not kk Is Nothing Then
-              Return kk(columna.ColumnName, DataRowVersion.Original)
+           If Not filaCoincidente Is Nothing Then
+              Return filaCoincidente(columna.ColumnName, DataRowVersion.Original)
            End If
         Next
         Return Nothing
