@@ -78,11 +78,11 @@ Public NotInheritable Class Utils
       ByVal fila2 As DataRow) As Boolean
 
     For Each col As DataColumn In fila1.Table.Columns
-      Dim an1 As Boolean = IsDBNull(fila1(col.ColumnName))
-      Dim an2 As Boolean = IsDBNull(fila2(col.ColumnName))
-      If an1 And Not an2 Then Return False
-      If Not an1 And an2 Then Return False
-      If Not an1 AndAlso Not fila1.Item(col.ColumnName).Equals( _
+      Dim col1EsDBNull As Boolean = IsDBNull(fila1(col.ColumnName))
+      Dim col2EsDBNull As Boolean = IsDBNull(fila2(col.ColumnName))
+      If col1EsDBNull And Not col2EsDBNull Then Return False
+      If Not col1EsDBNull And col2EsDBNull Then Return False
+      If Not col1EsDBNull AndAlso Not fila1.Item(col.ColumnName).Equals( _
           fila2.Item(col.ColumnName)) Then
         Return False
       End If
