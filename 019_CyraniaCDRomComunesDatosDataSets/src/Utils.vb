@@ -176,7 +176,6 @@ Public NotInheritable Class Utils
   Friend Shared Sub DeserializaComp(ByVal xml As String, _
     ByRef ds As DataSet)
 
-    Dim n As Date = Now
     Dim ms As MemoryStream = New MemoryStream
     Try
       Galvelor.GARRATRA.Zip.GZip.Decompress(xml, ms)
