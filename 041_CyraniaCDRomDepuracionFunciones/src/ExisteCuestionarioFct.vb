@@ -71,10 +71,10 @@ Public Class ExisteCuestionarioFct
                 ' Each kind of loaded data has its own lookup. FormulsGlob passes True as the
                 ' extra flag.
                 If TypeOf varMap.EntornDepuracio Is FormulsGlob Then
-                    CtlTramitE = DirectCast(DirectCast(varMap.EntornDepuracio, FormulsGlob).DameFormulValor(lIdCuest, True), Object)
+                    CtlTramitE = DirectCast(varMap.EntornDepuracio, FormulsGlob).DameFormulValor(lIdCuest, True)
                 Else
                     If TypeOf varMap.EntornDepuracio Is DiccFvEjerTipo Then
-                        CtlTramitE = DirectCast(DirectCast(varMap.EntornDepuracio, DiccFvEjerTipo).DameFv(lIdCuest), Object)
+                        CtlTramitE = DirectCast(varMap.EntornDepuracio, DiccFvEjerTipo).DameFv(lIdCuest)
                     End If
                 End If
 
