@@ -24,7 +24,7 @@ Public Class ExisteCuestionarioFct
     Public Overrides Function evaluate(ByVal varMap As IVariableMap, ByVal nbArgs As Integer, ByVal pArg() As IValorCampExpr) As IValorCampExpr
         Dim lIdCuest As IDInstCuest
         Dim resultado As New ValorCampExpr(0)
-        Dim CtlTramitE As Object
+        Dim fvCuestionario As Object
 
         Dim Met As MethodBase = MethodBase.GetCurrentMethod()
 
@@ -71,14 +71,14 @@ Public Class ExisteCuestionarioFct
                 ' Each kind of loaded data has its own lookup. FormulsGlob passes True as the
                 ' extra flag.
                 If TypeOf varMap.EntornDepuracio Is FormulsGlob Then
-                    CtlTramitE = DirectCast(varMap.EntornDepuracio, FormulsGlob).DameFormulValor(lIdCuest, True)
+                    fvCuestionario = DirectCast(varMap.EntornDepuracio, FormulsGlob).DameFormulValor(lIdCuest, True)
                 Else
                     If TypeOf varMap.EntornDepuracio Is DiccFvEjerTipo Then
-                        CtlTramitE = DirectCast(varMap.EntornDepuracio, DiccFvEjerTipo).DameFv(lIdCuest)
+                        fvCuestionario = DirectCast(varMap.EntornDepuracio, DiccFvEjerTipo).DameFv(lIdCuest)
                     End If
                 End If
 
-                If Not CtlTramitE Is Nothing Then
+                If Not fvCuestionario Is Nothing Then
                     resultado.Valor = 1
                 Else
                     resultado.Valor = 0
