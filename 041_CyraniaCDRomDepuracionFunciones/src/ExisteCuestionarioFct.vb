@@ -26,10 +26,6 @@ Public Class ExisteCuestionarioFct
         Dim resultado As New ValorCampExpr(0)
         Dim fvCuestionario As Object
 
-        Dim Met As MethodBase = MethodBase.GetCurrentMethod()
-
-        Dim horaInicio As Date = Now()
-
         Try
 
 
