@@ -1,7 +1,6 @@
 Option Strict On
 Option Explicit On
 
-Imports System.Reflection
 Imports System.Collections
 Imports Galvelor.alviLia.Expresions
 Imports Galvelor.AlviLia
