@@ -16,7 +16,7 @@ Public Class FicheroIntercambio
 
         Dim listaProductos As New List(Of datosProducto)
         Dim tipo As String
-        Dim encrip As New Desencriptador()
+        Dim desencriptador As New Desencriptador()
 
         If Not File.Exists(rutaFicheroOrigen) Then
             Throw New Exception(String.Format(My.Resources.Missatges.FicheroNoEncontrado, rutaFicheroOrigen))
@@ -31,16 +31,16 @@ Public Class FicheroIntercambio
                 Select Case tipo.ToUpper()
 
                     Case Constantes.cDirectorioDuplicado
-                        listaProductos.Add(New datosProducto(eTipoProducto.Duplicado, encrip.desencriptarMemoriaCYRANIA3DES(cif, codigo, fichero.Value)))
+                        listaProductos.Add(New datosProducto(eTipoProducto.Duplicado, desencriptador.desencriptarMemoriaCYRANIA3DES(cif, codigo, fichero.Value)))
 
                     Case Constantes.cDirectorioPregrabado
-                        listaProductos.Add(New datosProducto(eTipoProducto.Pregrabado, encrip.desencriptarMemoriaCYRANIA3DES(cif, codigo, fichero.Value)))
+                        listaProductos.Add(New datosProducto(eTipoProducto.Pregrabado, desencriptador.desencriptarMemoriaCYRANIA3DES(cif, codigo, fichero.Value)))
 
                     Case Constantes.cDirectorioEstudioSinCifrar
                         listaProductos.Add(New datosProducto(eTipoProducto.Estudio, fichero.Value))
 
                     Case Constantes.cDirectorioEstudioCifrado
-                        listaProductos.Add(New datosProducto(eTipoProducto.EstudioCifrado, encrip.desencriptarMemoriaCYRANIA3DES(cif, codigo, fichero.Value)))
+                        listaProductos.Add(New datosProducto(eTipoProducto.EstudioCifrado, desencriptador.desencriptarMemoriaCYRANIA3DES(cif, codigo, fichero.Value)))
 
                     Case Else
                         Throw New Exception(String.Format(My.Resources.Missatges.TipoDeProductoNoTratable, tipo))
