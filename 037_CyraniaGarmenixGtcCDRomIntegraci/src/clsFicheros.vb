@@ -86,15 +86,11 @@ Public Class clsFicheros
                                                        ByVal pAñoClasificacion As String,
                                                        ByVal pClasificacion As String,
                                                        ByVal pNivel As String) As String
-        Dim vRutaComp As String
-
         If Not pRuta.EndsWith("\") Then
             pRuta &= "\"
         End If
         ' Example: ("C:\m", "2009", "CNAE", "2") gives "C:\m\JerarquiasAAEE_2009_CNAE_2.alviLia".
-        vRutaComp = pRuta & "JerarquiasAAEE_" & pAñoClasificacion & "_" & pClasificacion & "_" & pNivel & ".alviLia"
-
-        Return vRutaComp
+        Return pRuta & "JerarquiasAAEE_" & pAñoClasificacion & "_" & pClasificacion & "_" & pNivel & ".alviLia"
 
     End Function
 
