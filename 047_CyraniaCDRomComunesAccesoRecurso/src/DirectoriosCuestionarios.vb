@@ -164,7 +164,7 @@ Public NotInheritable Class DirectoriosCuestionarios
 
     Shared ReadOnly Property MetadatosCuestionarios() As String
         Get
-            Dim strCarpeta = CType(ConfigurationManager.AppSettings("PathMetadatosCuestionarios"), String)
+            Dim strCarpeta = ConfigurationManager.AppSettings("PathMetadatosCuestionarios")
             ' Only a missing key falls back, so an empty setting is returned as an empty path.
             If strCarpeta IsNot Nothing Then Return strCarpeta
             Return Path.Combine(DirectorioEjecucion, "Metadatos\Cuestionarios")
@@ -177,7 +177,7 @@ Public NotInheritable Class DirectoriosCuestionarios
     ''' <value>The metadatos CNAE25.</value>
     Shared ReadOnly Property MetadatosCNAE25() As String
         Get
-            Dim strCarpeta = CType(ConfigurationManager.AppSettings("PathMetadatosCNAE25"), String)
+            Dim strCarpeta = ConfigurationManager.AppSettings("PathMetadatosCNAE25")
             If strCarpeta IsNot Nothing Then Return strCarpeta
             Return Path.Combine(DirectorioEjecucion, "Metadatos\CNAE25")
         End Get
@@ -189,7 +189,7 @@ Public NotInheritable Class DirectoriosCuestionarios
     ''' <value>The metadatos XBRL.</value>
     Shared ReadOnly Property MetadatosXBRL() As String
         Get
-            Dim strCarpeta = CType(ConfigurationManager.AppSettings("PathMetadatosXBRL"), String)
+            Dim strCarpeta = ConfigurationManager.AppSettings("PathMetadatosXBRL")
             If strCarpeta IsNot Nothing Then Return strCarpeta
             Return Path.Combine(DirectorioEjecucion, "Metadatos\XBRL")
         End Get
