@@ -80,12 +80,12 @@ Public NotInheritable Class DirectoriosCuestionarios
     Public Shared Function DatosCuestionarioElectronicoEjercicio(ByVal tipoCuest As enumTipoCuestionario, ByVal ejercicioPublicacion As Integer) As String
         If File.Exists(ConfiguradorAppDirs.RutaFichero(ejercicioPublicacion)) Then
             ' Only the first APP_DIRS row is used, so an empty table throws here.
-            Dim dropboxDirs As DSTConfigAppDirs.APP_DIRSRow = DirectCast(ConfiguradorAppDirs.DameConfiguracion(ejercicioPublicacion).APP_DIRS.Rows(0), DSTConfigAppDirs.APP_DIRSRow)
+            Dim filaAppDirs As DSTConfigAppDirs.APP_DIRSRow = DirectCast(ConfiguradorAppDirs.DameConfiguracion(ejercicioPublicacion).APP_DIRS.Rows(0), DSTConfigAppDirs.APP_DIRSRow)
             ' VB string equality treats Nothing as empty, so a null path also throws.
-            If dropboxDirs.PATH_TRABAJO = String.Empty Then
+            If filaAppDirs.PATH_TRABAJO = String.Empty Then
                 Throw New Exception(String.Format(My.Resources.Missatges.NodoVacio, "PathTrabajo", ConfiguradorAppDirs.RutaFichero(ejercicioPublicacion)))
             End If
-            Return Path.Combine(dropboxDirs.PATH_TRABAJO, "Cuestionarios\" & (ejercicioPublicacion + 1).ToString)
+            Return Path.Combine(filaAppDirs.PATH_TRABAJO, "Cuestionarios\" & (ejercicioPublicacion + 1).ToString)
         End If
 
         Dim directorioBase As String
