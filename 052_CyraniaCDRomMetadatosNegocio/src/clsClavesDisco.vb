@@ -1,5 +1,4 @@
 ''' <summary>
-''' ePTEL: 201919
 ''' Implementación de IClaves para cuando se necesitan los metadatos leidos de disco en ficheros comprimidos
 ''' </summary>
 Public Class clsClavesDisco

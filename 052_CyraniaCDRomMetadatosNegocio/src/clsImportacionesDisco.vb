@@ -1,5 +1,4 @@
 ''' <summary>
-''' ePTEL: 201919
 ''' Implementación de IImportaciones para cuando se necesitan los metadatos leidos de disco en ficheros comprimidos
 ''' </summary>
 Public Class clsImportacionesDisco

@@ -1,5 +1,4 @@
 ''' <summary>
-''' 201922
 ''' Implementación de IJerarquiaCnaes para cuando se necesitan los metadatos leidos de disco en ficheros comprimidos
 ''' </summary>
 Public Class clsJerarquiaCnaesDisco

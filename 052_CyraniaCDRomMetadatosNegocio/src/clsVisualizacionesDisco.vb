@@ -1,5 +1,4 @@
 ''' <summary>
-''' ePTEL: 201919
 ''' Implementación de IVisualizaciones para cuando se necesitan los metadatos leidos de disco en ficheros comprimidos
 ''' </summary>
 Public Class clsVisualizacionesDisco

@@ -1,5 +1,4 @@
 ''' <summary>
-''' 202340
 ''' Implementación de IWorkflows para cuando se necesitan los metadatos leidos de disco en ficheros comprimidos
 ''' </summary>
 Public Class clsWorkflowsDisco
