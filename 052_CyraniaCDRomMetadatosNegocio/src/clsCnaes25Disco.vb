@@ -27,7 +27,7 @@ Public Class clsCnaes25Disco
     ''' A single cached hierarchy is kept, because the file does not depend on any id. Nothing
     ''' means not yet loaded.
     ''' </summary>
-    Private _htCnaes As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE
+    Private _cnaes As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE
     Private _directorioMetadatos As String
 #End Region
 
@@ -52,12 +52,12 @@ Public Class clsCnaes25Disco
 
     Public Sub VaciarCache() Implements Interfaz.IJerarquiaCnaes25.VaciarCache
         ' Setting this to Nothing makes the next DameCnaes reload the file from disk.
-        _htCnaes = Nothing
+        _cnaes = Nothing
     End Sub
 
     Public Function DameCnaes() As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE Implements Interfaz.IJerarquiaCnaes25.DameCnaes
-        If _cache AndAlso _htCnaes IsNot Nothing Then
-            Return _htCnaes
+        If _cache AndAlso _cnaes IsNot Nothing Then
+            Return _cnaes
         Else
             Dim Cnaes25 As Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Gem.DSTJerarquiaAAEE
             ' Failures reach the caller unchanged, and nothing is stored, so the next call
@@ -72,7 +72,7 @@ Public Class clsCnaes25Disco
             End Try
 
             If _cache Then
-                _htCnaes = Cnaes25
+                _cnaes = Cnaes25
             End If
 
             Return Cnaes25
