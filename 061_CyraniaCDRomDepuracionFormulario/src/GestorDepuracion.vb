@@ -412,9 +412,9 @@ Public Class GestorDepuracion
     End Sub
 
     ''' <param name="idCuest">Identificador del cuestionario cuyos resultados de test se pretenden completar.</param>
-    ''' <param name="idWkf">Workflow con el que se pretenden cargar los resultados de test.</param>
+    ''' <param name="cjtWkf">Workflow con el que se pretenden cargar los resultados de test.</param>
     ''' <param name="guardarCumplidas">Si es cierto sólo se guardará el resultado de relaciones o reglas cumplidas.</param>
-    Private Sub CompletarResultadosTest(ByVal idCuest As IDInstCuest, ByVal idWkf As ConjuntosWorkflow, ByVal guardarCumplidas As Boolean)
+    Private Sub CompletarResultadosTest(ByVal idCuest As IDInstCuest, ByVal cjtWkf As ConjuntosWorkflow, ByVal guardarCumplidas As Boolean)
         Dim dsInstCuest As Cyrania.CDRom.Comunes.Datos.DataSets.Depuracion.DSTInstCuestCDRom
         Dim rowResConjunto As DSTInstCuestCDRom.CDROM_RESULTADO_CONJUNTOSRow
         Dim rowInstCuest As DSTInstCuestCDRom.CDROM_INST_CUESTIONARIOSRow
@@ -448,7 +448,7 @@ Public Class GestorDepuracion
             rowResConjunto.Delete()
         Next
 
-        For Each cjt In idWkf
+        For Each cjt In cjtWkf
             ' A set SITU of -1 is taken as "no SITU". It is still stored as -1 in the set result
             ' row.
             situCjto = cjt.SITU
