@@ -728,9 +728,9 @@ Public Class GestorDepuracion
                 For Each resRel As DSTInstCuestCDRom.CDROM_RESULTADO_REGRELSRow In resConj.GetCDROM_RESULTADO_REGRELSRows
                     ' Code 1 counts as failed and code 0 as not evaluated. Any other code is
                     ' counted in neither total.
-                    If resRel.COD_RESULTADO_TEST = 1 Then
+                    If resRel.COD_RESULTADO_TEST = enumResultadoTest.Incumplida Then
                         incumplidas += 1
-                    ElseIf resRel.COD_RESULTADO_TEST = 0 Then
+                    ElseIf resRel.COD_RESULTADO_TEST = enumResultadoTest.NoEvaluada Then
                         noEval += 1
                     End If
                 Next
