@@ -72,14 +72,11 @@ Public Class GestorDepuracion
     ''' <param name="conjuntosActivos">Lista con los códigos de los conjuntos que deben estar marcados como activos.</param>
     ''' <returns>Dataset con la información del resultado del test al depurar.</returns>
     Public Function DameResultadosTest(ByVal idCuest As IDInstCuest, ByVal modificable As Boolean, ByVal conjuntosActivos As List(Of String)) As Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura.DSTResultadoTest
-        Dim re As New Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura.DSTResultadoTest
         Dim dsInstCuest As DSTInstCuestCDRom
 
         dsInstCuest = DameDsInstCuestEmpresa(idCuest.COD_ID_EMPRESA, modificable)
 
-        re = DameDsResultados(dsInstCuest, idCuest, conjuntosActivos)
-
-        Return re
+        Return DameDsResultados(dsInstCuest, idCuest, conjuntosActivos)
     End Function
 
     Public Function ObtenerAcumulablesCuestionario(ByVal idCuest As IDInstCuest) As Generic.Dictionary(Of String, String)
