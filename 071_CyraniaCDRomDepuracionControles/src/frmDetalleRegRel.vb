@@ -134,7 +134,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
             txtExplicacionCB.Dock = DockStyle.Fill
 
         End If
-        fvCuestionario = CType(reg, ExpresionEvaluable).FormulValor
+        fvCuestionario = reg.FormulValor
 
         If EsDeReglas Then
             ' Index 1 is still the explanation tab here. Rule sets have no explanations, so it is
@@ -291,12 +291,12 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
 
         ' For numeric comparisons the keys are split into left and right. Otherwise all keys go to
         ' the left grid and the right stays empty.
-        If CType(reg, ExpresionEvaluable).ExpresionComparaNumericos Then
-            liClavesIzq = CType(reg, ExpresionEvaluable).ClavesUtilizadasIzquierda
-            liClavesDer = CType(reg, ExpresionEvaluable).ClavesUtilizadasDerecha
+        If reg.ExpresionComparaNumericos Then
+            liClavesIzq = reg.ClavesUtilizadasIzquierda
+            liClavesDer = reg.ClavesUtilizadasDerecha
         Else
-            liClavesIzq = CType(reg, ExpresionEvaluable).ClavesUtilizadasIzquierda
-            liClavesIzq.AddRange(CType(reg, ExpresionEvaluable).ClavesUtilizadasDerecha)
+            liClavesIzq = reg.ClavesUtilizadasIzquierda
+            liClavesIzq.AddRange(reg.ClavesUtilizadasDerecha)
             liClavesDer = New ArrayList
         End If
 
@@ -313,8 +313,8 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         rejillaClavesDer.Visible = (liClavesDer.Count > 0)
         ' A side's total is shown only for numeric comparisons with more than one key on that
         ' side.
-        pnlTotalIzq.Visible = CType(reg, ExpresionEvaluable).ExpresionComparaNumericos AndAlso (liClavesIzq.Count > 1)
-        pnlTotalDer.Visible = CType(reg, ExpresionEvaluable).ExpresionComparaNumericos AndAlso (liClavesDer.Count > 1)
+        pnlTotalIzq.Visible = reg.ExpresionComparaNumericos AndAlso (liClavesIzq.Count > 1)
+        pnlTotalDer.Visible = reg.ExpresionComparaNumericos AndAlso (liClavesDer.Count > 1)
     End Sub
 
     ''' <summary>
@@ -673,7 +673,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         ' The set panel is rebuilt only on the first pass. Later passes only refresh the Actual
         ' counts.
         If bCrearDetalleConjuntos Then
-            CType(reg, ExpresionEvaluable).CompletarDependenciasVarsExpresion(True)
+            reg.CompletarDependenciasVarsExpresion(True)
             CrearDetalleConjuntos()
         End If
 
@@ -687,7 +687,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         ' Cleared so the reason only appears for non-evaluable rules.
         lblMotivoNoEvaluada.Text = ""
 
-        Select Case CType(reg, ExpresionEvaluable).ResultadoEvaluacion
+        Select Case reg.ResultadoEvaluacion
             Case ReglasFormulas.ExpresionEvaluable.enumResultadosEvaluacion.rConjuntoOPCumplido
                 lbSituacion.BackColor = Color.LawnGreen
                 lbSituacion.ForeColor = Color.Black
@@ -723,7 +723,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
                 lbSituacion.BackColor = Color.Peru
                 lbSituacion.ForeColor = Color.White
                 lbSituacion.Text = "No evaluable"
-                lblMotivoNoEvaluada.Text = CType(reg, ExpresionEvaluable).MotivoNoEvaluacion
+                lblMotivoNoEvaluada.Text = reg.MotivoNoEvaluacion
         End Select
 
         If Not bCjtEsDeReglas Then
@@ -742,8 +742,8 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         Dim usrDetalleConjunto As usrDetalleEvaluacionConjunto
 
 
-        valorIzquierdo = ExpresionEvaluable.FormatearResultadoEvaluacion(CType(reg, ExpresionEvaluable).ResultadoEvaluacionValorIzquierdo, 2)
-        valorDerecho = ExpresionEvaluable.FormatearResultadoEvaluacion(CType(reg, ExpresionEvaluable).ResultadoEvaluacionValorDerecho, 2)
+        valorIzquierdo = ExpresionEvaluable.FormatearResultadoEvaluacion(reg.ResultadoEvaluacionValorIzquierdo, 2)
+        valorDerecho = ExpresionEvaluable.FormatearResultadoEvaluacion(reg.ResultadoEvaluacionValorDerecho, 2)
 
         Me.txtCalculoParteIzquierda.Text = valorIzquierdo
         Me.txtCalculoParteDerecha.Text = valorDerecho
