@@ -323,7 +323,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
     ''' </summary>
     Private Sub CargarRejillaClaves(ByVal rejClaves As Rejilla.Rejilla, ByVal lisClaves As ArrayList)
 
-        Dim tsa As DataTable
+        Dim tablaClaves As DataTable
         Dim row As DataRow
         Dim valor As IValorCampExpr
         Dim nOrden As Integer
@@ -339,7 +339,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         bEsTrimestral = idCuestAux.COD_TIPO_CUESTIONARIO = "CBT"
 
         bTablaNueva = (rejClaves.DataSource Is Nothing)
-        tsa = ObtenerTablaClaves(rejClaves)
+        tablaClaves = ObtenerTablaClaves(rejClaves)
 
         nOrden = 1
 
@@ -437,14 +437,14 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
             ' only those rows.
             If IsNumeric(nombreClave) AndAlso Not valor Is Nothing Then
                 If bTablaNueva Then
-                    row = tsa.NewRow
+                    row = tablaClaves.NewRow
                     row.Item(cCOL_ORDEN) = nOrden
                     row.Item(cCOL_CLAVE) = CLng(nombreClave)
                     row.Item(cCOL_IDXFV) = IdxForm
                     row.Item(cCOL_EDITABLE) = useAcumulado
                     row.Item(cCOL_CONCEPTO) = singletonGestorDepuracion.Instancia.SubstituirMacrosDescripcion(valor.Descripcion, idCuestAux.COD_EJERCICIO) & SufijoConcepto
                 Else
-                    row = tsa.Rows.Find(New Object() {CLng(nombreClave), IdxForm})
+                    row = tablaClaves.Rows.Find(New Object() {CLng(nombreClave), IdxForm})
                 End If
 
 
@@ -464,7 +464,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
                 End If
 
                 If bTablaNueva Then
-                    tsa.Rows.Add(row)
+                    tablaClaves.Rows.Add(row)
                 End If
 
                 nOrden += 1
@@ -474,32 +474,32 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
 
     Private Function ObtenerTablaClaves(ByVal rejClaves As Rejilla.Rejilla) As DataTable
         Dim ds As DataSet
-        Dim tsa As DataTable
+        Dim tablaClaves As DataTable
         Dim cols(1) As DataColumn
 
         If rejClaves.DataSource Is Nothing Then
             ds = New DataSet()
-            tsa = ds.Tables.Add(cTABLA_CAMPOS)
+            tablaClaves = ds.Tables.Add(cTABLA_CAMPOS)
 
-            tsa.Columns.Add(cCOL_ORDEN, GetType(Integer))
-            tsa.Columns(cCOL_ORDEN).ReadOnly = True
+            tablaClaves.Columns.Add(cCOL_ORDEN, GetType(Integer))
+            tablaClaves.Columns(cCOL_ORDEN).ReadOnly = True
 
-            tsa.Columns.Add(cCOL_CONCEPTO, GetType(String))
-            tsa.Columns(cCOL_CONCEPTO).ReadOnly = True
+            tablaClaves.Columns.Add(cCOL_CONCEPTO, GetType(String))
+            tablaClaves.Columns(cCOL_CONCEPTO).ReadOnly = True
 
-            cols(0) = tsa.Columns.Add(cCOL_CLAVE, GetType(Integer))
-            tsa.Columns(cCOL_CLAVE).ReadOnly = True
+            cols(0) = tablaClaves.Columns.Add(cCOL_CLAVE, GetType(Integer))
+            tablaClaves.Columns(cCOL_CLAVE).ReadOnly = True
 
-            cols(1) = tsa.Columns.Add(cCOL_IDXFV, GetType(Integer))
-            tsa.Columns(cCOL_IDXFV).ReadOnly = True
+            cols(1) = tablaClaves.Columns.Add(cCOL_IDXFV, GetType(Integer))
+            tablaClaves.Columns(cCOL_IDXFV).ReadOnly = True
 
-            tsa.Columns.Add(cCOL_EDITABLE, GetType(Boolean))
-            tsa.Columns(cCOL_EDITABLE).ReadOnly = True
+            tablaClaves.Columns.Add(cCOL_EDITABLE, GetType(Boolean))
+            tablaClaves.Columns(cCOL_EDITABLE).ReadOnly = True
 
-            tsa.Columns.Add(cCOL_VALOR, GetType(String))
+            tablaClaves.Columns.Add(cCOL_VALOR, GetType(String))
 
             ' The composite key (Clave, Idxfv) is what Rows.Find uses when the grid is refreshed.
-            tsa.PrimaryKey = cols
+            tablaClaves.PrimaryKey = cols
 
             rejClaves.DataSource = ds
             rejClaves.DataMember = cTABLA_CAMPOS
@@ -519,10 +519,10 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
 
             ds = rejClaves.DataSource
 
-            tsa = ds.Tables(cTABLA_CAMPOS)
+            tablaClaves = ds.Tables(cTABLA_CAMPOS)
         End If
 
-        Return tsa
+        Return tablaClaves
     End Function
 
     ''' <summary>
