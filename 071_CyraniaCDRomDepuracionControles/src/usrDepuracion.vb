@@ -249,11 +249,11 @@ Public Class usrDepuracion
   Public Sub SituarCampo(ByVal clave As String)
 
     Dim idFormul As Galvelor.AlviLia.IIdFormul = Nothing
-    Dim clave2 As String = ""
+    Dim claveActiva As String = ""
 
     ' Only the active form id is used, so the target field is looked up in the form being shown.
     ' The active key is discarded.
-    Me.netTramitVisor.ObtenerCampoActivo(idFormul, clave2)
+    Me.netTramitVisor.ObtenerCampoActivo(idFormul, claveActiva)
 
     Me.netTramitVisor.SituarCampo(idFormul, clave)
 
