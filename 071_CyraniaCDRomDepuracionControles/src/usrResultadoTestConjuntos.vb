@@ -244,8 +244,8 @@ Friend NotInheritable Class usrResultadoTestConjuntos
         Next
         CalcularSITU()
 
-        Dim dBase As New Dictionary(Of Decimal, Integer)
-        Dim dInc As New Dictionary(Of Decimal, Integer)
+        Dim dIncumplidas As New Dictionary(Of Decimal, Integer)
+        Dim dNoEvaluadas As New Dictionary(Of Decimal, Integer)
 
         Dim dCtoCod As New Dictionary(Of Decimal, String)
 
@@ -295,7 +295,7 @@ Friend NotInheritable Class usrResultadoTestConjuntos
                                 tpResultadoTestReglas.Name = ccNOMBRETABRELACIONES
                             End If
                             ' The id is stored as text and read back with CDec, so it matches the
-                            ' Decimal keys of dBase, dInc and dCtoCod.
+                            ' Decimal keys of dIncumplidas, dNoEvaluadas and dCtoCod.
                             tpResultadoTestReglas.Tag = CType(row.ID_CONJUNTO, String)
 
                             tabCtl.TabPages.Add(tpResultadoTestReglas)
@@ -308,8 +308,8 @@ Friend NotInheritable Class usrResultadoTestConjuntos
 
                     ' Every set row is registered, shown or not. Dictionary.Add throws on a
                     ' repeated ID_CONJUNTO, so set ids must be unique in the result table.
-                    dBase.Add(row.ID_CONJUNTO, 0)
-                    dInc.Add(row.ID_CONJUNTO, 0)
+                    dIncumplidas.Add(row.ID_CONJUNTO, 0)
+                    dNoEvaluadas.Add(row.ID_CONJUNTO, 0)
                     dCtoCod.Add(row.ID_CONJUNTO, row.COD_CONJUNTO)
 
                 Next
@@ -325,9 +325,9 @@ Friend NotInheritable Class usrResultadoTestConjuntos
                     ' Indexing a missing key throws, so every REGRELS row must belong to a set
                     ' listed in GTC_TP_RESULTADO_CONJUNTOS. Codes 1 and 0 are counted; any other
                     ' code is ignored.
-                    dBase(row.ID_CONJUNTO) = 1 + dBase(row.ID_CONJUNTO)
+                    dIncumplidas(row.ID_CONJUNTO) = 1 + dIncumplidas(row.ID_CONJUNTO)
                 ElseIf row.COD_RESULTADO_TEST = 0 Then
-                    dInc(row.ID_CONJUNTO) = 1 + dInc(row.ID_CONJUNTO)
+                    dNoEvaluadas(row.ID_CONJUNTO) = 1 + dNoEvaluadas(row.ID_CONJUNTO)
                 End If
             Next
 
@@ -336,7 +336,7 @@ Friend NotInheritable Class usrResultadoTestConjuntos
         For Each page As TabPage In tabCtl.TabPages
             ' Relation tabs are retitled only when their Tag id is in all three dictionaries. The
             ' Global tab matches neither name, so its title is kept.
-            If page.Name = ccNOMBRETABREGLAS Or (page.Name = ccNOMBRETABRELACIONES AndAlso dCtoCod.ContainsKey(CDec(page.Tag)) AndAlso dBase.ContainsKey(CDec(page.Tag)) AndAlso dInc.ContainsKey(CDec(page.Tag))) Then
+            If page.Name = ccNOMBRETABREGLAS Or (page.Name = ccNOMBRETABRELACIONES AndAlso dCtoCod.ContainsKey(CDec(page.Tag)) AndAlso dIncumplidas.ContainsKey(CDec(page.Tag)) AndAlso dNoEvaluadas.ContainsKey(CDec(page.Tag))) Then
                 If _idInstCuest.COD_TIPO_CUESTIONARIO = "CBA" Then
                     page.Text = dCtoCod(CDec(page.Tag)).Replace("CD_ROM", "Relaciones")
                 Else
@@ -345,7 +345,7 @@ Friend NotInheritable Class usrResultadoTestConjuntos
                 If _configuracion.mostrarResumenEvaluacionPestanaConjuntos Then
                     ' Example: three result rows coded 1, 1 and 0 for this set append "
                     ' (RI=2/NE=1)".
-                    page.Text &= " (RI=" & dBase(CDec(page.Tag)) & "/NE=" & dInc(CDec(page.Tag)) & ")"
+                    page.Text &= " (RI=" & dIncumplidas(CDec(page.Tag)) & "/NE=" & dNoEvaluadas(CDec(page.Tag)) & ")"
                 End If
 
                 For Each crHijo As Control In page.Controls
