@@ -321,12 +321,12 @@ Friend NotInheritable Class usrResultadoTestConjuntos
         'Recorremos las relaciones para pasarlas vía row a la rejilla correspondiente
         If Not Me._dsResultadoTest.GTC_TP_RESULTADO_REGRELS Is Nothing Then
             For Each row As DSTResultadoTest.GTC_TP_RESULTADO_REGRELSRow In Me._dsResultadoTest.GTC_TP_RESULTADO_REGRELS
-                If row.COD_RESULTADO_TEST = 1 Then
+                If row.COD_RESULTADO_TEST = Dominios.ResultadoTest.enumResultadoTest.Incumplida Then
                     ' Indexing a missing key throws, so every REGRELS row must belong to a set
                     ' listed in GTC_TP_RESULTADO_CONJUNTOS. Codes 1 and 0 are counted; any other
                     ' code is ignored.
                     dIncumplidas(row.ID_CONJUNTO) = 1 + dIncumplidas(row.ID_CONJUNTO)
-                ElseIf row.COD_RESULTADO_TEST = 0 Then
+                ElseIf row.COD_RESULTADO_TEST = Dominios.ResultadoTest.enumResultadoTest.NoEvaluada Then
                     dNoEvaluadas(row.ID_CONJUNTO) = 1 + dNoEvaluadas(row.ID_CONJUNTO)
                 End If
             Next
