@@ -250,9 +250,9 @@ Friend NotInheritable Class usrResultadoTestReglas
                     _numExplicadas += 1
                 End If
 
-                If drRegla.COD_RESULTADO_TEST = 0 Then
+                If drRegla.COD_RESULTADO_TEST = Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Dominios.ResultadoTest.enumResultadoTest.NoEvaluada Then
                     _numNoEvaluadas += 1
-                ElseIf drRegla.COD_RESULTADO_TEST = 1 Then
+                ElseIf drRegla.COD_RESULTADO_TEST = Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Dominios.ResultadoTest.enumResultadoTest.Incumplida Then
                     _numIncumplidas += 1
                 End If
 
