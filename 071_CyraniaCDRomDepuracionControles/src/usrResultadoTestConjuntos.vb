@@ -196,8 +196,8 @@ Friend NotInheritable Class usrResultadoTestConjuntos
                     Dim ucRT As usrResultadoTestReglas = CType(ctrlHijo, usrResultadoTestReglas)
                     ' Only relation sets are reported; rule-set tabs are skipped.
                     If Not ucRT.esDeReglas Then
-                        Dim numTotal As Integer = CType( _
-                            gestorDepuracion.singletonGestorDepuracion.Instancia.ObtenerConjuntoCuestionario(_idInstCuest, ucRT.textoConjunto, False), ArrayList).Count
+                        Dim numTotal As Integer = _
+                            gestorDepuracion.singletonGestorDepuracion.Instancia.ObtenerConjuntoCuestionario(_idInstCuest, ucRT.textoConjunto, False).Count
                         Dim res As New stResultadoConjunto
                         res.codigo = ucRT.textoConjunto
                         ' Explained rules are not subtracted. For example, 20 rules with 3 failed
