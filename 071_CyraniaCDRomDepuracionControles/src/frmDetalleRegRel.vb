@@ -106,8 +106,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
 #Region " Métodos públicos "
 
     ''' <summary>
-    ''' NetTramitNet must be set first, and the rule must exist; either failure throws. reg is cast
-    ''' to ExpresionEvaluable throughout.
+    ''' NetTramitNet must be set first, and the rule must exist; either failure throws.
     ''' </summary>
     Public Sub CargarRegla(ByVal idCuest As IDInstCuest, ByVal CodConjunto As String, ByVal EsDeReglas As Boolean, ByVal CodRegla As String, ByVal Conjuntos As List(Of String), ByVal configuracion As clsConfiguracionDepuracion)
         Dim strExplicacionEmpleado As String = String.Empty
