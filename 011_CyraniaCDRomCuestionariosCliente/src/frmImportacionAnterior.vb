@@ -235,7 +235,7 @@ Public Class frmImportacionAnterior
     ''' <summary>
     ''' Exceptions are shown to the user here instead of escaping the event handler.
     ''' </summary>
-    Private Sub txtDirectorioOrigen_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
+    Private Sub txtFicheroDestino_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
         Try
             EstablecerFichero()
         Catch ex As Exception

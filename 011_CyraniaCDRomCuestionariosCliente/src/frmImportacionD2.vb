@@ -82,7 +82,7 @@ Public Class frmImportacionD2
 
     End Sub
 
-    Private Sub txtDirectorioOrigen_BotonClick(ByVal sender As Object, ByVal e As EventArgs) Handles txtFicheroDestino.BotonClick
+    Private Sub txtFicheroDestino_BotonClick(ByVal sender As Object, ByVal e As EventArgs) Handles txtFicheroDestino.BotonClick
 
         Try
             EstablecerFichero()

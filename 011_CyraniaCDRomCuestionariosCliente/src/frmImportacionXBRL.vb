@@ -167,7 +167,7 @@ Public Class frmImportacionXBRL
         Me.Inicializar()
     End Sub
 
-    Private Sub txtDirectorioOrigen_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
+    Private Sub txtFicheroDestino_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
         Try
             Me.EstablecerFichero()
         Catch ex As Exception

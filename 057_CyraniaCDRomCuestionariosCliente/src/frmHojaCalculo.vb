@@ -100,7 +100,7 @@ Public Class frmHojaCalculo
         Inicializar()
     End Sub
 
-    Private Sub txtDirectorioOrigen_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
+    Private Sub txtFicheroDestino_BotonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFicheroDestino.BotonClick
         Try
             EstablecerFichero()
         Catch ex As Exception

@@ -177,7 +177,7 @@ Public Class frmImportacionDisquete
         Inicializar()
     End Sub
 
-    Private Sub txtDirectorioOrigen_BotonClick(sender As Object, e As EventArgs) Handles txtFicheroDestino.BotonClick
+    Private Sub txtFicheroDestino_BotonClick(sender As Object, e As EventArgs) Handles txtFicheroDestino.BotonClick
         Try
             EstablecerFichero()
         Catch ex As Exception
