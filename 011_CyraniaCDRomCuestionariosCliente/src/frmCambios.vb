@@ -241,7 +241,7 @@ Public Class frmCambios
 
     End Sub
 
-    Private Sub frmCodigo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmCambios_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Inicializa()
     End Sub
 
