@@ -228,7 +228,7 @@ Public Class frmImportacionAnterior
     ''' <summary>
     ''' Inicializar replaces the designer texts with the resource texts every time the form loads.
     ''' </summary>
-    Private Sub frmImportacionDisquete_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmImportacionAnterior_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Inicializar()
     End Sub
 
