@@ -31,7 +31,7 @@ Public Class frmAcuseRecibo
 
 #Region "Eventos"
 
-	Private Sub frmErrores_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+	Private Sub frmAcuseRecibo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 		Inicializa()
 	End Sub
 
