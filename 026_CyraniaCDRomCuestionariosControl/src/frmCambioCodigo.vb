@@ -124,7 +124,7 @@ Public Class frmCambioCodigo
 
 #Region "Métodos de eventos"
 
-  Private Sub frmCambioCIF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub frmCambioCodigo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     Inicializa()
 
