@@ -250,7 +250,7 @@ Public Class frmEnvioWebSelCertificado
         End Try
     End Sub
 
-    Private Sub frmEnvioCorreoElectronico_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmEnvioWebSelCertificado_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             If (Not CompruebaCerrar()) Then
                 e.Cancel = True
