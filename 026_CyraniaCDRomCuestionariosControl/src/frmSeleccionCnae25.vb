@@ -78,7 +78,7 @@ Public Class frmSeleccionCnae25
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub frmSeleccionCnae_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmSeleccionCnae25_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Miramos el idioma actual para elegir las traducciones adecuadas
         ' NOTA: en este formulario se configura la traducción para el código de la aplicación, el diseñador del formulario la traduce a castellano
         ' Configuar el texto de la cabecera
