@@ -29,7 +29,7 @@ Public Class frmPopUpDeterioroPorEnajenaciones
         Me.Close()
     End Sub
 
-    Private Sub frmPopUpActivos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmPopUpDeterioroPorEnajenaciones_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The current-year column is one past the publication year: with cAnyo_PublicacionCD at
         ' 2009 the headers read 2010 and 2009.
         lblEjercicioActual.Text = (cAnyo_PublicacionCD + 1).ToString

@@ -31,7 +31,7 @@ Public Class frmPopUpFondoComercio : Inherits Galvelor.GARRATRA.Controles.Formul
     ''' IdCuest must be set before the form is shown, because loading fills the edits in pnlClaves
     ''' from that questionnaire instance.
     ''' </summary>
-    Private Sub frmPopUpActivos_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPopUpFondoComercio_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.lblEjercicioAnterior.Text = Comunes.Utils.Constantes.cAnyo_PublicacionCD.ToString
         'Cargamos la información que ya exista en los controles
         clsUtilPopup.InicializarCamposEdits(_idCuest, Me.pnlClaves)

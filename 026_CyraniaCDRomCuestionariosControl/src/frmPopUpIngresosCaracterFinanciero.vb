@@ -40,7 +40,7 @@ Public Class frmPopUpIngresosCaracterFinanciero
 
     End Sub
 
-    Private Sub frmPopUpActivos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPopUpIngresosCaracterFinanciero_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Headers come from the publication year: with cAnyo_PublicacionCD = 2009, they read 2010
         ' and 2009.

@@ -26,7 +26,7 @@ Public Class frmPopUpOperacionesInterrumpidas
         Me.Close()
     End Sub
 
-    Private Sub frmPopUpActivos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmPopUpOperacionesInterrumpidas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' The current year is cAnyo_PublicacionCD + 1, so 2009 shows 2010 and 2009.
         Me.lblEjercicioActual.Text = (Constantes.cAnyo_PublicacionCD + 1).ToString

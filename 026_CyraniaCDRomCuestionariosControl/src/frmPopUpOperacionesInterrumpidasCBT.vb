@@ -43,7 +43,7 @@ Public Class frmPopUpOperacionesInterrumpidasCBT
 	''' IdCuest and TrimestreActivo must be set before the form is shown, because Load already
 	''' uses them to fill the edits in pnlClaves.
 	''' </summary>
-	Private Sub frmPopUpActivos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Private Sub frmPopUpOperacionesInterrumpidasCBT_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		' Replaces the designer text with the publication constant plus two, e.g. 2010 gives
 		' "Trimestres de 2012".

@@ -51,7 +51,7 @@ Public Class frmPopUpPasivosVinculados
 
     End Sub
 
-    Private Sub frmPopUpActivos_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+    Private Sub frmPopUpPasivosVinculados_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
         'Lógica para cargar los desarrollos
         ' 1) Incluimos las etiquetas con los ejercicios

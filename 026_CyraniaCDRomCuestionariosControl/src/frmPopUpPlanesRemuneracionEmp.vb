@@ -47,7 +47,7 @@ Public Class frmPopUpPlanesRemuneracionEmp
     ''' Current year is the publication constant plus one, so a constant of 2009 shows 2010 and
     ''' 2009.
     ''' </summary>
-    Private Sub frmPopUpActivos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmPopUpPlanesRemuneracionEmp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         '-Obtenemos los años de proceso
         Me.lblEjercicioActual.Text = (Cyrania.CDRom.Comunes.Utils.Constantes.cAnyo_PublicacionCD + 1).ToString
         Me.lblEjercicioAnterior.Text = Cyrania.CDRom.Comunes.Utils.Constantes.cAnyo_PublicacionCD.ToString

@@ -35,7 +35,7 @@ Public Class frmPopUpReservaRevalorizacion
         Me.Close()
     End Sub
 
-    Private Sub frmPopUpActivos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPopUpReservaRevalorizacion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Replaces the designer's fixed year with the publication year.
         lblEjercicioAnterior.Text = Constantes.cAnyo_PublicacionCD.ToString
         ' IdCuest must be set before the form is shown, because Load fills the edits in pnlClaves

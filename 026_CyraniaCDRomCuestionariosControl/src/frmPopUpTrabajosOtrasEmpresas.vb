@@ -25,7 +25,7 @@ Public Class frmPopUpTrabajosOtrasEmpresas
         Me.Close()
     End Sub
 
-    Private Sub frmPopUpActivos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPopUpTrabajosOtrasEmpresas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Current column is publication year plus one: 2009 gives 2010 and 2009, replacing the
         ' designer texts.
