@@ -74,9 +74,9 @@ Public Class frmDestinoFicherosEnvioCBA
 	End Function
 	Private Function GenerarFicherosEnvio() As Boolean
 		Try
-			Dim rutaDtaObsOrigen3 As String = String.Empty
+			Dim idFicheroDat As String = String.Empty
 			Dim rutaDatOrigen As String = String.Empty
-			Dim rutaBinOrigen As String = String.Empty
+			Dim idFicheroAtt As String = String.Empty
 			Dim rutaAttOrigen As String = String.Empty
 			Dim rutaZipOrigen As String = String.Empty
 
@@ -85,9 +85,9 @@ Public Class frmDestinoFicherosEnvioCBA
 									0,
 									_datosEnvio.envioDesdeDepuracion,
 									_datosEnvio.documentosCuestionario,
-									rutaDtaObsOrigen3,
+									idFicheroDat,
 									rutaDatOrigen,
-									rutaBinOrigen,
+									idFicheroAtt,
 									rutaAttOrigen)
 			
 			_datosEnvio.rutaDatOrigen = rutaDatOrigen
