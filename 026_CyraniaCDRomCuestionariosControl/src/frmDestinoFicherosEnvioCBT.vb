@@ -128,9 +128,9 @@ Public Class frmDestinoFicherosEnvioCBT
     End Function
 
     Private Function GenerarFicherosEnvio() As Boolean
-        Dim mensajeErrorCyrania As String = String.Empty
+        Dim idFicheroDat As String = String.Empty
         Dim rutaDatOrigen As String = String.Empty
-        Dim rutaXsdOrigen As String = String.Empty
+        Dim idFicheroAtt As String = String.Empty
         Dim rutaAttOrigen As String = String.Empty
         Dim rutaZipOrigen As String = String.Empty
 
@@ -152,9 +152,9 @@ Public Class frmDestinoFicherosEnvioCBT
                                             , _datosEnvio.trimestreSeleccionado _
                                             , _datosEnvio.envioDesdeDepuracion _
                                             , _datosEnvio.documentosCuestionario _
-                                            , mensajeErrorCyrania _
+                                            , idFicheroDat _
                                             , rutaDatOrigen _
-                                            , rutaXsdOrigen _
+                                            , idFicheroAtt _
                                             , rutaAttOrigen _
                                             )
 
