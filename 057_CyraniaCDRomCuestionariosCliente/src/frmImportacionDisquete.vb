@@ -80,12 +80,12 @@ Public Class frmImportacionDisquete
             Dim bd As New clsImportacionDisquete(Negocio.clsDatosGlobales.CodigoAcceso, _importacionDesdeDepuracion)
 
             'ahora carga la BD_Externa a partir del fichero de intercambio
-            Dim errores As Boolean = False
+            Dim esPregrabado As Boolean = False
             Try
-                ' CargaDatosFichero returns True when loading found errors, so True here means
-                ' failure. A thrown exception and a True result both show the same message and
-                ' return False.
-                errores = bd.CargaDatosFichero(_idCuest, rutaFicheroIntercambio)
+                ' CargaDatosFichero returns True when the file holds a pre-recorded (Pregrabado)
+                ' product, which is refused here. A thrown exception and a True result both show
+                ' the same message and return False.
+                esPregrabado = bd.CargaDatosFichero(_idCuest, rutaFicheroIntercambio)
             Catch ex As Exception
                 'Falla al cargar el fichero de intercambio: Fichero con caracteres no utilizados
                 mensaje = My.Resources.Missatges.frmImportacionDisquete_FicheroCaracteresNoUtilizacion
@@ -95,7 +95,7 @@ Public Class frmImportacionDisquete
                 Return False
             End Try
 
-            If errores Then
+            If esPregrabado Then
                 'Falla al cargar el fichero de intercambio: Fichero con caracteres no utilizados
                 mensaje = My.Resources.Missatges.frmImportacionDisquete_FicheroCaracteresNoUtilizacion
                 Dim oFormulario As New Controles.frmErrores(mensaje, False)
