@@ -55,35 +55,35 @@ Public Class frmImportaciones
 
     Private Sub Aceptar()
 
-        Dim col As Boolean = False
+        Dim importacionOK As Boolean = False
         Dim tipo As String = String.Empty
         Dim ruta As String = String.Empty
 
         Try
 
             ' The ElseIf order only matters if several boxes are ticked. Casillas_CheckedChanged
-            ' keeps at most one ticked. With none ticked, col stays False and the dialog stays
+            ' keeps at most one ticked. With none ticked, importacionOK stays False and the dialog stays
             ' open.
             If Me.chkCuestionarioAnterior.Checked = CheckState.Checked Then
                 'Cuestionario anterior
-                col = ImportarAnterior()
+                importacionOK = ImportarAnterior()
             ElseIf Me.chkDisquete.Checked = CheckState.Checked Then
                 'Importador de Disquete
-                col = ImportarDisquete()
+                importacionOK = ImportarDisquete()
             ElseIf Me.chkXBRL.Checked = CheckState.Checked Then
                 'Importador de XBRL
-                col = ImportarXBRL()
+                importacionOK = ImportarXBRL()
             ElseIf Me.chkD2.Checked = CheckState.Checked Then
                 'Importador de D2
-                col = ImportarD2()
+                importacionOK = ImportarD2()
             ElseIf Me.chkCopiaSeguridad.Checked = CheckState.Checked Then
                 'Importador de Copia de seguridad
-                col = ImportarCopiaSeguridad()
+                importacionOK = ImportarCopiaSeguridad()
             End If
 
             ' When the import window is cancelled or fails, this dialog stays open so another
             ' source can be chosen.
-            If col Then
+            If importacionOK Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
