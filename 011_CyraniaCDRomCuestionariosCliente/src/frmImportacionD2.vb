@@ -109,7 +109,7 @@ Public Class frmImportacionD2
     Private Sub Aceptar()
 
         Dim mensaje As String
-        Dim descripcionError As String = String.Empty
+        Dim tipoImportacionXBRL As String = String.Empty
         Dim Titulo As String
         Dim RutaFicheroAImportar As String
 
@@ -126,7 +126,7 @@ Public Class frmImportacionD2
                 Dim hayComaValoresXBRL As Boolean = False
                 ' The two ByRef flags start empty and False here, so leftovers from an earlier
                 ' attempt in this dialog never show.
-                If ImportarDatos(RutaFicheroAImportar, descripcionError, hayComaValoresXBRL, mensaje) Then
+                If ImportarDatos(RutaFicheroAImportar, tipoImportacionXBRL, hayComaValoresXBRL, mensaje) Then
 
                     '-----------------------------------------------------------------------------------
                     'Ha ido todo correcto
