@@ -17,7 +17,7 @@ Public Class frmInicial
   Private Function Entrada() As Boolean
     Dim resultado_acceso As Boolean = False
     Dim visible_acceso As Boolean = True
-    Dim resultado_fechas As DialogResult
+    Dim resultado_login As DialogResult
     Dim fan_nuevo As Boolean = False
     Dim complemetar_fechas As Boolean = False
     Dim f1 As DateTime
@@ -39,14 +39,14 @@ Public Class frmInicial
       resultado_acceso = True
       If visible_acceso = True Then
         'muestra la ventana si es visible
-        resultado_fechas = frmAcceso.ShowDialog(Me)
+        resultado_login = frmAcceso.ShowDialog(Me)
         ResituaVentana()
       Else
-        resultado_fechas = DialogResult.OK
+        resultado_login = DialogResult.OK
       End If
 
       'un usuario existente tras pulsar aceptar
-      If resultado_fechas = DialogResult.OK Then
+      If resultado_login = DialogResult.OK Then
         clsDatosGlobales.CifEmpresa = frmAcceso.CIF
         clsDatosGlobales.CodigoAcceso = frmAcceso.CodigoEmpresa
         If frmAcceso.EsEmpresaNueva = True Then
@@ -113,7 +113,7 @@ Public Class frmInicial
 
     ' The result reflects only the last sign-in dialog. True means sign-in was accepted and the
     ' date dialogs were not cancelled.
-    Return (resultado_fechas = DialogResult.OK)
+    Return (resultado_login = DialogResult.OK)
   End Function
 
   Private Sub ResituaVentana()
