@@ -18,7 +18,7 @@ Public Class frmInicial
     Dim resultado_acceso As Boolean = False
     Dim visible_acceso As Boolean = True
     Dim resultado_login As DialogResult
-    Dim fan_nuevo As Boolean = False
+    Dim pedir_fecha_cierre As Boolean = False
     Dim complemetar_fechas As Boolean = False
     Dim f1 As DateTime
     Dim f2 As DateTime
@@ -50,17 +50,17 @@ Public Class frmInicial
         clsDatosGlobales.CifEmpresa = frmAcceso.CIF
         clsDatosGlobales.CodigoAcceso = frmAcceso.CodigoEmpresa
         If frmAcceso.EsEmpresaNueva = True Then
-          fan_nuevo = True
+          pedir_fecha_cierre = True
           clsConfigurador.ActualizaSubTipoCuestionario(clsDatosGlobales.TipoCuestionario, clsDatosGlobales.CifEmpresa, Enumeraciones.enumSubTipoCuestionario.Ninguno)
         Else
           ' An existing company with no saved quarter dates is asked for its closing date like a
           ' new one.
-          fan_nuevo = Not clsConfigurador.TieneFechasGrabadas(clsDatosGlobales.CifEmpresa)
+          pedir_fecha_cierre = Not clsConfigurador.TieneFechasGrabadas(clsDatosGlobales.CifEmpresa)
         End If
         'Para comprobar que la ruta de datos existe
         clsComunesAlviLia.CrearRutaDatos(clsDatosGlobales.IdCuest)
 
-        If fan_nuevo = True Then
+        If pedir_fecha_cierre = True Then
           Dim FechaCierre As New frmFechaCierre
           Dim resultado_cierre As DialogResult = FechaCierre.ShowDialog(Me)
           ResituaVentana()
