@@ -10,7 +10,7 @@ Public Class clsAcuseRecibo
     ''' call stamps the current date and time.
     ''' </summary>
     Public Shared Function GenerarAcuseRecibo(ByVal idCuest As IDInstCuest, ByVal nombreFicheroDat As String, ByVal listaDocs As List(Of String)) As Byte()
-        Dim esCba As Boolean = (idCuest.COD_TIPO_CUESTIONARIO = "CBT")
+        Dim esCbt As Boolean = (idCuest.COD_TIPO_CUESTIONARIO = "CBT")
         Dim listaCamposValores As New Dictionary(Of String, String)
         Dim cEjercicio As String = idCuest.COD_EJERCICIO.ToString
         Dim pdfOrigen As Byte()
@@ -18,7 +18,7 @@ Public Class clsAcuseRecibo
         ' The "CBT" type uses the CBT template, and its period also carries the quarter, e.g.
         ' year 2024, quarter 3 gives "2024-T3". Any other type uses the CBA template with the
         ' year alone.
-        If esCba Then
+        If esCbt Then
             pdfOrigen = My.Resources.AcuseReciboCBT
             cEjercicio = cEjercicio & "-T" & idCuest.COD_TRIMESTRE.ToString
         Else
