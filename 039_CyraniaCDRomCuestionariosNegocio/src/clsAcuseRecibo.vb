@@ -70,10 +70,10 @@ Public Class clsAcuseRecibo
         For Each registro As KeyValuePair(Of String, String) In campoValor
 
             Dim campo As String = registro.Key
-            Dim vorlor As String = registro.Value
+            Dim valor As String = registro.Value
 
 
-            form.SetField(campo, vorlor)
+            form.SetField(campo, valor)
             ' Field flag 1 is ReadOnly, so the stamped values cannot be edited in the viewer.
             form.SetFieldProperty(campo, "setfflags", 1, Nothing)
             ' Rebuilds the field appearance so the new value is shown.
