@@ -25,8 +25,8 @@ Public Class clsAcuseRecibo
             pdfOrigen = My.Resources.AcuseReciboCBA
         End If
 
-        Dim d As String = DateTime.Now.ToString("dd/MM/yyyy")
-        Dim h As String = DateTime.Now.ToString("HH:mm:ss")
+        Dim fecha As String = DateTime.Now.ToString("dd/MM/yyyy")
+        Dim hora As String = DateTime.Now.ToString("HH:mm:ss")
 
         ' Only the file name of the data file is kept. The documents are appended as given,
         ' e.g. "a.dat" plus {"b.pdf","c.pdf"} gives "a.dat," + line feed + "b.pdf, c.pdf".
@@ -43,8 +43,8 @@ Public Class clsAcuseRecibo
 
         ' These keys must match the form field names in both template PDFs.
         listaCamposValores.Add("cEjercicio", cEjercicio)
-        listaCamposValores.Add("cFecha", d)
-        listaCamposValores.Add("cHora", h)
+        listaCamposValores.Add("cFecha", fecha)
+        listaCamposValores.Add("cHora", hora)
         listaCamposValores.Add("cFicheros", ficheros)
 
         Return ModificarCampos(pdfOrigen, listaCamposValores)
