@@ -36,8 +36,8 @@ Public Class clsAcuseRecibo
             ficheros += "," & vbLf
         End If
         For pos As Integer = 0 To listaDocs.Count - 1
-            Dim x As String = listaDocs(pos)
-            ficheros += x & If(pos < listaDocs.Count - 1, ", ", "")
+            Dim documento As String = listaDocs(pos)
+            ficheros += documento & If(pos < listaDocs.Count - 1, ", ", "")
         Next
 
 
