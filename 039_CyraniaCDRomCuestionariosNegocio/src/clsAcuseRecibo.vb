@@ -75,7 +75,7 @@ Public Class clsAcuseRecibo
 
             form.SetField(campo, valor)
             ' Field flag 1 is ReadOnly, so the stamped values cannot be edited in the viewer.
-            form.SetFieldProperty(campo, "setfflags", 1, Nothing)
+            form.SetFieldProperty(campo, "setfflags", PdfFormField.FF_READ_ONLY, Nothing)
             ' Rebuilds the field appearance so the new value is shown.
             form.RegenerateField(campo)
         Next registro
