@@ -108,12 +108,12 @@ Public Class clsCopiaSeguridadWebRecupera
             'Comprobamos que la copia de seguridad no es de un subtipo de cuestionario diferente al que hay en la BD (si no es trimestral)
             If Not clsCopiaSeguridadWebApi.EsTrimestral(idCuest) Then
                 If empresaBD.subt <> idCuest.COD_SUBTIPO_CUESTIONARIO Then
-                    Dim str1, str2 As String
+                    Dim descSubtipoCopia, descSubtipoActual As String
                     ' Any subtype other than "N" is shown as "Reducido", including unexpected
                     ' codes.
-                    str1 = If(empresaBD.subt = "N", "Normal", "Reducido")
-                    str2 = If(idCuest.COD_SUBTIPO_CUESTIONARIO = "N", "Normal", "Reducido")
-                    mensError = String.Format(My.Resources.Missatges.CopiaSeguridadNoCoincidenSubtipos, str1, str2)
+                    descSubtipoCopia = If(empresaBD.subt = "N", "Normal", "Reducido")
+                    descSubtipoActual = If(idCuest.COD_SUBTIPO_CUESTIONARIO = "N", "Normal", "Reducido")
+                    mensError = String.Format(My.Resources.Missatges.CopiaSeguridadNoCoincidenSubtipos, descSubtipoCopia, descSubtipoActual)
                     Return False
                 End If
             End If
