@@ -18,27 +18,27 @@ Public Class ExportadorDocumentosAlviLia
         ' The evneniaAttachments node exists only after IniciarDocumentosCuestionario. Before
         ' that, nodoPadre is Nothing.
         Dim nodoPadre As XmlNode = _datosAdjuntos.SelectSingleNode("/miroRen/evneniaAttachments")
-        Dim nodoemento As XmlElement = _datosAdjuntos.CreateElement("evneniaAttachment")
+        Dim nodoAdjunto As XmlElement = _datosAdjuntos.CreateElement("evneniaAttachment")
 
-        nodoemento.SetAttribute("evneniaAttachmentName", nombreFichero)
-        nodoemento.SetAttribute("evneniaAttachmentPath", String.Empty)
+        nodoAdjunto.SetAttribute("evneniaAttachmentName", nombreFichero)
+        nodoAdjunto.SetAttribute("evneniaAttachmentPath", String.Empty)
         ' Uses the same invariant format that ImportadorDocumentosAlviLia parses. Any other
         ' format would be read back as the current time.
-        nodoemento.SetAttribute("evneniaAttachmentDate", ConvertirDateTime2VCal(fechaFichero))
-        nodoemento.SetAttribute("evneniaAttachmentSize", tamano.ToString)
-        nodoemento.SetAttribute("evneniaAttachmentLink", String.Empty)
+        nodoAdjunto.SetAttribute("evneniaAttachmentDate", ConvertirDateTime2VCal(fechaFichero))
+        nodoAdjunto.SetAttribute("evneniaAttachmentSize", tamano.ToString)
+        nodoAdjunto.SetAttribute("evneniaAttachmentLink", String.Empty)
         If modificado Then
-            nodoemento.SetAttribute("evneniaAttachmentModificat", "1")
+            nodoAdjunto.SetAttribute("evneniaAttachmentModificat", "1")
         Else
-            nodoemento.SetAttribute("evneniaAttachmentModificat", "0")
+            nodoAdjunto.SetAttribute("evneniaAttachmentModificat", "0")
         End If
-        nodoemento.SetAttribute("evneniaAttachmentModificable", "1")
-        nodoemento.SetAttribute("evneniaAttachmentCategoria", categoria)
+        nodoAdjunto.SetAttribute("evneniaAttachmentModificable", "1")
+        nodoAdjunto.SetAttribute("evneniaAttachmentCategoria", categoria)
         ' Content is stored as Base64 with line breaks. Convert.FromBase64String on import
         ' ignores that whitespace.
-        nodoemento.InnerText = Convert.ToBase64String(contenidoFichero, Base64FormattingOptions.InsertLineBreaks)
+        nodoAdjunto.InnerText = Convert.ToBase64String(contenidoFichero, Base64FormattingOptions.InsertLineBreaks)
 
-        nodoPadre.AppendChild(nodoemento)
+        nodoPadre.AppendChild(nodoAdjunto)
 
     End Sub
 
