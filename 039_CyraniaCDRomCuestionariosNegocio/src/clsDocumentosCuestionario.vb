@@ -49,7 +49,7 @@ Public Class clsDocumentosCuestionario
     Dim codCategoria As String
     Dim fechaDocumento As Date
     Dim tamanoDoc As Integer
-    Dim custodio As Byte()
+    Dim contenido As Byte()
 
     'Valida la clave primaria del objeto de institución del cuestionario
     ValidaUKIdInstCuest(idCuest)
@@ -77,7 +77,7 @@ Public Class clsDocumentosCuestionario
       For i As Integer = 0 To _importadorDocumentos.ObtenerNumAdjuntos() - 1
         ' The name, size, date and category of attachment i come back through the other
         ' arguments.
-        custodio = _importadorDocumentos.ObtenerAdjunto(i, nombreDocumento, tamanoDoc, fechaDocumento, codCategoria)
+        contenido = _importadorDocumentos.ObtenerAdjunto(i, nombreDocumento, tamanoDoc, fechaDocumento, codCategoria)
         rutaDocumento = DameRutaDocumento(pathLocalDocumentos, nombreDocumento)
         drDocumento = ds.CDROM_DOCUMENTOS.NewCDROM_DOCUMENTOSRow()
         drDocumento.NOMBRE_EXTERNO = nombreDocumento
@@ -98,7 +98,7 @@ Public Class clsDocumentosCuestionario
         drDocumento.PATH_LOCAL = rutaDocumento
         ds.CDROM_DOCUMENTOS.AddCDROM_DOCUMENTOSRow(drDocumento)
         'Escribe el fichero en disco
-        EscribirFichero(rutaDocumento, custodio, fechaDocumento)
+        EscribirFichero(rutaDocumento, contenido, fechaDocumento)
       Next
       _importadorDocumentos.DescargaDocumentosCuestionario()
 
@@ -154,7 +154,7 @@ Public Class clsDocumentosCuestionario
     ' file throws before a row is added.
     Dim fichero As FileInfo
     Dim pathLocalDocumentos As String
-    Dim custodio As Byte()
+    Dim contenido As Byte()
 
     'Valida la clave primaria del objeto de institución del cuestionario
     ValidaUKIdInstCuest(idCuest)
@@ -173,7 +173,7 @@ Public Class clsDocumentosCuestionario
 
     Try
       fichero = New FileInfo(rutaFichero)
-      custodio = File.ReadAllBytes(fichero.FullName)
+      contenido = File.ReadAllBytes(fichero.FullName)
     Catch ex As Exception
       Throw New Exception(My.Resources.Missatges.FicheroAdjuntoOrigenNoLeible + rutaFichero, ex)
     End Try
@@ -199,7 +199,7 @@ Public Class clsDocumentosCuestionario
     ds.CDROM_DOCUMENTOS.AddCDROM_DOCUMENTOSRow(drDocumento)
 
     'Copia el fichero al directorio local de documentos del cuestionario
-    EscribirFichero(pathLocalDocumentos + fichero.Name, custodio, fichero.LastWriteTime)
+    EscribirFichero(pathLocalDocumentos + fichero.Name, contenido, fichero.LastWriteTime)
 
     fichero = Nothing
 
