@@ -142,7 +142,7 @@ Public Class clsUtilPopup
                         ' Length of the formatted value, sign included: MAXIMO 99999 gives 5,
                         ' MINIMO -100 gives 4.
                         longitudMaximaMaximo = row.MAXIMO.ToString.Length
-                        configuracionClave.rangoMaximo = CDec(row.MAXIMO)
+                        configuracionClave.rangoMaximo = row.MAXIMO
                         configuracionClave.tieneRangoMaximo = True
                     Else
                         longitudMaximaMaximo = 0
@@ -151,7 +151,7 @@ Public Class clsUtilPopup
                     End If
                     If Not row.IsMINIMONull Then
                         longitudMaximaMinimo = row.MINIMO.ToString.Length
-                        configuracionClave.rangoMinimo = CDec(row.MINIMO)
+                        configuracionClave.rangoMinimo = row.MINIMO
                         configuracionClave.tieneRangoMinimo = True
                     Else
                         longitudMaximaMinimo = 0
@@ -241,7 +241,7 @@ Public Class clsUtilPopup
                                 ' As in the annual version, the length is that of the
                                 ' formatted value, sign and decimals included.
                                 longitudMaximaMaximo = row.MAXIMO.ToString.Length
-                                configuracionClave.rangoMaximo = CDec(row.MAXIMO)
+                                configuracionClave.rangoMaximo = row.MAXIMO
                                 configuracionClave.tieneRangoMaximo = True
                             Else
                                 longitudMaximaMaximo = 0
@@ -250,7 +250,7 @@ Public Class clsUtilPopup
                             End If
                             If Not row.IsMINIMONull Then
                                 longitudMaximaMinimo = row.MINIMO.ToString.Length
-                                configuracionClave.rangoMinimo = CDec(row.MINIMO)
+                                configuracionClave.rangoMinimo = row.MINIMO
                                 configuracionClave.tieneRangoMinimo = True
                             Else
                                 longitudMaximaMinimo = 0
