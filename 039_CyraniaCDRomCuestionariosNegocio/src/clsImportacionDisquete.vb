@@ -70,7 +70,7 @@ Public Class clsImportacionDisquete
 
         For Each producto As datosProducto In datosProductos
 
-            dsClaveValor = DirectCast(Cyrania.CDRom.Comunes.Productos.FicheroIntercambio.Producto2DsClaveValor(producto), Bd.DSTClaveValor)
+            dsClaveValor = Cyrania.CDRom.Comunes.Productos.FicheroIntercambio.Producto2DsClaveValor(producto)
 
             'Si se trata de un cuestionario Bancaire solo se puede recoger un producto
             If idCuest.COD_TIPO_CUESTIONARIO = "CBA" Then
