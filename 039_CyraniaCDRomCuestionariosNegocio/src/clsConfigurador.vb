@@ -33,11 +33,9 @@ Public Class clsConfigurador
     ''' <remarks>Devuelve la misma configuración con la que se arrancó la aplicación si ya se ha accedido antes. Si es la primera vez que se accede, 
     ''' la extrae del fichero de bases de datos correspondiente</remarks>
     Public Shared Function DameConfiguracion(ByVal tipoCuestionario As Comunes.Utils.Enumeraciones.enumTipoCuestionario) As DSTConfigCuestionarios
-        Dim ds As DSTConfigCuestionarios
         Dim configurador As ConfiguradorCuestionarios
         configurador = New ConfiguradorCuestionarios()
-        ds = configurador.DameConfiguracionActual(tipoCuestionario)
-        Return ds
+        Return configurador.DameConfiguracionActual(tipoCuestionario)
     End Function
 
     ''' <summary>
