@@ -72,7 +72,6 @@ Public Class frmCambios
     ''' change is made only after the user answers Si, and the result is False if the user declines.
     ''' </summary>
     Private Function CambiarSubTipoCuestionario() As Boolean
-        Dim subtipoCuestionarioActual As enumSubTipoCuestionario
         Dim subtipoCuestionarioNuevo As enumSubTipoCuestionario
         Dim descSubtipoActual As String
         Dim descSubtipoNuevo As String
