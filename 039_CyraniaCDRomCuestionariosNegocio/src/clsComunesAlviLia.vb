@@ -304,13 +304,10 @@ Public Class clsComunesAlviLia
     ''' header.
     ''' </summary>
     Public Shared Function ObtenerPrefijoFicheroDatos(ByVal idCuest As IDInstCuest) As String
-        Dim prefijo As String
         Dim trimestral As Boolean
 
         trimestral = (idCuest.COD_TIPO_CUESTIONARIO = "CBT")
-        prefijo = idCuest.COD_EJERCICIO.ToString + Cyrania.CDRom.Comunes.AccesoRecursos.DirectoriosCuestionarios.DigitoAplicacion(trimestral).ToString
-
-        Return prefijo
+        Return idCuest.COD_EJERCICIO.ToString + Cyrania.CDRom.Comunes.AccesoRecursos.DirectoriosCuestionarios.DigitoAplicacion(trimestral).ToString
     End Function
 
 #Region " PFD: Desde alviLia "
