@@ -1010,7 +1010,7 @@ Partial Public Class frmDepuracion
 
     Private Sub RealizarEnvioFicheros()
 
-        Dim quieroCambios As Boolean
+        Dim esDepurado As Boolean
         Dim numRelacionesIncumplidas As Integer
         Dim numRelacionesReduIncumplidas As Integer
         Dim numIncorrectos As Integer
@@ -1032,18 +1032,18 @@ Partial Public Class frmDepuracion
 
                 End If
 
-                quieroCambios = False
+                esDepurado = False
 
                 If Me._esTrimestral Then
-                    clsConfigurador.DameDepuracionCBT(Me._idCuest.COD_ID_EMPRESA, Me._idCuest.COD_TRIMESTRE, quieroCambios, numRelacionesIncumplidas, numRelacionesReduIncumplidas, numIncorrectos)
+                    clsConfigurador.DameDepuracionCBT(Me._idCuest.COD_ID_EMPRESA, Me._idCuest.COD_TRIMESTRE, esDepurado, numRelacionesIncumplidas, numRelacionesReduIncumplidas, numIncorrectos)
                 Else
-                    clsConfigurador.DameDepuracionCBA(Me._idCuest.COD_ID_EMPRESA, quieroCambios, numRelacionesIncumplidas, numRelacionesReduIncumplidas, numIncorrectos, tipoImportacion, busquedaVacios, busquedaIncorrectos)
+                    clsConfigurador.DameDepuracionCBA(Me._idCuest.COD_ID_EMPRESA, esDepurado, numRelacionesIncumplidas, numRelacionesReduIncumplidas, numIncorrectos, tipoImportacion, busquedaVacios, busquedaIncorrectos)
                 End If
 
                 ' AndAlso binds tighter than OrElse, so this reads (changed since the last debug
-                ' run AndAlso panel hidden) OrElse quieroCambios = False. When quieroCambios is
+                ' run AndAlso panel hidden) OrElse esDepurado = False. When esDepurado is
                 ' False, the rules are re-run and nothing is sent, whatever the other flags say.
-                If Me._modificacionesDespuesDepurar AndAlso depuracion.MostrarDepuracion = False OrElse quieroCambios = False Then
+                If Me._modificacionesDespuesDepurar AndAlso depuracion.MostrarDepuracion = False OrElse esDepurado = False Then
                     GestorMensajes.Mensaje.MostrarInformacion(Missatges.ModificacionesEnCuestionarioPasoReglasEnvio, Missatges.MsgBox_Caption_GeneracionFicherosEnvio, Me)
                     Me.Depurar(False)
 
