@@ -1011,12 +1011,12 @@ Partial Public Class frmDepuracion
     Private Sub RealizarEnvioFicheros()
 
         Dim esDepurado As Boolean
-        Dim numRelacionesIncumplidas As Integer
-        Dim numRelacionesReduIncumplidas As Integer
-        Dim numIncorrectos As Integer
-        Dim tipoImportacion As Integer
-        Dim busquedaVacios As Integer
-        Dim busquedaIncorrectos As Integer
+        Dim basicasCumplidas As Integer
+        Dim basicasExplicadas As Integer
+        Dim basicasIncumplidas As Integer
+        Dim complementariasCumplidas As Integer
+        Dim complementariasExplicadas As Integer
+        Dim complementariasIncumplidas As Integer
 
         If depuracion.GuardaValorCampoActivo(True) = True Then
             If Not Me._modificacionesPendientes OrElse Me.GuardarCuestionario(True) Then
@@ -1035,9 +1035,9 @@ Partial Public Class frmDepuracion
                 esDepurado = False
 
                 If Me._esTrimestral Then
-                    clsConfigurador.DameDepuracionCBT(Me._idCuest.COD_ID_EMPRESA, Me._idCuest.COD_TRIMESTRE, esDepurado, numRelacionesIncumplidas, numRelacionesReduIncumplidas, numIncorrectos)
+                    clsConfigurador.DameDepuracionCBT(Me._idCuest.COD_ID_EMPRESA, Me._idCuest.COD_TRIMESTRE, esDepurado, basicasCumplidas, basicasExplicadas, basicasIncumplidas)
                 Else
-                    clsConfigurador.DameDepuracionCBA(Me._idCuest.COD_ID_EMPRESA, esDepurado, numRelacionesIncumplidas, numRelacionesReduIncumplidas, numIncorrectos, tipoImportacion, busquedaVacios, busquedaIncorrectos)
+                    clsConfigurador.DameDepuracionCBA(Me._idCuest.COD_ID_EMPRESA, esDepurado, basicasCumplidas, basicasExplicadas, basicasIncumplidas, complementariasCumplidas, complementariasExplicadas, complementariasIncumplidas)
                 End If
 
                 ' AndAlso binds tighter than OrElse, so this reads (changed since the last debug
