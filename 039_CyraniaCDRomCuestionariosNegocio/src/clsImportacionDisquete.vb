@@ -201,10 +201,10 @@ Public Class clsImportacionDisquete
         Dim valCmp As ValorCampExpr
         Dim clValor As eTipoClave
         Dim esCBT As Boolean
-        Dim primerPeriodoValido As Integer
+        Dim ultimoPeriodoImportado As Integer
         Dim primerTrimestre As Integer, ultimoTrimestre As Integer
 
-        primerPeriodoValido = 1
+        ultimoPeriodoImportado = 1
 
         esCBT = idCuest.COD_TIPO_CUESTIONARIO = "CBT"
         If esCBT = True Then
@@ -232,7 +232,7 @@ Public Class clsImportacionDisquete
 
                     ' Periods ascend, so this ends as the highest period imported. It stays 1 when
                     ' none is imported.
-                    primerPeriodoValido = trimestre
+                    ultimoPeriodoImportado = trimestre
 
                     iter = formulValorActual.GetEnumerator
 
@@ -287,14 +287,14 @@ Public Class clsImportacionDisquete
         Else
             'con los CBT hay que tener en cuenta que se trata mensualmente primero y trimestralmente despues, 
             'y que no todos los meses se importan. Por lo que al final, habra que ver el mes mas alejado del trimestre actual que se envio
-            If primerPeriodoValido >= clsDatosGlobales.TrimestreMaximoEnvio Then 'mira cual ha sido el periodo más lejano que se ha enviado
+            If ultimoPeriodoImportado >= clsDatosGlobales.TrimestreMaximoEnvio Then 'mira cual ha sido el periodo más lejano que se ha enviado
                 'y se deja listo para el siguiente
-                primerPeriodoValido += 1
+                ultimoPeriodoImportado += 1
                 ' With TrimestreMaximoEnvio at 3, importing up to period 3 stores 4, and importing
                 ' period 4 stores 5. A highest period below 3 changes nothing.
-                clsConfigurador.ActualizaTrimestreActual(idCuest.COD_ID_EMPRESA, primerPeriodoValido)
+                clsConfigurador.ActualizaTrimestreActual(idCuest.COD_ID_EMPRESA, ultimoPeriodoImportado)
                 'y se actualiza en el cache
-                clsDatosGlobales.TrimestreMaximoEnvio = primerPeriodoValido
+                clsDatosGlobales.TrimestreMaximoEnvio = ultimoPeriodoImportado
             End If
         End If
 
