@@ -41,7 +41,7 @@ Public Class frmImportacionXBRL
     Private Sub Aceptar()
         Dim textoCaption As String
         Dim textoMensaje As String
-        Dim textoPoderError As String
+        Dim textoError As String
         Dim tipoImportacionXBRL As String = String.Empty
         textoCaption = My.Resources.Missatges.MsgBox_Caption_ImportacionXBRL
 
@@ -87,8 +87,8 @@ Public Class frmImportacionXBRL
                     GestorMensajes.Mensaje.MostrarExclamacion(textoMensaje, textoCaption, Me)
                 End If
             Catch ex As Exception
-                textoPoderError = My.Resources.Missatges.XBRLErrorImportacion
-                GestorMensajes.Mensaje.MostrarError(textoPoderError, ex, textoCaption, Me)
+                textoError = My.Resources.Missatges.XBRLErrorImportacion
+                GestorMensajes.Mensaje.MostrarError(textoError, ex, textoCaption, Me)
             End Try
         End If
     End Sub
