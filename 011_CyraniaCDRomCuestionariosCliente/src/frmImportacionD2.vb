@@ -10,7 +10,6 @@ Imports Galvelor.GARRATRA.Controles
 Imports System.IO
 Imports System.Collections.Generic
 Imports Cyrania.CDRom.Cuestionarios.Controles
-Imports Cyrania.CDRom.Cuestionarios.Controles.enumeraciones
 
 Public Class frmImportacionD2
 

@@ -1,12 +1,9 @@
 Imports BradeTo.D2.Utiles
-Imports BradeTo.D2.DataSetsCDRom.CDRom.AgenteAplicacion
-Imports BradeTo.D2.Depuracion.Funciones
 Imports bradeto.d2.Depuracion.Formularios
 Imports System
 Imports System.IO
 Imports Itextsharp.text
 Imports Itextsharp.text.pdf
-Imports SYTETEC = Galvelor.GARRATRA.Utiles.ComponenteGalvelor
 Imports System.Xml
 Imports System.Xml.Linq
 Imports RalvaRia

@@ -1,8 +1,6 @@
 Imports Galvelor.GARRATRA.Utiles
 Imports System.IO
 Imports System.Diagnostics
-Imports BradeTo.D2.Constantes
-Imports Galvelor.alviLia.NetTramitBase.Interfaces
 Imports BradeTo.D2.Utiles
 ''' <summary>
 ''' Read-only dialog; every value is copied into the controls once, in the constructor.

@@ -2,7 +2,6 @@ Imports Cyrania.CDRom.Depuracion.Interfaz
 Imports Cyrania.CDRom.Comunes.Controles
 Imports Cyrania.CDRom.Comunes.Datos.DataSets
 Imports Cyrania.CDRom.Comunes.Utils.Constantes
-Imports Galvelor.alviLia.NetTramit
 
 Public Class frmPopUpPasivosVinculados
     Inherits Galvelor.GARRATRA.Controles.Formulario.Formulario

@@ -1,7 +1,5 @@
 #Region " Importación de espacios de nombre "
 
-Imports Galvelor.MiroRen
-Imports Galvelor.alviLia.NetTramitBase.DBaseStaticTools.ValueTreater
 Imports Galvelor.GARRATRA.Controles
 Imports Cyrania.CDRom.Comunes.Controles
 Imports Cyrania.CDRom.Comunes.Datos.DataSets

@@ -6,7 +6,6 @@ Imports Cyrania.CDRom.Depuracion.Formularios.ReglasFormulas
 Imports Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion
 Imports Cyrania.CDRom.Depuracion.Interfaz
 Imports Cyrania.CDRom.Metadatos.Interfaz
-Imports Cyrania.CDRom.Metadatos.Negocio.Depuracion
 Imports Galvelor.alviLia.CompiladorExpresiones
 Imports Cyrania.CDRom.Comunes.Datos.DataSets
 Imports Cyrania.CDRom.Comunes.Utils

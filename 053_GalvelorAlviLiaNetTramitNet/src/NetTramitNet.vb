@@ -2,7 +2,6 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports Galvelor.alviLia.Visor
 Imports Galvelor.alviLia.Visor.Negocio
-Imports Galvelor.alviLia.NetTramitBaseInterfaces
 Imports Galvelor.alviLia.Visor.Base
 Imports Galvelor.alviLia.MiroRen
 Imports System.Drawing

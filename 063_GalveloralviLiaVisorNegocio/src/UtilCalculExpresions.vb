@@ -2,7 +2,6 @@ Imports System.Text
 
 Imports Galvelor.AlviLia.Expresions
 Imports Galvelor.AlviLia.CompiladorExpresiones
-Imports Galvelor.alviLia.CompiladorExpresiones.IFuncioOperador.eSymbolType
 Imports Galvelor.alviLia.Visor.Base
 Imports System.Globalization
 

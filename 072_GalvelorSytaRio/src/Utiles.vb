@@ -4,7 +4,6 @@ Imports System.Text
 Imports iTextSharp.text
 Imports iTextSharp.text.pdf
 Imports System.IO
-Imports iTextSharp.text.log
 Imports System.Runtime.InteropServices
 Imports System.Security.Permissions
 Imports System.Runtime.InteropServices.ComTypes

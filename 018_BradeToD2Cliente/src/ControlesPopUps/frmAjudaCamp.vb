@@ -1,4 +1,3 @@
-Imports BradeTo.Dataset2
 Imports BradeTo.D2.Depuracion.Interfaz
 
 Namespace ControlesPopUps

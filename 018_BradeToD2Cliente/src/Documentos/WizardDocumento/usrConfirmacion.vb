@@ -1,4 +1,3 @@
-Imports Pelnefen.FirmaExterna.CertificadoBase64
 Imports System.Web
 Imports BradeTo.D2.Utiles
 
