@@ -252,7 +252,7 @@ namespace Galvelor.AlviLia.Cyrania.CuestCyrania
         {
             if (infos.ContainsKey(strCamp))
             {
-                return (int) infos[strCamp];
+                return ((InfoCamps) infos[strCamp]).longi;
             }
             return -1;
         }

@@ -44,5 +44,14 @@ namespace Galvelor.AlviLia.Cyrania.CuestCyrania.Tests
             parcial.Ejercicio = "2022";
             Assert.False(parcial.Equals(id));
         }
+
+        [Fact]
+        public void LongitudDeLosCampos()
+        {
+            IdFormulCyrania id = new IdFormulCyrania();
+            Assert.Equal(15, id.GetCampLongi("ID_EMPRESA"));
+            Assert.Equal(80, id.GetCampLongi("D_RAZON_SOCIAL"));
+            Assert.Equal(-1, id.GetCampLongi("C1"));
+        }
     }
 }
