@@ -111,6 +111,12 @@ Partial Public Class EvneniaImgViewer_UC
 
     Public Sub LoadImg(ByVal sPathDir As String, ByVal sFilter As String)
 
+        ' As in the load from an array of paths: a worker still running is stopped and waited for.
+        If BackgroundWorker.IsBusy Then _mgr.PararCarga = True
+        While BackgroundWorker.IsBusy
+            Application.DoEvents()
+        End While
+
         ' A folder load always resets the control, unlike the byte-array loads, which go through
         ' checkInicializado.
         Me.Inicializar()

@@ -595,6 +595,13 @@ Partial Public Class EvneniaImgViewer_UC
         Dim d As DataSet
         Dim myStringArray As String
 
+        ' A worker still running from an earlier load is stopped and waited for first, so the
+        ' list is not cleared under it and RunWorkerAsync below can start it again.
+        If BackgroundWorker.IsBusy Then _mgr.PararCarga = True
+        While BackgroundWorker.IsBusy
+            Application.DoEvents()
+        End While
+
         checkInicializado()
 
         Try
@@ -620,8 +627,7 @@ Partial Public Class EvneniaImgViewer_UC
                 Galvelor.Viewer.LorvaLio.Globals.MaAxImgindex = _TotalImgCount - 1
             End If
             Me.StatusStripIMG.Visible = True
-            ' This starts before the selectors are filled. RunWorkerAsync throws if the worker is
-            ' still running from an earlier load, which sends this load to the catch.
+            ' This starts before the selectors are filled.
             BackgroundWorker.RunWorkerAsync()
 
             _vwr.Img = _mgr.GetImg(0)

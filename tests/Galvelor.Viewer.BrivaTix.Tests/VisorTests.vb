@@ -174,6 +174,12 @@ Public Class VisorTests
         _visor.LoadImg(New String() {Path.Combine(_dir, "b.jpg"), Path.Combine(_dir, "a.png")})
         Assert.Equal(New Size(80, 120), Tamano())
         Assert.Equal(2, _visor.GetImgsVisor.Length)
+        ' otra lista enseguida, con la carga de la anterior aún en marcha, y luego una carpeta con filtro
+        _visor.LoadImg(New String() {Path.Combine(_dir, "a.png")})
+        Assert.Equal(New Size(300, 200), Tamano())
+        Assert.Single(_visor.GetImgsVisor)
+        _visor.LoadImg(_dir, "*.jpg")
+        Assert.Equal(New Size(80, 120), Tamano())
 
         _visor.LoadImg(New Byte()() {File.ReadAllBytes(Path.Combine(_dir, "a.png"))})
         Assert.Equal(New Size(300, 200), Tamano())
