@@ -638,9 +638,9 @@ Partial Public Class EvneniaImgViewer_UC
                                     End If
                             End Select
 
-                            ' If the requested count is larger than the number of entries, the end
-                            ' is clamped to the last entry.
-                            If (NumItemsImprimir > _OrderArray.Count) Then
+                            ' If the requested end is past the last entry, the end is clamped to
+                            ' the last entry.
+                            If (FinalPrint > _OrderArray.Count - 1) Then
 
                                 FinalPrint = _OrderArray.Count - 1
 

@@ -16,6 +16,8 @@ Public Class VisorTests
     Private WithEvents _reloj As New Timer With {.Interval = 50}
     ''' <summary>Páginas de la última vista previa que se ha mostrado.</summary>
     Private _paginasVista As Integer
+    ''' <summary>Primera y última página que se teclean en el diálogo de impresión (Nothing: todas).</summary>
+    Private _rangoImpresion As String()
 
     Public Sub New()
         Directory.CreateDirectory(_dir)
@@ -98,7 +100,19 @@ Public Class VisorTests
                 _mensajes.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = DialogResult.OK
             ElseIf f.Visible AndAlso f.GetType().Name = "DialogForm" Then
-                ' el diálogo de impresión se acepta como está
+                ' el diálogo de impresión se acepta como está, o con las páginas tecleadas
+                If _rangoImpresion IsNot Nothing Then
+                    Dim rango As Control = f.Controls.Cast(Of Control)().First(Function(c) c.Text = "Print range")
+                    rango.Controls.OfType(Of RadioButton)().First(Function(r) r.Text = "Pa&ges").PerformClick()
+                    Dim cajas = rango.Controls.OfType(Of TextBox)().OrderBy(Function(t) t.Left).ToList()
+                    For i As Integer = 0 To 1
+                        cajas(i).Focus()
+                        cajas(i).SelectAll()
+                        For Each c As Char In _rangoImpresion(i)
+                            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cajas(i), {Message.Create(cajas(i).Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+                        Next
+                    Next
+                End If
                 CType(f.AcceptButton, Button).PerformClick()
             ElseIf f.Visible AndAlso TypeOf f Is PrintPreviewDialog Then
                 ' la vista previa se cierra en cuanto ha hecho sus páginas, y se cuentan
@@ -369,6 +383,20 @@ Public Class VisorTests
             Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
             Assert.Equal(5, paginas)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Impresion_de_un_rango_que_pasa_de_la_ultima_pagina()
+        Abrir()
+        _visor.LoadImg(_dir)
+        Dim paginas As Integer
+        Dim documento = CType(GetType(EvneniaImgViewer_UC).GetProperty("m_PrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Printing.PrintDocument)
+        AddHandler documento.PrintPage, Sub() paginas += 1
+        ' de cinco páginas, de la 4 a la 7: salen la 4 y la 5
+        _rangoImpresion = {"4", "7"}
+        Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
+        Assert.Equal(2, paginas)
+        Assert.Empty(_mensajes)
     End Sub
 
     <Fact>
