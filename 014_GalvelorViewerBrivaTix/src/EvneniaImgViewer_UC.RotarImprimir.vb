@@ -611,9 +611,11 @@ Partial Public Class EvneniaImgViewer_UC
                             final = FinalPrint
 
                         Case PrintRange.CurrentPage ' Se ha seleccionado imprimir la página actual.
-                            ' The range starts at _mgr.indexImg and runs to the last entry.
-                            InicioPrint = _mgr.indexImg
-                            FinalPrint = _OrderArray.Count - 1
+                            ' Only the entry shown: the first one of the current image, or the page
+                            ' shown when that image is a multi-page TIFF.
+                            InicioPrint = _ImgArray.IndexOf(CStr(ImgIndex))
+                            If _TifArray(InicioPrint) <> "999999" AndAlso SelTif() = 1 Then InicioPrint += CInt(tscboSelTif.ComboBox.Text) - 1
+                            FinalPrint = InicioPrint
                             NumItemsImprimir = 1
                             Inicio = InicioPrint
                             final = FinalPrint
