@@ -14,9 +14,10 @@ Partial Public Class EvneniaImgViewer_UC
 #Region "FloatingCrop"
 
     ''' <summary>
-    ''' When the image is scaled and the correction flag is set, the crop values are multiplied by
+    ''' When the image is scaled and the correction flag is set, the crop rectangle is multiplied by
     ''' the factor. For example, a factor of 2.0 turns (10, 20, 30, 40) into (20, 40, 60, 80). CInt
-    ''' rounds to even, so 1.5 becomes 2 and 2.5 also becomes 2.
+    ''' rounds to even, so 1.5 becomes 2 and 2.5 also becomes 2. The angle, which scaling does not
+    ''' change, is returned as it is.
     ''' </summary>
     Public Sub getAngleRectangle(ByRef angle As Double, ByRef rect As Rectangle)
         Try
@@ -43,7 +44,6 @@ Partial Public Class EvneniaImgViewer_UC
 
 
                 _FloatCrop.getAngleRectangle(angle, rect)
-                angle *= correccio
                 rect.X *= correccio
                 rect.Y *= correccio
                 rect.Width *= correccio
@@ -75,7 +75,6 @@ Partial Public Class EvneniaImgViewer_UC
                 correccio = CInt(FactorResolucionParcal)
             End If
 
-            angle /= correccio
             rect.X /= correccio
             rect.Y /= correccio
             rect.Width /= correccio

@@ -488,8 +488,8 @@ Public Class VisorTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub Zoom_de_una_imagen_de_150_ppp_escalada()
+    ''' <summary>d.jpg, 300x200 verde a 150 puntos por pulgada.</summary>
+    Private Function Jpeg150() As String
         Dim ruta As String = Path.Combine(_dir, "d.jpg")
         Dim ms As New MemoryStream
         Imagen(300, 200, Color.Green).Save(ms, ImageFormat.Jpeg)
@@ -497,6 +497,12 @@ Public Class VisorTests
         Dim jpg() As Byte = ms.ToArray()
         jpg(13) = 1 : jpg(15) = 150 : jpg(17) = 150
         File.WriteAllBytes(ruta, jpg)
+        Return ruta
+    End Function
+
+    <Fact>
+    Public Sub Zoom_de_una_imagen_de_150_ppp_escalada()
+        Dim ruta As String = Jpeg150()
         Abrir()
         CType(GetType(EvneniaImgViewer_UC).GetField("glob", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Globals).EscalarImg = True
         _visor.LoadImg(New String() {ruta})
@@ -504,6 +510,30 @@ Public Class VisorTests
         ' al acercar no se pinta más grande que la imagen original
         _visor.DoZoomIn()
         Assert.InRange(PbImage.Image.Width, 200, 300)
+    End Sub
+
+    <Fact>
+    Public Sub Giro_de_la_zona_de_recorte_en_una_imagen_escalada()
+        Dim ruta As String = Jpeg150()
+        Abrir()
+        Dim glob As Globals = CType(GetType(EvneniaImgViewer_UC).GetField("glob", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Globals)
+        glob.EscalarImg = True
+        glob.ShowColorShapeCrop = True
+        _visor.LoadImg(New String() {ruta})
+        ' zona dibujada con el ratón (el lado de arriba y luego el alto) y girada 10 grados por el
+        ' anfitrión: el ángulo es el del giro, sea cual sea la escala
+        Arrastrar(New Point(20, 20), New Point(120, 20))
+        Arrastrar(New Point(120, 20), New Point(120, 70))
+        _visor.FloatRotate(10)
+        Dim angulo As Double
+        Dim rect As Rectangle
+        _visor.getAngleRectangle(angulo, rect)
+        Assert.InRange(angulo, -10.5, -9.5)
+        ' el ángulo que pone el anfitrión se ve tal cual: puesto a -10 y girado 10 grados atrás, queda recto
+        _visor.setAngleRectangle(-10, rect)
+        _visor.FloatRotate(-10)
+        _visor.getAngleRectangle(angulo, rect)
+        Assert.InRange(angulo, -0.5, 0.5)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
