@@ -229,6 +229,7 @@ Public Class EvneniaTabla
             'se podrian hacer ostras opciones calculas el tamaño de la Y de las imagenes , frase ....
             PosicionY = columnaTexto.YLine
 
+            cb.EndText()
             cb.EndMarkedContentSequence()
         Catch ex As Exception
             Throw

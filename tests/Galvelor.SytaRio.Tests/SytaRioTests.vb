@@ -191,6 +191,23 @@ Public Class SytaRioTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub ColumnasSeparadasConLasCuatroFrases()
+        ' El ejemplo escribe en su ruta fija; aquí, en la carpeta de la prueba.
+        Dim tabla As New EvneniaTabla
+        Dim ruta As String = Path.Combine(dir, "inscripciones.pdf")
+        GetType(EvneniaTabla).GetField("sNombreArchivo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(tabla, ruta)
+        tabla.GenerarPDF_ColumnasSeparadas()
+        ' iTextSharp.LGPLv2.Core no cierra el FileStream al cerrar el documento: se suelta al recogerlo.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+
+        Dim textos As List(Of DictionaryEntry) = SytaRioLee.CrearListaTEXTO(File.ReadAllBytes(ruta))
+        Assert.Equal(1, New PdfReader(ruta).NumberOfPages)
+        Assert.Contains(textos, Function(e) CStr(e.Value) = "Inscripción 1.")
+        Assert.Contains(textos, Function(e) CStr(e.Value) = "posición natural de lectura.")
+    End Sub
+
     ' Certificado autofirmado con su clave; el de sello de tiempo lleva el uso timeStamping.
     Private Shared Function Certificado(dn As String, claves As AsymmetricCipherKeyPair, selloTiempo As Boolean) As Org.BouncyCastle.X509.X509Certificate
         Dim gen As New X509V3CertificateGenerator()
