@@ -119,21 +119,20 @@ Public Class EvneniaTabla
 
             'General texto frase
             Dim frase1 As iTextSharp.text.Phrase = New iTextSharp.text.Phrase("Inscripción 1.", iTextSharp.text.FontFactory.GetFont("Helvetica-Bold", 14))
-            ' The first call uses the field's starting value 50 as the column top. Later calls use
-            ' page height minus the YLine stored by the previous call.
-            GerneraColumna(oDoc, _pdfw, cb, 60, 280, frase1, 0, PosicionY)
+            ' The first column's top is the field's starting value 50 below the page top. Later
+            ' columns start at the YLine stored by the previous call.
+            GerneraColumna(oDoc, _pdfw, cb, 60, 280, frase1, 0, oDoc.PageSize.Height - PosicionY)
 
             Dim frase2 As iTextSharp.text.Phrase = New iTextSharp.text.Phrase("El nuevo escáner Bressol resuelve de una vez esos problemas, mejorando a la par la calidad de las imágenes conseguidas.", iTextSharp.text.FontFactory.GetFont("Helvetica", 12))
-            ' Example: if the previous column ended at YLine 700, the top here is 842 - 700 = 142
-            ' on A4.
-            GerneraColumna(oDoc, _pdfw, cb, 60, 530, frase2, 0, oDoc.PageSize.Height - PosicionY)
+            ' Example: if the previous column ended at YLine 700, the top here is 700.
+            GerneraColumna(oDoc, _pdfw, cb, 60, 530, frase2, 0, PosicionY)
 
 
             Dim frase3 As iTextSharp.text.Phrase = New iTextSharp.text.Phrase("Inscripción 2.", iTextSharp.text.FontFactory.GetFont("Courier-Bold", 14))
-            GerneraColumna(oDoc, _pdfw, cb, 60, 280, frase3, 0, oDoc.PageSize.Height - PosicionY)
+            GerneraColumna(oDoc, _pdfw, cb, 60, 280, frase3, 0, PosicionY)
 
             Dim frase4 As iTextSharp.text.Phrase = New iTextSharp.text.Phrase("El libro queda situado en una cuna en forma de V abierta 120º donde reposa en la posición natural de lectura.", iTextSharp.text.FontFactory.GetFont("Courier", 12))
-            GerneraColumna(oDoc, _pdfw, cb, 60, 280, frase4, 0, oDoc.PageSize.Height - PosicionY)
+            GerneraColumna(oDoc, _pdfw, cb, 60, 280, frase4, 0, PosicionY)
 
 
             oDoc.Close()

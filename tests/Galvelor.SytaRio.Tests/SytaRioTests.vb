@@ -192,7 +192,7 @@ Public Class SytaRioTests
     End Sub
 
     <Fact>
-    Public Sub ColumnasSeparadasConLasCuatroFrases()
+    Public Sub ColumnasSeparadasUnaDebajoDeOtra()
         ' El ejemplo escribe en su ruta fija; aquí, en la carpeta de la prueba.
         Dim tabla As New EvneniaTabla
         Dim ruta As String = Path.Combine(dir, "inscripciones.pdf")
@@ -206,6 +206,14 @@ Public Class SytaRioTests
         Assert.Equal(1, New PdfReader(ruta).NumberOfPages)
         Assert.Contains(textos, Function(e) CStr(e.Value) = "Inscripción 1.")
         Assert.Contains(textos, Function(e) CStr(e.Value) = "posición natural de lectura.")
+        ' Cada línea ("1 0 0 1 x y Tm") va por debajo de la anterior, empezando arriba de la página.
+        Dim contenido As String = System.Text.Encoding.ASCII.GetString(New PdfReader(ruta).GetPageContent(1))
+        Dim alturas As List(Of Single) = System.Text.RegularExpressions.Regex.Matches(contenido, "1 0 0 1 [\d.]+ ([\d.]+) Tm").Cast(Of System.Text.RegularExpressions.Match).Select(Function(m) Single.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture)).ToList
+        Assert.Equal(8, alturas.Count)
+        Assert.True(alturas(0) > 700, contenido)
+        For i As Integer = 1 To alturas.Count - 1
+            Assert.True(alturas(i) < alturas(i - 1), contenido)
+        Next
     End Sub
 
     ' Certificado autofirmado con su clave; el de sello de tiempo lleva el uso timeStamping.
