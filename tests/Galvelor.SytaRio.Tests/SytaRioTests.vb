@@ -275,7 +275,9 @@ Public Class SytaRioTests
         Dim evneniaCert As New SytaRioFirma.EvneniaCert(pfx, "clave")
         Dim firma As New SytaRioFirma
         firma.PDFSigner(evneniaCert)
-        Dim firmado As Byte() = firma.FirmaPDFiText(New PdfReader(PdfA4(1)), "Presentación", "soporte", "Barcelona", False).ToArray
+        ' El flujo firmado vuelve abierto y al principio, listo para leerlo.
+        Dim salidaFirma As MemoryStream = firma.FirmaPDFiText(New PdfReader(PdfA4(1)), "Presentación", "soporte", "Barcelona", False)
+        Dim firmado As Byte() = New BinaryReader(salidaFirma).ReadBytes(CInt(salidaFirma.Length))
 
         Dim campos As AcroFields = New PdfReader(firmado).AcroFields
         Dim pk As PdfPkcs7 = campos.VerifySignature(campos.GetSignatureNames()(0))
