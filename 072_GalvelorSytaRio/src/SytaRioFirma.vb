@@ -544,14 +544,13 @@ Public Class SytaRioFirma
             Return outputPDF
 
         Catch ex As Exception
-            Throw
-        Finally
 
             If Not outputPDF Is Nothing Then
                 outputPDF.Close()
                 outputPDF.Dispose()
             End If
 
+            Throw
         End Try
 
     End Function

@@ -286,6 +286,9 @@ Public Class SytaRioTests
         Assert.Equal("Presentación", pk.Reason)
         Assert.True(evneniaCert.ValidaFirmaPdf(firmado, "ES", "Galvelor", "Barcelona", "A", "B", "C"))
         Assert.False(evneniaCert.ValidaFirmaPdf(firmado, "FR", "Galvelor", "Barcelona", "A", "B", "C"))
+        ' Lo mismo desde un PDF en memoria.
+        Dim salidaMemoria As MemoryStream = firma.FirmaPDFiText(New MemoryStream(PdfA4(1)), "Presentación", "soporte", "Barcelona", False, False)
+        Assert.Equal(1, New PdfReader(salidaMemoria).AcroFields.GetSignatureNames().Count)
 
         ' Con sello de tiempo de un servidor RFC 3161.
         Dim entrada As String = Path.Combine(dir, "entrada.pdf")
