@@ -281,9 +281,8 @@ Partial Public Class SytaRioLee
             raf = Nothing
             Return listaimatges
         Catch ex As Exception
-            ' Any failure returns Nothing rather than a partial or empty list. The Count-based
-            ' callers then fail on Nothing.
-            Return Nothing
+            ' Any failure reaches the caller as it is, rather than a partial or empty list.
+            Throw
         End Try
     End Function
     Public Shared Function CrearListaTEXTO(ByVal fichero As Byte()) As List(Of System.Collections.DictionaryEntry)

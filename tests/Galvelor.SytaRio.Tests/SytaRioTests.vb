@@ -112,6 +112,29 @@ Public Class SytaRioTests
     End Sub
 
     <Fact>
+    Public Sub ImagenConFiltroQueNoSeLeeDaSuError()
+        ' Una imagen gris de 2 x 2 en RunLengthDecode: un tramo literal de 4 bytes y el fin (128).
+        Dim pdf As New MemoryStream
+        Dim doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4)
+        Dim writer As PdfWriter = PdfWriter.GetInstance(doc, pdf)
+        doc.Open()
+        doc.Add(New iTextSharp.text.Paragraph("Escaneado"))
+        Dim imagen As New PdfStream(New Byte() {3, 0, 255, 255, 0, 128})
+        imagen.Put(PdfName.TYPE, PdfName.Xobject)
+        imagen.Put(PdfName.Subtype, PdfName.Image)
+        imagen.Put(PdfName.Width, New PdfNumber(2))
+        imagen.Put(PdfName.Height, New PdfNumber(2))
+        imagen.Put(PdfName.Colorspace, PdfName.Devicegray)
+        imagen.Put(PdfName.Bitspercomponent, New PdfNumber(8))
+        imagen.Put(PdfName.Filter, New PdfName("RunLengthDecode"))
+        writer.AddToBody(imagen)
+        doc.Close()
+
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() SytaRioLee.ObtenerNumeroImagenes(pdf.ToArray))
+        Assert.Contains("RunLengthDecode", ex.Message)
+    End Sub
+
+    <Fact>
     Public Sub ConcatenarYPaginas()
         Dim huella As New SytaRioCrea
         huella.InicialitzarPDF(SytaRioCrea.eTipoPDF.PDF, "", "", "", "", "", Nothing)
