@@ -984,6 +984,17 @@ Public Class SytaRioFirma
                 PdfAFields = PdfR.AcroFields
                 firmanames = PdfAFields.GetSignatureNames
 
+                ' carreguem els certificats de confiança (Root) de l'usuari i de la màquina, contra els quals es verifica la cadena
+                Dim bcerts As New List(Of Org.BouncyCastle.X509.X509Certificate)
+                For Each ubicacio As StoreLocation In {StoreLocation.CurrentUser, StoreLocation.LocalMachine}
+                    Dim store As New X509Store(StoreName.Root, ubicacio)
+                    store.Open(OpenFlags.ReadOnly)
+                    For Each certificat As X509Certificate2 In store.Certificates
+                        bcerts.Add(New Org.BouncyCastle.X509.X509CertificateParser().ReadCertificate(certificat.RawData))
+                    Next
+                    store.Close()
+                Next
+
                 Dim i As Integer = 0
                 For i = 0 To firmanames.Count - 1
                     Dim name As String = firmanames.Item(i).ToString
@@ -1009,6 +1020,7 @@ Public Class SytaRioFirma
                     End While
 
                     If pkcs7.Verify() AndAlso _
+                    PdfPKCS7.VerifyCertificates(pkcs7.Certificates, bcerts, Nothing, pkcs7.SignDate) Is Nothing AndAlso _
                     (Id_C = ArrayRevocada(0)) AndAlso _
                     (Id_O = ArrayRevocada(1)) AndAlso _
                     (Id_L = ArrayRevocada(2)) AndAlso _

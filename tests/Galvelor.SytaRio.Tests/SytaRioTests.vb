@@ -307,8 +307,20 @@ Public Class SytaRioTests
         Assert.True(pk.Verify())
         Assert.Equal("Firmante", PdfPkcs7.GetSubjectFields(pk.SigningCertificate).GetField("CN"))
         Assert.Equal("Presentación", pk.Reason)
-        Assert.True(evneniaCert.ValidaFirmaPdf(firmado, "ES", "Galvelor", "Barcelona", "A", "B", "C"))
-        Assert.False(evneniaCert.ValidaFirmaPdf(firmado, "FR", "Galvelor", "Barcelona", "A", "B", "C"))
+        ' La firma vale si su certificado está entre los de confianza del usuario, puesto como lo pone
+        ' "certmgr -add -c Trust", y el emisor es el esperado.
+        Assert.False(evneniaCert.ValidaFirmaPdf(firmado, "ES", "Galvelor", "Barcelona", "A", "B", "C"))
+        Dim confianza As New System.Security.Cryptography.X509Certificates.X509Store(System.Security.Cryptography.X509Certificates.StoreName.Root, System.Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
+        Dim certConfianza As New System.Security.Cryptography.X509Certificates.X509Certificate2(cert.GetEncoded())
+        confianza.Open(System.Security.Cryptography.X509Certificates.OpenFlags.ReadWrite)
+        confianza.Add(certConfianza)
+        Try
+            Assert.True(evneniaCert.ValidaFirmaPdf(firmado, "ES", "Galvelor", "Barcelona", "A", "B", "C"))
+            Assert.False(evneniaCert.ValidaFirmaPdf(firmado, "FR", "Galvelor", "Barcelona", "A", "B", "C"))
+        Finally
+            confianza.Remove(certConfianza)
+            confianza.Close()
+        End Try
         ' Lo mismo desde un PDF en memoria.
         Dim salidaMemoria As MemoryStream = firma.FirmaPDFiText(New MemoryStream(PdfA4(1)), "Presentación", "soporte", "Barcelona", False, False)
         Assert.Equal(1, New PdfReader(salidaMemoria).AcroFields.GetSignatureNames().Count)
