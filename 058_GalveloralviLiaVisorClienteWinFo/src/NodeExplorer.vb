@@ -204,7 +204,7 @@ Public Class NodeExplorer
                     nodeParent.Nodes.Add(newNodeNavegacio)
                     Me._llista.Add(nodeArbreNavegacio.Codi, newNodeNavegacio)
 
-                    nodeParentNavegacio.Fills.Add(nodeArbreNavegacio)
+                    If Not nodeParentNavegacio.Fills.Contains(nodeArbreNavegacio) Then nodeParentNavegacio.Fills.Add(nodeArbreNavegacio)
 
                 End If
             End If

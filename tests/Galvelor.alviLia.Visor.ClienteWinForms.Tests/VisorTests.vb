@@ -112,6 +112,14 @@ Public Class VisorTests
             Assert.Equal(2, app.ActivePagina.NumPagina)
             Assert.Equal("C3", app.ActiveCamp.Codi)
             Assert.Same(app.ActiveCamp, app.ActiveVisorCamp.EditorCamp.Camp)
+
+            ' Tornar a seleccionar el formulari refà l'arbre sense repetir els fills de l'arrel.
+            Dim formulari As Formulari = app.ActiveFormulario
+            Dim arrel As NodeArbreNavegacio = formulari.NodesArbreNavegacio.ItemCodi(0)
+            formulari.Selected = False
+            formulari.Selected = True
+            Assert.Equal(2, arbre.Nodes(0).Nodes.Count)
+            Assert.Equal(2, arrel.Fills.Count)
         End Using
     End Sub
 
