@@ -84,7 +84,7 @@ Public Class SuperficieGrafica
         docRect = ZoomRectangle(docRect)
 
         ' Evitem masses repaints
-        If Me.AutoScrollMinSize.Height <> docRect.Height AndAlso Me.AutoScrollMinSize.Width() <> docRect.Width Then
+        If Me.AutoScrollMinSize.Height <> docRect.Height OrElse Me.AutoScrollMinSize.Width() <> docRect.Width Then
 
             ' The scroll area becomes the zoomed page size in pixels.
             Me.AutoScrollMinSize = New Size(docRect.Width, docRect.Height)

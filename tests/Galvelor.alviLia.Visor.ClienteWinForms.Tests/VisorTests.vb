@@ -127,12 +127,18 @@ Public Class VisorTests
     Public Sub LaBarraDEinesCanviaDePaginaIFaZoomDinsElsLimits()
         Dim app As Aplicacion = Nothing, fv As FormulValor = Nothing
         Using frm As Form = Obre(app, fv)
+            ' La pàgina 2 té la mateixa amplada i el doble d'alçada: la zona de desplaçament la segueix.
+            Dim full As MiroRen.Full = app.ActiveFormulario.Pagines.Item(1).Full
+            full.SetFons(New Rectangle(0, 0, 1240, 3508), New IO.MemoryStream(full.GetFons().ToArray()))
+            Dim sup As SuperficieGrafica = Troba(Of SuperficieGrafica)(frm)
+            Dim alcada As Integer = sup.AutoScrollMinSize.Height
             Prem(frm, "btnPagSeguent")
             Assert.Equal(2, app.ActivePagina.NumPagina)
+            sup.Refresh()
+            Assert.InRange(sup.AutoScrollMinSize.Height, alcada * 2 - 1, alcada * 2 + 1)
             Prem(frm, "btnPagPrimera")
             Assert.Equal(1, app.ActivePagina.NumPagina)
 
-            Dim sup As SuperficieGrafica = Troba(Of SuperficieGrafica)(frm)
             Dim zoom As Double = sup.Zoom
             Prem(frm, "btnApropar")
             Assert.Equal(zoom * 1.25, sup.Zoom, 6)
