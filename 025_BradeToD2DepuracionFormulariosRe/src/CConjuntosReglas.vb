@@ -124,6 +124,15 @@ Public Class ConjuntosWorkflow
     End Sub
 
     ''' <summary>
+    ''' Associates the workflow with its questionnaire instance and with the explanations table
+    ''' of the instance's dataset, which the explanation methods below read and update.
+    ''' </summary>
+    Public Sub CargarExplicacionesCuestionarioDS(ByVal idCuest As InfoCuest, ByVal dsInstCuest As DSTInstCuestD2)
+        IDInstCuestAsociado = idCuest
+        explicaciones = dsInstCuest.CDROM_EXPLICACION_RELACIONES
+    End Sub
+
+    ''' <summary>
     ''' GetChanges returns Nothing when there are no added, modified or deleted rows, so both
     ''' cases mean nothing is pending.
     ''' </summary>
@@ -873,6 +882,7 @@ Public Class ReglasGlob
         If wkf Is Nothing Then
             wkf = New ConjuntosWorkflow()
             wkf.CargarReglasCuestionarioDS(dsWkf, cuest)
+            wkf.CargarExplicacionesCuestionarioDS(idCuest, dsInstCuest)
             ' Added only after a successful load, so a load that throws leaves nothing cached
             ' for idCuest.
             wkfCuestionarios.Add(idCuest, wkf)

@@ -77,4 +77,25 @@ Public Class ReglasTests
         Assert.Equal(-1, cjt.SITU)
     End Sub
 
+    <Fact>
+    Public Sub ExplicacionesDeLasRelacionesSeGuardanEnElCuestionario()
+        Dim deposito As New ClavesD2Persistencia.InfoClavesD2 With {.Claves = New Dictionary(Of String, String) From {{"1010", "B12345674"}}}
+        Dim id As New InfoCuest With {.COD_ID_EMPRESA = Guid.NewGuid().ToString("N"), .COD_TIPO_CUESTIONARIO = "CBB",
+            .COD_SUBTIPO_CUESTIONARIO = "N", .COD_PLAN_CONTABLE = 2007, .COD_EJERCICIO_METADATOS = 2025}
+        Dim cache As New FormulsGlob
+        cache.CargaCuestionario(id, ClavesD2Persistencia.GenerarXML(deposito, True, False))
+        Dim ds = cache.DameDsCuestionariosModificables(id.COD_ID_EMPRESA)
+        Dim dsWkf = CacheWorkflow.DameWorkflow(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Metadatos2025", "Workflow_CBB_N_2025.alviLia"))
+        Dim wkf = New ReglasGlob().CargarReglasCuestionarioDS(id, cache.DameFormulValor(id), ds, dsWkf)
+
+        ' La empresa explica R1: se lee de vuelta y queda en el cuestionario, pendiente de guardar.
+        wkf.ActualizarExplicacionesRelacion("R1", "Explica la empresa", "")
+        Dim empresa As String = Nothing, cb As String = Nothing
+        wkf.ObtenerExplicacionesRelacion("R1", empresa, cb)
+        Assert.Equal("Explica la empresa", empresa)
+        Assert.True(wkf.HayCambiosExplicacionesPendientes())
+        Assert.Equal(1, ds.CDROM_EXPLICACION_RELACIONES.Count)
+        Assert.Equal("R1", ds.CDROM_EXPLICACION_RELACIONES(0).COD_REGLARELACION)
+    End Sub
+
 End Class
