@@ -340,6 +340,9 @@ Public Class clsInformesPDF
 
             'BÁSICAS-----------------------------------------------------
             If _dtReglasBasicas.Rows.Count > 2 Then
+                ' Without complementary rules nothing has flushed the last basic rule's
+                ' key/value block yet.
+                If Not _DtReglasComplementariasInicializada Then CargarClaveValorBasicas()
                 documento.Add(_dtReglasBasicas)
                 'HACEMOS SALTO DE PÁGINA AL METER LAS PRIMERAS REGLAS BÁSICAS Y LUEGO LAS COMPLEMENTARIAS
                 documento.NewPage()

@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Text
+Imports Cyrania.CDRom.Comunes.Datos.DataSets.InformesCuestionarios
 Imports Cyrania.CDRom.Comunes.Utils.Enumeraciones
 Imports Cyrania.CDRom.Cuestionarios.Negocio
 Imports Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion
@@ -35,6 +36,21 @@ Public Class InformesYCopiasTests
             Assert.Contains("Revise el total activo", TextoPdf(ayuda))
             Assert.False(clsInformes.FicheroInformeBloqueado(clsInformes.eTipoInforme.AyudaDepuracion, clsInformes.eFormatoInforme.PDF, destino))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub InformeDeRelacionesConSoloReglasBasicasLlevaSusClaves()
+        Dim ds As New DSTReglasIncumplidas2
+        ds.INF_PARAMETROS.AddINF_PARAMETROSRow("Anual", "Normal", "2024/2025", "", "Empresa: ", "Ejemplo, S.A.", Entorno.Cif)
+        For Each clave In {"300", "DUMMY"}
+            ds.REGLAS_INCUMPLIDAS.AddREGLAS_INCUMPLIDASRow(1, "CD-ROM", "B1", clave, "CD-ROM", "Total activo", "C300 = C400", Nothing, If(clave = "300", "98765", Nothing))
+        Next
+        Dim ruta = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        clsInformesPDF.ObtenerReportRelacionesIncumplidas(ds, ruta)
+        Dim texto = TextoPdf(ruta)
+        File.Delete(ruta)
+        Assert.Contains("(B1)", texto)
+        Assert.Contains("98765", texto)
     End Sub
 
     <Fact>
