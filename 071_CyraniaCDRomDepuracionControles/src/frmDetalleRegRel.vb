@@ -1093,7 +1093,7 @@ Friend NotInheritable Class frmDetalleRegRel    ' Pasa a ser friend, ya no se ej
         objXmlConfig = New Persistencia.ConfiguracionXML.XMLConfig(config)
 
         If configDepuracion.guardarPersistenciaSoloAdministrador Then
-            If singletonPersistencia.Instancia.ObtenerRol = Rol.administrador OrElse singletonPersistencia.Instancia.ObtenerRol = Rol.SuperAdministrador Then
+            If singletonPersistencia.Instancia.ObtenerRol <> Rol.administrador AndAlso singletonPersistencia.Instancia.ObtenerRol <> Rol.SuperAdministrador Then
                 Return False
             End If
         End If

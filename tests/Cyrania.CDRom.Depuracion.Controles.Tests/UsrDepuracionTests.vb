@@ -9,6 +9,7 @@ Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
 Imports Galvelor.AlviLia
 Imports Galvelor.AlviLia.NetTramitNet
 Imports Galvelor.GARRATRA.Controles.Botones
+Imports Galvelor.GARRATRA.Controles.Persistencia.ConfiguracionXML
 Imports Galvelor.GARRATRA.Controles.Rejilla
 Imports Xunit
 
@@ -106,6 +107,59 @@ Public Class UsrDepuracionTests
         Finally
             If Directory.Exists(DirectoriosCuestionarios.Configuracion) Then Directory.Delete(DirectoriosCuestionarios.Configuracion, True)
         End Try
+    End Sub
+
+    ' Abre el detalle de la primera relación incumplida desde la barra, aplica accion a la ventana y la cierra con Cancelar.
+    Private Shared Sub AbrirDetalle(ByVal depuracion As usrDepuracion, ByVal accion As Action(Of Form))
+        Dim fallo As Exception = Nothing
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               Try
+                                   accion(f)
+                               Catch ex As Exception
+                                   fallo = ex
+                               End Try
+                               Buscar(Of Boton)(f, "btCancelar").PerformClick()
+                           End Sub
+        t.Start()
+        Dim rejilla = Buscar(Of Rejilla)(depuracion, "rejillaResultado")
+        rejilla.SeleccionarFila(rejilla.FilasVisibles()(0))
+        Pulsar(Buscar(Of ToolStrip)(depuracion, "BarraHerramientas").Items("tlbBtnDetalleRegla"))
+        t.Dispose()
+        Assert.Null(fallo)
+    End Sub
+
+    <Fact>
+    Public Sub ElAdministradorGuardaElTamanoDelDetalleSiSoloGuardanLosAdministradores()
+        Dim cuest As New CuestionarioPrueba
+        Dim id = CuestionarioPrueba.Id("CBA", "N", 2025)
+        cuest.Alta(id, "100=60", "200=40", "300=100", "400=90", "500=0")
+        Dim fg As New FormulsGlob(cuest)
+        singletonGestorVisualizacion.Instancia = New GestorVisualizacion(fg, New clsVisualizacionesDisco(True))
+        singletonGestorDepuracion.Instancia = New GestorDepuracion(fg, New clsWorkflowsDisco(True), New clsClavesDisco(True))
+        Dim agente As New AgenteMemoria
+        singletonPersistencia.Instancia = agente
+
+        Using frm As New Form With {.Width = 1000, .Height = 750}
+            Dim depuracion As New usrDepuracion With {.Dock = DockStyle.Fill}
+            frm.Controls.Add(depuracion)
+            depuracion.InicializarDepuracion(id, True, New clsConfiguracionCdRom With {.guardarPersistenciaSoloAdministrador = True})
+            frm.Show()
+            Application.DoEvents()
+
+            ' El administrador abre el detalle, lo cierra, y al volver a abrirlo lo ensancha.
+            AbrirDetalle(depuracion, Sub(f) Return)
+            Dim ancho As Integer
+            AbrirDetalle(depuracion, Sub(f)
+                                         f.Width += 60
+                                         ancho = f.Width
+                                     End Sub)
+            Dim guardada = agente.Guardadas.Values.Select(Function(c) New XMLConfig(c)).Single(Function(c) c.Buscar("gbSituacionWidth") <> "")
+            Assert.Equal(ancho.ToString(), guardada.Buscar("Size.Width"))
+        End Using
     End Sub
 
     ' Arrastra el separador con el ratón hasta y (coordenadas del SplitContainer).
