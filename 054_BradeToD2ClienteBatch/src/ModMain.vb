@@ -215,7 +215,7 @@ Public Module ModMain
                 FinProceso(1)
             End If
         Catch ex As Exception
-            MsgBox(ex.ToString)
+            Console.WriteLine(ex.ToString)
             FinProceso(2)
         End Try
 

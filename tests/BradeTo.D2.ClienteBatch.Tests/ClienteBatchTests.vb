@@ -203,6 +203,14 @@ Public Class ClienteBatchTests
     End Sub
 
     <Fact>
+    Public Sub UnDepositoQueNoSePuedeLeerTerminaCon2SinEsperarANadie()
+        Directory.CreateDirectory(Path.Combine(_carpeta, "DEP5"))
+        File.WriteAllText(Path.Combine(_carpeta, "DEP5", "DEPOSITO.XML"), "<DEPOSITO")
+        Assert.Equal(2, Ejecuta("/VALIDAR", "/NOMBRE:DEP5", "/DIRTRABAJO:" & _carpeta, "/ERRORES:" & _errores))
+        Assert.Contains("XmlException", _salida)
+    End Sub
+
+    <Fact>
     Public Sub LaPresentacionYLaSubsanacionCompruebanSusDatosAntesDeEnviar()
         Dim salida = "/DIRSALIDA:" & _carpeta, err = "/ERRORES:" & _errores
         Dim zipInexistente = "/ZIP:" & Path.Combine(_carpeta, "no.zip")
