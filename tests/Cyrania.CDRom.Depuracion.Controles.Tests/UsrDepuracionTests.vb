@@ -4,11 +4,13 @@ Imports Cyrania.CDRom.Comunes.Controles
 Imports Cyrania.CDRom.Depuracion.Formularios.Cache
 Imports Cyrania.CDRom.Depuracion.Formularios.GestorDepuracion
 Imports Cyrania.CDRom.Depuracion.Formularios.GestorVisualizacion
+Imports Cyrania.CDRom.Depuracion.Interfaz
 Imports Cyrania.CDRom.Metadatos.Negocio
 Imports Cyrania.Garmenix.Gtc.Comunes.Datos.DataSetsCDRom.Depuracion.Depura
 Imports Galvelor.AlviLia
 Imports Galvelor.AlviLia.NetTramitNet
 Imports Galvelor.GARRATRA.Controles.Botones
+Imports Galvelor.GARRATRA.Controles.Persistencia
 Imports Galvelor.GARRATRA.Controles.Persistencia.ConfiguracionXML
 Imports Galvelor.GARRATRA.Controles.Rejilla
 Imports Xunit
@@ -31,15 +33,22 @@ Public Class UsrDepuracionTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub MuestraElCuestionarioDepuraYAbreElDetalleDeLaRelacion()
+    ' Da de alta el cuestionario de prueba y deja sus gestores de visualización y depuración y la persistencia dada.
+    Private Shared Function Preparar(ByVal persistencia As IAgentePersistencia, ByRef fg As FormulsGlob) As IDInstCuest
         Dim cuest As New CuestionarioPrueba
         Dim id = CuestionarioPrueba.Id("CBA", "N", 2025)
         cuest.Alta(id, "100=60", "200=40", "300=100", "400=90", "500=0")
-        Dim fg As New FormulsGlob(cuest)
+        fg = New FormulsGlob(cuest)
         singletonGestorVisualizacion.Instancia = New GestorVisualizacion(fg, New clsVisualizacionesDisco(True))
         singletonGestorDepuracion.Instancia = New GestorDepuracion(fg, New clsWorkflowsDisco(True), New clsClavesDisco(True))
-        singletonPersistencia.Instancia = New clsAgentePersistenciaDisco()
+        singletonPersistencia.Instancia = persistencia
+        Return id
+    End Function
+
+    <Fact>
+    Public Sub MuestraElCuestionarioDepuraYAbreElDetalleDeLaRelacion()
+        Dim fg As FormulsGlob = Nothing
+        Dim id = Preparar(New clsAgentePersistenciaDisco(), fg)
         Dim fv As FormulValor = fg.DameFormulValor(id, True)
 
         Dim depuracion As New usrDepuracion With {.Dock = DockStyle.Fill}
@@ -134,14 +143,8 @@ Public Class UsrDepuracionTests
 
     <Fact>
     Public Sub ElAdministradorGuardaElTamanoDelDetalleSiSoloGuardanLosAdministradores()
-        Dim cuest As New CuestionarioPrueba
-        Dim id = CuestionarioPrueba.Id("CBA", "N", 2025)
-        cuest.Alta(id, "100=60", "200=40", "300=100", "400=90", "500=0")
-        Dim fg As New FormulsGlob(cuest)
-        singletonGestorVisualizacion.Instancia = New GestorVisualizacion(fg, New clsVisualizacionesDisco(True))
-        singletonGestorDepuracion.Instancia = New GestorDepuracion(fg, New clsWorkflowsDisco(True), New clsClavesDisco(True))
         Dim agente As New AgenteMemoria
-        singletonPersistencia.Instancia = agente
+        Dim id = Preparar(agente, Nothing)
 
         Using frm As New Form With {.Width = 1000, .Height = 750}
             Dim depuracion As New usrDepuracion With {.Dock = DockStyle.Fill}

@@ -370,18 +370,24 @@ Public Class VisorTests
         proporcion()
     End Sub
 
+    ''' <summary>Imprime desde el menú, sin vista previa, y devuelve cuántas páginas salen.</summary>
+    Private Function PaginasImpresas() As Integer
+        Dim paginas As Integer
+        Dim documento = CType(GetType(EvneniaImgViewer_UC).GetProperty("m_PrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Printing.PrintDocument)
+        Dim contar As Printing.PrintPageEventHandler = Sub() paginas += 1
+        AddHandler documento.PrintPage, contar
+        Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
+        RemoveHandler documento.PrintPage, contar
+        Return paginas
+    End Function
+
     <Fact>
     Public Sub Dos_impresiones_seguidas_con_una_pagina_por_imagen()
         Abrir()
         _visor.LoadImg(_dir)
-        Dim paginas As Integer
-        Dim documento = CType(GetType(EvneniaImgViewer_UC).GetProperty("m_PrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Printing.PrintDocument)
-        AddHandler documento.PrintPage, Sub() paginas += 1
         ' a.png, b.jpg y las tres páginas de c.tif, cada vez
         For vez As Integer = 1 To 2
-            paginas = 0
-            Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
-            Assert.Equal(5, paginas)
+            Assert.Equal(5, PaginasImpresas())
         Next
     End Sub
 
@@ -389,13 +395,9 @@ Public Class VisorTests
     Public Sub Impresion_de_un_rango_que_pasa_de_la_ultima_pagina()
         Abrir()
         _visor.LoadImg(_dir)
-        Dim paginas As Integer
-        Dim documento = CType(GetType(EvneniaImgViewer_UC).GetProperty("m_PrintDocument", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_visor), Printing.PrintDocument)
-        AddHandler documento.PrintPage, Sub() paginas += 1
         ' de cinco páginas, de la 4 a la 7: salen la 4 y la 5
         _rangoImpresion = {"4", "7"}
-        Menu("mnuFile", "mnuFilePrint", "mnuPrintnotPreview").PerformClick()
-        Assert.Equal(2, paginas)
+        Assert.Equal(2, PaginasImpresas())
         Assert.Empty(_mensajes)
     End Sub
 
