@@ -1,6 +1,9 @@
 Partial Public Class ControlEdicioLlistaJerarquica
     Inherits ControlBase
 
+    ' Node inserted or found last by InsertaNodeArbre: the parent of the entry's next level.
+    Private m_nodeAnterior As TreeNode
+
     ''' <summary>
     ''' Edits a field by picking a node from a tree built from the field's list values. The OnChange
     ''' handler added here is removed in the Disposed handler.
@@ -130,9 +133,10 @@ Partial Public Class ControlEdicioLlistaJerarquica
     End Sub
 
     ''' <summary>
-    ''' Finds the parent by name at the previous level, or uses the root when there is no parent. It
-    ''' then adds the node only if no child of that parent has the same text. From OmplirArbre the
-    ''' parent always exists, because each level is inserted before the next. A node keeps the code
+    ''' Takes as parent the node of the entry's previous level, or the root when there is no parent,
+    ''' so a name repeated under another branch is not taken for it. It then adds the node only if
+    ''' no child of that parent has the same text. From OmplirArbre the parent always exists,
+    ''' because each level is inserted before the next. A node keeps the code
     ''' of the first entry that created it: "01 - A|B" and "02 - A|C" give A and B the code 01 and C
     ''' the code 02.
     ''' </summary>
@@ -146,20 +150,22 @@ Partial Public Class ControlEdicioLlistaJerarquica
         ' verificem si es la primera inserció
         If nomNodePare = String.Empty Then
             node_pare = Me.treeLlista.Nodes(0)
-        Else    ' fem la cerca
-            BuscarNode(nomNodePare, nivell - 1, Me.treeLlista.Nodes, node_pare)
+        Else    ' el node del nivell anterior de la mateixa entrada
+            node_pare = m_nodeAnterior
         End If
 
         ' verifiquem si el node ja existeix
         For Each node_fill In node_pare.Nodes
             If node_fill.Text = nomNode AndAlso node_fill.Level = nivell Then
                 ' no el tornem a inserir
+                m_nodeAnterior = node_fill
                 Exit Sub
             End If
         Next
 
         ' si arribem aquí insertem el node
         node_fill = node_pare.Nodes.Add(nomNode)
+        m_nodeAnterior = node_fill
         ' insertem com a tag el codi
         node_fill.Tag = codi
 

@@ -32,7 +32,7 @@ Friend Module FormulariProva
         c1.DescVisual = "Import"
         c1.AjudaVisual = "Import en euros"
         c4.SetDiccionari(New List(Of String) From {"01 - Barcelona", "02 - Girona"}, False)
-        c5.SetDiccionari(New List(Of String) From {"01 - Catalunya|Barcelona", "02 - Catalunya|Girona"}, False)
+        c5.SetDiccionari(New List(Of String) From {"01 - Catalunya|Barcelona", "02 - Catalunya|Girona", "03 - Aragó|Nord|Osca", "04 - Catalunya|Nord|Olot"}, False)
         c5.ComboCodi = True
         Dim fons As Byte() = System.Text.Encoding.UTF8.GetBytes("<svg xmlns=""http://www.w3.org/2000/svg"" width=""210mm"" height=""297mm""/>")
         For i As Integer = 0 To 1

@@ -268,6 +268,11 @@ Public Class VisorTests
             Assert.Equal("C5", app.ActiveCamp.Codi)
             Dim arbre As TreeView = CType(Editor(app).Controls.Find("treeLlista", True)(0), TreeView)
             Assert.Equal("Girona", arbre.SelectedNode?.Text)
+            ' Nord és a Aragó i a Catalunya: cada entrada penja del seu.
+            Dim catalunya As TreeNode = arbre.Nodes(0).Nodes(0)
+            Assert.Equal({"Barcelona", "Girona", "Nord"}, catalunya.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Assert.Equal("Olot", catalunya.Nodes(2).Nodes(0).Text)
+            Assert.Equal({"Osca"}, arbre.Nodes(0).Nodes(1).Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             ' C5 és el darrer camp: l'avís de final de formulari es tanca.
             Using avis As New Dialeg()
                 Tecla(arbre, Keys.Tab)
