@@ -247,6 +247,7 @@ Public Class SuperficieGrafica
             ' offset included (screen page units are device pixels). libgdiplus does not
             ' implement Graphics.TransformPoints, so the matrix maps the points.
             g.Transform.TransformPoints(punts)
+            g.Dispose()
 
             'Pasamos al graphicsunit normal
             punts(1).X -= p.X
@@ -347,6 +348,7 @@ Public Class SuperficieGrafica
                 ' field at once.
                 Me.Invalidate(rect)
                 objCamp.Pinta(g)
+                g.Dispose()
 
             Catch ex As Exception
                 MsgBox("Error pintanto Campo gráfico: " & ex.ToString, MsgBoxStyle.Critical)
@@ -368,6 +370,7 @@ Public Class SuperficieGrafica
         puntDocumento.X = CInt(doubleValue)
         doubleValue = (puntSuperficie.Y - Me.AutoScrollPosition.Y) / Zoom * _objectesPagina.ResolucioY / g.DpiY
         puntDocumento.Y = CInt(doubleValue)
+        g.Dispose()
 
         Return puntDocumento
     End Function
