@@ -7,6 +7,9 @@ Namespace Series
 #Region " Constructors"
     Public Sub New()
         MyBase.New()
+        ' Only the designer's list style is taken: its owner-draw mode has no DrawItem handler and
+        ' would leave the names blank.
+        Me.DropDownStyle = ComboBoxStyle.DropDownList
         MyBase.DisplayMember = "nombre"
         MyBase.ValueMember = "id"
         ' Every instance binds to the same cached table from CultureinfoDB, through a view sorted by
