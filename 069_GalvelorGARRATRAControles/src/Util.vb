@@ -917,8 +917,8 @@ Public NotInheritable Class Util
     End Function
 
     ''' <summary>
-    ''' The leading letter only has to be non-numeric and is not part of the number. Only the seven
-    ''' digits at positions 1-7 feed the Mod 23 lookup, and all zeros are rejected.
+    ''' The leading letter only has to be non-numeric; Y and Z stand for a leading 1 and 2 of the
+    ''' number, as in Y1234567X, and any other letter for none. All zeros are rejected.
     ''' </summary>
     Public Shared Function ComprovarNIE(ByVal codi As String) As Boolean
         If codi.Length <> 9 Then
@@ -939,6 +939,7 @@ Public NotInheritable Class Util
         If l1 = 0 Then
             Return False
         End If
+        l1 += 10000000 * Math.Max(0, "XYZ".IndexOf(codi(0)))
 
         Dim posControl As Integer = l1 Mod 23
         Dim digitoControl As String = Util.DigitsB(posControl)
@@ -968,6 +969,7 @@ Public NotInheritable Class Util
         If l1 = 0 Then
             Return ""
         End If
+        l1 += 10000000 * Math.Max(0, "XYZ".IndexOf(codi(0)))
 
         Dim posControl As Integer = l1 Mod 23
         Return Util.DigitsB(posControl)

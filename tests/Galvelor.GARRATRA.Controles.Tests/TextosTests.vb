@@ -82,6 +82,15 @@ Public Class TextosTests
         txtFecha.Text = "29/02/2024"
         Assert.True(txtFecha.ValidarCampo(mensaje))
         Assert.Throws(Of Exception)(Sub() chkActivo.Text = "quizá")
+
+        ' NIE: la Y vale 1 delante del número (11234567 da X), la X vale 0.
+        txtNombre.ExpresionRegular = TextoBase.TipoExpresionRegular.NIE
+        txtNombre.Text = "Y1234567X"
+        Assert.True(txtNombre.ValidarCampo(mensaje))
+        txtNombre.Text = "X1234567L"
+        Assert.True(txtNombre.ValidarCampo(mensaje))
+        txtNombre.Text = "Y1234567L"
+        Assert.False(txtNombre.ValidarCampo(mensaje))
     End Sub
 
     <Fact>

@@ -653,8 +653,8 @@ Public Class TextoBase
                 ' applies the further check.
                 Return "^[0-9]{8}[a-zA-Z]{1}$"
             Case TipoExpresionRegular.NIE
-                ' X or T in either case, seven digits and one letter, such as "X1234567L".
-                Return "^[xXtT]{1}[0-9]{7}[a-zA-Z]{1}$"
+                ' X, Y, Z or T in either case, seven digits and one letter, such as "X1234567L".
+                Return "^[xXyYzZtT]{1}[0-9]{7}[a-zA-Z]{1}$"
         End Select
         Return ""
     End Function
