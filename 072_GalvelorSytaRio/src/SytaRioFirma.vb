@@ -48,7 +48,7 @@ Public Class SytaRioFirma
                 Return Info("Contacte")
             End Get
             Set(ByVal value As String)
-                Info.Add("Contacte", value)
+                Info("Contacte") = value
             End Set
         End Property
 
@@ -58,7 +58,7 @@ Public Class SytaRioFirma
                 Return Info("Reason")
             End Get
             Set(ByVal value As String)
-                Info.Add("Reason", value)
+                Info("Reason") = value
             End Set
         End Property
 
@@ -68,7 +68,7 @@ Public Class SytaRioFirma
                 Return Info("Location")
             End Get
             Set(ByVal value As String)
-                Info.Add("Location", value)
+                Info("Location") = value
             End Set
         End Property
 
@@ -169,7 +169,6 @@ Public Class SytaRioFirma
             Console.Out.WriteLine("Revisió de documento: " & _
              PdfAFields.GetRevision(name).ToString & " de " & _
              PdfAFields.TotalRevisions.ToString)
-            i = 1 ' per sortir del bucle
             Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
             Dim date1 As Date = pkcs7.SignDate
             Dim certs() As Org.BouncyCastle.X509.X509Certificate = pkcs7.Certificates
@@ -234,7 +233,6 @@ Public Class SytaRioFirma
             Console.Out.WriteLine("Revisió de documento: " & _
              PdfAFields.GetRevision(name).ToString & " de " & _
              PdfAFields.TotalRevisions.ToString)
-            i = 1 ' per sortir del bucle
             Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
             Dim date1 As Date = pkcs7.SignDate
             Dim certs() As Org.BouncyCastle.X509.X509Certificate = pkcs7.Certificates
@@ -300,7 +298,6 @@ Public Class SytaRioFirma
             Console.Out.WriteLine("Revisió de documento: " & _
              PdfAFields.GetRevision(name).ToString & " de " & _
              PdfAFields.TotalRevisions.ToString)
-            i = 1 ' per sortir del bucle
             Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
             Dim date1 As Date = pkcs7.SignDate
             Dim certs() As Org.BouncyCastle.X509.X509Certificate = pkcs7.Certificates
@@ -365,7 +362,6 @@ Public Class SytaRioFirma
             Console.Out.WriteLine("Revisió de documento: " & _
              PdfAFields.GetRevision(name).ToString & " de " & _
              PdfAFields.TotalRevisions.ToString)
-            i = 1 ' per sortir del bucle
             Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
             Dim date1 As Date = pkcs7.SignDate
             Dim certs() As Org.BouncyCastle.X509.X509Certificate = pkcs7.Certificates
@@ -424,7 +420,6 @@ Public Class SytaRioFirma
             Console.Out.WriteLine("Revisió de documento: " & _
              PdfAFields.GetRevision(name).ToString & " de " & _
              PdfAFields.TotalRevisions.ToString)
-            i = 1 ' per sortir del bucle
             Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
             Dim date1 As Date = pkcs7.SignDate
             Dim certs() As Org.BouncyCastle.X509.X509Certificate = pkcs7.Certificates
@@ -585,7 +580,7 @@ Public Class SytaRioFirma
             PdfAppearance.SetVisibleSignature(New iTextSharp.text.Rectangle(100, 200, 50, 250), 1, Nothing)
             PdfAppearance.CertificationLevel = PdfSignatureAppearance.CERTIFIED_NO_CHANGES_ALLOWED
 
-            PdfAppearance.SignDate = "23/09/2009"
+            PdfAppearance.SignDate = DateTime.Now
 
             ' damunt informació sobre la firma
             PdfAppearance.Reason = _metadata.Reason
@@ -1005,7 +1000,6 @@ Public Class SytaRioFirma
                     Console.Out.WriteLine("Revisió de documento: " & _
                      PdfAFields.GetRevision(name).ToString & " de " & _
                      PdfAFields.TotalRevisions.ToString)
-                    i = 1 ' per sortir del bucle
                     Dim pkcs7 As PdfPKCS7 = PdfAFields.VerifySignature(name)
                     Dim CertsRevocatList As IList(Of String) = pkcs7.SigningCertificate.IssuerDN.GetValueList
                     Dim Certslist As System.Collections.IEnumerator
