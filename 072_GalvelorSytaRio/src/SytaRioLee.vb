@@ -260,6 +260,29 @@ Partial Public Class SytaRioLee
                         Dim tifheader As Byte() = EvneniaCreaTif.CreaTifHeaderCcitG4(amples(lngImageNumber), alts(lngImageNumber), longitudsDades(lngImageNumber), 0, 0)
                         mst.Write(tifheader, 0, tifheader.Length)
                         imagenNueva.Extension = TipoExtensionImagen.eTipoExtension.TIF
+                    ElseIf tipofiltre = TipoCompresioImatge.eTipusCompressioImatge.FLATE AndAlso Not esUnBit(lngImageNumber) Then
+                        ' Flate data are the decoded pixels, one byte per component in rows of grey
+                        ' or RGB, so they are written out as a JPEG to match the extension.
+                        imagenNueva.Extension = TipoExtensionImagen.eTipoExtension.JPG
+                        Dim ample As Integer = CInt(amples(lngImageNumber)), alt As Integer = CInt(alts(lngImageNumber))
+                        Dim components As Integer = bytes.Length \ (ample * alt)
+                        Using bmp As New Bitmap(ample, alt, PixelFormat.Format24bppRgb)
+                            Dim dades As BitmapData = bmp.LockBits(New System.Drawing.Rectangle(0, 0, ample, alt), ImageLockMode.WriteOnly, bmp.PixelFormat)
+                            Dim fila(dades.Stride - 1) As Byte
+                            For y As Integer = 0 To alt - 1
+                                For columna As Integer = 0 To ample - 1
+                                    Dim p As Integer = (y * ample + columna) * components
+                                    ' Bitmap rows are blue, green, red; grey repeats its byte.
+                                    fila(columna * 3) = bytes(p + components - 1)
+                                    fila(columna * 3 + 1) = bytes(p + (components - 1) \ 2)
+                                    fila(columna * 3 + 2) = bytes(p)
+                                Next
+                                Runtime.InteropServices.Marshal.Copy(fila, 0, IntPtr.Add(dades.Scan0, y * dades.Stride), fila.Length)
+                            Next
+                            bmp.UnlockBits(dades)
+                            bmp.Save(mst, ImageFormat.Jpeg)
+                        End Using
+                        bytes = New Byte() {}
                     Else
                         imagenNueva.Extension = TipoExtensionImagen.eTipoExtension.JPG
                     End If
