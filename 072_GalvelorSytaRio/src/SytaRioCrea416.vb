@@ -559,8 +559,8 @@ Public Class SytaRioCrea416
 
                 ' Tipus de camp 2 = Check Box
                 Dim acroTextField As Integer
-                ' Any exception in this block is swallowed and the walk goes on to the next
-                ' suffixed name. A failure after RemoveField leaves that checkbox out of the form.
+                ' Any exception in this block reaches the caller, so no field is left unfilled
+                ' without notice.
                 acroTextField = formModificado.GetFieldType(ConceAct)
 
                 If acroTextField = 2 Then
@@ -601,7 +601,7 @@ Public Class SytaRioCrea416
                     formModificado.SetField(ConceAct, valor, valor)
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
             ' *** FINAL BLOC SI TÉ CHECKBOX ***

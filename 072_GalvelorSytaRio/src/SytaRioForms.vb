@@ -129,7 +129,7 @@ Public Class SytaRioForms
             'Creem el nou CheckBox del tipus que sigui
             Dim nouCB As New RadioCheckField(stamper.Writer, New Rectangle(CType(rect.X, Single), CType(rect.Y, Single), CType(rect.Xtr, Single), CType(rect.Ytr, Single)), NomCampCheck, "On")
             nouCB.CheckType = RadioCheckField.TYPE_CROSS
-            ' valor must convert to Boolean, as "True" or "False" do, for the box to be checked.
+            ' valor must convert to Boolean, as "True" or "False" do; any other value is an error.
             nouCB.Checked = CType(valor, Boolean)
             nouCB.Options = 0
             nouCB.Options = PdfFormField.FF_READ_ONLY
@@ -142,7 +142,7 @@ Public Class SytaRioForms
             formModificado.SetField(NomCampCheck, valor, valor)
         End Select
       Catch ex As Exception
-
+        Throw
       End Try
       ' A checkbox rebuilt above is no longer among the form's fields and has nothing to regenerate.
       If formModificado.GetFieldItem(NomCampCheck) IsNot Nothing Then formModificado.RegenerateField(NomCampCheck)
