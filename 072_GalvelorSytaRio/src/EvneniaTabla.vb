@@ -344,7 +344,7 @@ Public Class EvneniaTabla
         cb.EndText()
 
 
-        cb.BeginText()
+        ' An image may not be drawn inside a text object, so this span has none.
         Dim properties = New PdfDictionary()
         properties.Put(PdfName.LANG, New PdfString("es-ES"))
         ' Alt is the text read in place of the image.
@@ -359,7 +359,6 @@ Public Class EvneniaTabla
         img1.SetAbsolutePosition(36, 620)
         cb.AddImage(img1)
         cb.EndMarkedContentSequence()
-        cb.EndText()
 
         Dim PDFDiv2 As PdfStructureElement = New PdfStructureElement(structureTree, New PdfName("Div2"))
         cb.BeginMarkedContentSequence(PDFDiv2)
