@@ -71,6 +71,10 @@ Public Class SytaRioTests
         Assert.Equal(iTextSharp.text.PageSize.A4.Height, reader.GetPageSize(3).Height, 1)
         Assert.Contains(SytaRioLee.CrearListaTEXTO(bytes), Function(e) CStr(e.Value).Contains("HUELLA0123456789"))
         Assert.Equal(3, SytaRioLee.ObtenerNumeroImagenes(bytes))
+        ' Cada imagen leída es un fichero de imagen, también las PNG, que el PDF guarda en Flate.
+        For Each leida As ImagenLeida In SytaRioLee.ObtenerImagenes(bytes)
+            Assert.Equal(1240, Image.FromStream(New MemoryStream(leida.Imagen)).Width)
+        Next
     End Sub
 
     <Fact>
@@ -183,6 +187,9 @@ Public Class SytaRioTests
         Assert.Equal("On", campos("Acepto"))
         Dim flags As PdfNumber = New PdfReader(relleno).AcroFields.GetFieldItem("Nom").GetMerged(0).GetAsNumber(PdfName.Ff)
         Assert.Equal(PdfFormField.FF_READ_ONLY, flags.IntValue And PdfFormField.FF_READ_ONLY)
+        ' Un valor que la casilla no admite es un error, no un PDF con la casilla sin rellenar.
+        valores(1) = New EvneniaCampoValor With {.campo = "Acepto", .valor = "Sí"}
+        Assert.ThrowsAny(Of InvalidCastException)(Function() New SytaRioForms().AfegirClauValor(plantilla.ToArray, valores))
     End Sub
 
     ' Ancho y alto (en puntos) con que la página 1 dibuja su imagen: la matriz "w 0 0 h x y cm" previa al Do.
@@ -239,6 +246,43 @@ Public Class SytaRioTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub PaginaEtiquetadaConLaImagenFueraDelTexto()
+        ' El ejemplo escribe en su ruta fija y lee su imagen de "Z:/usr/demo/Imgs/jpg/200.jpg", que
+        ' aquí es relativa a la carpeta de la prueba.
+        Dim ruta As String = Path.Combine(dir, "etiquetado.pdf")
+        Directory.CreateDirectory(Path.Combine(dir, "Z:/usr/demo/Imgs/jpg"))
+        File.WriteAllBytes(Path.Combine(dir, "Z:/usr/demo/Imgs/jpg/200.jpg"), Pagina(400, 300, 150, Imaging.ImageFormat.Jpeg).ToArray)
+        Dim anterior As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = dir
+        Try
+            ' El ejemplo guarda el escritor del PDF, que tiene el fichero abierto hasta que se recoge.
+            Dim genera As Action = Sub()
+                                       Dim tabla As New EvneniaTabla
+                                       GetType(EvneniaTabla).GetField("sNombreArchivo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(tabla, ruta)
+                                       tabla.TaggedPDF()
+                                   End Sub
+            genera()
+        Finally
+            Environment.CurrentDirectory = anterior
+        End Try
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+
+        ' La imagen ("... Do") no se dibuja dentro de un objeto de texto (BT ... ET).
+        Dim contenido As String = System.Text.Encoding.ASCII.GetString(New PdfReader(ruta).GetPageContent(1))
+        Dim enTexto As Boolean = False, imagenes As Integer = 0
+        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(contenido, "^(BT|ET)$|/\w+ Do\b", System.Text.RegularExpressions.RegexOptions.Multiline)
+            If m.Value.EndsWith(" Do") Then
+                Assert.False(enTexto, contenido)
+                imagenes += 1
+            Else
+                enTexto = m.Value = "BT"
+            End If
+        Next
+        Assert.True(imagenes = 1, contenido)
+    End Sub
+
     ' Certificado autofirmado con su clave; el de sello de tiempo lleva el uso timeStamping.
     Private Shared Function Certificado(dn As String, claves As AsymmetricCipherKeyPair, selloTiempo As Boolean) As Org.BouncyCastle.X509.X509Certificate
         Dim gen As New X509V3CertificateGenerator()
@@ -284,23 +328,40 @@ Public Class SytaRioTests
         Return servidor
     End Function
 
+    ' Un fichero .pfx con el certificado y su clave, de contraseña "clave".
+    Private Function Pfx(nombre As String, par As AsymmetricCipherKeyPair, cert As Org.BouncyCastle.X509.X509Certificate) As String
+        Dim almacen As Pkcs12Store = New Pkcs12StoreBuilder().Build()
+        almacen.SetKeyEntry("firma", New AsymmetricKeyEntry(par.Private), {New X509CertificateEntry(cert)})
+        Dim ruta As String = Path.Combine(dir, nombre & ".pfx")
+        Using fs As FileStream = File.Create(ruta)
+            almacen.Save(fs, "clave".ToCharArray(), New SecureRandom())
+        End Using
+        Return ruta
+    End Function
+
     <Fact>
     Public Sub FirmaConCertificadoYSelloDeTiempo()
         Dim par As AsymmetricCipherKeyPair = Claves()
         Dim cert As Org.BouncyCastle.X509.X509Certificate = Certificado("C=ES,O=Galvelor,L=Barcelona,OU=A,OU=B,OU=C,CN=Firmante", par, False)
-        Dim almacen As Pkcs12Store = New Pkcs12StoreBuilder().Build()
-        almacen.SetKeyEntry("firma", New AsymmetricKeyEntry(par.Private), {New X509CertificateEntry(cert)})
-        Dim pfx As String = Path.Combine(dir, "firma.pfx")
-        Using fs As FileStream = File.Create(pfx)
-            almacen.Save(fs, "clave".ToCharArray(), New SecureRandom())
-        End Using
-
-        Dim evneniaCert As New SytaRioFirma.EvneniaCert(pfx, "clave")
+        Dim evneniaCert As New SytaRioFirma.EvneniaCert(Pfx("firma", par, cert), "clave")
         Dim firma As New SytaRioFirma
         firma.PDFSigner(evneniaCert)
         ' El flujo firmado vuelve abierto y al principio, listo para leerlo.
         Dim salidaFirma As MemoryStream = firma.FirmaPDFiText(New PdfReader(PdfA4(1)), "Presentación", "soporte", "Barcelona", False)
         Dim firmado As Byte() = New BinaryReader(salidaFirma).ReadBytes(CInt(salidaFirma.Length))
+        ' Firmado antes por otro, ajeno: se miran las dos firmas, la suya que ya no vale y la buena.
+        Dim parOtro As AsymmetricCipherKeyPair = Claves()
+        Dim otro As New SytaRioFirma
+        otro.PDFSigner(New SytaRioFirma.EvneniaCert(Pfx("otro", parOtro, Certificado("C=ES,O=Otro,CN=Otro", parOtro, False)), "clave"))
+        Dim dosFirmas As Byte() = firma.FirmaPDFiText(New PdfReader(otro.FirmaPDFiText(New PdfReader(PdfA4(1)), "", "", "", False).ToArray), "Presentación", "soporte", "Barcelona", False).ToArray
+        Dim consola As New StringWriter, salidaConsola As TextWriter = Console.Out
+        Console.SetOut(consola)
+        Try
+            firma.Verify(New MemoryStream(dosFirmas))
+        Finally
+            Console.SetOut(salidaConsola)
+        End Try
+        Assert.Contains("Nom Signatura : Signature2", consola.ToString)
 
         Dim campos As AcroFields = New PdfReader(firmado).AcroFields
         Dim pk As PdfPkcs7 = campos.VerifySignature(campos.GetSignatureNames()(0))
@@ -317,6 +378,7 @@ Public Class SytaRioTests
         Try
             Assert.True(evneniaCert.ValidaFirmaPdf(firmado, "ES", "Galvelor", "Barcelona", "A", "B", "C"))
             Assert.False(evneniaCert.ValidaFirmaPdf(firmado, "FR", "Galvelor", "Barcelona", "A", "B", "C"))
+            Assert.True(evneniaCert.ValidaFirmaPdf(dosFirmas, "ES", "Galvelor", "Barcelona", "A", "B", "C"))
         Finally
             confianza.Remove(certConfianza)
             confianza.Close()
@@ -324,6 +386,17 @@ Public Class SytaRioTests
         ' Lo mismo desde un PDF en memoria.
         Dim salidaMemoria As MemoryStream = firma.FirmaPDFiText(New MemoryStream(PdfA4(1)), "Presentación", "soporte", "Barcelona", False, False)
         Assert.Equal(1, New PdfReader(salidaMemoria).AcroFields.GetSignatureNames().Count)
+        ' Por ruta, con los datos de MetaData, que se pueden cambiar; la fecha es la de la firma.
+        Dim md As New SytaRioFirma.MetaData With {.Reason = "Otra", .Contacte = "soporte", .Location = "Barcelona"}
+        md.Reason = "Presentación"
+        firma.PDFSigner(evneniaCert, md)
+        Dim porRuta As String = Path.Combine(dir, "por-ruta.pdf")
+        File.WriteAllBytes(Path.Combine(dir, "sin-firma.pdf"), PdfA4(1))
+        firma.FirmaPDFiText(Path.Combine(dir, "sin-firma.pdf"), porRuta)
+        campos = New PdfReader(porRuta).AcroFields
+        pk = campos.VerifySignature(campos.GetSignatureNames()(0))
+        Assert.Equal("Presentación", pk.Reason)
+        Assert.InRange(pk.SignDate, DateTime.Now.AddHours(-1), DateTime.Now.AddHours(1))
 
         ' Con sello de tiempo de un servidor RFC 3161.
         Dim entrada As String = Path.Combine(dir, "entrada.pdf")
