@@ -75,29 +75,15 @@ Public Class UsrDepuracionTests
                 Assert.Equal("2", Buscar(Of Label)(pestanas, "lbIncumplidas").Text)
 
                 ' Detalle de R2 (C300 = C400): se sitúa en C400 y se corrige su valor.
-                Dim titulo As String = Nothing, campoActivo As String = Nothing, fallo As Exception = Nothing
-                Dim t As New Timer With {.Interval = 50}
-                AddHandler t.Tick, Sub()
-                                       Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Modal)
-                                       If f Is Nothing Then Return
-                                       t.Stop()
-                                       Try
-                                           titulo = f.Text
-                                           Dim derecha = Buscar(Of Rejilla)(f, "rejillaClavesDer")
-                                           derecha.SeleccionarFila(0)
-                                           Dim idFormul As IIdFormul = Nothing
-                                           visor.ObtenerCampoActivo(idFormul, campoActivo)
-                                           CType(derecha.DataSource, DataSet).Tables("Campos").Rows(0)("Valor") = "100"
-                                       Catch ex As Exception
-                                           fallo = ex
-                                       End Try
-                                       Buscar(Of Boton)(f, "btAceptar").PerformClick()
-                                   End Sub
-                t.Start()
-                rejilla.SeleccionarFila(rejilla.FilasVisibles()(0))
-                Pulsar(Buscar(Of ToolStrip)(depuracion, "BarraHerramientas").Items("tlbBtnDetalleRegla"))
-                t.Dispose()
-                Assert.Null(fallo)
+                Dim titulo As String = Nothing, campoActivo As String = Nothing
+                AbrirDetalle(depuracion, Sub(f)
+                                             titulo = f.Text
+                                             Dim derecha = Buscar(Of Rejilla)(f, "rejillaClavesDer")
+                                             derecha.SeleccionarFila(0)
+                                             Dim idFormul As IIdFormul = Nothing
+                                             visor.ObtenerCampoActivo(idFormul, campoActivo)
+                                             CType(derecha.DataSource, DataSet).Tables("Campos").Rows(0)("Valor") = "100"
+                                         End Sub, "btAceptar")
                 Assert.StartsWith("Código de relación: R2.", titulo)
                 Assert.Equal("C400", campoActivo)
                 Assert.Equal(100D, fv.GetCamp("C400").Valor)
@@ -118,8 +104,8 @@ Public Class UsrDepuracionTests
         End Try
     End Sub
 
-    ' Abre el detalle de la primera relación incumplida desde la barra, aplica accion a la ventana y la cierra con Cancelar.
-    Private Shared Sub AbrirDetalle(ByVal depuracion As usrDepuracion, ByVal accion As Action(Of Form))
+    ' Abre el detalle de la primera relación incumplida desde la barra, aplica accion a la ventana y la cierra con boton.
+    Private Shared Sub AbrirDetalle(ByVal depuracion As usrDepuracion, ByVal accion As Action(Of Form), Optional ByVal boton As String = "btCancelar")
         Dim fallo As Exception = Nothing
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
@@ -131,7 +117,7 @@ Public Class UsrDepuracionTests
                                Catch ex As Exception
                                    fallo = ex
                                End Try
-                               Buscar(Of Boton)(f, "btCancelar").PerformClick()
+                               Buscar(Of Boton)(f, boton).PerformClick()
                            End Sub
         t.Start()
         Dim rejilla = Buscar(Of Rejilla)(depuracion, "rejillaResultado")
